@@ -1,0 +1,52 @@
+Partial Class frmBOLETOS_RETORNOS_LAYOUTS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents lnkIMPORTAR_ARQUIVO As System.Windows.Forms.LinkLabel
+    Friend WithEvents btnREMOVER As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnINCLUIR As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents lstLAYOUTS As System.Windows.Forms.ListBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btnFECHAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents Panel1 As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents pnlDICA As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents lblDICA As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents btnSEL_CONTA_DATA As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnSEL_CONTA_NUMERO As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnSEL_IDENT As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents txtARQUIVO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblDEZENAS As System.Windows.Forms.Label
+    Friend WithEvents lblNUMEROS As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtPALAVRA_IDENTIFICACAO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtCONTA_DATA_TAM As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents txtCONTA_DATA_INI As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblCONTA_DATA As System.Windows.Forms.Label
+    Friend WithEvents txtCONTA_NUMERO_TAM As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents txtCONTA_NUMERO_INI As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblCONTA_NUMERO As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtIDENT_TAM As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtIDENT_INI As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblIDENT As System.Windows.Forms.Label
+    Friend WithEvents btnSEL_CONTA_VAL_DEC As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnSEL_CONTA_VAL_INT As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents txtCONTA_VAL_DEC_TAM As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents txtCONTA_VAL_DEC_INI As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblCONTA_VALOR_DEC As System.Windows.Forms.Label
+    Friend WithEvents txtCONTA_VAL_INT_TAM As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents txtCONTA_VAL_INT_INI As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblCONTA_VALOR_INT As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ToolTipBOLETOS As System.Windows.Forms.ToolTip
+    Friend WithEvents lnkSALVAR_CONFIGURACOES As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkABRIR_ARQUIVO_TESTE As System.Windows.Forms.LinkLabel
+    Friend WithEvents pnlADICIONAR_LAYOUT As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents txtNOME As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btnADD_BOLETO_OK As Galnelia.ControlsNet.secBOTAO
+End Class

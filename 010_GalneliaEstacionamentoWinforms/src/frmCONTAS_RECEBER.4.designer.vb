@@ -1,0 +1,54 @@
+Partial Class frmCONTAS_RECEBER
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnCANCELAR_GERACAO As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents btnIMPRIMIR_RELATORIO As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents lnkDESQUITAR As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents cboVIAS As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents lblN_IDENTIFICADOR As System.Windows.Forms.Label
+    Friend WithEvents txtN_IDENTIFICADOR As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lnkPARCELAR_CONTA As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblLINK_PROPAGANDA As System.Windows.Forms.Label
+    Friend WithEvents cboTIPO_CONTA As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents cboPRODUTO As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents txtPRODUTO_QUANTIDADE As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblPRODUTO_QUANTIDADE As System.Windows.Forms.Label
+    Friend WithEvents txtPRODUTO_VALOR_UNITARIO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblPRODUTO_VALOR_UNITARIO As System.Windows.Forms.Label
+    Friend WithEvents btnDESMARCAR_PRODUTOS As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnMARCAR_PRODUTO As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents lstPRODUTOS As System.Windows.Forms.CheckedListBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents nudSALTORECIBO As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents lblCHEQUE As System.Windows.Forms.Label
+    Friend WithEvents pnlCHEQUE As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents txtCHEQUE As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents btnINCLUI_ALTERA_CHEQUE As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnLIMPA_CHEQUE As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnAJUDA As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents chkIMPRIMIR_MEIAFOLHA As System.Windows.Forms.CheckBox
+    Friend WithEvents txtMULTA_JUROS As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblMULTA_JUROS As System.Windows.Forms.Label
+    Friend WithEvents pnlPARCELAMENTO As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents chkIMPRIMIR_DADOS_DO_PARCELAMENTO As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLANCAR_JA_QUITADAS As System.Windows.Forms.CheckBox
+    Friend WithEvents txtVALOR_PRIMEIRA_PARCELA As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents chkVALOR_ESPECIAL_PRIMEIRA_PARCELA As System.Windows.Forms.CheckBox
+    Friend WithEvents cboTIPO_PARCELAMENTO As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents pnlTEXT As System.Windows.Forms.Panel
+    Friend WithEvents txtSERVICO_DATA_VALOR As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents pnlCOMBO As System.Windows.Forms.Panel
+    Friend WithEvents lblVALOR_SERVICO As System.Windows.Forms.Label
+    Friend WithEvents lblSERVICO_PRODUTO As System.Windows.Forms.Label
+    Friend WithEvents cboPARCELA_SERVICO_PRODUTO As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents chkPARCELAS_ARREDONDAR As System.Windows.Forms.CheckBox
+    Friend WithEvents cboJUROS_TIPO As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents Label45 As Label
+    Friend WithEvents lblTEXTO_JUROS As Label
+    Friend WithEvents txtJUROS_TAXA As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label34 As Label
+End Class

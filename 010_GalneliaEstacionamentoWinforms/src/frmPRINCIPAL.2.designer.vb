@@ -1,0 +1,56 @@
+Partial Class frmPRINCIPAL
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlBOTOES As System.Windows.Forms.Panel
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnu1CADASTRO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2EMPRESA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu1MOVIMENTACOES As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu1MANUTENCAO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2PESSOA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2CLASSIFICACAO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu2ESTADOCIVIL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu2USUARIOS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2EQUIPAMENTOS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu2NUMESP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2PERGUNTAS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2TIPOFOTO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2LAYOUT_TICKETS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu3CADUSU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu3MENUS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu3LOG As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblGALNELIA As System.Windows.Forms.Label
+    Friend WithEvents ApplicationTitle As System.Windows.Forms.Label
+    Friend WithEvents imgLOGO As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents cmdPESSOAS As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents cmdTARIFAS As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents cmdTROCA As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents cmdFECHAR As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents mnu2FERIADOS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu3CONTROLES_DE_ACESSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu4CADEQUIP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2MOV_ACESSO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2ONLINE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2CONFIG_ESPECIAIS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu1JANELA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2FECHAR_TODAS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu1AJUDA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2CONTEUDO_AJUDA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu2SOBRE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CópiaDeSegurançaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu3STATUS_COMU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lnkMENSAGENS As System.Windows.Forms.LinkLabel
+    Friend WithEvents imgMensagemAviso As System.Windows.Forms.PictureBox
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents mnu2VEICULOS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExtratoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu2FILTROS As System.Windows.Forms.ToolStripMenuItem
+End Class
