@@ -177,7 +177,8 @@ Partial Public Class StationWindow
                 _valoresCamposPagamento.TabelaUtilizada = dadosTicket.PagtoTarifaUsada
                 _valoresCamposPagamento.Total = modPUBLICO.AcertaSeparador(dadosTicket.PagtoValor)
 
-                Select Case dadosTicket.Estado
+                ' A cancelled ticket (its Cancelado flag) is selected as -1, whatever its state.
+                Select Case If(dadosTicket.Cancelado, -1, dadosTicket.Estado)
                     Case Tickets.TipoEstadoTicket.Aberto
                         ' The agreement chosen on screen is applied to the ticket before pricing.
                         ' An empty selection becomes 0 through CInt.
@@ -188,7 +189,7 @@ Partial Public Class StationWindow
                         ' CalcularValorTicket.
                         focarCampoNumero = False
 
-                    Case Tickets.TipoEstadoTicket.Cancelado
+                    Case -1
                         If Galnelia.Comum.modPUBLICO.ESPECIAL_MODO_BILHETERIA Then
                             MsgBox(_sessao.TraduzPalavra("Ingresso cancelado"), MsgBoxStyle.Exclamation)
                         Else

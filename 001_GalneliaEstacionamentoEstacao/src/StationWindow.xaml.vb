@@ -48,7 +48,7 @@ Partial Public Class StationWindow
                 txtSAIDA_Data.Text = Now.ToString("dd/MM/yyyy HH:mm:ss")
 
                 'Verificar se o ticket já foi pago 
-                If dadosTicket.Estado = Tickets.TipoEstadoTicket.PAGO Then
+                If Not dadosTicket.Cancelado AndAlso dadosTicket.Estado = Tickets.TipoEstadoTicket.Pago Then
 
                     'Verifica se o ticket possui tolerância de permanência no pátio.
                     If _ticket.ExpirouToleranciaParaSaidaAposPagamento(dadosTicket, _tempoMaximoSaidaTicketsAposPagamento) = True Then
@@ -69,7 +69,7 @@ Partial Public Class StationWindow
 
                     End If
 
-                ElseIf dadosTicket.Estado = Tickets.TipoEstadoTicket.CANCELADO Then
+                ElseIf dadosTicket.Cancelado Then
                     If ESPECIAL_MODO_BILHETERIA = True Then
                         MsgBox(_sessao.TraduzPalavra("Ingresso cancelado", False, False), MsgBoxStyle.Exclamation)
                     Else
@@ -83,7 +83,7 @@ Partial Public Class StationWindow
                         MsgBox(_sessao.TraduzPalavra("Ticket concluído", False, False), MsgBoxStyle.Exclamation)
                     End If
 
-                ElseIf dadosTicket.Estado = Tickets.TipoEstadoTicket.EM_ABERTO Then
+                ElseIf dadosTicket.Estado = Tickets.TipoEstadoTicket.Aberto Then
 
                     'Verifica já passou o tempo para gerar multa entrada (tolerância).
                     If _sessao.LerConfig("PermitirSaidaTicketTolerancia").Equals("True") Then
@@ -252,11 +252,11 @@ Partial Public Class StationWindow
             intQuantidade = CInt(txtENT_Quantidade.Text)
             ' The total is split evenly over the quantity entered. For example, a total of 30.00
             ' for quantity 3 records 10.00 on this ticket.
-            resultado = _ticket.SalvarPagamentoTicket(dadosTicket.ID, dadosTicket.EntradaEquipamentoID, _dadosEstacao.ID, (CDbl(_valoresCamposPagamento.Total) / intQuantidade), _valoresCamposPagamento.TabelaUtilizada, CInt(camposPagamentoNaEntrada.cboConvenio.SelectedValue), _valoresCamposPagamento.Justificativa)
+            resultado = _ticket.SalvarPagamentoTicket(dadosTicket.ID, dadosTicket.EntradaEquipamentoID, _dadosEstacao.ID, (CDbl(_valoresCamposPagamento.Total) / intQuantidade), _valoresCamposPagamento.TabelaUtilizada, CInt(camposPagamentoNaEntrada.cboConvenio.SelectedValue), _valoresCamposPagamento.Justificativa, (CDbl(_valoresCamposPagamento.Total) / intQuantidade), Tickets.TipoPagamento.Dinheiro, "", Now, "")
 
             ' Only a successful save marks the receipt as paid at entry. The agreement combo is
             ' reset afterwards whatever the result.
-            If resultado = Tickets.ResultadoGravacaoTicket.Sucesso Then
+            If resultado = Tickets.ResultadoGravacaoTicket.OK Then
 
                 'Preenche o campo do pagamento na entrada p/ ser impresso no recibo.
                 _dadosRecibos.PagamentoNaEntrada = True
@@ -281,7 +281,7 @@ Partial Public Class StationWindow
 
         'Inicializar o Ticket como EM ABERTO.
         'Caso esteja configurado para gerar o pagamento na entrada, iremos atualizar o estado para PAGO.
-        dadosTicket.Estado = Tickets.TipoEstadoTicket.EM_ABERTO
+        dadosTicket.Estado = Tickets.TipoEstadoTicket.Aberto
 
         ' TipoVeiculoID is set before CarregarVeiculoId, which uses it to pre-register an unknown
         ' plate. CInt of an empty SelectedValue gives 0.
@@ -327,7 +327,7 @@ Partial Public Class StationWindow
 
         Dim resultado As Tickets.ResultadoGravacaoTicket = _ticket.IncluirTicket(dadosTicket)
 
-        If resultado = Tickets.ResultadoGravacaoTicket.AmbienteComLotacaoMaxima Then
+        If resultado = Tickets.ResultadoGravacaoTicket.AmbienteAtingiuLotacaoMaxima Then
 
             'Ao entrar um ticket recarregar sempre as informações do ambiente.
             'Esta rotina não deve sobrecarregar o sistema, visto que os dados são carregados via cache
@@ -340,7 +340,7 @@ Partial Public Class StationWindow
             pnlLOTACAO_MAXIMA.Visibility = Windows.Visibility.Visible
             Return False
 
-        ElseIf resultado = Tickets.ResultadoGravacaoTicket.Sucesso Then
+        ElseIf resultado = Tickets.ResultadoGravacaoTicket.OK Then
 
             ' The new ticket's ID is read back as the latest ID of this station. This relies on no
             ' other ticket for the same station being inserted between IncluirTicket and this

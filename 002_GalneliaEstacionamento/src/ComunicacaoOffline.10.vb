@@ -3,35 +3,6 @@ Imports Galnelia.Comum
 
 Partial Public Class ComunicacaoOffline : Implements IDisposable
 
-    ''' <summary>
-    ''' Some drivers are kept across calls once created. Others are created and cleared on every
-    ''' send.
-    ''' </summary>
-    Private Property objHENRY7x As Henry7x
-    Private Property objSECMCANET As SecMCANet
-    Private Property objMCANET As DigiconMcaNet
-    Private Property objIHM As TecnibraTCAIHM
-    Private Property objTRIX As TrixXTM
-    Private Property objIR As IRHandKey
-    Private Property objHENRY6x As Henry6x
-    Private Property objAC As VirdiAC
-    Private Property objPRIMME As HenryPrimmeAcesso
-    Private Property objPROVEU As ProveuAcesso
-    Private Property objANVIZ As Anviz
-    Private Property objTRIXZK As TrixZK
-    Private Property objCONTROLID As TrixZK
-    Private Property objVETRONIC As Vetronic
-    Private Property objDimepMadisBioIp As DimepMadisBioIp
-    Private Property objINTERLAKEN As Interlaken
-    Private Property objPRISMA As HenryPrisma
-    Private Property objINBIO As ZkInBio
-    Private Property objNEOKOROS As NeokorosSdk
-    Private Property objBIONETLITE As BioLiteNet
-    Private Property objZIGLOCK As ZigLock
-    Private Property objGERENCIADOR_INNERS As GerenciadorInners
-    Private Property objGERENCIADOR_CONTROL_ID As GerenciadorControliD
-    Private Property objGERENCIADOR_ZKPUSH As GerenciadorZKPush
-
 #Region "Métodos de comunicação"
 
     Public Function EnviaDigitais(ByVal IDEquipamento As Integer, ByRef Lista As DataTableListaDigitais, Optional ByVal ComunicandoServidor As Boolean = False) As stuRESPOSTA_OFFLINE

@@ -15,7 +15,7 @@ Partial Public Class ComunicacaoOffline
     Public Function RetornaQuantidadeMaxDigitais(ByVal TipoBiometria As Galnelia.Comum.ScannersDigitais.TiposBiometrias) As Integer
         Select Case TipoBiometria
             Case ScannersDigitais.TiposBiometrias.BioSc
-                If modPUBLICO.ESPECIAL_PROC_SP Then
+                If Comum.modPUBLICO.ESPECIAL_PROC_SP Then
                     Return 2
                 Else
                     Return 10
@@ -139,7 +139,7 @@ Partial Public Class ComunicacaoOffline
             Catch ex As Exception
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
-                modPUBLICO.GravaErro(minhaSESSAO, ex)
+                Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
             End Try
         Else
 
@@ -211,7 +211,7 @@ Partial Public Class ComunicacaoOffline
             Catch ex As Exception
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
-                modPUBLICO.GravaErro(minhaSESSAO, ex)
+                Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
             End Try
         Else
 
@@ -273,7 +273,7 @@ Partial Public Class ComunicacaoOffline
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
             Catch ex As Exception
-                modPUBLICO.GravaErro(minhaSESSAO, ex)
+                Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
             End Try
@@ -339,7 +339,7 @@ Partial Public Class ComunicacaoOffline
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
             Catch ex As Exception
-                modPUBLICO.GravaErro(minhaSESSAO, ex)
+                Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
             End Try
@@ -408,7 +408,7 @@ Partial Public Class ComunicacaoOffline
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
             Catch ex As Exception
-                modPUBLICO.GravaErro(minhaSESSAO, ex)
+                Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
             End Try
@@ -549,7 +549,7 @@ Partial Public Class ComunicacaoOffline
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
             Catch ex As Exception
-                modPUBLICO.GravaErro(minhaSESSAO, ex)
+                Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
             End Try

@@ -171,7 +171,7 @@ Partial Public Class ComunicacaoOffline
                 Return True
             End If
 
-            Return TemDigiconOuInterlakenOnline() AndAlso modPUBLICO.ServicoRodando(minhaSESSAO)
+            Return TemDigiconOuInterlakenOnline() AndAlso Comum.modPUBLICO.ServicoRodando(minhaSESSAO)
         End If
 
         Return dadosEquipamento.ComunicarServidor

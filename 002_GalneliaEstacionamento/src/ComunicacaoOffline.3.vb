@@ -374,7 +374,7 @@ Partial Public Class ComunicacaoOffline
         minhaSESSAO = SessaoAtual
         ' The server address and port are filled in by reference and used when opening the online
         ' service channel.
-        modPUBLICO.RetornaIPePortaServidorOnline(ip_servidor, porta, minhaSESSAO)
+        Comum.modPUBLICO.RetornaIPePortaServidorOnline(ip_servidor, porta, minhaSESSAO)
 
         MSG_JA_COMUNICANDO = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o equipamento")
         MSG_JA_COMUNICANDO &= " "
@@ -438,7 +438,7 @@ Partial Public Class ComunicacaoOffline
                     .ErroComunicacao = True
                     .MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor")
                 Catch ex As Exception
-                    modPUBLICO.GravaErro(minhaSESSAO, ex)
+                    Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                     .ErroComunicacao = True
                     .MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
                 End Try

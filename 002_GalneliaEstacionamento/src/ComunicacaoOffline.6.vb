@@ -283,7 +283,7 @@ Partial Public Class ComunicacaoOffline
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
             Catch ex As Exception
-                modPUBLICO.GravaErro(minhaSESSAO, ex)
+                Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
             End Try

@@ -6,33 +6,6 @@ Imports Galnelia.Comum.modPUBLICO
 Partial Public Class ComunicacaoOffline
     Implements IDisposable
 
-    'PROVEU
-
-    Private Property objHENRY7x As Henry7x
-    Private Property objSECMCANET As SecMCANet
-    Private Property objMCANET As DigiconMcaNet
-    Private Property objIHM As TecnibraTCAIHM
-    Private Property objTRIX As TrixXTM
-    Private Property objIR As IRHandKey
-    Private Property objHENRY6x As Henry6x
-    Private Property objAC As VirdiAC
-    Private Property objPRIMME As HenryPrimmeAcesso
-    'PROVEU
-    Private Property objPROVEU As ProveuAcesso
-    Private Property objANVIZ As Anviz
-    Private Property objTRIXZK As TrixZK
-    Private Property objCONTROLID As TrixZK
-    Private Property objVETRONIC As Vetronic
-    Private Property objDimepMadisBioIp As DimepMadisBioIp
-    Private Property objINBIO As ZkInBio
-    Private Property objNEOKOROS As NeokorosSdk
-    Private Property objBIONETLITE As BioLiteNet
-    Private Property objZIGLOCK As ZigLock
-    Private Property objCHECK_IN As CheckIn
-
-    Private Property objGERENCIADOR_INNERS As GerenciadorInners
-    Private Property objGERENCIADOR_CONTROL_ID As GerenciadorControliD
-    Private Property objGERENCIADOR_ZKPUSH As GerenciadorZKPush
 
 #Region "Recebe Configuracao"
     ''' <summary>

@@ -4,48 +4,6 @@ Imports Galnelia.Comum
 Partial Public Class ComunicacaoOffline
     Implements IDisposable
 
-    Public objPROVEU_ONLINE As Comum.ProveuAcesso
-    Public objMCANET_ONLINE As Comum.DigiconMcaNet
-    Public objPRIMME_ONLINE As Comum.HenryPrimmeAcesso
-
-    Public objDimepMadisBioIp_ONLINE As Galnelia.Comum.DimepMadisBioIp
-    Public objBioliteNet_ONLINE As Galnelia.Comum.BioLiteNet
-    Public objInbio_ONLINE As Galnelia.Comum.ZkInBio
-
-
-#Region "Propriedades"
-    Private WithEvents objHENRY7x As Comum.Henry7x
-    Private WithEvents objSECMCANET As Comum.SecMCANet
-    Private WithEvents objMCANET As Comum.DigiconMcaNet
-    Private WithEvents objIHM As Comum.TecnibraTCAIHM
-    Private WithEvents objTRIX As Comum.TrixXTM
-    Private WithEvents objIR As Comum.IRHandKey
-    Private WithEvents objAC As Comum.VirdiAC
-    Private WithEvents objPRIMME As Comum.HenryPrimmeAcesso
-    Private WithEvents objPROVEU As Comum.ProveuAcesso
-    Private WithEvents objANVIZ As Comum.Anviz
-    Private WithEvents objTRIXZK As Comum.TrixZK
-    Private WithEvents objCONTROLID As Comum.TrixZK
-    Private WithEvents objVETRONIC As Comum.Vetronic
-    Private WithEvents objDimepMadisBioIp As Comum.DimepMadisBioIp
-    Private WithEvents objINTERLAKEN As Comum.Interlaken
-    Private WithEvents objPRISMA As Comum.HenryPrisma
-    Private WithEvents objINBIO As Comum.ZkInBio
-    Private WithEvents objNEOKOROS As Comum.NeokorosSdk
-    Private WithEvents objBIONETLITE As Comum.BioLiteNet
-    Private WithEvents objZIGLOCK As Comum.ZigLock
-    Private WithEvents objGERENCIADOR_INNERS As GerenciadorInners
-    Private WithEvents objGERENCIADOR_CONTROL_ID As GerenciadorControliD
-    Private WithEvents objGERENCIADOR_ZKPUSH As GerenciadorZKPush
-
-    Private minhaSESSAO As Galnelia.Comum.Sessao
-    Public MSG_JA_COMUNICANDO As String
-    Public MSG_EQUIPAMENTO_DESATIVADO As String
-
-    Private _servicoOnline As Comum.IWCFServicoOnline
-    Private _comunicandoServidor As Boolean
-#End Region
-
 #Region "Apaga digitais todas"
     ''' <summary>
     ''' Removes every stored fingerprint from one device. ComunicandoServidor True skips the busy

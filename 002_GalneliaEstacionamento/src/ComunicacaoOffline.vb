@@ -13,6 +13,7 @@ Partial Public Class ComunicacaoOffline
     ''' their events. They hold the connections used when working through the central online
     ''' service.
     ''' </summary>
+    Public objHENRY7X_ONLINE As Galnelia.Comum.Henry7x
     Public objPROVEU_ONLINE As Galnelia.Comum.ProveuAcesso
     Public objCQSTCA_ONLINE As Galnelia.Comum.CqsTca
     Public objMCANET_ONLINE As Galnelia.Comum.DigiconMcaNet

@@ -89,10 +89,10 @@ Partial Public Class ComunicacaoOnline
                 imp.FecharComunicacao()
                 imprimiu = True
             Else
-                modPUBLICO.GravaErro(minhaSESSAO, New Exception(minhaSESSAO.TraduzPalavra("Ocorreu um erro ao conectar com a impressora")))
+                Comum.modPUBLICO.GravaErro(minhaSESSAO, New Exception(minhaSESSAO.TraduzPalavra("Ocorreu um erro ao conectar com a impressora")))
             End If
         Catch ex As Exception
-            modPUBLICO.GravaErro(minhaSESSAO, ex)
+            Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
         End Try
 
     End Sub

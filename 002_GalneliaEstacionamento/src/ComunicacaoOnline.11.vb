@@ -154,7 +154,7 @@ Partial Public Class ComunicacaoOnline
                 End If
             End If
         Catch ex As System.Exception
-            modPUBLICO.GravaErro(minhaSESSAO, ex)
+            Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
             ReiniciarServicoOnline()
         End Try
 
@@ -671,7 +671,7 @@ Partial Public Class ComunicacaoOnline
                                     InfProcesso = .Sensor24ProcessoDesativar
                                 End If
                             Case Else
-                                modPUBLICO.GravaErro(minhaSESSAO, New Exception(minhaSESSAO.TraduzPalavra("Sensor não esperado foi acionado.") & NumSensor.ToString))
+                                Comum.modPUBLICO.GravaErro(minhaSESSAO, New Exception(minhaSESSAO.TraduzPalavra("Sensor não esperado foi acionado.") & NumSensor.ToString))
                         End Select
                     End With
                 End If
@@ -686,7 +686,7 @@ Partial Public Class ComunicacaoOnline
                 m_processos.ExecutaProcesso(InfProcesso, Me)
             End If
         Catch ex As System.Exception
-            modPUBLICO.GravaErro(minhaSESSAO, ex)
+            Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
         End Try
     End Sub
 #End Region

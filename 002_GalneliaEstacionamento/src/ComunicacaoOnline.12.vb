@@ -100,7 +100,7 @@ Partial Public Class ComunicacaoOnline
         Try
             ' Accents are removed from the translated text before it is written to the
             ' communication log.
-            log_comu.SalvarLinha(TipoPacoteRegistro.GERAL, IDEquipamento.ToString("00000") & " - " & modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Houve Reconexão")))
+            log_comu.SalvarLinha(TipoPacoteRegistro.GERAL, IDEquipamento.ToString("00000") & " - " & Comum.modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Houve Reconexão")))
             Dim indiceEquip As Integer
             For i As Integer = 0 To Me.lstEQUIPAMENTOS.Count - 1
                 If lstEQUIPAMENTOS(i).ID = IDEquipamento Then
@@ -135,7 +135,7 @@ Partial Public Class ComunicacaoOnline
                     Dim config = TecnibraTCAIHM.RetornaConfig(equip.Config)
 
                     ' Executa o processo
-                    If config.ProcessoBotaoId <> 0 AndAlso Not modPUBLICO.UsaMiniAcesso Then
+                    If config.ProcessoBotaoId <> 0 AndAlso Not Comum.modPUBLICO.UsaMiniAcesso Then
                         m_processos.ExecutaProcesso(config.ProcessoBotaoId, Me)
                     End If
 

@@ -5,17 +5,6 @@ Imports System.Threading
 Partial Public Class ComunicacaoOnline
     Implements Comum.IWCFServicoOnline
 
-#Region "Variáveis"
-
-    Private Property objPRIMME As List(Of Comum.HenryPrimmeAcesso)
-    Private Property m_processos As Processos
-    ''' <summary>
-    ''' One entry per camera, looked up by EquipamentoID when a camera reports an access.
-    ''' </summary>
-    Private Property objCamerasBioWeb As List(Of Comum.CameraBioWeb)
-
-#End Region
-
 #Region "Eventos Classes PORT do Acesso"
     ''' <summary>
     ''' Coleta os registros offline de um equipamento específico

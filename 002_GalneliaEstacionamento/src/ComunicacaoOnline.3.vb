@@ -22,7 +22,7 @@ Partial Public Class ComunicacaoOnline
                 _tempoMaximoSaidaTicketsAposPagamento = CInt(valor)
             End If
 
-            Dim con = modPUBLICO.Cria_Database(minhaSESSAO)
+            Dim con = Comum.modPUBLICO.Cria_Database(minhaSESSAO)
 
             Finalizar(IDEquipamento)
 
@@ -32,7 +32,7 @@ Partial Public Class ComunicacaoOnline
                 arrCONFIGS = Nothing
 
                 Dim msg_curta =
-                    modPUBLICO.CentralizaTexto(minhaSESSAO.TraduzPalavra("ACESSO", False, False).ToUpper & "  " & minhaSESSAO.TraduzPalavra("NEGADO", False, False).ToUpper, 16)
+                    Comum.modPUBLICO.CentralizaTexto(minhaSESSAO.TraduzPalavra("ACESSO", False, False).ToUpper & "  " & minhaSESSAO.TraduzPalavra("NEGADO", False, False).ToUpper, 16)
 
                 dtMSG_ONLINE = New DataTable
                 With dtMSG_ONLINE
@@ -47,12 +47,12 @@ Partial Public Class ComunicacaoOnline
                     .Rows.Add("MSG_Equip_N_Existe", msg_curta & minhaSESSAO.TraduzPalavra("Equip. n. existe", True, False).PadRight(16))
                     .Rows.Add("MSG_Fora_Rota", msg_curta & minhaSESSAO.TraduzPalavra("Fora da rota", True, False).PadRight(16))
                     .Rows.Add("MSG_Fora_Validade", msg_curta & minhaSESSAO.TraduzPalavra("Fora da validade", True, False).PadRight(16))
-                    .Rows.Add("MSG_Fora_Horario", msg_curta & modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Fora do horário", True, False)).PadRight(16))
-                    .Rows.Add("MSG_Liberado", modPUBLICO.CentralizaTexto("** " & minhaSESSAO.TraduzPalavra("LIBERADO", False, False).ToUpper & " **", 16))
-                    .Rows.Add("MSG_N_Prov_Bloq", msg_curta & modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Provisório Bloq.", True, False)).PadRight(16))
-                    .Rows.Add("MSG_Nao_encontrado", msg_curta & modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Não encontrado", True, False)).PadRight(16))
+                    .Rows.Add("MSG_Fora_Horario", msg_curta & Comum.modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Fora do horário", True, False)).PadRight(16))
+                    .Rows.Add("MSG_Liberado", Comum.modPUBLICO.CentralizaTexto("** " & minhaSESSAO.TraduzPalavra("LIBERADO", False, False).ToUpper & " **", 16))
+                    .Rows.Add("MSG_N_Prov_Bloq", msg_curta & Comum.modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Provisório Bloq.", True, False)).PadRight(16))
+                    .Rows.Add("MSG_Nao_encontrado", msg_curta & Comum.modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Não encontrado", True, False)).PadRight(16))
                     .Rows.Add("MSG_Pessoa_Bloq", msg_curta & minhaSESSAO.TraduzPalavra("Pessoa bloqueada", True, False).PadRight(16))
-                    .Rows.Add("MSG_Saida_Neg", msg_curta & modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Saída negada", True, False)).PadRight(16))
+                    .Rows.Add("MSG_Saida_Neg", msg_curta & Comum.modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("Saída negada", True, False)).PadRight(16))
                     .Rows.Add("MSG_Saldo_Indisp", msg_curta & minhaSESSAO.TraduzPalavra("Saldo indispo.", True, False).PadRight(16))
                     .Rows.Add("MSG_Senha_Incorreta", msg_curta & minhaSESSAO.TraduzPalavra("Senha incorreta", True, False).PadRight(16))
                     .Rows.Add("MSG_Tempo_esgotado", msg_curta & minhaSESSAO.TraduzPalavra("Tempo esgotado", True, False).PadRight(16))
@@ -675,7 +675,7 @@ Partial Public Class ComunicacaoOnline
                 End If
 
                 If minhaSESSAO.LerConfig("IPServidor_Manualmente") <> "True" Then
-                    minhaSESSAO.SalvarConfig("IPServidorOnline", modPUBLICO.RetornaIPLocal)
+                    minhaSESSAO.SalvarConfig("IPServidorOnline", Comum.modPUBLICO.RetornaIPLocal)
                 End If
 
                 minhaSESSAO.SalvarConfig("ServidorOnline_Ativo", "True")
@@ -709,7 +709,7 @@ Partial Public Class ComunicacaoOnline
                 tmrREGS_OFF.AutoReset = True
                 tmrREGS_OFF.Enabled = True
 
-                If modPUBLICO.ESPECIAL_SPEED_INTELBRAS = True Then
+                If Comum.modPUBLICO.ESPECIAL_SPEED_INTELBRAS = True Then
                     thrSPEED_INTELBRAS = New Thread(AddressOf Alteracao_Speed_Intelbras)
                     thrSPEED_INTELBRAS.Start()
                 End If

@@ -390,7 +390,7 @@ ExibirBatida:
                     ' VERIFICA SE USO EXIBIçÃO DE BATIDA
                     If EhSaida Then
                         'apoia saída
-                        Display = CentralizaTexto("** " & modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("SAÍDA").ToUpper) & " **", 16)
+                        Display = CentralizaTexto("** " & Comum.modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("SAÍDA").ToUpper) & " **", 16)
                     Else
                         'apoia entrada
                         Display = CentralizaTexto("** " & minhaSESSAO.TraduzPalavra("ENTRADA").ToUpper & " **", 16)
@@ -1076,7 +1076,7 @@ ExibirBatida:
                 RETORNO.NIdentificador = TABELA1.Rows(0).Item("n_identificador").ToString
             End If
 
-            RETORNO.Mensagem = modPUBLICO.Tira_Acentos(RETORNO.Mensagem)
+            RETORNO.Mensagem = Comum.modPUBLICO.Tira_Acentos(RETORNO.Mensagem)
             If RETORNO.Mensagem.Length < 32 Then
                 RETORNO.Mensagem = RETORNO.Mensagem.PadRight(32)
             End If

@@ -302,16 +302,16 @@ Partial Public Class ComunicacaoOnline
     ''' denied or granted set. Any Liberacao other than Negada takes the granted set.
     ''' </summary>
     Private Sub VerificaProcesso(ByRef Acesso As stuRESPOSTA_ONLINE _
-        , ByVal ProcessoPessoaLiberada _
-        , ByVal ProcessoPessoaNegada _
-        , ByVal ProcessoEquipLiberado _
-        , ByVal ProcessoEquipNegado _
+        , ByVal ProcessoPessoaLiberada As Object _
+        , ByVal ProcessoPessoaNegada As Object _
+        , ByVal ProcessoEquipLiberado As Object _
+        , ByVal ProcessoEquipNegado As Object _
         , ByVal PessoaID As Integer _
-        , ByVal Filtro1ID _
-        , ByVal Filtro2ID _
-        , ByVal Filtro3ID _
-        , ByVal Filtro4ID _
-        , ByVal Filtro5ID)
+        , ByVal Filtro1ID As Object _
+        , ByVal Filtro2ID As Object _
+        , ByVal Filtro3ID As Object _
+        , ByVal Filtro4ID As Object _
+        , ByVal Filtro5ID As Object)
 
         m_processos = New Processos(minhaSESSAO)
 
@@ -433,7 +433,7 @@ Partial Public Class ComunicacaoOnline
         Catch ex As Exception
             ' Errors are logged and not rethrown. An unhandled exception on this thread would end
             ' the whole process.
-            modPUBLICO.GravaErro(minhaSESSAO, ex)
+            Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
         End Try
 
     End Sub
@@ -530,7 +530,7 @@ Partial Public Class ComunicacaoOnline
 
             retorno.LinhasImpressora = linhasImpressao
         Catch ex As Exception
-            modPUBLICO.GravaErro(minhaSESSAO, ex)
+            Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
 
             ' Two 16-character display lines: "Nao foi possivel" and "  gerar ticket  ".
             retorno.MensagemDisplay = "Nao foi possivel  gerar ticket  "

@@ -66,7 +66,7 @@ Public Class EventosRegistrosEstacionamento
 
     Public Function IncluirRegistro(ByVal dadosRegistro As stuREGISTRO) As ResultadoGravacaoRegistro
         Try
-            Dim xDB As IDBConnection = modPUBLICO.Cria_Database(_minhaSESSAO)
+            Dim xDB As IDBConnection = Comum.modPUBLICO.Cria_Database(_minhaSESSAO)
             ' ChecarDados takes the structure ByRef, so the quote-escaped Descricao it
             ' produces is the one inserted. This works on the local copy, not on the caller's
             ' value.
@@ -157,7 +157,7 @@ Public Class EventosRegistrosEstacionamento
 
     Public Function AlterarRegistro(ByVal registroID As Integer, ByVal dadosRegistro As stuREGISTRO) As ResultadoGravacaoRegistro
         Try
-            Dim xDB As IDBConnection = modPUBLICO.Cria_Database(_minhaSESSAO)
+            Dim xDB As IDBConnection = Comum.modPUBLICO.Cria_Database(_minhaSESSAO)
             Dim retorno As ResultadoGravacaoRegistro = ChecarDados(dadosRegistro, xDB)
             If retorno <> ResultadoGravacaoRegistro.OK Then
                 Return retorno
@@ -222,7 +222,7 @@ Public Class EventosRegistrosEstacionamento
 
     Public Function ExcluirRegistro(ByVal registroID As Integer) As ResultadoExclusaoRegistro
         Try
-            Dim xDB As IDBConnection = modPUBLICO.Cria_Database(_minhaSESSAO)
+            Dim xDB As IDBConnection = Comum.modPUBLICO.Cria_Database(_minhaSESSAO)
 
             If _minhaSESSAO.DadosUsuario.ID = 0 Then
                 Return ResultadoExclusaoRegistro.UsuarioNaoEncontrado
@@ -250,7 +250,7 @@ Public Class EventosRegistrosEstacionamento
         Try
             Dim xDT As DataTable
 
-            xDT = modPUBLICO.Cria_Database(_minhaSESSAO).RetornaTabela("SELECT * FROM eventos_registros WHERE ID = " & RegistroID, 0)
+            xDT = Comum.modPUBLICO.Cria_Database(_minhaSESSAO).RetornaTabela("SELECT * FROM eventos_registros WHERE ID = " & RegistroID, 0)
 
             ' A nonzero count converts to True. When nothing is found, DadosRegistro is left
             ' untouched.
@@ -276,7 +276,7 @@ Public Class EventosRegistrosEstacionamento
     ''' </summary>
     Public Function NegarAcesso(acesso As stuREGISTRO) As Boolean
 
-        Dim xDB As IDBConnection = modPUBLICO.Cria_Database(_minhaSESSAO)
+        Dim xDB As IDBConnection = Comum.modPUBLICO.Cria_Database(_minhaSESSAO)
         Dim dt As DataTable = xDB.RetornaTabela("select id, descricao, tipo from eventos_registros where equipamento_id = " & acesso.EquipamentoID & " order by id desc", 1)
 
         If dt.Rows.Count = 0 Then
@@ -306,14 +306,14 @@ Public Class EventosRegistrosEstacionamento
     ''' </summary>
     Public Function EhRegistroDuplicado(dadosOffline As stuDADOSOFFLINE) As Boolean
         Try
-            Dim xDB As IDBConnection = modPUBLICO.Cria_Database(_minhaSESSAO)
+            Dim xDB As IDBConnection = Comum.modPUBLICO.Cria_Database(_minhaSESSAO)
             Dim sSQL As New StringBuilder
             sSQL.Append("select id from ")
             sSQL.Append(" eventos_registros")
             sSQL.Append(" where data = ")
             sSQL.Append(xDB.DataSQL(dadosOffline.Data))
             sSQL.Append(" and  hora = ")
-            sSQL.Append(modPUBLICO.Segundos(dadosOffline.Hora))
+            sSQL.Append(Comum.modPUBLICO.Segundos(dadosOffline.Hora))
             sSQL.Append(" and equipamento_id = ")
             sSQL.Append(dadosOffline.EquipamentoID)
             Using dt As DataTable = xDB.RetornaTabela(sSQL.ToString, 0)
@@ -432,7 +432,7 @@ Public Class EventosRegistrosEstacionamento
     End Function
 
     Private Function VerificarAcessoDuplicado(equipamentoId As Integer, matricula As String, data As Date, hora As String, pessoaId As Integer, tolerancia As Integer) As Boolean
-        Dim xDB As IDBConnection = modPUBLICO.Cria_Database(_minhaSESSAO)
+        Dim xDB As IDBConnection = Comum.modPUBLICO.Cria_Database(_minhaSESSAO)
         Dim sSQL As New StringBuilder
         ' The window is [hora - tolerancia, hora], inclusive at both ends and in seconds. It
         ' only looks back, so a later event on the same device never counts. Example: hora

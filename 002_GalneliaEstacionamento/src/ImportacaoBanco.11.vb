@@ -68,7 +68,7 @@ Partial Public Class ImportacaoBanco
       End Using
 
     Catch ex As Exception
-      modPUBLICO.GravaErro(_sessao, ex)
+      Comum.modPUBLICO.GravaErro(_sessao, ex)
 
       ' GravaErro logs the original exception first, because the exception thrown here carries
       ' only the step, the row index and the table name.
@@ -140,7 +140,7 @@ Partial Public Class ImportacaoBanco
     Catch exTabela As ImportacaoBancoTabelaException
       Throw
     Catch ex As Exception
-      modPUBLICO.GravaErro(_sessao, ex)
+      Comum.modPUBLICO.GravaErro(_sessao, ex)
       Throw New ImportacaoBancoTabelaException(_passoImportacao, indiceTabela, "detalhamento_ocorrencias")
     End Try
 
@@ -229,7 +229,7 @@ Partial Public Class ImportacaoBanco
     Catch exTabela As ImportacaoBancoTabelaException
       Throw
     Catch ex As Exception
-      modPUBLICO.GravaErro(_sessao, ex)
+      Comum.modPUBLICO.GravaErro(_sessao, ex)
       Throw New ImportacaoBancoTabelaException(_passoImportacao, indiceTabela, "ocorrencias_retorno")
     End Try
 
@@ -312,7 +312,7 @@ Partial Public Class ImportacaoBanco
     Catch exTabela As ImportacaoBancoTabelaException
       Throw
     Catch ex As Exception
-      modPUBLICO.GravaErro(_sessao, ex)
+      Comum.modPUBLICO.GravaErro(_sessao, ex)
       Throw New ImportacaoBancoTabelaException(_passoImportacao, indiceTabela, "plantas_baixas")
     End Try
   End Sub
@@ -420,7 +420,7 @@ Partial Public Class ImportacaoBanco
         Next
       End Using
     Catch ex As Exception
-      modPUBLICO.GravaErro(_sessao, ex)
+      Comum.modPUBLICO.GravaErro(_sessao, ex)
       Throw New ImportacaoBancoTabelaException(_passoImportacao, indiceTabela, "etiquetas")
     End Try
   End Sub
@@ -481,7 +481,7 @@ Partial Public Class ImportacaoBanco
         Next
       End Using
     Catch ex As Exception
-      modPUBLICO.GravaErro(_sessao, ex)
+      Comum.modPUBLICO.GravaErro(_sessao, ex)
       Throw New ImportacaoBancoTabelaException(_passoImportacao, indiceTabela, "cameras")
     End Try
 
@@ -552,7 +552,7 @@ Partial Public Class ImportacaoBanco
       End Using
 
     Catch ex As Exception
-      modPUBLICO.GravaErro(_sessao, ex)
+      Comum.modPUBLICO.GravaErro(_sessao, ex)
       Throw New ImportacaoBancoTabelaException(_passoImportacao, indiceTabela, "eventos_imagens")
     End Try
   End Sub
@@ -629,7 +629,7 @@ Partial Public Class ImportacaoBanco
       End Using
 
     Catch ex As Exception
-      modPUBLICO.GravaErro(_sessao, ex)
+      Comum.modPUBLICO.GravaErro(_sessao, ex)
       Throw New ImportacaoBancoTabelaException(_passoImportacao, indiceTabela, "processos")
     End Try
   End Sub

@@ -66,7 +66,7 @@ Partial Public Class ImportacaoBanco
             End Using
 
         Catch ex As Exception
-            modPUBLICO.GravaErro(_sessao, ex)
+            Comum.modPUBLICO.GravaErro(_sessao, ex)
             ' The original exception is only written to the error log. The exception thrown here
             ' carries the step, the row index and the table name, but not the original error.
             Throw New ImportacaoBancoTabelaException(_passoImportacao, count, "tipos_ocorrencias")
@@ -120,7 +120,7 @@ Partial Public Class ImportacaoBanco
             End Using
 
         Catch ex As Exception
-            modPUBLICO.GravaErro(_sessao, ex)
+            Comum.modPUBLICO.GravaErro(_sessao, ex)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, count, "locais")
         End Try
 
@@ -207,7 +207,7 @@ Partial Public Class ImportacaoBanco
             End Using
 
         Catch ex As Exception
-            modPUBLICO.GravaErro(_sessao, ex)
+            Comum.modPUBLICO.GravaErro(_sessao, ex)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, count, "ocorrencias")
         End Try
 
@@ -275,7 +275,7 @@ Partial Public Class ImportacaoBanco
             End Using
 
         Catch ex As Exception
-            modPUBLICO.GravaErro(_sessao, ex)
+            Comum.modPUBLICO.GravaErro(_sessao, ex)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, count, "exclusão de contas a receber")
         End Try
     End Sub
@@ -343,7 +343,7 @@ Partial Public Class ImportacaoBanco
             ' The charset is fixed to WIN1252 whatever the external base uses.
             conection.Append(";Charset=WIN1252")
 
-            Dim caminhoNBAckup As String = modPUBLICO.RetornaCaminhoFB()
+            Dim caminhoNBAckup As String = Comum.modPUBLICO.RetornaCaminhoFB()
 
             If caminhoNBAckup = String.Empty Then
                 caminhoNBAckup = New secComum.ConexaoBancoDeDados(_sessao).CarregaArquivo(_sessao.CaminhoApp & "\conexao_db.ini").CaminhoNBackup
@@ -360,10 +360,10 @@ Partial Public Class ImportacaoBanco
             ' checked.
             If System.IO.File.Exists(caminhoNBAckup) Then
 
-                Using processo As New Diagnostics.Process
+                Using processo As New System.Diagnostics.Process
                     ' Double quotes are removed from the database path before it is wrapped in
                     ' quotes. This keeps the argument a single token.
-                    processo.StartInfo = New Diagnostics.ProcessStartInfo(caminhoNBAckup, "-f """ & Replace(_dadosBancoExterno.NomeBanco, """", "") & """")
+                    processo.StartInfo = New System.Diagnostics.ProcessStartInfo(caminhoNBAckup, "-f """ & Replace(_dadosBancoExterno.NomeBanco, """", "") & """")
                     processo.Start()
                     processo.WaitForExit()
 

@@ -426,7 +426,7 @@ Partial Public Class ImportacaoBanco
             Dim arquivos() = IO.Directory.GetFiles(_dadosBancoExterno.CaminhoFotos, "l" & empresaIdExterno & "*")
 
             For Each arquivo In arquivos
-                logo = modPUBLICO.AbrirImagem(arquivo)
+                logo = Comum.modPUBLICO.AbrirImagem(arquivo)
                 Exit For
             Next
         Else

@@ -432,7 +432,7 @@ Partial Public Class ImportacaoBanco
                 _usaNIdentificadorAutomatico = _sessao.LerConfig("NIdentificadorAutomatico").Equals("True")
             End Using
         Catch ex As Exception
-            modPUBLICO.GravaErro(_sessao, ex)
+            Comum.modPUBLICO.GravaErro(_sessao, ex)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, informacaoErro, "configs")
         End Try
     End Sub
@@ -498,7 +498,7 @@ Partial Public Class ImportacaoBanco
                 End If
             End Using
         Catch ex As Exception
-            modPUBLICO.GravaErro(_sessao, ex)
+            Comum.modPUBLICO.GravaErro(_sessao, ex)
             ' Always reports row 1, since only one licence row is read, and passes the original
             ' message on.
             Throw New ImportacaoBancoTabelaException(_passoImportacao, 1, "registro", ex.Message)
@@ -566,7 +566,7 @@ Partial Public Class ImportacaoBanco
         Catch ex As Exception
             ' Other errors are logged and then wrapped with the step and the index of the row that
             ' failed.
-            modPUBLICO.GravaErro(_sessao, ex)
+            Comum.modPUBLICO.GravaErro(_sessao, ex)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, informacaoErro, "empresas")
         End Try
     End Sub
@@ -606,7 +606,7 @@ Partial Public Class ImportacaoBanco
         Catch ex As ImportacaoBancoTabelaException
             Throw
         Catch ex As Exception
-            modPUBLICO.GravaErro(_sessao, ex)
+            Comum.modPUBLICO.GravaErro(_sessao, ex)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, informacaoErro, "bancos")
         End Try
     End Sub

@@ -91,7 +91,7 @@ Partial Public Class ImportacaoBanco
             Throw
 
         Catch er As Exception
-            modPUBLICO.GravaErro(_sessao, er)
+            Comum.modPUBLICO.GravaErro(_sessao, er)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, i, "arquivo_fotos")
 
         End Try
@@ -222,7 +222,7 @@ Partial Public Class ImportacaoBanco
             Throw
 
         Catch er As Exception
-            modPUBLICO.GravaErro(_sessao, er)
+            Comum.modPUBLICO.GravaErro(_sessao, er)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, i, "perguntas_adicionais")
 
         End Try
@@ -271,7 +271,7 @@ Partial Public Class ImportacaoBanco
         Catch ex As Exception
             ' Every exception here, including ImportacaoBancoTabelaException, is logged and
             ' rewrapped under "pessoas_respostas" with the index of the answer row.
-            modPUBLICO.GravaErro(_sessao, ex)
+            Comum.modPUBLICO.GravaErro(_sessao, ex)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, i, "pessoas_respostas")
         End Try
     End Sub
@@ -371,7 +371,7 @@ Partial Public Class ImportacaoBanco
             Throw
 
         Catch er As Exception
-            modPUBLICO.GravaErro(_sessao, er)
+            Comum.modPUBLICO.GravaErro(_sessao, er)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, i, "tarefas_agendadas")
 
         End Try
@@ -450,7 +450,7 @@ Partial Public Class ImportacaoBanco
             Throw
 
         Catch er As Exception
-            modPUBLICO.GravaErro(_sessao, er)
+            Comum.modPUBLICO.GravaErro(_sessao, er)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, i, "rel_personalizados")
 
         End Try
@@ -507,7 +507,7 @@ Partial Public Class ImportacaoBanco
             Throw
 
         Catch er As Exception
-            modPUBLICO.GravaErro(_sessao, er)
+            Comum.modPUBLICO.GravaErro(_sessao, er)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, i, "equipamentos_modelos")
 
         End Try
@@ -688,7 +688,7 @@ Partial Public Class ImportacaoBanco
             Throw
 
         Catch er As Exception
-            modPUBLICO.GravaErro(_sessao, er)
+            Comum.modPUBLICO.GravaErro(_sessao, er)
             Throw New ImportacaoBancoTabelaException(_passoImportacao, i, "equipamentos")
 
         End Try

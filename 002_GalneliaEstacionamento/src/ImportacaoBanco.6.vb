@@ -166,10 +166,10 @@ Partial Public Class ImportacaoBanco
     ''' </summary>
     Private Sub ImportarItensNiveis(ByVal idExternoNivel As Integer, ByVal idInternoNivel As Integer)
 
-        Dim itens As New Comum.NiveisItens(_sessao)
+        Dim itens As New NiveisItens(_sessao)
         itens.ExcluirItemNivelGrupo(idInternoNivel)
 
-        Dim item As Comum.NiveisItens.stuNIVEISITENS
+        Dim item As NiveisItens.stuNIVEISITENS
 
         Using tbItens As DataTable = _conexaoExterna.RetornaTabela("select * from niveis_itens where nivel_id = " & idExternoNivel.ToString, 0)
 

@@ -56,8 +56,6 @@ Partial Public Class ImportacaoBanco
     Private _dicionarioLocais As New Dictionary(Of Integer, Integer)
     Private _dicionarioCameras As New Dictionary(Of Integer, Integer)
 
-    Private Const CHAVE As String = "CHAVE_PLACEHOLDER"
-
     Public Event Progresso As ProgressoEventHandler
 
     Private _PassoInicialImportacao As PassosImportacao

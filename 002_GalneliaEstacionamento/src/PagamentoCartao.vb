@@ -51,14 +51,14 @@ Public Class PagamentoCartao
             ' A printing failure is answered with a CNC carrying the network, sequence and
             ' finalization values read from the response. An exception thrown while sending it
             ' leaves this method, because the next Catch does not cover this block.
-            modPUBLICO.Gravalog(ex.Message.ToString)
+            Comum.modPUBLICO.Gravalog(ex.Message.ToString)
             dadosPagamento.TipoEnvio = TipoEnvio.Cancelar
             EnviarMesagem(dadosPagamento, True)
             Return ResultadoDoPagamento.PagamentoCancelado
         Catch ex As Exception
             ' Any other failure is only logged and no cancellation is sent. This includes a
             ' mismatched or refused response and a missing acknowledgement.
-            modPUBLICO.Gravalog(ex.Message.ToString)
+            Comum.modPUBLICO.Gravalog(ex.Message.ToString)
             Return ResultadoDoPagamento.Erro
         End Try
 
@@ -172,7 +172,7 @@ Public Class PagamentoCartao
     Private Sub EnviarMesagem(ByVal dadosPagamento As DadosPagamento, Optional ByVal resposta As Boolean = False)
         Dim conteudoDoArquivo = New StringBuilder()
 
-        conteudoDoArquivo.AppendLine(Constantes.INICIO_TIPO_OPERACAO & modPUBLICO.RetornaDescricaoValorEnum(dadosPagamento.TipoEnvio))
+        conteudoDoArquivo.AppendLine(Constantes.INICIO_TIPO_OPERACAO & Comum.modPUBLICO.RetornaDescricaoValorEnum(dadosPagamento.TipoEnvio))
         conteudoDoArquivo.AppendLine(Constantes.IDENTIFICACAO_OPERACAO & dadosPagamento.Identificacao.ToString())
         conteudoDoArquivo.AppendLine(Constantes.VALOR_PAGAMENTO & dadosPagamento.Valor)
 

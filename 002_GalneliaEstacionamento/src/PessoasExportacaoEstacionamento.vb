@@ -146,7 +146,7 @@ Public Class PessoasExportacaoEstacionamento
                 ' Read as Byte before the enum cast, so stored states must lie between 0 and 255.
                 ' The exported text goes through the session's translation.
                 Dim estado As TipoEstadoPessoa = CByte(linha("estado"))
-                Return FormatarCampo(_sessao.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(estado), False, False), linhaLayout.Valor)
+                Return FormatarCampo(_sessao.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(estado), False, False), linhaLayout.Valor)
             Case LayoutExportacaoPessoasEstacionamento.campoHorario
                 ' Ids of 1 or lower export an empty value, which still goes through FormatarCampo.
                 ' CInt throws on a null horario_id, so that column must be filled.

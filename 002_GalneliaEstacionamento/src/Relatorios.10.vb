@@ -151,7 +151,7 @@ Partial Public Class Relatorios
         ' The column is hidden only when the configuration value is exactly "True", compared
         ' case-sensitively.
         If minhaSESSAO.LerConfig("UsarMascaraNFolha").Equals("True") Then
-            modPUBLICO.OcultaColuna(dt, "n_folha")
+            Comum.modPUBLICO.OcultaColuna(dt, "n_folha")
         End If
 
         'Logotipo da empresa
@@ -386,7 +386,7 @@ Partial Public Class Relatorios
                 End If
 
                 'Data e hora
-                dt.Rows(i).Item("ultimo_acesso") = CDate(dt.Rows(i).Item("data")).ToString("dd/MM/yyyy") & " " & modPUBLICO.HoraSegundos(CInt(dt.Rows(i).Item("hora"))) & " - " & dt.Rows(i).Item("equipamento").ToString
+                dt.Rows(i).Item("ultimo_acesso") = CDate(dt.Rows(i).Item("data")).ToString("dd/MM/yyyy") & " " & Comum.modPUBLICO.HoraSegundos(CInt(dt.Rows(i).Item("hora"))) & " - " & dt.Rows(i).Item("equipamento").ToString
             Else
                 dt.Rows(i).Item("ultimo_acesso") = ""
             End If
@@ -415,13 +415,13 @@ Partial Public Class Relatorios
     Public Function DtRelResumoDeAcessos(filtrosRelatorio As FiltrosRelatorioResumosDeAcessos) As stuRELATORIO
         Dim retorno As New stuRELATORIO
         'Pré-montando o relatório
-        Dim sql As New Text.StringBuilder
-        Dim titulo As New Text.StringBuilder
-        Dim subtitulo As New Text.StringBuilder
+        Dim sql As New System.Text.StringBuilder
+        Dim titulo As New System.Text.StringBuilder
+        Dim subtitulo As New System.Text.StringBuilder
         Dim consultas As New Comum.Consultas(minhaSESSAO)
         Dim tabela As New DataTable
         Dim dtresumo As New DataTable
-        Dim condicao As New Text.StringBuilder
+        Dim condicao As New System.Text.StringBuilder
         Dim minhasUsuarios As New Comum.Usuarios(minhaSESSAO)
 
         With dtresumo.Columns

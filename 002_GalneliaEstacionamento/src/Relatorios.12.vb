@@ -25,7 +25,7 @@ Partial Public Class Relatorios
         ' reading it.
         Retorno.Resultado = ValidarFiltrosRelatorioPessoas(filtrosRelatorio)
 
-        If Retorno.Resultado <> modPUBLICO.TipoResultado.Sucesso Then
+        If Retorno.Resultado <> Comum.modPUBLICO.TipoResultado.Sucesso Then
             Retorno.DataTable = Nothing
             Return Retorno
         End If
@@ -477,7 +477,7 @@ Partial Public Class Relatorios
             End Select
 
             SQL.Append(Consulta.ValorSQL(Filtros.Estoque.ToString))
-            SUBTITULO.Append(modPUBLICO.AcertaSeparador(Filtros.Estoque)) : SUBTITULO.Append(". ")
+            SUBTITULO.Append(Comum.modPUBLICO.AcertaSeparador(Filtros.Estoque)) : SUBTITULO.Append(". ")
         End If
 
         If Filtros.Preco > Double.MinValue Then
@@ -497,7 +497,7 @@ Partial Public Class Relatorios
             End Select
 
             SQL.Append(Consulta.ValorSQL(Filtros.Preco.ToString))
-            SUBTITULO.Append(modPUBLICO.AcertaSeparador(Filtros.Preco)) : SUBTITULO.Append(". ")
+            SUBTITULO.Append(Comum.modPUBLICO.AcertaSeparador(Filtros.Preco)) : SUBTITULO.Append(". ")
         End If
 
         If Filtros.ProdutoID > 0 Then

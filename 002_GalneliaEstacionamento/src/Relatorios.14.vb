@@ -33,17 +33,17 @@ Partial Public Class Relatorios
         ' and each THEN is the label translated now, in the session language. A status not listed
         ' here yields NULL in situacao.
         strSELECT.AppendFormat("WHEN {0} ", Convert.ToByte(Boletos.TipoStatus.Inserido))
-        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.Inserido)))
+        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.Inserido)))
         strSELECT.AppendFormat("WHEN {0} ", Convert.ToByte(Boletos.TipoStatus.Confirmado))
-        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.Confirmado)))
+        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.Confirmado)))
         strSELECT.AppendFormat("WHEN {0} ", Convert.ToByte(Boletos.TipoStatus.EnviadoParaCp))
-        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.EnviadoParaCp)))
+        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.EnviadoParaCp)))
         strSELECT.AppendFormat("WHEN {0} ", Convert.ToByte(Boletos.TipoStatus.EnviadoParaCr))
-        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.EnviadoParaCr)))
+        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.EnviadoParaCr)))
         strSELECT.AppendFormat("WHEN {0} ", Convert.ToByte(Boletos.TipoStatus.Lancado))
-        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.Lancado)))
+        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.Lancado)))
         strSELECT.AppendFormat("WHEN {0} ", Convert.ToByte(Boletos.TipoStatus.NaoLancado))
-        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.NaoLancado)))
+        strSELECT.AppendFormat("THEN '{0}' ", MinhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(Boletos.TipoStatus.NaoLancado)))
         strSELECT.AppendLine("END situacao                   ")
 
         strSELECT.AppendLine("FROM boletos bo                ")
@@ -89,7 +89,7 @@ Partial Public Class Relatorios
             strSQL.AppendLine(dadosBoleto.SituacaoBoleto.ToString())
 
             strSubtitulo.Append(". " & MinhaSESSAO.TraduzPalavra("Situação", False) & ": ")
-            strSubtitulo.Append(MinhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(CType(CByte(dadosBoleto.SituacaoBoleto), Boletos.TipoStatus))))
+            strSubtitulo.Append(MinhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(CType(CByte(dadosBoleto.SituacaoBoleto), Boletos.TipoStatus))))
         End If
 
         ' Must stay the last append, because every filter above has to come before ORDER BY.
@@ -682,7 +682,7 @@ Partial Public Class Relatorios
             Texto = Texto.Substring(0, Tamanho)
         End If
 
-        Return modPUBLICO.Tira_Acentos(Texto)
+        Return Comum.modPUBLICO.Tira_Acentos(Texto)
 
     End Function
 

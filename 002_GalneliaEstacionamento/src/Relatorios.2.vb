@@ -94,14 +94,14 @@ Partial Public Class Relatorios
         ' ConvenioId 0 means indifferent, -2 means any agreement, -1 means no agreement, and any
         ' other value is a specific agreement id. The agreement part is always written to the
         ' subtitle, even when there is no filter.
-        Dim convenio As String = "(" & minhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(TipoConvenio.Indiferente), False, False) & ")"
+        Dim convenio As String = "(" & minhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(TipoConvenio.Indiferente), False, False) & ")"
         If filtrosRelatorio.ConvenioId <> 0 Then
             Select Case filtrosRelatorio.ConvenioId
                 Case -2 'Qualquer Um
-                    convenio = "(" & minhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(TipoConvenio.QualquerUm), False, False) & ")"
+                    convenio = "(" & minhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(TipoConvenio.QualquerUm), False, False) & ")"
                     TxtSQL.Append(" and tickets.convenio_id Is Not null ")
                 Case -1 'Sem Convênio
-                    convenio = "(" & minhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(TipoConvenio.SemConvenio), False, False) & ")"
+                    convenio = "(" & minhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(TipoConvenio.SemConvenio), False, False) & ")"
                     TxtSQL.Append(" and tickets.convenio_id Is null ")
                 Case Else
                     convenio = (New Convenios(minhaSESSAO)).RetornarDescricao(filtrosRelatorio.ConvenioId)
@@ -122,7 +122,7 @@ Partial Public Class Relatorios
                 TxtSQL.Append(FiltrosRelatorio.TipoPagamento)
                 subtituloFiltro.Append(minhaSESSAO.TraduzPalavra("Tipo Pagamento", False, False))
                 subtituloFiltro.Append(" ")
-                subtituloFiltro.Append(minhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(CType(FiltrosRelatorio.TipoPagamento, TipoPagamento)), False, False))
+                subtituloFiltro.Append(minhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(CType(FiltrosRelatorio.TipoPagamento, TipoPagamento)), False, False))
                 subtituloFiltro.Append(". ")
             End If
             TxtSQL.Append(" group by tickets.tipo_pagamento, e.nome, lc.tipo_origem ")
@@ -142,7 +142,7 @@ Partial Public Class Relatorios
             If FiltrosRelatorio.TipoRelatorio <> TipoRelatorioMovimentacao.Sintetico Then
                 ' A cancelled ticket gets " - Cancelada" appended to its origin name. A null
                 ' cancelado counts as not cancelled.
-                Dim TipoOrigemNome As String = minhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(CType(dr.Item("tipo_origem"), Caixas.TiposDeOrigemCaixas)), False, False)
+                Dim TipoOrigemNome As String = minhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(CType(dr.Item("tipo_origem"), Caixas.TiposDeOrigemCaixas)), False, False)
                 If dr("cancelado") IsNot DBNull.Value AndAlso Convert.ToBoolean(dr("cancelado")) Then
                     TipoOrigemNome += " - " + minhaSESSAO.TraduzPalavra("Cancelada", False, False)
                 End If
@@ -156,9 +156,9 @@ Partial Public Class Relatorios
             ' name, so every group still has a payment label.
             If dr.Item("tipo_pagamento") IsNot DBNull.Value Then
                 Dim tipoPag As TipoPagamento = CType(dr.Item("tipo_pagamento"), TipoPagamento)
-                dr.Item("tipo_pagamento_nome") = minhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(tipoPag), False, False)
+                dr.Item("tipo_pagamento_nome") = minhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(tipoPag), False, False)
             ElseIf FiltrosRelatorio.TipoRelatorio = TipoRelatorioMovimentacao.Sintetico AndAlso dr("tipo_origem") IsNot DBNull.Value Then
-                dr.Item("tipo_origem_nome") = minhaSESSAO.TraduzPalavra(modPUBLICO.RetornaDescricaoValorEnum(CType(dr.Item("tipo_origem"), Caixas.TiposDeOrigemCaixas)), False, False)
+                dr.Item("tipo_origem_nome") = minhaSESSAO.TraduzPalavra(Comum.modPUBLICO.RetornaDescricaoValorEnum(CType(dr.Item("tipo_origem"), Caixas.TiposDeOrigemCaixas)), False, False)
                 dr.Item("tipo_pagamento_nome") = dr.Item("tipo_origem_nome")
             End If
         Next

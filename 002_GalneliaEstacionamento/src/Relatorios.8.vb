@@ -299,7 +299,7 @@ Partial Public Class Relatorios
                                 ' day, so exit minus entry spans midnight. For example, entry
                                 ' 23:00 on day 1 and exit 01:00 on day 2 make the entry minus one
                                 ' hour and the stay two hours.
-                                horaEntrada = horaEntrada - modPUBLICO.Segundos("24:00") * diferenca.Days
+                                horaEntrada = horaEntrada - Comum.modPUBLICO.Segundos("24:00") * diferenca.Days
                             Else
                                 ' From 21 days on, the entry time becomes zero, so the stay
                                 ' recorded is only the exit's time of day.
@@ -357,10 +357,10 @@ Partial Public Class Relatorios
             novaLinha.Item("data") = CDate(drTicket.Item("entrada_data_hora")).ToShortDateString
             novaLinha.Item("n_identificador") = drTicket.Item("n_identificador").ToString
             novaLinha.Item("pessoa_nome") = drTicket.Item("nome").ToString
-            novaLinha.Item("entrada") = modPUBLICO.Segundos(CDate(drTicket.Item("entrada_data_hora")).ToString("HH:mm:ss"))
+            novaLinha.Item("entrada") = Comum.modPUBLICO.Segundos(CDate(drTicket.Item("entrada_data_hora")).ToString("HH:mm:ss"))
 
             If drTicket.Item("saida_data_hora") IsNot DBNull.Value Then
-                novaLinha.Item("saida") = modPUBLICO.Segundos(CDate(drTicket.Item("saida_data_hora")).ToString("HH:mm:ss"))
+                novaLinha.Item("saida") = Comum.modPUBLICO.Segundos(CDate(drTicket.Item("saida_data_hora")).ToString("HH:mm:ss"))
                 ' diferenca was set above for this same ticket, because both blocks test the same
                 ' exit column.
                 novaLinha.Item("permanencia") = diferenca.TotalSeconds
@@ -389,7 +389,7 @@ Partial Public Class Relatorios
                 If dados.tempoPermanencia <> -1 Then
                     ' With a minimum set, rows without a computed stay (unpaired entries or exits,
                     ' open tickets) are dropped, and a stay equal to the minimum is kept.
-                    If .Rows(i).Item("permanencia") Is DBNull.Value OrElse modPUBLICO.Minutos(modPUBLICO.HoraSegundos(CInt(.Rows(i).Item("permanencia")))) < dados.tempoPermanencia Then
+                    If .Rows(i).Item("permanencia") Is DBNull.Value OrElse Comum.modPUBLICO.Minutos(Comum.modPUBLICO.HoraSegundos(CInt(.Rows(i).Item("permanencia")))) < dados.tempoPermanencia Then
                         .Rows.RemoveAt(i)
                         Continue For
                     End If
@@ -398,15 +398,15 @@ Partial Public Class Relatorios
                 If .Rows(i).Item("permanencia") IsNot DBNull.Value Then
                     ' From here the row's permanencia is text, so the minimum check has to run
                     ' before this line for the same row, as it does.
-                    .Rows(i).Item("permanencia") = modPUBLICO.HoraSegundos(CInt(.Rows(i).Item("permanencia")))
+                    .Rows(i).Item("permanencia") = Comum.modPUBLICO.HoraSegundos(CInt(.Rows(i).Item("permanencia")))
                 End If
 
                 If .Rows(i).Item("entrada") IsNot DBNull.Value Then
-                    .Rows(i).Item("entrada_c") = modPUBLICO.HoraSegundos(CInt(.Rows(i).Item("entrada")))
+                    .Rows(i).Item("entrada_c") = Comum.modPUBLICO.HoraSegundos(CInt(.Rows(i).Item("entrada")))
                 End If
 
                 If .Rows(i).Item("saida") IsNot DBNull.Value Then
-                    .Rows(i).Item("saida_c") = modPUBLICO.HoraSegundos(CInt(.Rows(i).Item("saida")))
+                    .Rows(i).Item("saida_c") = Comum.modPUBLICO.HoraSegundos(CInt(.Rows(i).Item("saida")))
                 End If
             End With
         Next
@@ -480,7 +480,7 @@ Partial Public Class Relatorios
         ' too. Times are compared as seconds of day, and BETWEEN does not wrap midnight, so a
         ' start later than the end matches nothing.
         If dadosRelatorio.HoraInicial <> Date.MaxValue Then
-            Sql.Append(" AND hora BETWEEN ").Append(modPUBLICO.Segundos(dadosRelatorio.HoraInicial.TimeOfDay.ToString)).Append(" AND ").Append(modPUBLICO.Segundos(dadosRelatorio.HoraFinal.TimeOfDay.ToString))
+            Sql.Append(" AND hora BETWEEN ").Append(Comum.modPUBLICO.Segundos(dadosRelatorio.HoraInicial.TimeOfDay.ToString)).Append(" AND ").Append(Comum.modPUBLICO.Segundos(dadosRelatorio.HoraFinal.TimeOfDay.ToString))
             subTitulo.Append(". ")
             subTitulo.Append(minhaSESSAO.TraduzPalavra("Horário"))
             subTitulo.Append(": ")
@@ -514,7 +514,7 @@ Partial Public Class Relatorios
             subTitulo.Append(". ")
             subTitulo.Append(minhaSESSAO.TraduzPalavra("Tipo de Liberação"))
             subTitulo.Append(": ")
-            subTitulo.Append(modPUBLICO.RetornaDescricaoValorEnum(CType(dadosRelatorio.TipoLiberacao, LiberacoesManuais.TipoLiberacao)))
+            subTitulo.Append(Comum.modPUBLICO.RetornaDescricaoValorEnum(CType(dadosRelatorio.TipoLiberacao, LiberacoesManuais.TipoLiberacao)))
         End If
 
         Sql.Append(" ORDER BY data")
@@ -525,7 +525,7 @@ Partial Public Class Relatorios
         dadosTabela.Columns("hora_formatada").AllowDBNull = True
 
         For Each dr As DataRow In dadosTabela.Rows
-            dr.Item("hora_formatada") = modPUBLICO.HoraSegundos(CInt(dr.Item("hora")))
+            dr.Item("hora_formatada") = Comum.modPUBLICO.HoraSegundos(CInt(dr.Item("hora")))
         Next
 
         dadosTabela.Columns.Remove("hora")

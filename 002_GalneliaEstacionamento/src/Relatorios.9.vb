@@ -62,8 +62,8 @@ Partial Public Class Relatorios
         If IsDate(filtrosRelatorio.HoraInicio) AndAlso IsDate(filtrosRelatorio.HoraFim) Then
             ' ea.hora is compared against values from Segundos, so it holds seconds, and both
             ' bounds are inclusive. The window applies only when both times parse as dates.
-            select2.Append(" and ea.hora >= " & modPUBLICO.Segundos(filtrosRelatorio.HoraInicio))
-            select2.Append(" and ea.hora <= " & modPUBLICO.Segundos(filtrosRelatorio.HoraFim))
+            select2.Append(" and ea.hora >= " & Comum.modPUBLICO.Segundos(filtrosRelatorio.HoraInicio))
+            select2.Append(" and ea.hora <= " & Comum.modPUBLICO.Segundos(filtrosRelatorio.HoraFim))
         End If
 
         If filtrosRelatorio.PessoaId > 0 Then
@@ -143,7 +143,7 @@ Partial Public Class Relatorios
         T1.Columns.Add("hora_c", GetType(String))
 
         For Each item As DataRow In T1.Rows
-            item("hora_c") = modPUBLICO.HoraSegundos(item("hora"))
+            item("hora_c") = Comum.modPUBLICO.HoraSegundos(item("hora"))
         Next
 
         T1.Columns.Add("negado", GetType(Boolean))
@@ -188,7 +188,7 @@ Partial Public Class Relatorios
 
         ' The config value must be exactly "True", since the comparison is case-sensitive.
         If minhaSESSAO.LerConfig("UsarMascaraNFolha").Equals("True") Then
-            modPUBLICO.OcultaColuna(T1, "n_folha")
+            Comum.modPUBLICO.OcultaColuna(T1, "n_folha")
         End If
 
         Dim logo = New Empresas(minhaSESSAO, False, False).RetornaLogo(filtrosRelatorio.EmpresaId)
@@ -273,7 +273,7 @@ Partial Public Class Relatorios
                         dataTable1.Rows.Add(dataTable1.NewRow)
                         linha_rec = dataTable1.Rows.Count - 1
                         dataTable1.Rows(linha_rec).Item("Nome") = nome_recepcao
-                        dataTable1.Rows(linha_rec).Item("total") = modPUBLICO.HoraSegundos(pendente)
+                        dataTable1.Rows(linha_rec).Item("total") = Comum.modPUBLICO.HoraSegundos(pendente)
                         dataTable1.Rows(linha_rec).Item("n_identificador") = nIdentificador
                     End If
                     contaRecepcao = .DefaultView.Item(i).Item("pessoa_id")
@@ -296,7 +296,7 @@ Partial Public Class Relatorios
                     ' contaRecepcao starts at 0, so the first event always opens a new row.
                     If Not contaRecepcao = CInt(.DefaultView.Item(i).Item("pessoa_id")) Then
                         If Not linha_rec = -1 Then
-                            dataTable1.Rows(linha_rec).Item("total") = (modPUBLICO.HoraSegundos(tot_rec))
+                            dataTable1.Rows(linha_rec).Item("total") = (Comum.modPUBLICO.HoraSegundos(tot_rec))
                         End If
                         dataTable1.Rows.Add(dataTable1.NewRow)
                         linha_rec = dataTable1.Rows.Count - 1
@@ -341,7 +341,7 @@ Partial Public Class Relatorios
                 dataTable1.Rows.Add(dataTable1.NewRow)
                 linha_rec = dataTable1.Rows.Count - 1
                 dataTable1.Rows(linha_rec).Item("Nome") = nome_recepcao
-                dataTable1.Rows(linha_rec).Item("total") = modPUBLICO.HoraSegundos(pendente)
+                dataTable1.Rows(linha_rec).Item("total") = Comum.modPUBLICO.HoraSegundos(pendente)
                 dataTable1.Rows(linha_rec).Item("n_identificador") = (nIdentificador)
             End If
         End With
@@ -352,8 +352,8 @@ Partial Public Class Relatorios
                 ' holds the summed duration of all people.
                 dataTable1.Rows(linha_rec).Item("total_final") = CStr(dataTable1.Rows.Count)
             Else
-                dataTable1.Rows(linha_rec).Item("total") = modPUBLICO.HoraSegundos(tot_rec)
-                dataTable1.Rows(linha_rec).Item("total_final") = modPUBLICO.HoraSegundos(total_todos)
+                dataTable1.Rows(linha_rec).Item("total") = Comum.modPUBLICO.HoraSegundos(tot_rec)
+                dataTable1.Rows(linha_rec).Item("total_final") = Comum.modPUBLICO.HoraSegundos(total_todos)
             End If
         End If
 
@@ -476,7 +476,7 @@ Partial Public Class Relatorios
         T1.Columns.Add("hora_c", GetType(String))
         For i As Integer = 0 To T1.Rows.Count - 1
             Dim horas = T1.Rows(i).Item("hora")
-            T1.Rows(i).Item("hora_c") = modPUBLICO.HoraSegundos(horas)
+            T1.Rows(i).Item("hora_c") = Comum.modPUBLICO.HoraSegundos(horas)
         Next
 
         T1.Columns.Add("negado", GetType(Boolean))
@@ -598,7 +598,7 @@ Partial Public Class Relatorios
 
         ' The mask is applied after the query, so filtering above uses the full number.
         If minhaSESSAO.LerConfig("UsarMascaraNIdentificador").Equals("True") Then
-            modPUBLICO.OcultaColuna(relatorio.DataTable, "numero")
+            Comum.modPUBLICO.OcultaColuna(relatorio.DataTable, "numero")
         End If
 
         Dim empresaId As Integer

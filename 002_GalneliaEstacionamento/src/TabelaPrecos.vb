@@ -573,22 +573,22 @@ Public Class TabelaPrecos
             Dim horaNoturnaEntrada As Integer
             Dim horaNoturnaCobranca As Integer
 
-            horaDiurnaCobranca = modPUBLICO.Minutos(dadosCalculoTarifa.CobrancaDataHora.ToString("HH:mm"))
+            horaDiurnaCobranca = Comum.modPUBLICO.Minutos(dadosCalculoTarifa.CobrancaDataHora.ToString("HH:mm"))
             xDB.Insere_Parametro("@dataHoraPagamento1", horaDiurnaCobranca)
             xDB.Insere_Parametro("@dataHoraPagamento2", horaDiurnaCobranca)
 
-            horaDiurnaEntrada = modPUBLICO.Minutos(dadosCalculoTarifa.EntradaDataHora.ToString("HH:mm"))
+            horaDiurnaEntrada = Comum.modPUBLICO.Minutos(dadosCalculoTarifa.EntradaDataHora.ToString("HH:mm"))
             xDB.Insere_Parametro("@dataHoraEntrada1", horaDiurnaEntrada)
             xDB.Insere_Parametro("@dataHoraEntrada2", horaDiurnaEntrada)
 
             ' The night parameters add a day to the clock minutes so that a time after midnight
             ' matches a window stored past 1440. For example, 02:00 is 120, which becomes 1560 and
             ' falls inside 1320..1800.
-            horaNoturnaCobranca = modPUBLICO.Minutos(dadosCalculoTarifa.CobrancaDataHora.ToString("HH:mm")) + QUANTIDADE_MINUTOS_DIA
+            horaNoturnaCobranca = Comum.modPUBLICO.Minutos(dadosCalculoTarifa.CobrancaDataHora.ToString("HH:mm")) + QUANTIDADE_MINUTOS_DIA
             xDB.Insere_Parametro("@dataHoraPagamentoNoturno1", horaNoturnaCobranca)
             xDB.Insere_Parametro("@dataHoraPagamentoNoturno2", horaNoturnaCobranca)
 
-            horaNoturnaEntrada = modPUBLICO.Minutos(dadosCalculoTarifa.EntradaDataHora.ToString("HH:mm")) + QUANTIDADE_MINUTOS_DIA
+            horaNoturnaEntrada = Comum.modPUBLICO.Minutos(dadosCalculoTarifa.EntradaDataHora.ToString("HH:mm")) + QUANTIDADE_MINUTOS_DIA
             xDB.Insere_Parametro("@dataHoraEntradaNoturno1", horaNoturnaEntrada)
             xDB.Insere_Parametro("@dataHoraEntradaNoturno2", horaNoturnaEntrada)
 
@@ -637,7 +637,7 @@ Public Class TabelaPrecos
                         ' 1080 (18:00) with entry at 16:00 (960) gives 120. With fim 1800 and
                         ' entry at 01:00 (60), the result is 1740, which is folded back to 300.
                         Dim horaFinal As Integer = CInt(row.Item("fim"))
-                        Dim horaFinalEntrada As Integer = horaFinal - modPUBLICO.Minutos(dadosCalculoTarifa.EntradaDataHora.ToString("HH:mm"))
+                        Dim horaFinalEntrada As Integer = horaFinal - Comum.modPUBLICO.Minutos(dadosCalculoTarifa.EntradaDataHora.ToString("HH:mm"))
 
                         If horaFinalEntrada > QUANTIDADE_MINUTOS_DIA Then
                             horaFinalEntrada = horaFinalEntrada - QUANTIDADE_MINUTOS_DIA
@@ -649,7 +649,7 @@ Public Class TabelaPrecos
                             ' the linked table's bands, while row still supplies valor_maximo, fim
                             ' and the midnight-restart flag. For example, a 300-minute stay with
                             ' 120 minutes inside the window leaves 180.
-                            Dim horaFinalCalculo As Integer = horaFinal - modPUBLICO.Minutos(dadosCalculoTarifa.EntradaDataHora.ToString("HH:mm"))
+                            Dim horaFinalCalculo As Integer = horaFinal - Comum.modPUBLICO.Minutos(dadosCalculoTarifa.EntradaDataHora.ToString("HH:mm"))
 
                             If horaFinalCalculo > QUANTIDADE_MINUTOS_DIA Then
                                 horaFinalCalculo = horaFinalCalculo - QUANTIDADE_MINUTOS_DIA
@@ -763,11 +763,11 @@ Public Class TabelaPrecos
         End If
 
         If Not IsDBNull(dadosFaixa.Item("de")) Then
-            de = modPUBLICO.Minutos(dadosFaixa.Item("de").ToString)
+            de = Comum.modPUBLICO.Minutos(dadosFaixa.Item("de").ToString)
         End If
 
         If Not IsDBNull(dadosFaixa.Item("ate")) Then
-            ate = modPUBLICO.Minutos(dadosFaixa.Item("ate").ToString)
+            ate = Comum.modPUBLICO.Minutos(dadosFaixa.Item("ate").ToString)
         End If
 
         If Not IsDBNull(dadosFaixa.Item("repetir_a_cada")) Then
@@ -909,7 +909,7 @@ Public Class TabelaPrecos
 
                 ' When a linked table exists, this table stops pricing once a sub-band starts
                 ' after its window end, and the rest is left to the linked table.
-                If modPUBLICO.Minutos(subFaixaDateDe.ToString("HH:mm")) > CInt(dadosTarifa.Item("fim")) AndAlso tarifaId > 0 Then
+                If Comum.modPUBLICO.Minutos(subFaixaDateDe.ToString("HH:mm")) > CInt(dadosTarifa.Item("fim")) AndAlso tarifaId > 0 Then
                     Exit While
                 End If
 

@@ -1,5 +1,4 @@
 Imports Galnelia.Comum
-Imports System.Data
 Imports System.Data.SqlClient
 Imports Galnelia.DBA
 Imports Galnelia.DBA.modSQL

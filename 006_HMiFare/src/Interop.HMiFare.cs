@@ -187,6 +187,8 @@ namespace HMiFare {
     [ComSourceInterfaces("HMiFare.IHMiFareImpEvents\0\0")]
     public class HMiFareImpClass : IHMiFareImp, HMiFareImp, IHMiFareImpEvents_Event {
         
+        public virtual extern event IHMiFareImpEvents_CardEventHandler Card;
+        
         [DispId(201)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern bool detectRWD();

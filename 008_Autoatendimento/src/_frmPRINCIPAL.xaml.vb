@@ -142,13 +142,13 @@ Partial Public Class frmPRINCIPAL
             Dim retorno = _pagamento.EfetuarComunicacao(_dadosPagamento)
 
             Select Case retorno
-                Case PagamentoCartao.ResultadoDoPagamento.PagamentoOK
+                Case PagamentoCartao.ResultadoDoPagamento.OK
                     FinalizarPagamento()
                 Case PagamentoCartao.ResultadoDoPagamento.PagamentoCancelado
                     MensagemStatus(_sessao.TraduzPalavra("Pagamento cancelado.") & vbCrLf & _sessao.TraduzPalavra("Tente novamente ou procure outro terminal."))
-                Case PagamentoCartao.ResultadoDoPagamento.TimeOut
+                Case PagamentoCartao.ResultadoDoPagamento.TempoExcedido
                     MensagemStatus(_sessao.TraduzPalavra("Tempo excedido. Pagamento cancelado."))
-                Case PagamentoCartao.ResultadoDoPagamento.ErroDePagamento
+                Case PagamentoCartao.ResultadoDoPagamento.Erro
                     MensagemStatus(_sessao.TraduzPalavra("Erro ao Finalizar o pagamento.") & vbCrLf & _sessao.TraduzPalavra("Tente novamente ou procure outro terminal."))
             End Select
         Catch ex As Exception
@@ -199,9 +199,9 @@ Partial Public Class frmPRINCIPAL
         Try
             Dim tipo As Tickets.TipoPagamento
             If _tipoPagamento = PagamentoCartao.TipoPagamento.Credito Then
-                tipo = Tickets.TipoPagamento.Cartao_de_Credito
+                tipo = Tickets.TipoPagamento.CartaoCredito
             Else
-                tipo = Tickets.TipoPagamento.Cartao_de_Debito
+                tipo = Tickets.TipoPagamento.CartaoDebito
             End If
 
             'Responsável por realizar todo o fluxo de pagamento

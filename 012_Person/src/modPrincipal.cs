@@ -170,11 +170,9 @@ namespace Person
         [MethodImpl(MethodImplOptions.NoInlining | MethodImplOptions.NoOptimization)]
         public static void muda_icone(string meuDiretorio, string arquivo)
         {
-            Type tempGetObject = Type.GetTypeFromProgID("Shell.Application");
-
             string arquivo2 = null;
             object obj1, obj2, obj3;
-            var shellApp = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(tempGetObject));
+            var shellApp = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("Shell.Application"));
             arquivo2 = My.MyProject.Application.Info.DirectoryPath ;
             if (Operators.CompareString(Strings.Right(arquivo2, 1), "\\", false) != 0)
                 arquivo2 = arquivo2 + "\\";
@@ -248,7 +246,10 @@ namespace Person
 
             shidl = default(ITEMIDLIST);
             _path = "";
-            int tmp = SHGetSpecialFolderLocation(0, whichFolder, ref shidl);
+            int tmp;
+            // Without Shell32 (Mono), the framework's special folder of the same id is used.
+            try { tmp = SHGetSpecialFolderLocation(0, whichFolder, ref shidl); }
+            catch (DllNotFoundException) { return Environment.GetFolderPath((Environment.SpecialFolder)whichFolder); }
 
             if (tmp == 0)
             {

@@ -1,0 +1,4 @@
+Public Class secBOTAO
+    Inherits Button
+
+End Class

@@ -1,0 +1,4 @@
+Public Class secCOMBOBOX
+    Inherits ComboBox
+
+End Class

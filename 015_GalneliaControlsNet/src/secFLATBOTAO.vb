@@ -1,0 +1,4 @@
+Public Class secFLATBOTAO
+    Inherits Button
+
+End Class

@@ -1,0 +1,4 @@
+Public Class secMASKED
+    Inherits MaskedTextBox
+
+End Class

@@ -1,0 +1,4 @@
+Public Class secPANEL
+    Inherits Panel
+
+End Class
