@@ -68,7 +68,7 @@ Partial Public Class StationWindow
     ''' Manual entries are offered only when asked for.
     ''' </summary>
     Private Sub EncherComboTipoOrigem(incluirAbertura As Boolean)
-        Dim lista As New List(Of Galnelia.Comum.DadosComboBox)
+        Dim lista As New List(Of DadosComboBox)
 
         With lista
             If incluirAbertura Then

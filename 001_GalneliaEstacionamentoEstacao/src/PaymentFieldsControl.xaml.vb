@@ -155,7 +155,7 @@ Public Class PaymentFieldsControl
             Dim cadastroConvenios As New Convenios(_sessao)
             Dim tipoConvenioSelecionado As Convenios.TipoConvenio = cadastroConvenios.RetornarTipoConvenio(CInt(cboConvenio.SelectedValue))
 
-            If tipoConvenioSelecionado = Convenios.TipoConvenio.ValorFixoUDPPL Then
+            If tipoConvenioSelecionado = Convenios.TipoConvenio.ValorFixo Then
                 lblDesconto.Content = _sessao.TraduzPalavra("Valor Fixo", True, False)
             End If
 

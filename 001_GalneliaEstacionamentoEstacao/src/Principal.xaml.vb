@@ -10,7 +10,7 @@ Partial Public Class StationWindow
     Private _ticket As Tickets
     Private _abrindoTela As Boolean
     Private _tempoMaximoSaidaTicketsAposPagamento As Integer
-    Private _dadosRecibos As New Estacao.Recibos.DadosRecibos()
+    Private _dadosRecibos As New Recibos.DadosRecibos()
     Private _ticketVencido As Boolean = False
     Private _naoLocalizarTicket As Boolean
 
@@ -19,117 +19,7 @@ Partial Public Class StationWindow
     Private _usuariosMensagens As UsuariosMensagens
 
     Private _ambientes As Galnelia.Comum.Ambientes
-    Friend WithEvents frmPRINCIPAL As StationWindow
-
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents grdCENTRAL As System.Windows.Controls.Grid
-
-    'Conteúdo superior
-    Friend WithEvents lblESTACAO As System.Windows.Controls.Label
-    Friend WithEvents pnlTOPO_DIREITO As System.Windows.Controls.StackPanel
-    Friend WithEvents lblUSUARIO As System.Windows.Controls.Label
-    Friend WithEvents lblTROCAR As System.Windows.Controls.Label
-    Friend WithEvents lblBARRA_SEPARADORA As System.Windows.Controls.Label
-    Friend WithEvents lblMENSAGENS As System.Windows.Controls.Label
-    Friend WithEvents imgMENSAGEM_AVISO As System.Windows.Controls.Image
-    Friend WithEvents imgICONE As System.Windows.Controls.Image
-    Friend WithEvents lblSUBTITULO As System.Windows.Controls.Label
-    Friend WithEvents lblTITULO As System.Windows.Controls.TextBlock
-    'Barra inferior
-    Friend WithEvents pnlBARRA As System.Windows.Controls.StackPanel
-
-    Friend WithEvents btnENTRADAS As System.Windows.Controls.Button
-    Friend WithEvents tbkENTRADAS As System.Windows.Controls.TextBlock
-    Friend WithEvents btnPAGAMENTOS As System.Windows.Controls.Button
-    Friend WithEvents tbkPAGAMENTOS As System.Windows.Controls.TextBlock
-    Friend WithEvents btnSAIDAS As System.Windows.Controls.Button
-    Friend WithEvents tbkSAIDAS As System.Windows.Controls.TextBlock
-    Friend WithEvents btnCAIXA As System.Windows.Controls.Button
-    Friend WithEvents tbkCAIXA As System.Windows.Controls.TextBlock
-    Friend WithEvents btnOUTRAS_OPCOES As System.Windows.Controls.Button
-    Friend WithEvents tbkOUTRAS_OPCOES As System.Windows.Controls.TextBlock
-    Friend WithEvents btnSAIR As System.Windows.Controls.Button
-    Friend WithEvents tbkSAIR As System.Windows.Controls.TextBlock
-    'Entradas
-    Friend WithEvents pnlENTRADAS_LISTA As System.Windows.Controls.Grid
-    Friend WithEvents btnNOVA_ENTRADA As System.Windows.Controls.Button
-    Friend WithEvents dtgENTRADAS As System.Windows.Controls.DataGrid
-    Friend WithEvents pnlENTRADA As System.Windows.Controls.Grid
-    Friend WithEvents PosicaoBotoesHeight As System.Windows.Controls.RowDefinition
-    Friend WithEvents lblENT_TIPO_VEICULO As System.Windows.Controls.Label
-    Friend WithEvents cboENT_TIPO_VEICULO As System.Windows.Controls.ComboBox
-    Friend WithEvents lblENT_Placa As System.Windows.Controls.Label
-    Friend WithEvents txtENT_Placa As System.Windows.Controls.TextBox
-    Friend WithEvents lblENT_Quantidade As System.Windows.Controls.Label
-    Friend WithEvents txtENT_Quantidade As System.Windows.Controls.TextBox
-    Friend WithEvents txtENT_Numero As System.Windows.Controls.TextBox
-    Friend WithEvents txtENT_Estado As System.Windows.Controls.TextBox
-    Friend WithEvents txtENT_Entrada As System.Windows.Controls.TextBox
-    Friend WithEvents txtENT_Estacao As System.Windows.Controls.TextBox
-    Friend WithEvents txtENT_Usuario As System.Windows.Controls.TextBox
-    Friend WithEvents camposPagamentoNaEntrada As PaymentFieldsControl
-    Friend WithEvents btnNOVO_REGISTRO As System.Windows.Controls.Button
-    Friend WithEvents btnENTRADA_VOLTAR As System.Windows.Controls.Button
-    'Lotação máxima
-    Friend WithEvents pnlLOTACAO_MAXIMA As System.Windows.Controls.Grid
-    Friend WithEvents lblAMBIENTE As System.Windows.Controls.Label
-    Friend WithEvents txtAMBIENTE As System.Windows.Controls.TextBox
-    Friend WithEvents lblLOTACAO_MAXIMA As System.Windows.Controls.Label
-    Friend WithEvents txtLOTACAO_MAXIMA As System.Windows.Controls.TextBox
-    Friend WithEvents btnLOTACAO_MAXIMA_VOLTAR As System.Windows.Controls.Button
-    'Pagamentos
-    Friend WithEvents pnlPAGAMENTOS_LISTA As System.Windows.Controls.Grid
-    Friend WithEvents btnNOVO_PAGAMENTO As System.Windows.Controls.Button
-    Friend WithEvents dtgPAGAMENTOS As System.Windows.Controls.DataGrid
-    Friend WithEvents pnlPAGAMENTO As System.Windows.Controls.Grid
-    Friend WithEvents PosicaoBotoes As System.Windows.Controls.RowDefinition
-    Friend WithEvents lblPagamentoTicket As System.Windows.Controls.Label
-    Friend WithEvents cboTIPO As System.Windows.Controls.ComboBox
-    Friend WithEvents txtNumero As System.Windows.Controls.TextBox
-    Friend WithEvents btnLOCALIZAR As System.Windows.Controls.Button
-    Friend WithEvents txtEstado As System.Windows.Controls.TextBox
-    Friend WithEvents txtEntrada As System.Windows.Controls.TextBox
-    Friend WithEvents txtPagamento As System.Windows.Controls.TextBox
-    Friend WithEvents txtToleranciaSair As System.Windows.Controls.TextBox
-    Friend WithEvents txtEstadia As System.Windows.Controls.TextBox
-    Friend WithEvents camposPagamento As PaymentFieldsControl
-    Friend WithEvents btnEFETUAR_PAGAMENTO As System.Windows.Controls.Button
-    Friend WithEvents btnPAGAMENTO_VOLTAR As System.Windows.Controls.Button
-    'Saídas
-    Friend WithEvents pnlSAIDA_LISTA As System.Windows.Controls.Grid
-    Friend WithEvents btnREGISTRAR_SAIDA As System.Windows.Controls.Button
-    Friend WithEvents dtgSAIDAS As System.Windows.Controls.DataGrid
-    Friend WithEvents pnlSAIDA As System.Windows.Controls.Grid
-    Friend WithEvents cboTIPO_SAIDA As System.Windows.Controls.ComboBox
-    Friend WithEvents txtSAIDA_Numero As System.Windows.Controls.TextBox
-    Friend WithEvents btnSAIDA_LOCALIZAR As System.Windows.Controls.Button
-    Friend WithEvents txtSAIDA_Estado As System.Windows.Controls.TextBox
-    Friend WithEvents txtSAIDA_Entrada As System.Windows.Controls.TextBox
-    Friend WithEvents txtSAIDA_Pagamento As System.Windows.Controls.TextBox
-    Friend WithEvents txtSAIDA_Data As System.Windows.Controls.TextBox
-    Friend WithEvents btnGRAVAR_SAIDA As System.Windows.Controls.Button
-    Friend WithEvents btnSAIDA_VOLTAR As System.Windows.Controls.Button
-    'Caixa
-    Friend WithEvents pnlCAIXA As System.Windows.Controls.Grid
-    Friend WithEvents btnCAIXA_REGISTRAR As System.Windows.Controls.Button
-    Friend WithEvents btnCAIXA_IMPRIMIR As System.Windows.Controls.Button
-    Friend WithEvents dtgCAIXA As System.Windows.Controls.DataGrid
-    Friend WithEvents lblSALDO_ATUAL As System.Windows.Controls.TextBlock
-    Friend WithEvents pnlCAIXA_LANCAMENTO As System.Windows.Controls.Grid
-    Friend WithEvents cboTIPO_ORIGEM As System.Windows.Controls.ComboBox
-    Friend WithEvents txtCAIXA_VALOR As System.Windows.Controls.TextBox
-    Friend WithEvents txtCAIXA_DATA As System.Windows.Controls.TextBox
-    Friend WithEvents txtCAIXA_Usuario As System.Windows.Controls.TextBox
-    Friend WithEvents btnCAIXA_NOVO_REGISTRO As System.Windows.Controls.Button
-    Friend WithEvents btnCAIXA_VOLTAR As System.Windows.Controls.Button
-    'Outras opções
-    Friend WithEvents pnlOUTRAS_OPCOES As System.Windows.Controls.Border
-    Friend WithEvents btnLIBERACAO_MANUAL As System.Windows.Controls.Button
-    Friend WithEvents imgLIBERACAO_MANUAL As System.Windows.Controls.Image
-    Friend WithEvents lblLIBERACAO_MANUAL As System.Windows.Controls.Label
-    Friend WithEvents txblLIBERACAO_MANUAL As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLIBERACAO_MANUAL_INFO As System.Windows.Controls.Label
-    Friend WithEvents btnFECHAR_OUTRAS_OPCOES As System.Windows.Controls.Button
+    ' The window's controls are declared by StationWindow.xaml.
 
     Public Sub New()
         MyBase.New()

@@ -185,7 +185,7 @@ Partial Public Class StationWindow
 
         Using stiRel As New Stimulsoft.Report.StiReport
 
-            dadosrel = rel.DtRelMovimentacaoDeCaixaEstacao(_dadosEstacao.ID)
+            dadosrel = rel.DtRelMovimentacaoDeCaixas(New Relatorios.FiltrosRelMovimentacoesCaixas With {.EstacaoId = _dadosEstacao.ID, .DesdeUltimaAberturaCaixa = True}, 0)
 
             stiRel.Load(My.Resources.rel_movimentacoes_caixas_estacao)
             stiRel.RegData("datatable", dadosrel.DataTable)

@@ -240,11 +240,17 @@ Public Class PagamentoCartao
 
         Public Const NOME_ARQUIVO_REQUISICOES_MAQUINA As String = "IntPos.001"
 
-        Public Const ARQUIVO_REQUISICOES_MAQUINA As String = "C:\\Tef_dial\\Req\\IntPos.001"
-        Public Const AQUIVO_TEMPORARIO_REQUISICOES As String = "C:\\Tef_dial\\Req\\IntPos.tmp"
+        ''' <summary>
+        ''' The TEF client's folder: C:\Tef_dial on Windows; where there are no drive letters, Tef_dial in
+        ''' the program folder.
+        ''' </summary>
+        Public Shared ReadOnly PASTA_TEF As String = If(IO.Path.DirectorySeparatorChar = "\"c, "C:\Tef_dial", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Tef_dial"))
 
-        Public Const ARQUIVO_RESPOSTA_MAQUINA As String = "C:\\Tef_dial\\Resp\\IntPos.001"
-        Public Const ARQUIVO_CONFIRMACAO_RECEBIMENTO As String = "C:\\Tef_dial\\Resp\\IntPos.sts"
+        Public Shared ReadOnly ARQUIVO_REQUISICOES_MAQUINA As String = IO.Path.Combine(PASTA_TEF, "Req", "IntPos.001")
+        Public Shared ReadOnly AQUIVO_TEMPORARIO_REQUISICOES As String = IO.Path.Combine(PASTA_TEF, "Req", "IntPos.tmp")
+
+        Public Shared ReadOnly ARQUIVO_RESPOSTA_MAQUINA As String = IO.Path.Combine(PASTA_TEF, "Resp", "IntPos.001")
+        Public Shared ReadOnly ARQUIVO_CONFIRMACAO_RECEBIMENTO As String = IO.Path.Combine(PASTA_TEF, "Resp", "IntPos.sts")
 
 
         ''' <summary>

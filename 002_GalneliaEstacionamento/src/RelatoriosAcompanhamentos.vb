@@ -70,7 +70,7 @@ Public Class RelatoriosAcompanhamentos
             ' A non-zero Length converts to True, so an empty restriction adds no clause.
             If restricao.Length Then
                 where.Append(" AND eq.id IN (")
-                where.Append(restricao)
+                where.Append(restricao.Trim("("c, ")"c))
                 where.Append(")")
             End If
         End If
@@ -96,7 +96,7 @@ Public Class RelatoriosAcompanhamentos
             restricao = objUsuarios.RetornaRestricoesClassif(_sessao.DadosUsuario.ID)
             If restricao.Length Then
                 where.Append(" AND cla.id IN (")
-                where.Append(restricao)
+                where.Append(restricao.Trim("("c, ")"c))
                 where.Append(")")
             End If
         End If

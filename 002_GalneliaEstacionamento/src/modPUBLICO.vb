@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports Galnelia.Comum
 
-Public Module modPUBLICO
+Friend Module modPUBLICO
 
     Public Const CONFIG_Sugestao_Quantidade_Digitos As String = "Sugestao_Quantidade_Digitos"
     Public Const CONFIG_Sugestao_Copiar_N_Folha As String = "Sugestao_Copiar_N_Folha"

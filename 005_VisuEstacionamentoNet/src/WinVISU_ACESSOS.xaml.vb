@@ -547,7 +547,7 @@ Public Class AccessViewerWindow
     End Sub
 
     Private Function ObterCorLabelAcesso(tipoAcesso As EventosRegistrosEstacionamento.TipoRegistro) As System.Windows.Media.Brush
-        If tipoAcesso = EventosRegistrosEstacionamento.TipoRegistro.Saida Then
+        If tipoAcesso = EventosRegistrosEstacionamento.TipoRegistro.AcessoSaida Then
             Return System.Windows.Media.Brushes.Red
         End If
         Return System.Windows.Media.Brushes.Green

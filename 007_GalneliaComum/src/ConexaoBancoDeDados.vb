@@ -36,6 +36,7 @@ Public Class ConexaoBancoDeDados
     ''' </summary>
     Public Function CarregaArquivo(ByVal Arquivo As String) As stuCONFIG_BANCO
         Dim dados As New stuCONFIG_BANCO With {.NomeServidor = "", .NomeBanco = "", .Usuario = "", .Senha = "", .VersaoDataAccess = "", .CaminhoNBackup = ""}
+        If Not File.Exists(CaminhoLocal(Arquivo)) Then Return dados
         For Each linha As String In File.ReadAllLines(CaminhoLocal(Arquivo), Encoding.UTF8)
             Dim pos As Integer = linha.IndexOf("="c)
             If pos <= 0 Then Continue For

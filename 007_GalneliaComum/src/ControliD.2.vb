@@ -2,13 +2,13 @@ Imports System.Threading
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports System.Net
+Imports Galnelia.Comum.Equipamentos
 
 Partial Public Class ControliD
     Implements IEquipamentoOffline, IEquipamentoComunicacaoUsb
 
 #Region "Atributos"
 
-    Public Property Modelo As ModeloControliD
 
 #End Region
 
@@ -225,7 +225,7 @@ Partial Public Class ControliD
             ' (AddRange and ToList below).
             Dim identificadores = (
                 From x In linhas
-                Select x.Item("n_identificador").ToString
+                Select identificador = x.Item("n_identificador").ToString
             ).Distinct
 
             ' With the Wiegand mask, templates are keyed by pessoa_id. Otherwise both
@@ -233,13 +233,13 @@ Partial Public Class ControliD
             If m_usarMascaraWiegand Then
                 templatesCodigosExcluir.AddRange(
                     From x In linhas
-                    Select x.Item("pessoa_id").ToString
+                    Select pessoaId = x.Item("pessoa_id").ToString
                 )
             Else
                 templatesCodigosExcluir.AddRange(identificadores)
                 templatesCodigosExcluir.AddRange(
                     From x In linhas
-                    Select x.Item("template_codigo").ToString
+                    Select templateCodigo = x.Item("template_codigo").ToString
                 )
             End If
 

@@ -510,8 +510,8 @@ Partial Public Class ControliD
             Dim consultas = New Consultas(m_sessao)
 
             Using database As DataTable = consultas.RetornaTabela($"SELECT n_provisorio FROM pessoas WHERE n_identificador = '{userId}'", 0, False)
-                If database.Rows.Count > 0 AndAlso Not IsDBNull(database(0)(0)) Then
-                    Return database(0)(0).ToString()
+                If database.Rows.Count > 0 AndAlso Not IsDBNull(database.Rows(0)(0)) Then
+                    Return database.Rows(0)(0).ToString()
                 End If
             End Using
 
@@ -530,10 +530,10 @@ Partial Public Class ControliD
 
         Using database As DataTable = consultas.RetornaTabela($"SELECT n_provisorio, n_identificador FROM pessoas WHERE id = {pessoaId}", 0, False)
 
-            If database.Rows.Count > 0 AndAlso Not IsDBNull(database(0)(0)) Then
-                Return database(0)(0).ToString()
-            ElseIf database.Rows.Count > 0 AndAlso Not IsDBNull(database(0)(1)) Then
-                Return database(0)(1).ToString()
+            If database.Rows.Count > 0 AndAlso Not IsDBNull(database.Rows(0)(0)) Then
+                Return database.Rows(0)(0).ToString()
+            ElseIf database.Rows.Count > 0 AndAlso Not IsDBNull(database.Rows(0)(1)) Then
+                Return database.Rows(0)(1).ToString()
             End If
 
         End Using
@@ -552,8 +552,8 @@ Partial Public Class ControliD
 
         Using database As DataTable = consultas.RetornaTabela($"SELECT id FROM pessoas WHERE n_identificador = '{If(matricula, "").Replace("'", "''")}'", 0, False)
 
-            If database.Rows.Count > 0 AndAlso Not IsDBNull(database(0)("id")) Then
-                Return database(0)(0).ToString()
+            If database.Rows.Count > 0 AndAlso Not IsDBNull(database.Rows(0)("id")) Then
+                Return database.Rows(0)(0).ToString()
             End If
 
         End Using

@@ -240,6 +240,7 @@ Partial Public Class ControliD
         Public Enum TiposLiberacaoAcesso As Byte
             NaoIdentificado = 3
             AcessoNegado = 6
+            AcessoNegado_Door_Office = 6
             AcessoAutorizado = 7
             Desistencia = 13
         End Enum

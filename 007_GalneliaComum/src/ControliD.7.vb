@@ -266,7 +266,7 @@ Partial Public Class ControliD
     Private Class Templates
 
         <JsonProperty("templates")>
-        Public Property Templates As List(Of DadosTemplate)
+        Public Property Template As List(Of DadosTemplate)
 
     End Class
 

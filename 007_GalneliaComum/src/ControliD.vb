@@ -4,7 +4,7 @@ Imports Newtonsoft
 Imports System.Threading
 
 Partial Public Class ControliD
-    Implements IEquipamentoOffline, IEquipamentoComunicacaoUsb
+    Implements IEquipamentoOffline, IEquipamentoComunicacaoUsb, IEquipamentoBase, IEquipamentoBiometria
 
     Private m_sessao As Sessao
     Private m_threadOnline As Thread
@@ -47,7 +47,7 @@ Partial Public Class ControliD
     Public Event RegistroOffline As RegistroOfflineEventHandler
     Public Event EstadoComunicacaoOnline As EstadoComunicacaoOnlineEventHandler
     Public Event GirouBraco As GirouBracoEventHandler
-    Public Event Mensagem As IEquipamentoOffline.MensagemEventHandler Implements IEquipamentoOffline.Mensagem
+    Public Event Mensagem As IEquipamentoOffline.MensagemEventHandler Implements IEquipamentoOffline.Mensagem, IEquipamentoComunicacaoUsb.Mensagem
 
     Public Sub New(sessao As Sessao)
         m_sessao = sessao

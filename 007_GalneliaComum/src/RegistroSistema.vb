@@ -131,6 +131,26 @@ Public Class RegistroSistema
             {"n_equipamentos", 0}, {"validade", Nothing}, {"modalidade", Nothing}, {"data_base_controle_recursos", Nothing}})
     End Sub
 
+    ''' <summary>
+    ''' Limite de equipamentos do registro: NEquipamentos vem da configuração do registro (0 sem
+    ''' configuração, que não deixa cadastrar nenhum); com ContarEquipamentos, SistemaNEquips traz
+    ''' quantas estações e equipamentos o sistema já tem (como em RetornaRegistrosPendentes).
+    ''' </summary>
+    Public Function RetornaConfigsDLL(ByVal ContarEquipamentos As Boolean) As Global.Galnelia.vhc.stuCONFIGS_REGISTRO
+        Dim configs As New Global.Galnelia.vhc.stuCONFIGS_REGISTRO
+        Dim r As DataRow = LeConfig()
+        If r IsNot Nothing Then configs.NEquipamentos = Inteiro(r("n_equipamentos"))
+        If ContarEquipamentos Then
+            Dim db As IDBConnection = Cria_Database(m_sessao)
+            For Each tabelaEquip As String In {"equipamentos", "estacoes"}
+                Using dt = db.RetornaTabela("select count(*) from " & tabelaEquip)
+                    configs.SistemaNEquips += CInt(dt.Rows(0)(0))
+                End Using
+            Next
+        End If
+        Return configs
+    End Function
+
     ''' <summary>O registro sempre amarra o sistema ao disco.</summary>
     Public Function PermiteSemHD() As Boolean
         Return False

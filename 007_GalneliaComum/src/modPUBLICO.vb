@@ -43,6 +43,9 @@ Partial Public Module modPUBLICO
     Public Const LOG_LOGOUT As Integer = 2
     Public Const LOG_CHAVE_RECUSADA As Integer = 3
     Public Const LOG_REMOCAO_REGISTROS As Integer = 4
+    Public Const LOG_INCLUSAO_USUARIO As Integer = 5
+    Public Const LOG_ALTERACAO_USUARIO As Integer = 6
+    Public Const LOG_EXCLUSAO_USUARIO As Integer = 7
 #End Region
 
     Public ReadOnly Property ENCODING_WINDOWS_1252 As Encoding

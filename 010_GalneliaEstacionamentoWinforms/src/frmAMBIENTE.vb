@@ -22,7 +22,7 @@ Public Class frmAMBIENTE
         Const MARGEM As Double = 1.25
 
         'Define o tamanho e localizacao da tela
-        With frmPrincipal.tlsMDI.ContentPanel
+        With frmPrincipal.ClientSize
             'Utiliza a mesma resolucao da tela principal
             Me.ClientSize = New System.Drawing.Size(CInt(.Width / MARGEM), CInt(.Height / MARGEM))
         End With

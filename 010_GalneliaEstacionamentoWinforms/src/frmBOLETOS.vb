@@ -437,7 +437,7 @@ Public Class frmBOLETOS
         filtro.DataInicial = dataInicio
         filtro.DataFinal = dataFim
         ' Slips already in the batch are excluded by id so they can't appear in both lists.
-        filtro.BoletosNaoConsiderar = (From linha As DataRow In _tabelaBoletos.Select Select linha("id").ToString).ToList
+        filtro.BoletosNaoConsiderar = (From linha As DataRow In _tabelaBoletos.Select Select id = linha("id").ToString).ToList
 
         ' Processa o método do componente requisitado
         _tabelaBoletosNaoAdicionados = _boletos.RetornarTabelaBoletos(filtro)

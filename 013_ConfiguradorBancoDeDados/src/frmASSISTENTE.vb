@@ -24,9 +24,9 @@ Public Class frmASSISTENTE
         mSessao.TraduzTela(Me, Me.ToolTip1, False, False)
 
         ' The order of this list fixes the indexes used everywhere: 0 SQL Server, 1 Oracle, 2
-        ' Firebird, 3 SQL Server CE. Reordering it breaks every SelectedIndex test here and the
-        ' type mapping in SalvaDados.
-        Me.cboTIPO_DB.DataSource = New String() {"SQL Server", "Oracle", "Firebird", "SQL Server CE"}
+        ' Firebird, 3 SQL Server CE, 4 PostgreSQL. Reordering it breaks every SelectedIndex test
+        ' here and the type mapping in SalvaDados.
+        Me.cboTIPO_DB.DataSource = New String() {"SQL Server", "Oracle", "Firebird", "SQL Server CE", "PostgreSQL"}
         Me.cboTIPO_DB.SelectedIndex = 0
 
         Me.txtNOME_BANCO.Text = NomeBancoPadrao()
@@ -144,6 +144,20 @@ Public Class frmASSISTENTE
             ' and locked.
             Me.txtNOME_BANCO.Enabled = False
             Me.txtNOME_BANCO.Text = ""
+            Me.btnLISTA_DB.Enabled = False
+
+        ElseIf Me.cboTIPO_DB.SelectedIndex() = 4 Then
+
+            'POSTGRESQL
+            Me.lblSERVIDOR.Text = mSessao.TraduzPalavra("Servidor", False, False)
+            Me.cboAUTENTICACAO.DataSource = Nothing
+            Me.cboAUTENTICACAO.Enabled = False
+
+            If Me.txtNOME_BANCO.Text.EndsWith(".fdb", StringComparison.CurrentCultureIgnoreCase) = True Or Me.txtNOME_BANCO.Text.EndsWith(".sdf", StringComparison.CurrentCultureIgnoreCase) Or Me.txtNOME_BANCO.Text.Trim = "" Then
+                Me.txtNOME_BANCO.Text = NomeBancoPadrao()
+            End If
+
+            Me.txtNOME_BANCO.Enabled = True
             Me.btnLISTA_DB.Enabled = False
 
         ElseIf Me.cboTIPO_DB.SelectedIndex() = 2 Or Me.cboTIPO_DB.SelectedIndex() = 3 Then
@@ -344,6 +358,9 @@ Public Class frmASSISTENTE
             dadosArquivo.NomeServidor = dadosArquivo.NomeBanco
             dadosArquivo.TipoBancoDados = Galnelia.Comum.TiposBancoDeDados.SQLServerCE
 
+        ElseIf Me.cboTIPO_DB.SelectedIndex = 4 Then
+            dadosArquivo.TipoBancoDados = Galnelia.Comum.TiposBancoDeDados.PostgreSQL
+
         End If
 
         ' CaminhoApp ends in "\", so this resolves to conexao_db.ini in the application folder.
@@ -386,6 +403,9 @@ Public Class frmASSISTENTE
         ElseIf Me.cboTIPO_DB.SelectedIndex = 3 Then
             dadosArquivo.NomeServidor = Me.txtNOME_BANCO.Text
             dadosArquivo.TipoBancoDados = Galnelia.Comum.TiposBancoDeDados.SQLServerCE
+
+        ElseIf Me.cboTIPO_DB.SelectedIndex = 4 Then
+            dadosArquivo.TipoBancoDados = Galnelia.Comum.TiposBancoDeDados.PostgreSQL
         End If
 
         'VARIAVEIS DE SESSAO

@@ -64,6 +64,8 @@ Public Class frmCONFIG
             cboTIPO_DB.SelectedIndex = 2
         ElseIf dadosConexao.TipoBancoDados = TiposBancoDeDados.SQLServerCE Then
             cboTIPO_DB.SelectedIndex = 3
+        ElseIf dadosConexao.TipoBancoDados = TiposBancoDeDados.PostgreSQL Then
+            cboTIPO_DB.SelectedIndex = 4
         End If
 
         ' For SQL CE the config file keeps the database file path in NomeServidor, and SalvaDados
@@ -126,6 +128,8 @@ Public Class frmCONFIG
             ' Mirror of the load rule: SQL CE saves the file path as the server name too.
             _dadosArquivo.NomeServidor = _dadosArquivo.NomeBanco
             _dadosArquivo.TipoBancoDados = TiposBancoDeDados.SQLServerCE
+        ElseIf cboTIPO_DB.SelectedIndex = 4 Then
+            _dadosArquivo.TipoBancoDados = TiposBancoDeDados.PostgreSQL
         End If
 
         ' The file is written before any connection test, so the new settings stay on disk even
@@ -233,7 +237,7 @@ Public Class frmCONFIG
 
         ' Setting the DataSource and index runs the type change handler, which fills the auth
         ' combo that CarregarArquivo then selects.
-        cboTIPO_DB.DataSource = {"SQL Server", "Oracle", "Firebird", "SQL Server CE"}
+        cboTIPO_DB.DataSource = {"SQL Server", "Oracle", "Firebird", "SQL Server CE", "PostgreSQL"}
         cboTIPO_DB.SelectedIndex = 0
 
         CarregarArquivo()
@@ -288,7 +292,7 @@ Public Class frmCONFIG
         _dadosArquivo.Senha = txtSENHA.Text
 
         ' Index order must match the DataSource set in Load: 0 SQL Server, 1 Oracle, 2 Firebird, 3
-        ' SQL Server CE. For Oracle, auth index 0 ("Microsoft") is OracleADO and 1 ("Oracle
+        ' SQL Server CE, 4 PostgreSQL. For Oracle, auth index 0 ("Microsoft") is OracleADO and 1 ("Oracle
         ' Client") is Oracle9I.
         If cboTIPO_DB.SelectedIndex = 0 Then
             _dadosArquivo.TipoBancoDados = TiposBancoDeDados.SqlServer
@@ -306,6 +310,8 @@ Public Class frmCONFIG
         ElseIf cboTIPO_DB.SelectedIndex = 3 Then
             _dadosArquivo.NomeServidor = txtNOME_BANCO.Text
             _dadosArquivo.TipoBancoDados = TiposBancoDeDados.SQLServerCE
+        ElseIf cboTIPO_DB.SelectedIndex = 4 Then
+            _dadosArquivo.TipoBancoDados = TiposBancoDeDados.PostgreSQL
         End If
 
         _sessao.TipoBancoDeDados = _dadosArquivo.TipoBancoDados
@@ -431,6 +437,26 @@ Public Class frmCONFIG
             btnLISTA_DB.Enabled = False
             pnlAUTENTICACAO.Visible = True
             txtCAMINHO_NBACKUP.Visible = False
+
+            'POSTGRESQL
+        ElseIf cboTIPO_DB.SelectedIndex = 4 Then
+
+            lblSERVIDOR.Text = _sessao.TraduzPalavra("Servidor")
+            cboAUTENTICACAO.DataSource = Nothing
+            cboAUTENTICACAO.Enabled = False
+
+            If (txtNOME_BANCO.Text.EndsWith(".fdb", StringComparison.CurrentCultureIgnoreCase) _
+                Or txtNOME_BANCO.Text.EndsWith(".sdf", StringComparison.CurrentCultureIgnoreCase) _
+                Or txtNOME_BANCO.Text.Trim = "") Then
+
+                txtNOME_BANCO.Text = NomeBancoPadrao()
+            End If
+
+            txtNOME_BANCO.Enabled = True
+            btnLISTA_DB.Enabled = False
+            pnlAUTENTICACAO.Visible = True
+            txtCAMINHO_NBACKUP.Visible = False
+            lnkOPCOES.Enabled = False
 
         ElseIf cboTIPO_DB.SelectedIndex = 2 Or cboTIPO_DB.SelectedIndex = 3 Then
 

@@ -77,6 +77,8 @@ Public Class frmEXEC_SCRIPT
                 lblTipo.Text = "Firebird"
             Case Galnelia.Comum.TiposBancoDeDados.SQLServerCE
                 lblTipo.Text = "SQL Server CE"
+            Case Galnelia.Comum.TiposBancoDeDados.PostgreSQL
+                lblTipo.Text = "PostgreSQL"
             Case Else
                 ' Every other type, including OracleOleDb, is shown as Oracle.
                 lblTipo.Text = "Oracle"
@@ -252,7 +254,7 @@ Public Class frmEXEC_SCRIPT
 
     End Sub
 
-    Public IniciarExecucaoAutomatica As Boolean = False
+    Public Property IniciarExecucaoAutomatica As Boolean = False
 
     Private Sub frmEXEC_SCRIPT_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         'Evento que será executado ao apresentar o formulário.

@@ -96,3 +96,9 @@ Public Class BancoComumFixture
         Directory.Delete(CaminhoApp.TrimEnd("\"c), True)
     End Sub
 End Class
+
+''' <summary>Um só banco para todas as classes de teste (rodam uma de cada vez).</summary>
+<CollectionDefinition("BancoComum")>
+Public Class BancoComumColecao
+    Implements ICollectionFixture(Of BancoComumFixture)
+End Class

@@ -1,8 +1,8 @@
 Imports Galnelia.Comum
 Imports Galnelia.DBA
 
+<Collection("BancoComum")>
 Public Class SessaoTests
-    Implements IClassFixture(Of BancoComumFixture)
 
     Private ReadOnly _banco As BancoComumFixture
 

@@ -122,3 +122,46 @@ select setval(pg_get_serial_sequence('horarios', 'id'), (select max(id) from hor
 select setval(pg_get_serial_sequence('niveis', 'id'), (select max(id) from niveis));
 select setval(pg_get_serial_sequence('empresas', 'id'), (select max(id) from empresas))
 GO
+-- Finance columns (accounts, services, receivables, payables, bill layouts)
+alter table contas_correntes
+    add column if not exists agencia text,
+    add column if not exists agencia_digito text,
+    add column if not exists n_conta_corrente text,
+    add column if not exists conta_corrente_digito text,
+    add column if not exists data_abertura date,
+    add column if not exists saldo_inicial numeric(15,2),
+    add column if not exists cod_cedente text,
+    add column if not exists cod_cedente_digito text,
+    add column if not exists numero_convenio text,
+    add column if not exists carteira text,
+    add column if not exists variacao_carteira text,
+    add column if not exists modalidade text,
+    add column if not exists instrucoes text
+GO
+alter table servicos
+    add column if not exists desconto numeric(15,2),
+    add column if not exists geracao integer,
+    add column if not exists intervalo integer,
+    add column if not exists ignorar_dias text,
+    add column if not exists ignorar_antes boolean default false,
+    add column if not exists cobrar_multa_juros boolean default false,
+    add column if not exists multa numeric(15,2),
+    add column if not exists juros numeric(15,2),
+    add column if not exists tolerancia_multa integer,
+    add column if not exists instrutor_id integer,
+    add column if not exists criacao_usu_id integer,
+    add column if not exists criacao_data timestamp,
+    add column if not exists alteracao_usu_id integer,
+    add column if not exists alteracao_data timestamp
+GO
+alter table contas_receber
+    add column if not exists quantidade numeric,
+    add column if not exists valor_unitario numeric(15,2),
+    add column if not exists alteracao_data timestamp
+GO
+alter table contas_receber alter column numero_recibo type integer using nullif(numero_recibo::text, '')::integer
+GO
+alter table contas_pagar add column if not exists alteracao_data timestamp
+GO
+alter table boletos_layouts alter column valor type text
+GO

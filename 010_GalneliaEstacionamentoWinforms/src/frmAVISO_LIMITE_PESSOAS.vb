@@ -1,0 +1,11 @@
+Public Class frmAVISO_LIMITE_PESSOAS
+
+    Private Sub frmAVISO_LIMITE_PESSOAS_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        DLLSessao.TraduzTela(Me)
+    End Sub
+
+    Private Sub btnFECHAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFECHAR.Click
+        Me.Close()
+    End Sub
+
+End Class

@@ -1,0 +1,38 @@
+﻿Imports Galnelia.Comum
+
+''' <summary>
+''' Configurações Digifort: edits cameras.configs of one camera, one field per value, separated by ";".
+''' </summary>
+Public Class frmCONFIG_DIGIFORT
+
+    Private xID_CAMERA As Integer
+
+    Public Sub InformaCamera(ByVal CameraID As Integer)
+        xID_CAMERA = CameraID
+        Dim valores() As String = New Cameras(DLLSessao).RetornaConfigs(CameraID).Split(";"c)
+        txtIP.Text = Valor(valores, 0)
+        nudPORTA.Value = Math.Min(nudPORTA.Maximum, Math.Max(nudPORTA.Minimum, CDec(Val(Valor(valores, 1)))))
+        txtUSUARIO.Text = Valor(valores, 2)
+        txtSENHA.Text = Valor(valores, 3)
+        txtCAMERA.Text = Valor(valores, 4)
+    End Sub
+
+    Private Shared Function Valor(ByVal valores() As String, ByVal indice As Integer) As String
+        Return If(indice < valores.Length, valores(indice), "")
+    End Function
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        Dim cameras As New Cameras(DLLSessao)
+        cameras.SalvaConfigs(xID_CAMERA, String.Join(";", txtIP.Text.Trim.Replace(";", ""), CInt(nudPORTA.Value).ToString, txtUSUARIO.Text.Trim.Replace(";", ""), txtSENHA.Text.Trim.Replace(";", ""), txtCAMERA.Text.Trim.Replace(";", "")))
+        Me.Close()
+    End Sub
+
+    Private Sub frmCONFIG_DIGIFORT_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        DLLSessao.TraduzTela(Me)
+    End Sub
+
+    Private Sub btnCANCELAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCANCELAR.Click
+        Me.Close()
+    End Sub
+
+End Class

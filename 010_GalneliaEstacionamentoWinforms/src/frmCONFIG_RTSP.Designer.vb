@@ -1,0 +1,149 @@
+﻿<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmCONFIG_RTSP
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.btnOK = New Galnelia.ControlsNet.secBOTAO()
+        Me.btnCANCELAR = New Galnelia.ControlsNet.secBOTAO()
+        Me.SecPANEL1 = New Galnelia.ControlsNet.secPANEL()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.lblURL = New System.Windows.Forms.Label()
+        Me.txtURL = New Galnelia.ControlsNet.secTEXT()
+        Me.lblUSUARIO = New System.Windows.Forms.Label()
+        Me.txtUSUARIO = New Galnelia.ControlsNet.secTEXT()
+        Me.lblSENHA = New System.Windows.Forms.Label()
+        Me.txtSENHA = New Galnelia.ControlsNet.secTEXT()
+        Me.SecPANEL1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'btnOK
+        '
+        Me.btnOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnOK.Location = New System.Drawing.Point(292, 152)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Size = New System.Drawing.Size(80, 20)
+        Me.btnOK.TabIndex = 1
+        Me.btnOK.Text = "OK"
+        Me.btnOK.UseVisualStyleBackColor = True
+        '
+        'btnCANCELAR
+        '
+        Me.btnCANCELAR.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCANCELAR.Location = New System.Drawing.Point(378, 152)
+        Me.btnCANCELAR.Name = "btnCANCELAR"
+        Me.btnCANCELAR.Size = New System.Drawing.Size(80, 20)
+        Me.btnCANCELAR.TabIndex = 2
+        Me.btnCANCELAR.Text = "Cancelar"
+        Me.btnCANCELAR.UseVisualStyleBackColor = True
+        '
+        'SecPANEL1
+        '
+        Me.SecPANEL1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.SecPANEL1.BackColor = System.Drawing.Color.White
+        Me.SecPANEL1.Controls.Add(Me.Label1)
+        Me.SecPANEL1.Controls.Add(Me.lblURL)
+        Me.SecPANEL1.Controls.Add(Me.txtURL)
+        Me.SecPANEL1.Controls.Add(Me.lblUSUARIO)
+        Me.SecPANEL1.Controls.Add(Me.txtUSUARIO)
+        Me.SecPANEL1.Controls.Add(Me.lblSENHA)
+        Me.SecPANEL1.Controls.Add(Me.txtSENHA)
+        Me.SecPANEL1.Location = New System.Drawing.Point(12, 12)
+        Me.SecPANEL1.Name = "SecPANEL1"
+        Me.SecPANEL1.Size = New System.Drawing.Size(446, 131)
+        Me.SecPANEL1.TabIndex = 0
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(12, 12)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Text = "Configurações RTSP"
+        '
+        'lblURL, txtURL
+        '
+        Me.lblURL.AutoSize = True
+        Me.lblURL.Location = New System.Drawing.Point(12, 48)
+        Me.lblURL.Name = "lblURL"
+        Me.lblURL.Text = "Endereço RTSP"
+        Me.txtURL.Location = New System.Drawing.Point(240, 45)
+        Me.txtURL.Name = "txtURL"
+        Me.txtURL.Size = New System.Drawing.Size(200, 21)
+        Me.txtURL.TabIndex = 1
+        '
+        'lblUSUARIO, txtUSUARIO
+        '
+        Me.lblUSUARIO.AutoSize = True
+        Me.lblUSUARIO.Location = New System.Drawing.Point(12, 75)
+        Me.lblUSUARIO.Name = "lblUSUARIO"
+        Me.lblUSUARIO.Text = "Usuário"
+        Me.txtUSUARIO.Location = New System.Drawing.Point(240, 72)
+        Me.txtUSUARIO.Name = "txtUSUARIO"
+        Me.txtUSUARIO.Size = New System.Drawing.Size(200, 21)
+        Me.txtUSUARIO.TabIndex = 2
+        '
+        'lblSENHA, txtSENHA
+        '
+        Me.lblSENHA.AutoSize = True
+        Me.lblSENHA.Location = New System.Drawing.Point(12, 102)
+        Me.lblSENHA.Name = "lblSENHA"
+        Me.lblSENHA.Text = "Senha"
+        Me.txtSENHA.Location = New System.Drawing.Point(240, 99)
+        Me.txtSENHA.Name = "txtSENHA"
+        Me.txtSENHA.Size = New System.Drawing.Size(200, 21)
+        Me.txtSENHA.TabIndex = 3
+        Me.txtSENHA.UseSystemPasswordChar = True
+        '
+        'frmCONFIG_RTSP
+        '
+        Me.AcceptButton = Me.btnOK
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(246, Byte), Integer))
+        Me.CancelButton = Me.btnCANCELAR
+        Me.ClientSize = New System.Drawing.Size(470, 181)
+        Me.Controls.Add(Me.SecPANEL1)
+        Me.Controls.Add(Me.btnOK)
+        Me.Controls.Add(Me.btnCANCELAR)
+        Me.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ForeColor = System.Drawing.Color.FromArgb(CType(CType(83, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(100, Byte), Integer))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmCONFIG_RTSP"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Configurações RTSP"
+        Me.SecPANEL1.ResumeLayout(False)
+        Me.SecPANEL1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents btnOK As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnCANCELAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents SecPANEL1 As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblURL As System.Windows.Forms.Label
+    Friend WithEvents txtURL As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblUSUARIO As System.Windows.Forms.Label
+    Friend WithEvents txtUSUARIO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblSENHA As System.Windows.Forms.Label
+    Friend WithEvents txtSENHA As Galnelia.ControlsNet.secTEXT
+End Class

@@ -1,0 +1,36 @@
+﻿Imports Galnelia.Comum
+
+''' <summary>
+''' Configurações RTSP: edits cameras.configs of one camera, one field per value, separated by ";".
+''' </summary>
+Public Class frmCONFIG_RTSP
+
+    Private xID_CAMERA As Integer
+
+    Public Sub InformarCamera(ByVal CameraID As Integer)
+        xID_CAMERA = CameraID
+        Dim valores() As String = New Cameras(DLLSessao).RetornaConfigs(CameraID).Split(";"c)
+        txtURL.Text = Valor(valores, 0)
+        txtUSUARIO.Text = Valor(valores, 1)
+        txtSENHA.Text = Valor(valores, 2)
+    End Sub
+
+    Private Shared Function Valor(ByVal valores() As String, ByVal indice As Integer) As String
+        Return If(indice < valores.Length, valores(indice), "")
+    End Function
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        Dim cameras As New Cameras(DLLSessao)
+        cameras.SalvaConfigs(xID_CAMERA, String.Join(";", txtURL.Text.Trim.Replace(";", ""), txtUSUARIO.Text.Trim.Replace(";", ""), txtSENHA.Text.Trim.Replace(";", "")))
+        Me.Close()
+    End Sub
+
+    Private Sub frmCONFIG_RTSP_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        DLLSessao.TraduzTela(Me)
+    End Sub
+
+    Private Sub btnCANCELAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCANCELAR.Click
+        Me.Close()
+    End Sub
+
+End Class

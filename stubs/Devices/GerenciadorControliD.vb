@@ -1,0 +1,95 @@
+' Stands in for the server that keeps the ControliD terminals connected online (GerenciadorControliD);
+' ControliD itself is the project's own class in Galnelia.Comum. No terminal is attached here: it
+' answers as present and idle (commands succeed, nothing is kept on the device, no record is
+' pending); the online events never fire.
+
+Public Class GerenciadorControliD
+
+    Public Event Mensagem(texto As String)
+    Public Event EstadoComunicacaoOnline(dadosEquipamento As stuEQUIPAMENTO, conectado As Boolean)
+    Public Event GirouBraco(dadosEquipamento As stuEQUIPAMENTO, tipoRegistro As TiposRespostaOnline)
+    Public Event RegistroOffline(dadosEquipamento As stuEQUIPAMENTO)
+    Public Event RegistroOnline(dadosEquipamento As stuEQUIPAMENTO, dadosAcesso As ControliD.DadosAcessoOnline)
+
+    Private ReadOnly _dadosOffline As New List(Of stuDADOSOFFLINE)
+
+    Public Sub New(sessao As Sessao)
+    End Sub
+
+    Public Function RetornarListaDadosOffline(equipamentoId As Integer) As List(Of stuDADOSOFFLINE)
+        Return _dadosOffline
+    End Function
+
+    Public Sub ApagarListaDadosOffline(equipamentoId As Integer)
+        _dadosOffline.Clear()
+    End Sub
+
+    Public Function EnviarDataHora(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function EnviarPessoas(dadosEquipamento As stuEQUIPAMENTO, somenteSemDigital As Boolean, ignorarBloqueados As Boolean, enviarInadimplentesBloqueado As Boolean) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function ReceberRegistrosOffline(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function EnviarConfiguracoes(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function ReceberConfiguracoes(ByRef dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function EnviarDigitais(dadosEquipamento As stuEQUIPAMENTO, lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function ReceberDigitais(dadosEquipamento As stuEQUIPAMENTO, lista As DataTableListaDigitais, deveListarBiometrias As Boolean) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function ReceberListaDigitais(dadosEquipamento As stuEQUIPAMENTO, lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function ApagarTodasDigitais(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function ApagarDigitais(dadosEquipamento As stuEQUIPAMENTO, templatesCodigos() As String) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Function CapturarBiometriaEquipamento(dadosEquipamento As stuEQUIPAMENTO, pessoaId As Integer) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE
+    End Function
+
+    Public Sub IniciarServidorEndPoint()
+    End Sub
+
+    Public Sub AdicionarEquipamentoOnline(dadosEquipamento As stuEQUIPAMENTO)
+    End Sub
+
+    Public Sub Parar()
+    End Sub
+
+    Public Sub ResponderOnline(equipamentoId As Integer, respostaOnline As stuRESPOSTA_ONLINE)
+    End Sub
+
+    Public Function LiberarAcessoUnico(equipamentoId As Integer, respostaOnline As stuRESPOSTA_ONLINE) As Boolean
+        Return True
+    End Function
+
+    Public Function LiberarAcessoContinuo(equipamentoId As Integer) As Boolean
+        Return True
+    End Function
+
+    Public Function CancelarAcessoContinuo(equipamentoId As Integer) As Boolean
+        Return True
+    End Function
+
+End Class

@@ -1,0 +1,113 @@
+Imports System.IO
+Imports System.Reflection
+Imports Galnelia.Comum
+Imports Galnelia.EstacionamentoWinforms
+
+''' <summary>Group B forms (operations, tools and notices): one job each, through the form.</summary>
+Public Class OperacoesFormsTests
+    Implements IClassFixture(Of BancoEstacionamentoFixture)
+
+    Private ReadOnly _banco As BancoEstacionamentoFixture
+
+    Public Sub New(ByVal banco As BancoEstacionamentoFixture)
+        _banco = banco
+        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
+        Dim login As New frmLOGIN With {.TelaJaAberta = True}
+        login.Show()
+        login.txtUSUARIO.Text = "admin"
+        login.txtSENHA.Text = "admin"
+        login.btnOK.PerformClick()
+    End Sub
+
+    ''' <summary>A schedule without an hour is refused; with one it is saved for the kind informed.</summary>
+    <Fact>
+    Public Sub AgendaTarefas_RecusaSemHora_GravaAgendamento()
+        Dim frm As New frmAGENDA_TAREFAS_DADOS
+        frm.InformarTipo(AgendaTarefas.TipoTarefa.ImportarPessoas)
+        frm.Show()
+        Assert.Contains("Hora", RespondeMensagem(Sub() frm.btnCONCLUIR.PerformClick()))
+        Assert.False(frm.IsDisposed)
+
+        frm.mskHORA.Text = "10:30"
+        frm.btnCONCLUIR.PerformClick()
+        Assert.True(frm.IsDisposed)
+        Assert.True(Cria_Database(modPRINCIPAL.DLLSessao).TemRegistros("select id from agenda_tarefas where tipo_tarefa = 3 and hora = '10:30'"))
+    End Sub
+
+    ''' <summary>An occurrence without its watchman is refused and nothing is written.</summary>
+    <Fact>
+    Public Sub Ocorrencias_RecusaSemVigilante()
+        Dim frm As New frmOCORRENCIAS
+        frm.Show()
+        frm.btnINCLUIR.PerformClick()
+        Assert.Contains("Vigilante", RespondeMensagem(Sub() frm.btnCONCLUIR.PerformClick()))
+        Assert.False(Cria_Database(modPRINCIPAL.DLLSessao).TemRegistros("select id from ocorrencias"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>The information log lists what GeraLog wrote today.</summary>
+    <Fact>
+    Public Sub Log_ListaRegistrosDoDia()
+        GeraLog(modPRINCIPAL.DLLSessao, 999, "registro do teste B")
+        Dim frm As New frmLOG
+        frm.Show()
+        Assert.Contains(frm.dgvGRADE.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("complemento").Value) = "registro do teste B")
+        frm.Close()
+    End Sub
+
+    ''' <summary>The download window saves the file, closes itself and answers OK; a missing folder is ErroCaminhoLocal.</summary>
+    <Fact>
+    Public Sub Download_SalvaArquivo_RecusaPastaInexistente()
+        Dim origem As String = Path.GetTempFileName()
+        File.WriteAllText(origem, "instalador")
+        Dim destino As String = origem & ".exe"
+
+        Dim frm As New frmDOWNLOAD
+        frm.Show()
+        frm.IniciaDownload(New Uri(origem).AbsoluteUri, destino)
+        Dim limite As Date = Now.AddSeconds(20)
+        While Not frm.IsDisposed AndAlso Now < limite
+            Application.DoEvents()
+        End While
+        Assert.Equal(Download.RespostaDownloadArquivo.OK, frm.ResultadoDownload)
+        Assert.Equal("instalador", File.ReadAllText(destino))
+
+        Dim semPasta As New frmDOWNLOAD
+        semPasta.Show()
+        semPasta.IniciaDownload(New Uri(origem).AbsoluteUri, Path.Combine(origem & "_nao_existe", "a.exe"))
+        Assert.Equal(Download.RespostaDownloadArquivo.ErroCaminhoLocal, semPasta.ResultadoDownload)
+        File.Delete(origem)
+        File.Delete(destino)
+    End Sub
+
+    ''' <summary>The rejected rows of a receive job are shown as they came.</summary>
+    <Fact>
+    Public Sub Rejeitadas_MostraLinhasRecusadas()
+        Dim rejeitados As New DataTableRejeitados(modPRINCIPAL.DLLSessao)
+        rejeitados.Rows.Add("123", "01/02/2024", "10:00", "1", "Formato inválido")
+        Dim frm As New frmREJEITADAS
+        frm.RecebeDados(rejeitados)
+        frm.Show()
+        Assert.Equal("Formato inválido", CStr(frm.dgvREJEITADOS.Rows(0).Cells("motivo").Value))
+        frm.Close()
+    End Sub
+
+    Private Shared Function RespondeMensagem(ByVal acao As Action) As String
+        Dim texto As String = ""
+        Using relogio As New Timer With {.Interval = 100}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name.Contains("MessageBox")).ToList
+                        texto = String.Join(" ", janela.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
+                                                Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(janela))))
+                        relogio.Stop()
+                        janela.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            acao()
+        End Using
+        Return texto
+    End Function
+
+End Class
