@@ -372,7 +372,7 @@ Partial Public Class ComunicacaoOnline
     ''' </summary>
     Private Sub objMCANET_ExecutarProcesso(ByVal processoId As Integer, ByVal equipamentoId As Long) Handles objMCANET.ExecutarProcesso
         m_processos = New Processos(minhaSESSAO)
-        Dim MeuThread As New Threading.Thread(Sub() ExecutarProcessos(processoId))
+        Dim MeuThread As New Threading.Thread(Sub() m_processos.ExecutaProcesso(processoId, Me))
         MeuThread.Start()
     End Sub
 

@@ -19,7 +19,7 @@ Partial Public Class ComunicacaoOnline
     ''' A repeated ID keeps the instance already stored. The three handlers are attached to it again
     ''' and IniciarOnline runs again on every call.
     ''' </summary>
-    Private Sub AdicionarEquipamentoOnline(ByVal dadosEquipamento As stuEQUIPAMENTO, ByVal equipamentoOnline As Comum.IEquipamentoOnline)
+    Private Sub AdicionarEquipamentoOnline(ByVal dadosEquipamento As Comum.Equipamentos.stuEQUIPAMENTO, ByVal equipamentoOnline As Comum.IEquipamentoOnline)
         If objEQUIP_ONLINE Is Nothing Then objEQUIP_ONLINE = New Dictionary(Of Integer, Comum.IEquipamentoOnline)
 
         If objEQUIP_ONLINE.ContainsKey(dadosEquipamento.ID) = False Then

@@ -197,7 +197,7 @@ Partial Public Class ComunicacaoOnline
                     If liberado AndAlso dt1.Rows(i).Item("limite_acessos") IsNot DBNull.Value AndAlso CInt(dt1.Rows(i).Item("limite_acessos")) <> 0 Then
                         Select Case CType(dt1.Rows(i).Item("tipo_limite"), TipoLimiteItemHorario)
                             Case TipoLimiteItemHorario.DIARIO
-                                cmd = "SELECT count(id) FROM eventos_registros where tipo <> " & CInt(TipoRegistro.TicketConsumido).ToString & " and pessoa_id = " & IDPessoa & " and data = " & objCons.DataSQL(DataHora.Date) & " and hora >= " & Segundos(dt1.Rows(i).Item("inicio")) & " and hora <= " & Segundos(dt1.Rows(i).Item("fim")) & ligacoes
+                                cmd = "SELECT count(id) FROM eventos_registros where tipo <> " & CInt(EventosRegistrosEstacionamento.TipoRegistro.TicketSituacao).ToString & " and pessoa_id = " & IDPessoa & " and data = " & objCons.DataSQL(DataHora.Date) & " and hora >= " & Segundos(dt1.Rows(i).Item("inicio")) & " and hora <= " & Segundos(dt1.Rows(i).Item("fim")) & ligacoes
 
                             Case TipoLimiteItemHorario.SEMANAL
                                 ' With Weekday's default Sunday = 1, this finds the Monday of
@@ -208,13 +208,13 @@ Partial Public Class ComunicacaoOnline
                                 Else
                                     dataTestar = DataHora.Date.AddDays(-1 * (Weekday(DataHora) - 2))
                                 End If
-                                cmd = "SELECT count(id) FROM eventos_registros where tipo <> " & CInt(TipoRegistro.TicketConsumido).ToString & " and pessoa_id = " & IDPessoa & " and (data BETWEEN " & objCons.DataSQL(dataTestar.Date) & " AND " & objCons.DataSQL(DataHora.Date) & ") and hora >= " & Segundos(dt1.Rows(i).Item("inicio")) & " and hora <= " & Segundos(dt1.Rows(i).Item("fim")) & ligacoes
+                                cmd = "SELECT count(id) FROM eventos_registros where tipo <> " & CInt(EventosRegistrosEstacionamento.TipoRegistro.TicketSituacao).ToString & " and pessoa_id = " & IDPessoa & " and (data BETWEEN " & objCons.DataSQL(dataTestar.Date) & " AND " & objCons.DataSQL(DataHora.Date) & ") and hora >= " & Segundos(dt1.Rows(i).Item("inicio")) & " and hora <= " & Segundos(dt1.Rows(i).Item("fim")) & ligacoes
 
                             Case TipoLimiteItemHorario.MENSAL
                                 ' Jumps back to the 1st of the month: on the 17th it subtracts
                                 ' 16 days, so records from day 1 through today count.
                                 dataTestar = DataHora.Date.AddDays(-1 * DataHora.Day + 1)
-                                cmd = "SELECT count(id) FROM eventos_registros where tipo <> " & CInt(TipoRegistro.TicketConsumido).ToString & " and pessoa_id = " & IDPessoa & " and (data BETWEEN " & objCons.DataSQL(dataTestar.Date) & " AND " & objCons.DataSQL(DataHora.Date) & ") and hora >= " & Segundos(dt1.Rows(i).Item("inicio")) & " and hora <= " & Segundos(dt1.Rows(i).Item("fim")) & ligacoes
+                                cmd = "SELECT count(id) FROM eventos_registros where tipo <> " & CInt(EventosRegistrosEstacionamento.TipoRegistro.TicketSituacao).ToString & " and pessoa_id = " & IDPessoa & " and (data BETWEEN " & objCons.DataSQL(dataTestar.Date) & " AND " & objCons.DataSQL(DataHora.Date) & ") and hora >= " & Segundos(dt1.Rows(i).Item("inicio")) & " and hora <= " & Segundos(dt1.Rows(i).Item("fim")) & ligacoes
 
                             Case TipoLimiteItemHorario.INTERVALO_DIAS
                                 If Weekday(DataHora) = 1 Then
@@ -225,7 +225,7 @@ Partial Public Class ComunicacaoOnline
                                 ' Counts distinct days with passages, from Monday up to
                                 ' yesterday, so today's passages never count. On a Monday the
                                 ' range ends before it starts, so the count is 0.
-                                cmd = "(SELECT distinct data FROM eventos_registros where tipo <> " & CInt(TipoRegistro.TicketConsumido).ToString & " and pessoa_id = " & IDPessoa & " and (data BETWEEN " & objCons.DataSQL(dataTestar.Date) & " AND " & objCons.DataSQL(DataHora.Date.AddDays(-1)) & ") and hora >= " & Segundos(dt1.Rows(i).Item("inicio")) & " and hora <= " & Segundos(dt1.Rows(i).Item("fim")) & ligacoes & ")"
+                                cmd = "(SELECT distinct data FROM eventos_registros where tipo <> " & CInt(EventosRegistrosEstacionamento.TipoRegistro.TicketSituacao).ToString & " and pessoa_id = " & IDPessoa & " and (data BETWEEN " & objCons.DataSQL(dataTestar.Date) & " AND " & objCons.DataSQL(DataHora.Date.AddDays(-1)) & ") and hora >= " & Segundos(dt1.Rows(i).Item("inicio")) & " and hora <= " & Segundos(dt1.Rows(i).Item("fim")) & ligacoes & ")"
                                 cmd = "select count(x.data) from " & cmd & " x"
 
                         End Select

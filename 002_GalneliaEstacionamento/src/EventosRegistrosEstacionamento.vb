@@ -38,6 +38,10 @@ Public Class EventosRegistrosEstacionamento
         AcessoEntrada = 2
         AcessoSaida = 3
         TicketSituacao = 4
+        ''' <summary>Acesso liberado à mão por um usuário.</summary>
+        Usuario = 5
+        ''' <summary>Filtro dos relatórios: todos os tipos (o valor do registro interno, que não se filtra).</summary>
+        Filtrar_Todos = 0
     End Enum
 
     Public Structure stuREGISTRO

@@ -668,7 +668,7 @@ Partial Public Class ImportacaoBanco
                         ' person, so the person is inserted.
                         If pessoa.ID <= 0 Then
                             resultadoGravacaoPessoa = _pessoas.IncluirPessoa(pessoa)
-                            If resultadoGravacaoPessoa = Pessoas.ResultadoGravacaoPessoa.Incluiu Then
+                            If resultadoGravacaoPessoa = Pessoas.ResultadoGravacaoPessoa.OK Then
                                 'atualiza codigo sequencial
                                 pessoa.ID = _pessoas.RetornaUltimoID()
                             End If
@@ -676,7 +676,7 @@ Partial Public Class ImportacaoBanco
                             resultadoGravacaoPessoa = _pessoas.AlterarPessoa(pessoa.ID, pessoa)
                         End If
 
-                        If resultadoGravacaoPessoa = Pessoas.ResultadoGravacaoPessoa.Incluiu Then
+                        If resultadoGravacaoPessoa = Pessoas.ResultadoGravacaoPessoa.OK Then
                             ' If the external table holds the same id twice, Add throws. The
                             ' general catch then logs it and wraps it for this row.
                             _dicionarioPessoas.Add(CInt(.Item("id")), pessoa.ID)

@@ -10,12 +10,12 @@ Partial Public Class ImportacaoBanco
     ''' </summary>
     Private Sub ImportarHorariosItens(ByVal horarioIdExterno As Integer, ByVal horarioIdInterno As Integer)
 
-        Dim itens As New Comum.HorariosItens(_sessao)
+        Dim itens As New HorariosItens(_sessao)
         ' The target schedule's items are deleted first, so a repeated import replaces them
         ' instead of adding duplicates.
         itens.ExcluirItemHorarioGrupo(horarioIdInterno)
 
-        Dim item As Comum.HorariosItens.stuHORARIOITENS
+        Dim item As HorariosItens.stuHORARIOITENS
 
         Using tbItens As DataTable = _conexaoExterna.RetornaTabela("select * from horarios_itens where horario_id = " & horarioIdExterno.ToString, 0)
 
@@ -47,7 +47,7 @@ Partial Public Class ImportacaoBanco
                 End If
 
                 If row.Item("liberar") IsNot DBNull.Value Then
-                    item.Liberar = CType(row.Item("liberar"), Comum.HorariosItens.TipoLiberar)
+                    item.Liberar = CType(row.Item("liberar"), HorariosItens.TipoLiberar)
                 End If
 
                 ' The next statement takes the highest id in horarios_itens as this item's id.

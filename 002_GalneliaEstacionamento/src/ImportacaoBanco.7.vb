@@ -222,7 +222,7 @@ Partial Public Class ImportacaoBanco
                     End If
 
                     ' Any result other than GravouDados fails the step at this row.
-                    If resultadoGravacao <> TiposVeiculos.ResultadoGravacaoTipoVeiculo.GravouDados Then
+                    If resultadoGravacao <> TiposVeiculos.ResultadoGravacaoTipoVeiculo.OK Then
                         Throw New ImportacaoBancoTabelaException(_passoImportacao, ultimaLinhaProcessada, "tipos_veiculos")
                     End If
                 Next
@@ -593,7 +593,7 @@ Partial Public Class ImportacaoBanco
                         resultadoGravacao = estacoesNegocio.AlterarEstacao(stuEstacao.ID, stuEstacao)
                     End If
 
-                    If resultadoGravacao <> Estacoes.ResultadoGravacaoEstacao.GravouDados Then
+                    If resultadoGravacao <> Estacoes.ResultadoGravacaoEstacao.OK Then
                         ' The message carries the station name and the returned result, so the
                         ' rejected station can be found without the row number.
                         Dim msgErro = $"{_sessao.TraduzPalavra("Não foi possível gravar dados da estação", False, False)} {stuEstacao.Nome} - {resultadoGravacao}"

@@ -67,7 +67,7 @@ Public Class LimpezaBanco
                     Dim dataStr = Consultas.DataSQL(Date.Now.Date.AddDays(configs.DesligarPessoasDias * -1))
 
                     Sql.Append("select id, estado from pessoas where estado <> ")
-                    Sql.Append(CInt(Pessoas.eSTATUSPESSOA.Desligada))
+                    Sql.Append(CInt(Comum.TipoEstadoPessoa.Desligado))
                     Sql.Append(" and not id in (")
                     Sql.Append("select p.id from pessoas p, eventos_acessos a where p.id = a.pessoa_id and a.data >= ")
                     Sql.Append(dataStr)
@@ -109,13 +109,13 @@ Public Class LimpezaBanco
                             objPessoas.AlterarNumero(CInt(pessoasDT.Rows(i).Item("id")), Comum.TiposNumero.Facial, "")
 
                             Database.Inicia_Update("pessoas")
-                            Database.Insere_Campo("estado", CInt(Pessoas.eSTATUSPESSOA.Desligada), DBA.TiposCampos.NUMERO)
+                            Database.Insere_Campo("estado", CInt(Comum.TipoEstadoPessoa.Desligado), DBA.TiposCampos.NUMERO)
                             Database.Insere_Where("id", CInt(pessoasDT.Rows(i).Item("id")), DBA.TiposCampos.NUMERO)
                             Database.Atualiza()
 
                             ' The history gets the state read by the query, not the one just
                             ' written.
-                            objPessoas.AtualizarEstadoHistorico(CInt(pessoasDT.Rows(i).Item("id")), CInt(pessoasDT.Rows(i).Item("estado")), Pessoas.eSTATUSPESSOA.Desligada)
+                            objPessoas.AtualizarEstadoHistorico(CInt(pessoasDT.Rows(i).Item("id")), CInt(pessoasDT.Rows(i).Item("estado")), Comum.TipoEstadoPessoa.Desligado)
                         Next
                     End Using
                 End If

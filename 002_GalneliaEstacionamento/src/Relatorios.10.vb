@@ -587,7 +587,7 @@ Partial Public Class Relatorios
 
                 For Each acs As DataRow In acessos.Rows
 
-                    If CByte(acs.Item("tipo")) <> EventosRegistrosEstacionamento.TipoRegistro.RegistroMarcacao Then
+                    If CByte(acs.Item("tipo")) <> EventosRegistrosEstacionamento.TipoRegistro.Registro Then
 
                         ' This counts every non-marking record, including those skipped below in
                         ' direction mode. So n_acessos is the number of records, not the number of

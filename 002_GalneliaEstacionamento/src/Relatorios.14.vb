@@ -2,7 +2,6 @@ Imports System.Text
 Imports Galnelia.Comum
 
 Partial Public Class Relatorios
-    Inherits Galnelia.Comum.Relatorios
 
     ''' <summary>
     ''' Tabela 138
@@ -354,7 +353,7 @@ Partial Public Class Relatorios
             ' With no status filter, the WHERE clause opens with this condition, and every
             ' filter's leading AND attaches to it.
             SQL.Append(" pessoas.estado <> ")
-            SQL.Append(Pessoas.EstadosPessoas.Excluido.ToString())
+            SQL.Append(EstadosPessoas.Inativo.ToString())
         End If
 
         'Se a string com os filtros começar com "And" e tiver pessoas.estado, ela vai dar erro na pesquisa do relatório. 
@@ -450,7 +449,7 @@ Partial Public Class Relatorios
         ' This parenthesis is closed by either branch below, so the opening and the closing must
         ' change together.
         SQL.Append(" WHERE (pessoa.estado <> ")
-        SQL.Append(Pessoas.EstadosPessoas.Excluido.ToString)
+        SQL.Append(EstadosPessoas.Inativo.ToString)
 
         ' Any type other than DataVencimento filters on the deletion date.
         If dadosRelatorio.Tipo = ContasReceberExclusao.TipoDeData.DataVencimento Then
@@ -535,7 +534,7 @@ Partial Public Class Relatorios
         strSQL.Append("LEFT JOIN ")
         strSQL.Append("    processos pn on pn.id = v.processo_id_negado  ")
         strSQL.Append("WHERE p.estado <> ")
-        strSQL.Append(Pessoas.EstadosPessoas.Excluido)
+        strSQL.Append(EstadosPessoas.Inativo)
 
         '' Verifica se o campo NIdentificador possui algum valor,
         '' se sim acrescenta ele no filtro

@@ -65,7 +65,7 @@ Partial Public Class Relatorios
     End Enum
 
     Enum TiposSituacaoFinanceira
-        Todos = 0
+        Indiferente = 0
         SomenteLiberados = 1
         SomenteBloqueados = 2
     End Enum

@@ -77,7 +77,7 @@ Partial Public Class Relatorios
             select2.Append(")")
         End If
 
-        If filtrosRelatorio.FiltroTipoRegistro <> EventosRegistrosEstacionamento.TipoRegistro.Todos Then
+        If filtrosRelatorio.FiltroTipoRegistro <> EventosRegistrosEstacionamento.TipoRegistro.Filtrar_Todos Then
             select2.Append(" and ea.tipo = ")
             select2.Append(filtrosRelatorio.FiltroTipoRegistro)
         End If
@@ -402,7 +402,7 @@ Partial Public Class Relatorios
             .Append(" and (er.data between " & minhasConsultas.DataSQL(filtrosRelatorio.DataInicial) & " and " & minhasConsultas.DataSQL(filtrosRelatorio.DataFinal) & ") ")
 
             If filtrosRelatorio.SomenteLiberados Then
-                .Append(" and er.tipo in (" & EventosRegistrosEstacionamento.TipoRegistro.EntradaApontada.GetHashCode & "," & EventosRegistrosEstacionamento.TipoRegistro.SaidaApontada.GetHashCode & "," & EventosRegistrosEstacionamento.TipoRegistro.AcessoManual.GetHashCode & ")")
+                .Append(" and er.tipo in (" & EventosRegistrosEstacionamento.TipoRegistro.AcessoEntrada.GetHashCode & "," & EventosRegistrosEstacionamento.TipoRegistro.AcessoSaida.GetHashCode & "," & EventosRegistrosEstacionamento.TipoRegistro.Usuario.GetHashCode & ")")
             End If
 
         End With

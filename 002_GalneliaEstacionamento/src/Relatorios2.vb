@@ -178,7 +178,7 @@ Partial Public Class Relatorios
             'Filtra pro data
             If filtrosRelatorio.DataInicial <> Nothing And filtrosRelatorio.DataFinal <> Nothing Then
                 .Append(" AND ")
-                If filtrosRelatorio.TipoData = TipoData.DataInicio Then
+                If filtrosRelatorio.TipoData = TipoData.DataInicial Then
                     .Append("liberacoes_extras.data_inicio")
                 Else
                     .Append("liberacoes_extras.data_fim")
@@ -302,7 +302,7 @@ Partial Public Class Relatorios
                 sqlSubTitulo.Append(minhaSESSAO.TraduzPalavra("Vencimento", False, False))
             Else
                 .Append(" and be.tipo = 0 and ")
-                If filtrosRelatorio.TipoData = TipoData.DataInicio Then
+                If filtrosRelatorio.TipoData = TipoData.DataInicial Then
                     .Append("be.data_inicio")
                     sqlSubTitulo.Append(minhaSESSAO.TraduzPalavra("Data Inicial", False, False)) '"Data Inicial"
                 Else

@@ -1107,12 +1107,12 @@ Public Class TicketsLayouts
 
     Private Function TemEquipamentoTecnibraIhmCadastrado() As Boolean
         Dim negocios As New Galnelia.Comum.Equipamentos(m_sessao)
-        Return negocios.TemTipoCadastrado(EquipamentoTipoId.TecnibraIhm)
+        Return negocios.TemTipoCadastrado(TipoEquipamento.Tecnibra)
     End Function
 
     Private Function TemEquipamentoHenryCadastrado() As Boolean
         Dim negocios As New Galnelia.Comum.Equipamentos(m_sessao)
-        Return negocios.TemTipoCadastrado(EquipamentoTipoId.HenryLinha8x)
+        Return negocios.TemTipoCadastrado(TipoEquipamento.Primme)
     End Function
 
     ''' <summary>

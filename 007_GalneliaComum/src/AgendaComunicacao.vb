@@ -63,6 +63,15 @@ Public Class AgendaComunicacao
         Return False
     End Function
 
+    ''' <summary>Exclui o agendamento e os equipamentos dele.</summary>
+    Public Function ExcluirAgendaCom(ByVal ID As Integer) As Boolean
+        ApagaEquipamentoAgenda(ID)
+        Dim minhaDB As IDBConnection = modPUBLICO.Cria_Database(minhaSESSAO)
+        minhaDB.Inicia_Delete("agenda_comunicacao")
+        minhaDB.Insere_Where("id", ID, TiposCampos.Inteiro)
+        Return minhaDB.Atualiza() > 0
+    End Function
+
     ''' <summary>Id do último agendamento incluído (0 quando não há nenhum).</summary>
     Public Function RetornarUltimoId() As Integer
         Return modPUBLICO.Cria_Database(minhaSESSAO).RetornaUltimoID("agenda_comunicacao")

@@ -71,8 +71,17 @@ Public Class AgendaTarefas
     ''' devolve JaExiste.
     ''' </summary>
     Public Function IncluirAgenda(ByVal Dados As stuAGENDA) As ResultadoGravacaoAgenda
+        Return GravarAgenda(0, Dados)
+    End Function
+
+    ''' <summary>Regrava a tarefa ID, com as mesmas regras da inclusão (outra tarefa igual dá JaExiste).</summary>
+    Public Function AlterarAgenda(ByVal ID As Integer, ByVal Dados As stuAGENDA) As ResultadoGravacaoAgenda
+        Return GravarAgenda(ID, Dados)
+    End Function
+
+    Private Function GravarAgenda(ByVal ID As Integer, ByVal Dados As stuAGENDA) As ResultadoGravacaoAgenda
         Dim restricoes As New RestricoesCadastros(minhaSESSAO)
-        If restricoes.VerificaRestricaoCadastro(minhaSESSAO.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.AgendaTarefas, RestricoesCadastros.TiposAcao.Incluir) Then Return ResultadoGravacaoAgenda.SemPermissao
+        If restricoes.VerificaRestricaoCadastro(minhaSESSAO.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.AgendaTarefas, If(ID = 0, RestricoesCadastros.TiposAcao.Incluir, RestricoesCadastros.TiposAcao.Alterar)) Then Return ResultadoGravacaoAgenda.SemPermissao
 
         Dim resultado As ResultadoGravacaoAgenda = ChecaDados(Dados)
         If resultado <> ResultadoGravacaoAgenda.Gravado Then Return resultado
@@ -81,8 +90,9 @@ Public Class AgendaTarefas
 
         Dim sql As String = "select id from agenda_tarefas where tipo_tarefa = @tipo and tipo_momento = @momento and " &
                             If(Dados.Data = Date.MinValue, "data is null", "data = @data") & " and " &
-                            If(String.IsNullOrEmpty(Dados.Hora), "hora is null", "hora = @hora")
+                            If(String.IsNullOrEmpty(Dados.Hora), "hora is null", "hora = @hora") & " and id <> @id"
         minhaDB.PreparaSelectComando(sql)
+        minhaDB.Insere_Parametro("@id", ID, TiposCampos.Inteiro)
         minhaDB.Insere_Parametro("@tipo", CInt(Dados.TipoTarefa), TiposCampos.Inteiro)
         minhaDB.Insere_Parametro("@momento", CInt(Dados.TipoMomento), TiposCampos.Inteiro)
         If Dados.Data <> Date.MinValue Then minhaDB.Insere_Parametro("@data", Dados.Data.Date, TiposCampos.Data)
@@ -91,7 +101,7 @@ Public Class AgendaTarefas
             If existentes.Rows.Count > 0 Then Return ResultadoGravacaoAgenda.JaExiste
         End Using
 
-        minhaDB.Inicia_Insert("agenda_tarefas")
+        If ID = 0 Then minhaDB.Inicia_Insert("agenda_tarefas") Else minhaDB.Inicia_Update("agenda_tarefas")
         minhaDB.Insere_Campo("tipo_tarefa", CInt(Dados.TipoTarefa), TiposCampos.Inteiro)
         minhaDB.Insere_Campo("tipo_momento", CInt(Dados.TipoMomento), TiposCampos.Inteiro)
         minhaDB.Insere_Campo("data", If(Dados.Data = Date.MinValue, DBNull.Value, CObj(Dados.Data.Date)), TiposCampos.Data)
@@ -102,9 +112,10 @@ Public Class AgendaTarefas
         minhaDB.Insere_Campo("resultado_execucao", If(String.IsNullOrEmpty(Dados.Resultado), DBNull.Value, CObj(Dados.Resultado)), TiposCampos.Texto)
         minhaDB.Insere_Campo("repeticao_minutos", Dados.Repeticao, TiposCampos.Inteiro)
         minhaDB.Insere_Campo("backup_remoto", Dados.BackupRemoto, TiposCampos.Logico)
+        If ID <> 0 Then minhaDB.Insere_Where("id", ID, TiposCampos.Inteiro)
 
         If minhaDB.Atualiza() > 0 Then
-            modPUBLICO.GeraLog(minhaSESSAO, LOG_INCLUSAO_AGENDA, "ID " & minhaDB.RetornaUltimoID("agenda_tarefas").ToString)
+            If ID = 0 Then modPUBLICO.GeraLog(minhaSESSAO, LOG_INCLUSAO_AGENDA, "ID " & minhaDB.RetornaUltimoID("agenda_tarefas").ToString)
             Return ResultadoGravacaoAgenda.Gravado
         End If
         Return ResultadoGravacaoAgenda.ErroGravacao
@@ -157,7 +168,7 @@ Public Class AgendaTarefas
     ''' Último horário em que a tarefa devia ter rodado até agora, ou Nothing (sem hora, ainda não
     ''' começou ou mensal sem data). Ex.: diária às 10:00, agora 09:00 do dia 5 → dia 4 às 10:00.
     ''' </summary>
-    Friend Shared Function RetornarUltimoMomentoPrevisto(ByVal momento As TipoMomento, ByVal data As Date, ByVal hora As String,
+    Public Shared Function RetornarUltimoMomentoPrevisto(ByVal momento As TipoMomento, ByVal data As Date, ByVal hora As String,
                                                          ByVal repeticao As Integer, ByVal agora As Date) As Date?
         Dim horario As TimeSpan
         If String.IsNullOrEmpty(hora) OrElse Not TimeSpan.TryParse(hora, horario) Then Return Nothing

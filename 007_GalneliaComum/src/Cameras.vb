@@ -122,6 +122,22 @@ Public Class Cameras
         Return True
     End Function
 
+    ''' <summary>Configuração própria do fabricante da câmera (cameras.configs), como a tela do fabricante a grava.</summary>
+    Public Function RetornaConfigs(ByVal CameraID As Integer) As String
+        Using dt As DataTable = SelecionaComParametros(Cria_Database(minhaSESSAO), "select configs from cameras where id = @p0", CameraID)
+            If dt.Rows.Count = 0 Then Return ""
+            Return TextoDe(dt.Rows(0)("configs"))
+        End Using
+    End Function
+
+    Public Sub SalvaConfigs(ByVal CameraID As Integer, ByVal Configs As String)
+        Dim DB As IDBConnection = Cria_Database(minhaSESSAO)
+        DB.Inicia_Update("cameras")
+        DB.Insere_Campo("configs", Configs, TiposCampos.Texto)
+        DB.Insere_Where("id", CameraID, TiposCampos.Inteiro)
+        DB.Atualiza()
+    End Sub
+
     Public Function RetornaID(ByVal Descricao As String) As Integer
         Return RetornaInteiroComParametros(Cria_Database(minhaSESSAO), "select id from cameras where descricao = @p0", If(Descricao, "").Trim)
     End Function

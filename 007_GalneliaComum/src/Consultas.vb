@@ -48,17 +48,11 @@ Public Class Consultas
 #Region "Consultas"
 
     ''' <summary>
-    ''' Linhas do select; Limite &gt; 0 devolve só as primeiras. TraduzirColunas traduz os títulos
-    ''' (Caption) das colunas.
+    ''' Linhas do select; ObjetoID &gt; 0 devolve só as primeiras (os chamadores passam 1 para a
+    ''' primeira linha). bWEB é False em todos os chamadores: a consulta vai sempre ao banco da sessão.
     ''' </summary>
-    Public Function RetornaTabela(ByVal SQL As String, Optional ByVal Limite As Integer = 0, Optional ByVal TraduzirColunas As Boolean = False) As DataTable
-        Dim dt As DataTable = Banco().RetornaTabela(SQL, Limite)
-        If TraduzirColunas Then
-            For Each coluna As DataColumn In dt.Columns
-                coluna.Caption = m_sessao.TraduzPalavra(coluna.Caption)
-            Next
-        End If
-        Return dt
+    Public Function RetornaTabela(ByVal SQL As String, Optional ByVal ObjetoID As Integer = 0, Optional ByVal bWEB As Boolean = False) As DataTable
+        Return Banco().RetornaTabela(SQL, ObjetoID)
     End Function
 
     Public Function TemRegistros(ByVal SQL As String, Optional ByVal Limite As Integer = 0) As Boolean

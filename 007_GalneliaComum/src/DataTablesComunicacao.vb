@@ -19,7 +19,7 @@ Public Class DataTableListaDigitais
         Columns.Add("master", GetType(Boolean))
         Columns.Add("panico", GetType(Boolean))
         Columns.Add("template_codigo", GetType(String))
-        Columns.Add("tipo", GetType(Integer))
+        Columns.Add("tipo_biometria", GetType(Integer))
         Columns.Add("pessoa_id", GetType(Integer))
     End Sub
 
@@ -34,7 +34,7 @@ Public Class DataTableListaDigitais
         linha("master") = master
         linha("panico") = panico
         linha("template_codigo") = templateCodigo
-        linha("tipo") = CInt(tipo)
+        linha("tipo_biometria") = CInt(tipo)
         Dim pessoaId = BuscarPessoaId(nIdentificador)
         linha("pessoa_id") = If(pessoaId.HasValue, CObj(pessoaId.Value), DBNull.Value)
         Rows.Add(linha)

@@ -1,7 +1,7 @@
-''' <summary>
-''' Driver Digicon MCA-Net. Only its nested enumerations live in Galnelia.Comum, because the online
-''' service contract (IWCFServicoOnline) names them. The device members (a stand-in) are still to
-''' be added to this class, here in Comum, since a class cannot span two assemblies.
+﻿''' <summary>
+''' Driver Digicon MCA-Net. Its nested enumerations live in Galnelia.Comum, because the online
+''' service contract (IWCFServicoOnline) names them; the device members (a stand-in) are in
+''' DigiconMcaNet.Dispositivo.vb, here in Comum too, since a class cannot span two assemblies.
 ''' </summary>
 Partial Public Class DigiconMcaNet
 

@@ -1,4 +1,4 @@
-Imports Galnelia.DBA
+﻿Imports Galnelia.DBA
 
 ''' <summary>
 ''' Cadastro de equipamentos (tabela equipamentos): leitura, gravação e consultas usadas pela
@@ -154,6 +154,15 @@ Public Class Equipamentos
         Return ResultadoGravacaoEquipamento.Sucesso
     End Function
 
+    ''' <summary>Exclui o equipamento e as consistências dele; False quando ele não existe.</summary>
+    Public Function ExcluirEquipamento(ByVal ID As Integer) As Boolean
+        ApagaConsistencia(ID)
+        Dim db = Cria_Database(minhaSESSAO)
+        db.Inicia_Delete("equipamentos")
+        db.Insere_Where("id", ID, TiposCampos.Int32Type)
+        Return db.Atualiza() > 0
+    End Function
+
     Private Sub InsereCampos(db As IDBConnection, r As stuEQUIPAMENTO)
         db.Insere_Campo("codigo", r.Codigo, TiposCampos.StringType)
         db.Insere_Campo("descricao", r.Descricao, TiposCampos.StringType)
@@ -231,11 +240,13 @@ Public Class Equipamentos
         Return Campo("select id from equipamentos where tipo = @valor", Tipo, TiposCampos.Int32Type) IsNot Nothing
     End Function
 
-    Public Function RetornaConsistencias(ByVal ID As Integer) As DataTable
+    ''' <summary>Equipamentos cujos acessos contam junto com os deste, como lista SQL "(1,2)"; "" quando não há.</summary>
+    Public Function RetornaConsistencias(ByVal ID As Integer) As String
         Dim db = Cria_Database(minhaSESSAO)
         db.PreparaSelectComando("select consistencia_id from equipamentos_consistencia where equipamento_id = @id")
         db.Insere_Parametro("@id", ID, TiposCampos.Int32Type)
-        Return db.RetornaSelectComando()
+        Dim ids = db.RetornaSelectComando().Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToList
+        Return If(ids.Count = 0, "", "(" & String.Join(",", ids) & ")")
     End Function
 
     Public Sub IncluiConsistencia(ByVal EquipamentoID As Integer, ByVal ConsistenciaID As Integer)

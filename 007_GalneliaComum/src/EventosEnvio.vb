@@ -23,6 +23,8 @@ Public Class EventosEnvio
         Public Property PessoaId As Integer
         Public Property Numero As String
         Public Property NumeroProvisorio As String
+        ''' <summary>Número provisório antes da alteração da pessoa.</summary>
+        Public Property NumeroProvisorioAntigo As String
         Public Property Situacao As TipoSituacao
     End Class
 

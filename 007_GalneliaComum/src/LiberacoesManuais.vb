@@ -1,4 +1,4 @@
-Imports Galnelia.DBA
+﻿Imports Galnelia.DBA
 
 ''' <summary>
 ''' Registro das liberações manuais de catracas e cancelas feitas pelo operador (liberacoes_manuais:
@@ -87,9 +87,10 @@ Public Class ConfigurarLiberacao
         Saida = 2
     End Enum
 
-    ''' <summary>Tipo do bloqueio extra: Horario é o bloqueio por período de datas e horas.</summary>
+    ''' <summary>Tipo do bloqueio extra: Horario é o bloqueio por período de datas e horas; Data vale a partir da data e hora de início.</summary>
     Public Enum TipoImportacoes As Byte
         Horario = 0
+        Data = 1
     End Enum
 
 End Class

@@ -120,6 +120,7 @@ Public Class ListaEquipamentosDisponiveis
         l.Add(New Modelo With {.Id = TipoEquipamento.CQS, .Marca = "CQS", .Descricao = "CQS", .Comunicacoes = "T", .Online = False})
         l.Add(New Modelo With {.Id = TipoEquipamento.IDData, .Marca = "ID Data", .Descricao = "ID Data", .Comunicacoes = "ST", .Online = False})
         l.Add(New Modelo With {.Id = TipoEquipamento.Axis1001, .Marca = "Axis 1001", .Descricao = "Axis 1001", .Comunicacoes = "T", .Online = False, .PossivelCatraca = False})
+        l.Add(New Modelo With {.Id = TipoEquipamento.VisuDeAcesso, .Marca = "Galnelia", .Descricao = "Visu de Acesso", .Comunicacoes = "T", .Offline = False, .PossivelCatraca = False})
         l.Add(New Modelo With {.Id = TipoEquipamento.Biomtech, .Marca = "Biomtech", .Descricao = "Biomtech", .Comunicacoes = "T", .Online = False, .Digital = True})
         Return l
     End Function

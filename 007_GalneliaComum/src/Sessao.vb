@@ -179,6 +179,14 @@ Public Class Sessao
         Next
     End Sub
 
+    ''' <summary>Grade WPF (System.Windows.Controls.DataGrid, lida por reflexão): traduz os cabeçalhos de texto das colunas.</summary>
+    Public Sub TraduzGrid(ByVal Grade As Object, Optional ByVal SemAcentos As Boolean = False)
+        If Idioma = Idiomas.Portugues OrElse Grade Is Nothing Then Exit Sub
+        For Each coluna As Object In CType(Grade.Columns, IEnumerable)
+            If TypeOf coluna.Header Is String Then coluna.Header = TraduzPalavra(CStr(coluna.Header), SemAcentos)
+        Next
+    End Sub
+
     ''' <summary>
     ''' Nome de campo configurável (ex.: CONFIG_Nome_Pessoas_NIdentificador); sem configuração,
     ''' o nome padrão traduzido.

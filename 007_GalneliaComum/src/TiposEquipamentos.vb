@@ -81,6 +81,8 @@ Public Enum TipoEquipamento As Integer
     IDData = 56
     Axis1001 = 57
     Biomtech = 58
+    ''' <summary>O visualizador de acessos (VisuEstacionamentoNet) cadastrado como equipamento: libera pelo servidor online.</summary>
+    VisuDeAcesso = 59
 End Enum
 
 ''' <summary>Leitora ou periférico de onde veio um acesso.</summary>

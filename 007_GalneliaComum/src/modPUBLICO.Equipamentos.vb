@@ -6,6 +6,11 @@ Imports Galnelia.DBA
 ' offline): listas em partes, bloqueio financeiro, nível de acesso da pessoa, tipo do sistema e IP local.
 Partial Public Module modPUBLICO
 
+    ''' <summary>Tipos de equipamento (equipamentos.tipo) como o visualizador de acessos os nomeia.</summary>
+    Public Enum TIPO_EQUIPAMENTOS As Integer
+        VisuDeAcesso = TipoEquipamento.VisuDeAcesso
+    End Enum
+
     ''' <summary>Divide a lista em partes de no máximo "tamanho" itens, na ordem (ex.: 250 em 100 dá 100, 100, 50).</summary>
     Public Function DividirLista(Of T)(ByVal lista As IEnumerable(Of T), ByVal tamanho As Integer) As List(Of List(Of T))
         Dim itens = lista.ToList()

@@ -34,10 +34,6 @@ Public Class frmREL_CONTAS_EXCLUIDAS
         combo.SelectedIndex = 0
     End Sub
 
-    Private Function FiltroId(rotulo As Label, combo As ComboBox) As Integer
-        Return If(rotulo.Text = "", 0, CInt(combo.SelectedValue))
-    End Function
-
     ''' <summary>
     ''' Fills the combo with fixed id/text pairs; the texts are translated.
     ''' </summary>

@@ -35,10 +35,6 @@ Public Class frmREL_OCORRENCIAS
         combo.SelectedIndex = 0
     End Sub
 
-    Private Function FiltroId(rotulo As Label, combo As ComboBox) As Integer
-        Return If(rotulo.Text = "", 0, CInt(combo.SelectedValue))
-    End Function
-
     Private Sub btnPROC_VIGILANTE_Click(sender As Object, e As EventArgs) Handles btnPROC_VIGILANTE.Click
         ' A search that returns 0 means nobody was chosen, and the current person is kept.
         Dim id As Integer = AbrePessoasProcura(0, False)

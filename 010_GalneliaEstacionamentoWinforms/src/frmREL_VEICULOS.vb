@@ -43,10 +43,6 @@ Public Class frmREL_VEICULOS
         combo.SelectedIndex = 0
     End Sub
 
-    Private Function FiltroId(rotulo As Label, combo As ComboBox) As Integer
-        Return If(rotulo.Text = "", 0, CInt(combo.SelectedValue))
-    End Function
-
     Private Sub cboTIPO_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTIPO.SelectedIndexChanged
         ' Only the report grouped by person has a landscape layout.
         chkPAISAGEM.Enabled = cboTIPO.SelectedIndex = 2

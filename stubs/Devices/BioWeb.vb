@@ -5,7 +5,7 @@
 Public Class CameraBioWeb
 
     Public Class ConfiguracoesCamera
-        Public Property EquipamentoLiberaAcesso As Boolean
+        Public Property EquipamentoLiberaAcesso As Integer
     End Class
 
     Public Event AcessoOnline(equipamentoId As Integer, equipamentoCodigo As String, numeroIdentificador As String, ehSaida As Boolean)

@@ -1,9 +1,13 @@
 ' Stands in for the thermal printer drivers (ImpressoraTermica and its Bematech model, and the TCP/IP
-' ticket printer of the Topdata Inner terminals). No printer is attached here: the printer can't be
-' reached, so opening it raises ImpressaoException (the callers report it) and the TCP/IP printer
-' does not connect. The model chosen on the settings screen is kept in the session's configuration.
+' ticket printer of the Topdata Inner terminals). No printer is attached here: what the program prints
+' on the thermal printer is appended, as plain text, to impressora_termica.txt in the program folder,
+' one block per print job; the TCP/IP printer does not connect. The model chosen on the settings
+' screen is kept in the session's configuration.
 
-Public MustInherit Class ImpressoraTermica
+Imports System.IO
+Imports System.Text
+
+Public Class ImpressoraTermica
 
     Private Const CONFIG_MARCA_MODELO As String = "ImpressoraTermicaMarcaModelo"
 
@@ -56,20 +60,33 @@ Public MustInherit Class ImpressoraTermica
         Return New ImpressoraBematech(sessao)
     End Function
 
-    Public Overridable Sub AbrirComunicacao()
-        Throw New ImpressaoException(_sessao.TraduzPalavra("Impressora não encontrada", False, False))
+    Private m_texto As StringBuilder
+    Private m_aberta As Boolean
+
+    Public Sub AbrirComunicacao()
+        m_aberta = True
     End Sub
 
-    Public Overridable Sub IniciarImpressao()
+    Public Sub IniciarImpressao()
+        If Not m_aberta Then Throw New ImpressaoException(_sessao.TraduzPalavra("Impressora não conectada", False, False))
+        m_texto = New StringBuilder
     End Sub
 
-    Public Overridable Sub Escrever(texto As String)
+    Public Sub Escrever(texto As String)
+        If m_texto Is Nothing Then Throw New ImpressaoException(_sessao.TraduzPalavra("Impressão não iniciada", False, False))
+        m_texto.Append(texto)
     End Sub
 
-    Public Overridable Sub FinalizarImpressao()
+    ''' <summary>Termina o trabalho: o texto vai para o arquivo, após uma linha separadora.</summary>
+    Public Sub FinalizarImpressao()
+        If m_texto Is Nothing Then Throw New ImpressaoException(_sessao.TraduzPalavra("Impressão não iniciada", False, False))
+        Dim arquivo = Path.Combine(_sessao.CaminhoApp.Replace("\", Path.DirectorySeparatorChar), "impressora_termica.txt")
+        File.AppendAllText(arquivo, New String("-"c, 40) & Environment.NewLine & m_texto.ToString & Environment.NewLine, Encoding.UTF8)
+        m_texto = Nothing
     End Sub
 
-    Public Overridable Sub FecharComunicacao()
+    Public Sub FecharComunicacao()
+        m_aberta = False
     End Sub
 
     Public Class ImpressoraBematech

@@ -70,7 +70,7 @@ End Class
 Public Class CheckIn
 
     Public Class ConfiguracoesCheckIn
-        Public Property EquipamentoLiberaAcesso As Boolean
+        Public Property EquipamentoLiberaAcesso As Integer
     End Class
 
     Public Event AcessoOnline(equipamentoId As Integer, equipamentoCodigo As String, identificador As String, ehSaida As Boolean)

@@ -70,8 +70,8 @@ Public Class TecnibraTCAIHM
         Return True
     End Function
 
-    Public Function EnviarDataHora() As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+    Public Function EnviarDataHora() As Boolean
+        Return True
     End Function
 
     Public Function EnviaDigitais(lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE

@@ -71,6 +71,11 @@ Public Class ServicosOnline
         Return ResultadoSalvarLogRemoto.FalhaConexaoServidor
     End Function
 
+    ''' <summary>Histórico do serviço guardado no servidor: o servidor não responde (Nothing).</summary>
+    Public Function RetornaLog(ByVal CNPJ As String, ByVal Tipo As TipoServicoOnline) As DataTable
+        Return Nothing
+    End Function
+
     ''' <summary>
     ''' True quando há um instalador baixado (configs UltVersaoBaixada / UltCaminhoVersaoBaixada)
     ''' mais novo que a versão informada; Caminho traz o arquivo.

@@ -100,6 +100,18 @@ GO
 create or replace function len(text) returns integer
 language sql immutable as $$ select length(rtrim($1)) $$
 GO
+create or replace function ucase(text) returns text
+language sql immutable as $$ select upper($1) $$
+GO
+create or replace function lcase(text) returns text
+language sql immutable as $$ select lower($1) $$
+GO
+create or replace function day(timestamp) returns integer
+language sql immutable as $$ select extract(day from $1)::integer $$
+GO
+create or replace function getdate() returns timestamp
+language sql stable as $$ select localtimestamp $$
+GO
 insert into usuarios (id, nome, administrador) overriding system value
 values (1, 'system', true)
 on conflict (id) do nothing

@@ -1,0 +1,73 @@
+Imports System.IO
+Imports System.Text
+Imports Galnelia.Comum
+
+''' <summary>
+''' Cria galnelia_estacionamento_test pelo caminho do configurador (conexao_db.ini e
+''' Consultas.ExecutaScripts com o script de criação e o de atualização), abre a sessão como o
+''' Inicia_APP do programa e entra com o usuário 1. Apaga o banco no fim.
+''' </summary>
+Public Class BancoEstacionamentoFixture
+    Implements IDisposable
+
+    Public Const NomeBanco As String = "galnelia_estacionamento_test"
+
+    Public ReadOnly CaminhoApp As String
+    Public ReadOnly Sessao As Sessao
+
+    Private Shared Function DadosConexao() As ConexaoBancoDeDados.stuCONFIG_BANCO
+        Return New ConexaoBancoDeDados.stuCONFIG_BANCO With {
+            .TipoBancoDados = TiposBancoDeDados.PostgreSQL,
+            .NomeServidor = If(Environment.GetEnvironmentVariable("PGHOST"), "127.0.0.1"),
+            .NomeBanco = NomeBanco,
+            .Usuario = If(Environment.GetEnvironmentVariable("PGUSER"), "galnelia"),
+            .Senha = If(Environment.GetEnvironmentVariable("PGPASSWORD"), "galnelia"),
+            .VersaoDataAccess = "", .CaminhoNBackup = ""}
+    End Function
+
+    Public Sub New()
+        Dim pasta As String = Path.Combine(Path.GetTempPath(), "estacionamento_tests_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(pasta)
+        CaminhoApp = pasta & "\"
+        ApagaBanco()
+
+        Dim criacao As New Sessao With {.CaminhoApp = CaminhoApp, .TipoBancoDeDados = TiposBancoDeDados.PostgreSQL}
+        Dim conexao As New ConexaoBancoDeDados(criacao)
+        conexao.SalvaArquivo(DadosConexao(), CaminhoApp & "conexao_db.ini")
+        criacao.ConexaoBancoDeDados = conexao.RetornaStringConexao(DadosConexao(), True)
+        Dim pastaScripts As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "013_ConfiguradorBancoDeDados", "src", "scripts", "Oracle")
+        For Each script In {"1 - criacao ORACLE.sql", "2 - atualiza ORACLE.sql"}
+            Using leitor As New StreamReader(Path.Combine(pastaScripts, script), Encoding.Default)
+                Dim consultas As New Consultas(criacao, False) With {.TimeOutResposta = 300}
+                consultas.ExecutaScripts(leitor.ReadToEnd, NomeBanco)
+            End Using
+        Next
+
+        Sessao = New Sessao With {.TipoSistema = TiposSistema.Estacionamento, .CaminhoApp = CaminhoApp}
+        Dim dados = New ConexaoBancoDeDados(Sessao).CarregaArquivo(CaminhoApp & "conexao_db.ini")
+        Sessao.TipoBancoDeDados = dados.TipoBancoDados
+        Sessao.ConexaoBancoDeDados = New ConexaoBancoDeDados(Sessao).RetornaStringConexao(dados, False)
+        Sessao.IniciaEspeciais()
+        Sessao.InserirValoresIniciais()
+        Sessao.DadosUsuario = New Usuarios.stuUSUARIOS With {.ID = 1, .Nome = "system"}
+    End Sub
+
+    Public Function Banco() As Galnelia.DBA.IDBConnection
+        Return modPUBLICO.Cria_Database(Sessao)
+    End Function
+
+    Private Sub ApagaBanco()
+        Dim admin As New Sessao With {.TipoBancoDeDados = TiposBancoDeDados.PostgreSQL}
+        Dim dados = DadosConexao()
+        dados.NomeBanco = "postgres"
+        admin.ConexaoBancoDeDados = New ConexaoBancoDeDados(admin).RetornaStringConexao(dados, False)
+        Dim db = modPUBLICO.Cria_Database(admin)
+        db.LimparPoolDeConexoes()
+        db.RetornaTabela("drop database if exists " & NomeBanco & " with (force)")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ApagaBanco()
+        Directory.Delete(CaminhoApp.TrimEnd("\"c), True)
+    End Sub
+End Class

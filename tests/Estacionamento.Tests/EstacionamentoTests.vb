@@ -1,0 +1,76 @@
+Imports Galnelia.Comum
+Imports Galnelia.Estacionamento
+
+Public Class EstacionamentoTests
+    Implements IClassFixture(Of BancoEstacionamentoFixture)
+
+    Private ReadOnly _banco As BancoEstacionamentoFixture
+
+    Public Sub New(banco As BancoEstacionamentoFixture)
+        _banco = banco
+    End Sub
+
+    Private Function IncluirEquipamento(codigo As String, tipo As Integer) As Integer
+        Dim equipamentos As New Equipamentos(_banco.Sessao)
+        equipamentos.IncluirEquipamento(New Equipamentos.stuEQUIPAMENTO With {.Codigo = codigo, .Descricao = "Cancela " & codigo, .Tipo = tipo})
+        Return equipamentos.RetornaID(codigo)
+    End Function
+
+    ''' <summary>Cadastro de locais: inclusão, leitura, alteração e exclusão, e as recusas.</summary>
+    <Fact>
+    Public Sub LocalGravadoLidoAlteradoEExcluido()
+        Dim locais As New Locais(_banco.Sessao)
+        Assert.Equal(Locais.ResultadoGravacaoLocal.OK, locais.IncluirLocal(New Locais.stuLOCAL With {.Descricao = "  Portaria Norte "}))
+        Assert.Equal(Locais.ResultadoGravacaoLocal.DescricaoJaExiste, locais.IncluirLocal(New Locais.stuLOCAL With {.Descricao = "Portaria Norte"}))
+        Assert.Equal(Locais.ResultadoGravacaoLocal.DescricaoVazia, locais.IncluirLocal(New Locais.stuLOCAL With {.Descricao = " "}))
+
+        Dim id = locais.RetornaID("Portaria Norte")
+        Dim lido As New Locais.stuLOCAL
+        Assert.True(locais.LocalizarLocal(id, lido))
+        Assert.Equal("Portaria Norte", lido.Descricao)
+
+        Assert.Equal(Locais.ResultadoGravacaoLocal.OK, locais.AlterarLocal(id, New Locais.stuLOCAL With {.Descricao = "Portaria Sul"}))
+        Assert.True(locais.LocalizarLocal(id, lido))
+        Assert.Equal("Portaria Sul", lido.Descricao)
+
+        Assert.Equal(Locais.ResultadoExclusaoLocal.OK, locais.ExcluirLocal(id))
+        Assert.False(locais.LocalizarLocal(id, lido))
+    End Sub
+
+    ''' <summary>Entrada de ticket pela cancela: spo_ticket_entrada grava o ticket aberto e spo_ticket_at_nident o número.</summary>
+    <Fact>
+    Public Sub EntradaPelaCancelaGravaTicketAbertoComNumero()
+        Dim equipamentoId = IncluirEquipamento("901", TipoEquipamento.Tecnibra)
+        Dim ticket = New Tickets(_banco.Sessao, False).CriarTicketEntrada(equipamentoId, "", 0)
+
+        Assert.True(ticket.ID > 0)
+        Using linha = _banco.Banco().RetornaTabela("select estado, entrada_equip_id, entrada_usuario_id, n_identificador from tickets where id = " & ticket.ID)
+            Assert.Equal(CInt(Tickets.TipoEstadoTicket.Aberto), CInt(linha.Rows(0)("estado")))
+            Assert.Equal(equipamentoId, CInt(linha.Rows(0)("entrada_equip_id")))
+            Assert.Equal(1, CInt(linha.Rows(0)("entrada_usuario_id")))
+            Assert.False(String.IsNullOrEmpty(linha.Rows(0)("n_identificador").ToString))
+            Assert.Equal(ticket.NIdentificador, linha.Rows(0)("n_identificador").ToString)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Modelos genéricos de arquivo: os ids começam acima de 100 (como ListaEquipamentosDisponiveis
+    ''' os separa dos modelos próprios) e um modelo usado por um equipamento não é excluído.
+    ''' </summary>
+    <Fact>
+    Public Sub ModeloGenericoTemIdAcimaDe100ENaoSaiEmUso()
+        Dim modelos As New EquipamentosModelos(_banco.Sessao)
+        Assert.Equal(EquipamentosModelos.ResultadoGravacaoModelo.OK, modelos.IncluirModelo(New EquipamentosModelos.stuMODELO With {.Marca = "Relógio", .Modelo = "Arquivo TXT", .MatriculaInicio = 1, .MatricualTamanho = 10}))
+        Assert.Equal(EquipamentosModelos.ResultadoGravacaoModelo.MarcaModeloJaExiste, modelos.IncluirModelo(New EquipamentosModelos.stuMODELO With {.Marca = "Relógio", .Modelo = "Arquivo TXT"}))
+        Dim id = modelos.RetornaID("Relógio", "Arquivo TXT")
+        Assert.True(id > 100)
+        Assert.Equal("Modelo - Relógio Arquivo TXT", New ListaEquipamentosDisponiveis(_banco.Sessao).RetornaMarca(id, True))
+
+        IncluirEquipamento("902", id)
+        Assert.False(modelos.ExcluirModelo(id))
+        Dim lido As New EquipamentosModelos.stuMODELO
+        Assert.True(modelos.LocalizarModelo(id, lido))
+        Assert.Equal(10, lido.MatricualTamanho)
+    End Sub
+
+End Class

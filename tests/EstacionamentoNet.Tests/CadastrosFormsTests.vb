@@ -1,0 +1,251 @@
+Imports System.Reflection
+Imports ConfiguradorBancoDeDados
+Imports Galnelia.Comum
+Imports Galnelia.EstacionamentoWinforms
+
+''' <summary>
+''' Creates galnelia_formsa_test as the configurator does and drops it at the end; its own name,
+''' so it runs beside the other fixtures of this project.
+''' </summary>
+Public Class BancoCadastrosFormsFixture
+    Implements IDisposable
+
+    Public Const NomeBanco As String = "galnelia_formsa_test"
+    Public ReadOnly CriouBanco As Boolean
+
+    Public Sub New()
+        Dispose()
+        Dim dados = BancoEstacionamentoFixture.DadosConexao(NomeBanco)
+        Using frm As New frmEXEC_SCRIPT
+            frm.InformaAcao(BancoEstacionamentoFixture.Sessao(dados, True), frmEXEC_SCRIPT.TAcao.CriarBanco, dados)
+            GetType(frmEXEC_SCRIPT).GetField("CaminhoAPP", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, BancoEstacionamentoFixture.PastaPrograma)
+            frm.cmdEXECUTA(Nothing, Nothing, True)
+            CriouBanco = frm.CriouBancoComSucesso
+        End Using
+        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(dados, False)
+        Dim usuario As New Usuarios.stuUSUARIOS
+        Call New Usuarios(modPRINCIPAL.DLLSessao).TentaLogin("admin", "admin", usuario)
+        modPRINCIPAL.DLLSessao.DadosUsuario = usuario
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim admin = Cria_Database(BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao("postgres"), False))
+        admin.LimparPoolDeConexoes()
+        admin.RetornaTabela("DROP DATABASE IF EXISTS " & NomeBanco & " WITH (FORCE)")
+    End Sub
+
+End Class
+
+''' <summary>The registration screens of group A (issue 11), each job through the form's own buttons.</summary>
+Public Class CadastrosFormsTests
+    Implements IClassFixture(Of BancoCadastrosFormsFixture)
+
+    Public Sub New(ByVal banco As BancoCadastrosFormsFixture)
+        Assert.True(banco.CriouBanco)
+    End Sub
+
+    Private Shared Function Valor(ByVal sql As String) As Object
+        Dim t = Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela(sql)
+        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0))
+    End Function
+
+    Private Shared Function NovaPessoa(ByVal nome As String) As Integer
+        Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("insert into pessoas (nome) values ('" & nome & "')")
+        Return CInt(Valor("select id from pessoas where nome = '" & nome & "'"))
+    End Function
+
+    ''' <summary>
+    ''' List with its editing panel (as frmFILTRO3-5, frmTIPOSFOTOS, frmPERGUNTASADICIONAIS): an
+    ''' empty description is refused, a new one is saved and listed, and Alterar edits that row.
+    ''' </summary>
+    <Fact>
+    Public Sub Classificacao_RecusaVazia_GravaListaEAltera()
+        Dim frm As New frmCLASSIFICACAO
+        frm.Show()
+        frm.btnINCLUIR.PerformClick()
+        Assert.Contains("Preencha", RespondeMensagem(Sub() frm.btnCONCLUIR.PerformClick()))
+
+        frm.txtDESCRICAO.Text = "Mensalista"
+        frm.chkEXIGIR_SERVICO.Checked = True
+        frm.btnCONCLUIR.PerformClick()
+        Assert.True(CBool(Valor("select exigir_servico from classificacoes where descricao = 'Mensalista'")))
+        Dim linha = frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("descricao").Value.ToString = "Mensalista")
+
+        frm.dgvGRADE.CurrentCell = linha.Cells("descricao")
+        frm.btnALTERAR.PerformClick()
+        frm.txtDESCRICAO.Text = "Mensalista 2"
+        frm.btnCONCLUIR.PerformClick()
+        Assert.Equal("Mensalista 2", Valor("select descricao from classificacoes where id = " & linha.Cells("id").Value.ToString))
+        frm.Close()
+    End Sub
+
+    ''' <summary>An agreement's value must be a number; a numeric one is saved with its type.</summary>
+    <Fact>
+    Public Sub Convenio_RecusaValorNaoNumerico()
+        Dim frm As New frmCONVENIOS
+        frm.Show()
+        frm.btnINCLUIR.PerformClick()
+        frm.txtDESCRICAO.Text = "Farmácia"
+        frm.cboTIPO.SelectedValue = CInt(Galnelia.Estacionamento.Convenios.TipoConvenio.DescontoEmMinutos)
+        frm.txtVALOR.Text = "dez"
+        Assert.Contains("Valor", RespondeMensagem(Sub() frm.btnCONCLUIR.PerformClick()))
+        Assert.Null(Valor("select id from convenios where descricao = 'Farmácia'"))
+
+        frm.txtVALOR.Text = "30"
+        frm.btnCONCLUIR.PerformClick()
+        Assert.Equal(3, CInt(Valor("select tipo from convenios where descricao = 'Farmácia' and valor = '30'")))
+        frm.Close()
+    End Sub
+
+    ''' <summary>The bank editor saves a new bank and loads it back (number included) for editing.</summary>
+    <Fact>
+    Public Sub BancoDados_GravaECarrega()
+        Dim frm As New frmBANCOS_DADOS
+        frm.Show()
+        frm.txtDESCRICAO.Text = "Banco Teste"
+        frm.txtNUMERO.Text = "341"
+        frm.btnCONCLUIR.PerformClick()
+        Assert.True(frm.IsDisposed)
+
+        frm = New frmBANCOS_DADOS
+        frm.Show()
+        frm.CarregaDados(CInt(Valor("select id from bancos where descricao = 'Banco Teste'")))
+        Assert.Equal("341", frm.txtNUMERO.Text)
+        frm.Close()
+    End Sub
+
+    ''' <summary>A level is saved with its items in the grid's order as the route, each equipment once.</summary>
+    <Fact>
+    Public Sub NivelDados_GravaItensNaOrdemDaRota()
+        Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("insert into equipamentos (descricao, tipo) values ('Catraca A', 1), ('Catraca B', 1)")
+        Dim frm As New frmNIVEL_DADOS
+        frm.Show()
+        frm.txtDESCRICAO.Text = "Portaria"
+        frm.chkUSAR_ROTA.Checked = True
+        frm.cboEQUIPAMENTO.SelectedIndex = 1
+        frm.btnADICIONAR.PerformClick()
+        frm.cboEQUIPAMENTO.SelectedIndex = 0
+        frm.btnADICIONAR.PerformClick()
+        Assert.Contains("já está", RespondeMensagem(Sub() frm.btnADICIONAR.PerformClick()))
+        frm.btnCONCLUIR.PerformClick()
+
+        Assert.Equal("Catraca B", Valor("select e.descricao from niveis_itens i inner join niveis n on n.id = i.nivel_id inner join equipamentos e on e.id = i.equipamento_id where n.descricao = 'Portaria' and i.rota_ordem = 1"))
+        Assert.Equal(2, CInt(Valor("select count(*) from niveis_itens i inner join niveis n on n.id = i.nivel_id where n.descricao = 'Portaria'")))
+    End Sub
+
+    ''' <summary>
+    ''' A person's extra block is saved for the checked equipment; editing it replaces the block,
+    ''' and an "a partir de" block has no end.
+    ''' </summary>
+    <Fact>
+    Public Sub BloqueioExtraEspecifico_GravaESubstituiAoAlterar()
+        Dim pessoa = NovaPessoa("Bia Bloqueio")
+        Dim frm As New frmBLOQUEIOEXTRA_ESPECIFICA_DADOS
+        frm.InformaPessoa(pessoa)
+        frm.Show()
+        frm.mskHORA_INICIO.Text = "0800"
+        frm.mskHORA_FIM.Text = "1000"
+        frm.btnCONCLUIR.PerformClick()
+        Dim id = CInt(Valor("select id from bloqueios_extras where pessoa_id = " & pessoa & " and hora_fim = '10:00'"))
+
+        frm = New frmBLOQUEIOEXTRA_ESPECIFICA_DADOS
+        frm.InformaPessoa(pessoa)
+        frm.Show()
+        frm.CarregaDados(id)
+        frm.cboTIPO.SelectedIndex = 1
+        frm.btnCONCLUIR.PerformClick()
+        Assert.Equal(1, CInt(Valor("select count(*) from bloqueios_extras where pessoa_id = " & pessoa & " and tipo = 1 and data_fim is null")))
+        Assert.Equal(1, CInt(Valor("select count(*) from bloqueios_extras where pessoa_id = " & pessoa)))
+    End Sub
+
+    ''' <summary>A group of extra authorizations gives each person of the group one row; saving again does not duplicate them.</summary>
+    <Fact>
+    Public Sub GrupoLiberacaoExtra_UmaLinhaPorPessoa()
+        Dim pessoa = NovaPessoa("Caio Grupo")
+        Dim frm As New frmLIBERACAOEXTRA_DADOS
+        frm.Show()
+        frm.txtDESCRICAO.Text = "Evento"
+        frm.mskHORA_INICIO.Text = "1800"
+        frm.mskHORA_FIM.Text = "2300"
+        frm.dtpDATA_FIM.Value = frm.dtpDATA_INICIO.Value.AddDays(2)
+        CType(frm.dgvPESSOAS.DataSource, DataTable).Rows.Add(pessoa, "Caio Grupo")
+        frm.btnCONCLUIR.PerformClick()
+        Dim grupo = CInt(Valor("select id from liberacoes_extras_grupo where descricao = 'Evento'"))
+
+        frm = New frmLIBERACAOEXTRA_DADOS
+        frm.Show()
+        frm.Carrega_dados(grupo)
+        Assert.Equal("23:00", frm.mskHORA_FIM.Text)
+        frm.btnCONCLUIR.PerformClick()
+        Assert.Equal(1, CInt(Valor("select count(*) from liberacoes_extras where grupo_extra_id = " & grupo & " and pessoa_id = " & pessoa)))
+    End Sub
+
+    ''' <summary>The person's vehicles come checked and are returned in the "(1, 2)" form frmPESSOA_DADOS saves.</summary>
+    <Fact>
+    Public Sub PessoaVeiculos_RetornaOsMarcados()
+        Dim pessoa = NovaPessoa("Duda Veiculo")
+        Dim veiculos As New Veiculos(modPRINCIPAL.DLLSessao)
+        veiculos.IncluirVeiculo(New Veiculos.stuVEICULO With {.Placa = "AAA1111"})
+        veiculos.IncluirVeiculo(New Veiculos.stuVEICULO With {.Placa = "BBB2222"})
+        veiculos.IncluiVeiculosPessoas(veiculos.RetornaID("BBB2222"), pessoa)
+
+        Using frm As New frmPESSOA_VEICULOS
+            frm.InformarPessoa(pessoa)
+            frm.Show()
+            Assert.Equal("(" & veiculos.RetornaID("BBB2222") & ")", frm.RetornaVeiculos)
+            frm.dgvVEICULOS.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("placa").Value.ToString = "AAA1111").Cells("selecionado").Value = True
+            Assert.Equal(2, frm.RetornaVeiculos.Split(","c).Length)
+        End Using
+    End Sub
+
+    ''' <summary>An answer typed in the grid is saved for the person and shown again.</summary>
+    <Fact>
+    Public Sub RespostasAdicionais_GravaResposta()
+        Dim pessoa = NovaPessoa("Eva Respostas")
+        Call New PerguntasAdicionais(modPRINCIPAL.DLLSessao).IncluirPergunta(New PerguntasAdicionais.stuPERGUNTA With {.Descricao = "Tipo sanguíneo", .Tamanho = 3})
+        Dim frm As New frmRESPOSTASADICIONAIS
+        frm.Show()
+        frm.Carrega_dados(pessoa, False)
+        frm.dgvRESPOSTAS.Rows(0).Cells("resposta").Value = "O+"
+        frm.btnCONCLUIR.PerformClick()
+        Assert.Equal("O+", Valor("select resposta from pessoas_respostas where pessoa_id = " & pessoa))
+    End Sub
+
+    ''' <summary>The message details show the message; only its recipient may reply.</summary>
+    <Fact>
+    Public Sub MensagemDetalhes_RespostaSoParaODestinatario()
+        Dim mensagens As New UsuariosMensagens(modPRINCIPAL.DLLSessao)
+        Dim eu = modPRINCIPAL.DLLSessao.DadosUsuario.ID
+        mensagens.IncluirMensagem(New UsuariosMensagens.stUsuarioMensagem With {.RemetenteID = 1, .DestinoID = eu, .Assunto = "Para mim", .Texto = "a"})
+        mensagens.IncluirMensagem(New UsuariosMensagens.stUsuarioMensagem With {.RemetenteID = eu, .DestinoID = 1, .Assunto = "Enviada", .Texto = "b"})
+
+        Using frm As New frmMENSAGENS_USUARIOS_DETALHES
+            frm.Show()
+            frm.InformaID(CInt(Valor("select id from usuarios_mensagens where assunto = 'Para mim'")))
+            Assert.Equal("a", frm.txtTEXTO.Text)
+            Assert.True(frm.btnRESPONDER.Visible)
+            frm.InformaID(CInt(Valor("select id from usuarios_mensagens where assunto = 'Enviada'")))
+            Assert.False(frm.btnRESPONDER.Visible)
+        End Using
+    End Sub
+
+    ''' <summary>Runs the action, closes the first message box it opens and returns that box's text.</summary>
+    Private Shared Function RespondeMensagem(ByVal acao As Action) As String
+        Dim texto As String = ""
+        Using relogio As New Timer With {.Interval = 100}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name.Contains("MessageBox")).ToList
+                        texto = String.Join(" ", janela.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
+                                                Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(janela))))
+                        relogio.Stop()
+                        janela.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            acao()
+        End Using
+        Return texto
+    End Function
+
+End Class

@@ -1,0 +1,137 @@
+Imports System.Reflection
+Imports Galnelia.Comum
+Imports Galnelia.EstacionamentoWinforms
+
+''' <summary>Group C forms (report filters): one job each, through the form, down to the rows the report shows.</summary>
+Public Class RelatoriosFormsTests
+    Implements IClassFixture(Of BancoEstacionamentoFixture)
+
+    Private ReadOnly _banco As BancoEstacionamentoFixture
+
+    Public Sub New(ByVal banco As BancoEstacionamentoFixture)
+        _banco = banco
+        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
+        Dim login As New frmLOGIN With {.TelaJaAberta = True}
+        login.Show()
+        login.txtUSUARIO.Text = "admin"
+        login.txtSENHA.Text = "admin"
+        login.btnOK.PerformClick()
+    End Sub
+
+    ''' <summary>The vehicle list shows a vehicle of the database; the plate filter leaves it out.</summary>
+    <Fact>
+    Public Sub Veiculos_ListagemMostraVeiculo_FiltroPlacaExclui()
+        Call New Consultas(modPRINCIPAL.DLLSessao).RetornaTabela("insert into veiculos (placa, marca, modelo, cor) values ('REL1C23', 'Marca C', 'Modelo C', 'Azul')")
+        Dim frm As New frmREL_VEICULOS
+        frm.Show()
+        Assert.Contains(AbreRelatorio(Sub() frm.btnOK.PerformClick()).Rows.Cast(Of DataRow), Function(r) CStr(r("placa")) = "REL1C23")
+        frm.txtPLACA.Text = "ZZZ"
+        Assert.Equal(0, AbreRelatorio(Sub() frm.btnOK.PerformClick()).Rows.Count)
+        frm.Close()
+    End Sub
+
+    ''' <summary>The price list shows a product; the stock screen's request opens the stock flow of that product.</summary>
+    <Fact>
+    Public Sub Produtos_ListaPrecos_E_FluxoDoProduto()
+        Dim consultas As New Consultas(modPRINCIPAL.DLLSessao)
+        consultas.RetornaTabela("insert into produtos_tipos (descricao) values ('Tipo C')")
+        consultas.RetornaTabela("insert into produtos (codigo, descricao, tipo_produto_id, valor_venda, qt_minimo, qt_disponivel) select 'C1', 'Produto C', max(id), 7.5, 0, 3 from produtos_tipos")
+        Dim frm As New frmREL_PRODUTOS
+        frm.Show()
+        Assert.Contains(AbreRelatorio(Sub() frm.btnOK.PerformClick()).Rows.Cast(Of DataRow), Function(r) CStr(r("descricao")) = "Produto C")
+
+        Dim id = CInt(consultas.RetornaTabela("select id from produtos where codigo = 'C1'").Rows(0)(0))
+        frm.InformaProdutoFluxoEstoque(id)
+        Assert.True(frm.optFLUXO.Checked)
+        Assert.Equal(id, CInt(frm.cboPRODUTO.SelectedValue))
+        ' The stock flow needs its period.
+        Assert.Contains("data inicial", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+        frm.Close()
+    End Sub
+
+    ''' <summary>Reports over a period refuse an empty date and open nothing.</summary>
+    <Fact>
+    Public Sub AcessosEquipamento_RecusaDataVazia()
+        Dim frm As New frmACESSOEQUIP
+        frm.Show()
+        Assert.Contains("data inicial", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+        frm.mskDATA_INI.Text = "01/01/2024"
+        frm.mskDATA_FIM.Text = "31/12/2024"
+        Assert.Equal(0, AbreRelatorio(Sub() frm.btnOK.PerformClick()).Rows.Count)
+        frm.Close()
+    End Sub
+
+    ''' <summary>The manual-release report needs at least one equipment checked.</summary>
+    <Fact>
+    Public Sub LiberacoesManuais_RecusaSemEquipamento()
+        Dim frm As New frmREL_LIBERACOES_MANUAIS
+        frm.Show()
+        frm.mskDATA_INI.Text = "01/01/2024"
+        frm.mskDATA_FIM.Text = "31/12/2024"
+        Assert.Contains("equipamento", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+        frm.Close()
+    End Sub
+
+    ''' <summary>Labels are refused while no person is checked.</summary>
+    <Fact>
+    Public Sub Etiquetas_RecusaSemPessoa()
+        Dim consultas As New Consultas(modPRINCIPAL.DLLSessao)
+        consultas.RetornaTabela("insert into etiquetas (nome, tipo_folha, margem_superior, margem_esquerda, etiqueta_altura, etiqueta_largura, etiquetas_horizontais, etiquetas_verticais, paisagem) values ('Crachá C', 1, 1, 1, 5, 9, 2, 5, false)")
+        Dim frm As New frmETIQUETAS
+        frm.Show()
+        Assert.Contains("pessoa", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action and returns the table the report window (the Stimulsoft stand-in) shows
+    ''' first, closing that window.
+    ''' </summary>
+    Private Shared Function AbreRelatorio(ByVal acao As Action) As DataTable
+        Dim tabela As DataTable = Nothing
+        Using relogio As New Timer With {.Interval = 100}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "JanelaRelatorio").ToList
+                        tabela = CType(Grade(janela).DataSource, DataTable)
+                        relogio.Stop()
+                        janela.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            acao()
+        End Using
+        Return tabela
+    End Function
+
+    Private Shared Function Grade(ByVal controle As Control) As DataGridView
+        If TypeOf controle Is DataGridView Then Return CType(controle, DataGridView)
+        For Each filho As Control In controle.Controls
+            Dim achou = Grade(filho)
+            If achou IsNot Nothing Then Return achou
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Runs the action, closes the first message box it opens and returns that box's text.
+    ''' </summary>
+    Private Shared Function RespondeMensagem(ByVal acao As Action) As String
+        Dim texto As String = ""
+        Using relogio As New Timer With {.Interval = 100}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name.Contains("MessageBox")).ToList
+                        texto = String.Join(" ", janela.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
+                                                Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(janela))))
+                        relogio.Stop()
+                        janela.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            acao()
+        End Using
+        Return texto
+    End Function
+
+End Class
