@@ -202,6 +202,12 @@ Partial Public Class StationWindow
         End Using
     End Sub
 
+    ''' <summary>Another user or station: the login as a dialog (TelaJaAberta), then this window shows them.</summary>
+    Private Sub lblTROCAR_MouseLeftButtonUp(ByVal sender As Object, ByVal e As MouseButtonEventArgs) Handles lblTROCAR.MouseLeftButtonUp
+        Dim frm As New frmLOGIN With {.TelaJaAberta = True, .Owner = Me}
+        If frm.ShowDialog() = True Then InformarEstacaoUsuario()
+    End Sub
+
     Private Sub btnSAIR_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles btnSAIR.Click
         Me.Close()
     End Sub

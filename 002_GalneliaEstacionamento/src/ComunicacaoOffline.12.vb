@@ -324,7 +324,8 @@ Partial Public Class ComunicacaoOffline
 
         If (Not timeout.HasValue) Then
             binding.OpenTimeout = New TimeSpan(0, 0, 3) ' Três segundos
-            binding.SendTimeout = TimeSpan.MaxValue
+            ' Sem limite: TimeSpan.MaxValue o Mono recusa no socket; este é o maior prazo que ele aceita.
+            binding.SendTimeout = TimeSpan.FromMilliseconds(Integer.MaxValue)
             binding.ReceiveTimeout = TimeSpan.MaxValue
         Else
             binding.OpenTimeout = timeout.Value
@@ -336,8 +337,16 @@ Partial Public Class ComunicacaoOffline
             binding.MaxBufferSize = maxBufferSize
         End If
 
-        _canalFactory = New DuplexChannelFactory(Of Comum.IWCFServicoOnline)(New ComunicacaoCallback(Me), binding, "net.tcp://" & ip_servidor & ":" & porta)
-        Return _canalFactory.CreateChannel()
+        ' Sem o TransactionFlowBindingElement, que no Mono deixa uma transação aberta no thread que abre o canal.
+        Dim canal As New Channels.CustomBinding(binding)
+        canal.Elements.Remove(Of Channels.TransactionFlowBindingElement)()
+        _canalFactory = New DuplexChannelFactory(Of Comum.IWCFServicoOnline)(New ComunicacaoCallback(Me), canal, "net.tcp://" & ip_servidor & ":" & porta)
+        Try
+            Return _canalFactory.CreateChannel()
+        Catch ex As Net.Sockets.SocketException
+            ' O Mono já conecta ao criar o canal e devolve a recusa como SocketException.
+            Throw New EndpointNotFoundException(ex.Message, ex)
+        End Try
     End Function
 
 

@@ -693,7 +693,10 @@ Partial Public Class ComunicacaoOnline
                 tcpBinding.MaxReceivedMessageSize = tcpBinding.MaxBufferSize
                 tcpBinding.ReaderQuotas.MaxArrayLength = tcpBinding.MaxBufferSize
 
-                mSERVICE_HOST.AddServiceEndpoint(GetType(IWCFServicoOnline), tcpBinding, "")
+                ' Sem o TransactionFlowBindingElement, que no Mono deixa uma transação aberta no thread que abre o canal.
+                Dim binding As New System.ServiceModel.Channels.CustomBinding(tcpBinding)
+                binding.Elements.Remove(Of System.ServiceModel.Channels.TransactionFlowBindingElement)()
+                mSERVICE_HOST.AddServiceEndpoint(GetType(IWCFServicoOnline), binding, "")
                 mSERVICE_HOST.Open()
 
                 tmrTESTA_CONEXAO = New System.Timers.Timer

@@ -60,6 +60,8 @@ Public Class EventosRegistrosEstacionamento
         Public EquipamentoID As Integer
         Public TicketID As Integer
         Public EstacaoID As Integer
+        ''' <summary>Observações do evento; eventos_registros não as grava, então vem vazio.</summary>
+        Public Observacoes As String
     End Structure
 
     Public Sub New(ByRef SessaoAtual As Comum.Sessao, Optional SemLog As Boolean = False)

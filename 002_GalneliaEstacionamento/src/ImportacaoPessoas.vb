@@ -9,6 +9,8 @@ Public Class ImportacaoPessoas
         OK
         RegistroNaoEncontrado
         UsuarioNaoEncontrado
+        CpoJaIncluiado
+        PosicaoJaIncluiada
     End Enum
 
     Public Enum TipoOperacao
@@ -65,6 +67,18 @@ Public Class ImportacaoPessoas
         ProfissaoCargo
         ProfissaoTelefone
         ProfissaoEmpresa
+        ' Campos que a tela de layout conhece mas esta importação não lê (sem descrição, não são listados).
+        Admissao
+        TituloEleitor
+        UsaCotaAlmoco
+        EmitTicketAlmoco
+        CartaoDeCredito
+        ValidadeCartao
+        Veiculo1Entrada
+        Veiculo1Saida
+        Veiculo2Entrada
+        Veiculo2Saida
+        FoneCodigo
     End Enum
 
     Public Class ResultadoImportacao
@@ -772,6 +786,12 @@ Public Class ImportacaoPessoas
             If Not existe Then
                 Return ResultadoGravacaoLayout.RegistroNaoEncontrado
             End If
+        ElseIf m_bancoDeDados.TemRegistros("SELECT id FROM layout_importacao_pessoa WHERE campo = " & layout.Campo) Then
+            Return ResultadoGravacaoLayout.CpoJaIncluiado
+        End If
+
+        If m_bancoDeDados.TemRegistros("SELECT id FROM layout_importacao_pessoa WHERE posicao = " & layout.Posicao & " AND campo <> " & layout.Campo) Then
+            Return ResultadoGravacaoLayout.PosicaoJaIncluiada
         End If
 
         Return ResultadoGravacaoLayout.OK

@@ -2931,6 +2931,8 @@ Public Class Pessoas
         CPFResponsavelCaracsInvalidos
         NIdentificadorJaExistenteEmVariosNumeros
         NProvisorioJaExistenteEmVariosNumeros
+        AutoCobranca_SemCPF
+        AutoCobranca_SemEndereco
 
     End Enum
 

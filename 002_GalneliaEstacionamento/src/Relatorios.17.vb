@@ -54,6 +54,13 @@ Partial Public Class Relatorios
         Public DataTable As DataTable
         Public Subtitulo As String
         Public Logo As Image
+        ''' <summary>Mensagem de erro do relatório (Nothing: sem erro).</summary>
+        Public Erro As String
+        Public ReadOnly Property TemDados As Boolean
+            Get
+                Return DataTable IsNot Nothing AndAlso DataTable.Rows.Count > 0
+            End Get
+        End Property
     End Structure
 
     Enum TipoData As Byte

@@ -1507,6 +1507,7 @@ Public Class Tickets
         <ComponentModel.Description("Aberto")> Aberto = 0
         <ComponentModel.Description("Pago")> Pago = 1
         <ComponentModel.Description("Concluído")> Concluido = 2
+        <ComponentModel.Description("Interna")> Interna = 3
     End Enum
 
     ''' <summary>

@@ -1125,6 +1125,7 @@ Public Class TicketsLayouts
         <Description("Entrada via Tecnibra IHM")> EntradaViaTecnibraIhm = 3
         <Description("Entrada via Henry Linha 8x")> EntradaViaHenryLinha8x = 4
         <Description("Entrada via Topdata Inner")> EntradaViaTopdataInner = 5
+        <Description("Gerência")> Gerencia = 6
     End Enum
 
     ''' <summary>
@@ -1167,6 +1168,7 @@ Public Class TicketsLayouts
         <Description("Ticket - CPF/CNPJ Cliente")> TicketCpfCnpjCliente = 33
         <Description("Geral - Imagem")> GeralImagem = 34
         <Description("Ticket - Valor Multa")> TicketValorMulta = 35
+        <Description("Ticket - Quantidade")> QuantidadeTicket = 36
     End Enum
 
     ''' <summary>

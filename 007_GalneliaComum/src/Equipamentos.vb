@@ -83,7 +83,7 @@ Public Class Equipamentos
         <Runtime.Serialization.DataMember> Public ExigirPrimeiroAcessoEntrada As Boolean
         <Runtime.Serialization.DataMember> Public UsarFechamentoAcessos As String
         <Runtime.Serialization.DataMember> Public ControlarUrna As Boolean
-        <Runtime.Serialization.DataMember> Public ControleReg As Boolean
+        <Runtime.Serialization.DataMember> Public ControleReg As ControleDeRegistro
         <Runtime.Serialization.DataMember> Public ControladorID As Integer
     End Structure
 

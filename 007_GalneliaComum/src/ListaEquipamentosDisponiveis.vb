@@ -49,6 +49,8 @@ Public Class ListaEquipamentosDisponiveis
         Public Property Descricao As String
         Public Property Tipo As Integer
         Public Property LiberacaoContinua As Boolean
+        ''' <summary>Número do periférico a liberar (0: o equipamento todo).</summary>
+        Public Property Periferico As Integer
     End Class
 
     ''' <summary>Marcas que liberam um acesso pelo sistema (LiberarAcessoPessoa da comunicação on-line).</summary>

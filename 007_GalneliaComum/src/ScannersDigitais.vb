@@ -151,4 +151,32 @@ Public Class ScannersDigitais
     Public Sub CancelaCapturaUma(ByVal tipo As TiposBiometrias)
     End Sub
 
+    ''' <summary>Junta as amostras num template pelo leitor; sem leitor conectado, devolve o erro.</summary>
+    Public Function MergeTemplate(ByVal tipo As TiposBiometrias, ByVal equipamentoID As Integer, ByVal templates As IEnumerable) As stuRESPOSTA_OFFLINE
+        Return New stuRESPOSTA_OFFLINE With {.ErroComunicacao = True, .MensagemErro = minhaSESSAO.TraduzPalavra("Leitor biométrico não conectado", False, False)}
+    End Function
+
+    ''' <summary>True quando o mesmo template, do mesmo tipo, já está gravado em outra digital
+    ''' (digitalID: a que se edita, 0 na inclusão).</summary>
+    Public Function ConferirDigital(ByVal tipo As TiposBiometrias, ByVal template() As Byte, ByVal digitalID As Integer) As Boolean
+        If template Is Nothing OrElse template.Length = 0 Then Return False
+        Dim db = Cria_Database(minhaSESSAO)
+        db.PreparaSelectComando("SELECT id FROM pessoas_digitais WHERE tipo_biometria = @tipo AND template = @template AND id <> @id", 1)
+        db.Insere_Parametro("@tipo", CInt(tipo))
+        db.Insere_Parametro("@template", template)
+        db.Insere_Parametro("@id", digitalID)
+        Return db.RetornaSelectComando().Rows.Count > 0
+    End Function
+
+    ''' <summary>Id do equipamento SecBio ligado a esta máquina como leitor: nenhum está (0).</summary>
+    Public Function RetornaIdEquipamentoSecBio() As Integer
+        Return 0
+    End Function
+
+    Public Sub EnviaComandoDescontectar(ByVal equipamentoID As Integer)
+    End Sub
+
+    Public Sub EnviaComandoConectar(ByVal equipamentoID As Integer)
+    End Sub
+
 End Class

@@ -68,4 +68,13 @@ Partial Public Module modPUBLICO
         Return "127.0.0.1"
     End Function
 
+    ''' <summary>
+    ''' Modelos que as telas de digitais comparam com equipamentos.tipo fora da numeração de
+    ''' TipoEquipamento: o Inner de QR code e barras não é modelo do catálogo, então nenhum
+    ''' equipamento cadastrado tem este tipo.
+    ''' </summary>
+    Public Enum TiposEquipamentos As Integer
+        INNER_QRCODE_BARRAS = -1
+    End Enum
+
 End Module

@@ -12,7 +12,8 @@ Module modPRINCIPAL
 
     ''' <summary>
     ''' Runs at Startup, before the login window: the session as the main program makes it (program
-    ''' folder, language, database from conexao_db.ini, title, registration check) and the station.
+    ''' folder, language, database from conexao_db.ini, title, registration check: a clock set back
+    ''' ends the program, as in the station) and the station.
     ''' The splash stays up until the login window has loaded.
     ''' </summary>
     Public Sub IniciarPrograma()
@@ -37,6 +38,8 @@ Module modPRINCIPAL
         End If
 
         _sessao.TestaRegistroSistema()
+        If Not String.IsNullOrEmpty(_sessao.RM) Then MsgBox(_sessao.RM, MsgBoxStyle.Critical)
+        If _sessao.RFT Then End
 
         Dim estacoes As New Estacoes(_sessao)
         estacoes.LocalizarEstacao(My.Settings.Estacao, _dadosEstacao)

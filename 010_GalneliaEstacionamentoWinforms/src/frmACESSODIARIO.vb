@@ -528,9 +528,9 @@ Public Class frmACESSODIARIO
             DtTemp.Columns.Add("tipo", GetType(Byte))
             DtTemp.Columns.Add("descricao", GetType(String))
             DtTemp.Rows.Add(0, DLLSessao.TraduzPalavra("Todos"))
-            DtTemp.Rows.Add(Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.negado, DLLSessao.TraduzPalavra("Negados"))
-            DtTemp.Rows.Add(Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.entrada, DLLSessao.TraduzPalavra("Entradas"))
-            DtTemp.Rows.Add(Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.saida, DLLSessao.TraduzPalavra("Saídas"))
+            DtTemp.Rows.Add(Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.AcessoNegado, DLLSessao.TraduzPalavra("Negados"))
+            DtTemp.Rows.Add(Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.AcessoEntrada, DLLSessao.TraduzPalavra("Entradas"))
+            DtTemp.Rows.Add(Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.AcessoSaida, DLLSessao.TraduzPalavra("Saídas"))
 
             .DataSource = DtTemp
             .ValueMember = "tipo"
@@ -699,11 +699,11 @@ Public Class frmACESSODIARIO
             ' EncherCombos sit at positions equal to their TipoRegistro values; reordering them
             ' makes the subtitle name the wrong type.
             Select Case CType(cboTIPO_REGISTRO.SelectedIndex, Estacionamento.EventosRegistrosEstacionamento.TipoRegistro)
-                Case Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.entrada
+                Case Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.AcessoEntrada
                     .Append(" - " & DLLSessao.TraduzPalavra("Somente Entradas"))
-                Case Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.saida
+                Case Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.AcessoSaida
                     .Append(" - " & DLLSessao.TraduzPalavra("Somente Saídas"))
-                Case Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.negado
+                Case Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.AcessoNegado
                     .Append(" - " & DLLSessao.TraduzPalavra("Somente Negados"))
             End Select
 

@@ -184,14 +184,14 @@ Public Class frmACOMP_ACESSOS
         Dim tipo As TipoRegistro = linha.Cells("tipo").Value
         Dim cor As Color = dgvGRADE.ForeColor
 
-        ' Visual Basic Case has no fall-through. ENTRADAS and SAIDAS keep the grid's default
-        ' colour, and only MOVIMENTACOES_TICKETS turns blue.
+        ' Visual Basic Case has no fall-through. AcessoEntrada and AcessoSaida keep the grid's default
+        ' colour, and only TicketSituacao turns blue.
         Select Case tipo
-            Case TipoRegistro.ACESSOS_NEGADOS
+            Case TipoRegistro.AcessoNegado
                 cor = Color.Red
-            Case TipoRegistro.ENTRADAS
-            Case TipoRegistro.SAIDAS
-            Case TipoRegistro.MOVIMENTACOES_TICKETS
+            Case TipoRegistro.AcessoEntrada
+            Case TipoRegistro.AcessoSaida
+            Case TipoRegistro.TicketSituacao
                 cor = Color.Blue
         End Select
 
@@ -401,18 +401,18 @@ Public Class frmACOMP_ACESSOS
         lblLIBERADOS.Text = "0"
 
         ' Counts the rows the grid shows now, so a RowFilter active on the bound view lowers the
-        ' totals. INDEFINIDO is counted as released, together with entries and exits.
+        ' totals. Registro is counted as released, together with entries and exits.
         For Each rowVar As DataGridViewRow In dgvGRADE.Rows
             Select Case CType(rowVar.Cells("tipo").Value, TipoRegistro)
-                Case TipoRegistro.ACESSOS_NEGADOS
+                Case TipoRegistro.AcessoNegado
                     negados += 1
-                Case TipoRegistro.ENTRADAS
+                Case TipoRegistro.AcessoEntrada
                     liberados += 1
-                Case TipoRegistro.SAIDAS
+                Case TipoRegistro.AcessoSaida
                     liberados += 1
-                Case TipoRegistro.MOVIMENTACOES_TICKETS
+                Case TipoRegistro.TicketSituacao
                     movimentacaoTickets += 1
-                Case TipoRegistro.INDEFINIDO
+                Case TipoRegistro.Registro
                     liberados += 1
             End Select
         Next
@@ -516,7 +516,7 @@ Public Class frmACOMP_ACESSOS
     End Sub
 
     ''' <summary>
-    ''' INDEFINIDO is not offered as a type to filter on.
+    ''' Registro is not offered as a type to filter on.
     ''' </summary>
     Private Function RetornarTabelaTiposRegistros() As DataTable
         Dim tabela As New DataTable
@@ -528,22 +528,22 @@ Public Class frmACOMP_ACESSOS
 
             row = .NewRow
             row("descricao") = DLLSessao.TraduzPalavra("Acessos Negados")
-            row("id") = TipoRegistro.ACESSOS_NEGADOS
+            row("id") = TipoRegistro.AcessoNegado
             .Rows.Add(row)
 
             row = .NewRow
             row("descricao") = DLLSessao.TraduzPalavra("Entradas")
-            row("id") = TipoRegistro.ENTRADAS
+            row("id") = TipoRegistro.AcessoEntrada
             .Rows.Add(row)
 
             row = .NewRow
             row("descricao") = DLLSessao.TraduzPalavra("Saídas")
-            row("id") = TipoRegistro.SAIDAS
+            row("id") = TipoRegistro.AcessoSaida
             .Rows.Add(row)
 
             row = .NewRow
             row("descricao") = DLLSessao.TraduzPalavra("Movimentações de tickets")
-            row("id") = TipoRegistro.MOVIMENTACOES_TICKETS
+            row("id") = TipoRegistro.TicketSituacao
             .Rows.Add(row)
         End With
 

@@ -106,7 +106,7 @@ Public Class frmACOMP_ACESSOS_DADOS
 
         ' Release is offered only for entry events with no observations. This runs after the
         ' person checks, so it alone decides btnLIBERAR.Enabled.
-        If regMotivo.Tipo = EventosRegistrosEstacionamento.TipoRegistro.Entrada AndAlso String.IsNullOrEmpty(regMotivo.Observacoes) Then
+        If regMotivo.Tipo = EventosRegistrosEstacionamento.TipoRegistro.AcessoEntrada AndAlso String.IsNullOrEmpty(regMotivo.Observacoes) Then
             btnLIBERAR.Enabled = True
         Else
             btnLIBERAR.Enabled = False

@@ -18,7 +18,7 @@ Partial Public Class frmACESSOPESSOAL
 
         Dim auxCODIGO As Integer
 
-        Dim filtros As Consultas.RetornoRelatorio.Filtros_Relatorio = RetornaFiltrosRelatorio()
+        Dim filtros As ExportacaoAcessos.FiltrosExportacao = RetornaFiltrosRelatorio()
 
         ' auxCODIGO stays 0 when printing for everyone; otherwise it holds the selected person's
         ' id.
@@ -112,6 +112,33 @@ Partial Public Class frmACESSOPESSOAL
 
         btnIMP_OK.Enabled = True
 
+    End Sub
+
+    ''' <summary>
+    ''' Runs on the print thread: computes the rows for one person (or all, pessoaId 0) with the
+    ''' screen's filters, then shows the listing or the attendance report on the form's thread.
+    ''' </summary>
+    Private Sub RunImpr(ByVal filtros As ExportacaoAcessos.FiltrosExportacao, ByVal pessoaId As Integer, ByVal subtitulo As String)
+        Dim relatorios As New Relatorios(DLLSessao)
+        Dim dados As Relatorios.stuRELATORIO
+        With filtros
+            dados = relatorios.DtAcessosPessoal(.DataInicio, .DataFim, pessoaId, .HoraInicio, .HoraFim, .TipoRegistro, .Equipamentos, False,
+                                                .SomentePrimeiraEUltima, .MostrarDiasEmBranco, .EmpresaId, .ClassificacaoId, .Filtro1Id, .Filtro2Id,
+                                                .Filtro3Id, .Filtro4Id, .Filtro5Id, .ListaAdicionalPessoasId)
+        End With
+        Dim presenca As Boolean = optREL_PRESENCA.Checked
+        If presenca Then dados = relatorios.DtAcessosPessoalRelPresenca(dados)
+
+        Me.Invoke(Sub()
+                      Dim relatorio As New Stimulsoft.Report.StiReport
+                      relatorio.Load(If(presenca, My.Resources.rel_acessos_pessoa_presencas, My.Resources.rel_acessos_pessoa_listagem))
+                      relatorio.RegData("datatable", dados.DataTable)
+                      relatorio.Dictionary.Synchronize()
+                      relatorio.Dictionary.Variables("subtitulo").Value = subtitulo
+                      Comum.modPUBLICO.ConfiguraRelatorio(relatorio, dados.Logo, DLLSessao.CaminhoApp, My.Application.Info.Title, Not DLLSessao.EhSistemaRegistrado)
+                      Comum.modPUBLICO.TraduzRelatorio(relatorio, DLLSessao)
+                      relatorio.Show()
+                  End Sub)
     End Sub
 
 #End Region
@@ -230,15 +257,15 @@ Partial Public Class frmACESSOPESSOAL
         End If
 
         Select Case resultado
-            Case EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.DataInvalida
+            Case EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.DataVazia
                 Msg = DLLSessao.TraduzPalavra("Preencha a data corretamente")
                 mskDATA.Focus()
-            Case EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.HoraInvalida
+            Case EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.HoraVazia
                 Msg = DLLSessao.TraduzPalavra("Preencha a hora corretamente")
                 mskHORA.Focus()
             Case EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.RegistroNaoEncontrado
                 Msg = DLLSessao.TraduzPalavra("Registro não Encontrado")
-            Case EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.DescricaoInvalida
+            Case EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.DescricaoCaracsInvalidos
                 Msg = DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Descrição") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & modPRINCIPAL.MsgCaracteresInvalidos()
                 txtDESC.Focus()
             Case EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.UsuarioNaoEncontrado
@@ -246,7 +273,7 @@ Partial Public Class frmACESSOPESSOAL
         End Select
 
         ' On failure the panel stays open with the typed values, so the user can correct them.
-        If resultado <> EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.Sucesso Then
+        If resultado <> EventosRegistrosEstacionamento.ResultadoGravacaoRegistro.OK Then
             MsgBox(Msg, MsgBoxStyle.Exclamation)
             Exit Sub
         End If

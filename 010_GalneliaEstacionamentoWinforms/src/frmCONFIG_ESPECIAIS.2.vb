@@ -553,13 +553,13 @@ Partial Public Class frmCONFIG_ESPECIAIS
                 ' "0" selects the Normal speed. Any other number selects Rapido and is also the
                 ' trackbar position, so it must lie within the trackbar's range.
                 If String.Equals(texto_config, "0") Then
-                    cboVELOCIDADE_CONTROLID.SelectedValue = VelocidadeBiometria.Normal
+                    cboVELOCIDADE_CONTROLID.SelectedValue = VelocidadeBiometria.Automatica
                 Else
-                    cboVELOCIDADE_CONTROLID.SelectedValue = VelocidadeBiometria.Rapido
+                    cboVELOCIDADE_CONTROLID.SelectedValue = VelocidadeBiometria.Manual
                     trkBIO_VELOCIDADE_CONTROLID.Value = CInt(texto_config)
                 End If
             Else
-                cboVELOCIDADE_CONTROLID.SelectedValue = VelocidadeBiometria.Normal
+                cboVELOCIDADE_CONTROLID.SelectedValue = VelocidadeBiometria.Automatica
             End If
 
             ' Carrega a rotação utilizada no reconhecimento online por biometria
@@ -583,7 +583,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
             If Not String.IsNullOrWhiteSpace(texto_config) Then
                 cboMODELO_HAMSTER.SelectedValue = CInt(texto_config)
             Else
-                cboMODELO_HAMSTER.SelectedValue = Galnelia.Comum.ControliD.ModeloHamster.DX20
+                cboMODELO_HAMSTER.SelectedValue = Galnelia.Comum.ControliD.ModeloHamster.idBio
             End If
         End If
 

@@ -303,7 +303,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
             ' High speed always stores "0" and ignores the track bar. Other speeds store the track
             ' bar value.
-            If DirectCast(cboVELOCIDADE_CONTROLID.SelectedValue, ControliD.VelocidadeBiometria) = ControliD.VelocidadeBiometria.Alta Then
+            If DirectCast(cboVELOCIDADE_CONTROLID.SelectedValue, ControliD.VelocidadeBiometria) = ControliD.VelocidadeBiometria.Automatica Then
                 DLLSessao.SalvarConfig(CONFIG_VelocidadeReconhecimentoBiometriaOnlineControlId, "0")
             Else
                 DLLSessao.SalvarConfig(CONFIG_VelocidadeReconhecimentoBiometriaOnlineControlId, trkBIO_VELOCIDADE_CONTROLID.Value.ToString())

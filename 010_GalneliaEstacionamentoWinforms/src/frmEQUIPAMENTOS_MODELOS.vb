@@ -38,16 +38,16 @@ Public Class frmEQUIPAMENTOS_MODELOS
 
         txtMARCA.Text = dados.Marca
         txtMODELO.Text = dados.Modelo
-        txtPRG_CONFIGURACAO.Text = dados.PrgConfiguracao
-        txtPRG_ENV_DADOS.Text = dados.PrgEnvDados
-        txtPRG_REC_DADOS.Text = dados.PrgRecDados
-        txtPRG_MAN_DIGITAIS.Text = dados.PrgManDigitais
-        txtREC_NOME_ARQUIVO.Text = dados.RecNomeArquivo
-        txtFORMATO_DATA.Text = dados.FormatoData
-        txtREC_SENTIDO_PALAVRA_SAI.Text = dados.RecSentidoPalavraSai
-        chkBUSCAR_DIRETORIO.Checked = dados.BuscarDiretorioSistema
-        Dim valores() As Integer = {dados.RecCrachaIni, dados.RecCrachaTam, dados.RecDataIni, dados.RecDataTam, dados.RecHoraIni, dados.RecHoraTam,
-                                    dados.RecEquipIni, dados.RecEquipTam, dados.RecFuncaoIni, dados.RecFuncaoTam, dados.RecSentidoIni, dados.RecSentidoTam}
+        txtPRG_CONFIGURACAO.Text = dados.ProgramaConfiguracao
+        txtPRG_ENV_DADOS.Text = dados.ProgramaEnvio
+        txtPRG_REC_DADOS.Text = dados.ProgramaColeta
+        txtPRG_MAN_DIGITAIS.Text = dados.ProgramaDigitais
+        txtREC_NOME_ARQUIVO.Text = dados.NomeArquivoColeta
+        txtFORMATO_DATA.Text = dados.DataFormato
+        txtREC_SENTIDO_PALAVRA_SAI.Text = dados.PalavraSaida
+        chkBUSCAR_DIRETORIO.Checked = dados.BuscaDiretorio
+        Dim valores() As Integer = {dados.MatriculaInicio, dados.MatricualTamanho, dados.DataInicio, dados.DataTamanho, dados.HoraInicio, dados.HoraTamanho,
+                                    dados.EquipamentoIncio, dados.EquipamentoTamanho, dados.FuncaoInicio, dados.FuncaoTamanho, dados.SentidoInicio, dados.SentidoTamanho}
         Dim caixas() As TextBox = Posicoes()
         For i As Integer = 0 To caixas.Length - 1
             caixas(i).Text = If(valores(i) = 0, "", valores(i).ToString)
@@ -82,16 +82,17 @@ Public Class frmEQUIPAMENTOS_MODELOS
         If Not Testa_Senha(Usuarios.TipoSenha.Habilitacao) Then Exit Sub
 
         Dim dados As New EquipamentosModelos.stuMODELO With {
-            .Marca = txtMARCA.Text.Trim, .Modelo = txtMODELO.Text.Trim, .PrgConfiguracao = txtPRG_CONFIGURACAO.Text.Trim,
-            .PrgEnvDados = txtPRG_ENV_DADOS.Text.Trim, .PrgRecDados = txtPRG_REC_DADOS.Text.Trim, .PrgManDigitais = txtPRG_MAN_DIGITAIS.Text.Trim,
-            .RecNomeArquivo = txtREC_NOME_ARQUIVO.Text.Trim, .FormatoData = txtFORMATO_DATA.Text.Trim, .RecSentidoPalavraSai = txtREC_SENTIDO_PALAVRA_SAI.Text.Trim,
-            .BuscarDiretorioSistema = chkBUSCAR_DIRETORIO.Checked,
-            .RecCrachaIni = numeros(0), .RecCrachaTam = numeros(1), .RecDataIni = numeros(2), .RecDataTam = numeros(3), .RecHoraIni = numeros(4), .RecHoraTam = numeros(5),
-            .RecEquipIni = numeros(6), .RecEquipTam = numeros(7), .RecFuncaoIni = numeros(8), .RecFuncaoTam = numeros(9), .RecSentidoIni = numeros(10), .RecSentidoTam = numeros(11)}
+            .Marca = txtMARCA.Text.Trim, .Modelo = txtMODELO.Text.Trim, .ProgramaConfiguracao = txtPRG_CONFIGURACAO.Text.Trim,
+            .ProgramaEnvio = txtPRG_ENV_DADOS.Text.Trim, .ProgramaColeta = txtPRG_REC_DADOS.Text.Trim, .ProgramaDigitais = txtPRG_MAN_DIGITAIS.Text.Trim,
+            .NomeArquivoColeta = txtREC_NOME_ARQUIVO.Text.Trim, .DataFormato = txtFORMATO_DATA.Text.Trim, .PalavraSaida = txtREC_SENTIDO_PALAVRA_SAI.Text.Trim,
+            .BuscaDiretorio = chkBUSCAR_DIRETORIO.Checked,
+            .MatriculaInicio = numeros(0), .MatricualTamanho = numeros(1), .DataInicio = numeros(2), .DataTamanho = numeros(3), .HoraInicio = numeros(4), .HoraTamanho = numeros(5),
+            .EquipamentoIncio = numeros(6), .EquipamentoTamanho = numeros(7), .FuncaoInicio = numeros(8), .FuncaoTamanho = numeros(9), .SentidoInicio = numeros(10), .SentidoTamanho = numeros(11)}
 
         Dim bll As New EquipamentosModelos(DLLSessao)
-        If Not If(xID_MODELO = 0, bll.IncluirModelo(dados), bll.AlterarModelo(xID_MODELO, dados)) Then
-            MsgBox(DLLSessao.TraduzPalavra("Registro não encontrado"), MsgBoxStyle.Exclamation)
+        Dim resultado = If(xID_MODELO = 0, bll.IncluirModelo(dados), bll.AlterarModelo(xID_MODELO, dados))
+        If resultado <> EquipamentosModelos.ResultadoGravacaoModelo.OK Then
+            MsgBox(DLLSessao.TraduzPalavra(If(resultado = EquipamentosModelos.ResultadoGravacaoModelo.MarcaModeloJaExiste, "Já existe um registro com esta marca e modelo", "Registro não encontrado")), MsgBoxStyle.Exclamation)
             Exit Sub
         End If
 

@@ -195,18 +195,18 @@ Public Class frmESTACOES
             For Each cod As DataGridViewRow In dgvGRADE.SelectedRows
                 Resultado = datEXCLUSAO.ExcluirEstacao(CInt(cod.Cells(0).Value))
                 Select Case Resultado
-                    Case Estacoes.ResultadoExclusaoEstacao.PossuiLançamentos
+                    Case Estacoes.ResultadoExclusaoEstacao.RegistroEmTickets
                         MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir esta") & " " & DLLSessao.TraduzPalavra("estação").ToLower & ", " & DLLSessao.TraduzPalavra("pois há registros em") & " " & DLLSessao.TraduzPalavra("tickets") & " " & DLLSessao.TraduzPalavra("ligados à ela"), MsgBoxStyle.Exclamation)
                         Exit For
-                    Case Estacoes.ResultadoExclusaoEstacao.Sucesso
+                    Case Estacoes.ResultadoExclusaoEstacao.OK
                         'Não faz nada
-                    Case Estacoes.ResultadoExclusaoEstacao.PossuiLançamentosCaixa
+                    Case Estacoes.ResultadoExclusaoEstacao.RegistroEmLancamentosCaixas
                         MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir esta") & " " & DLLSessao.TraduzPalavra("estação").ToLower & ", " & DLLSessao.TraduzPalavra("pois há lançamentos de caixa") & " " & DLLSessao.TraduzPalavra("ligados à ela"), MsgBoxStyle.Exclamation)
                         Exit For
-                    Case Estacoes.ResultadoExclusaoEstacao.NaoEncontrado
+                    Case Estacoes.ResultadoExclusaoEstacao.RegistroNaoEncontrado
                         MsgBox(DLLSessao.TraduzPalavra("Registro não encontrado"), MsgBoxStyle.Exclamation)
                         Exit For
-                    Case Estacoes.ResultadoExclusaoEstacao.UsuarioNEncontrado
+                    Case Estacoes.ResultadoExclusaoEstacao.UsuarioNaoEncontrado
                         MsgBox(DLLSessao.TraduzPalavra("Usuário não encontrado"), MsgBoxStyle.Exclamation)
                         Exit For
                 End Select

@@ -359,64 +359,64 @@ Public Class frmESTACOES_DADOS
 
         Select Case oResultado
 
-            Case Estacoes.ResultadoGravacaoEstacao.DescricaoJaCadastrada
+            Case Estacoes.ResultadoGravacaoEstacao.NomeJaExistente
                 MessageBox.Show(DLLSessao.TraduzPalavra("Já existe uma") & " " & DLLSessao.TraduzPalavra("estação", True) & " " & DLLSessao.TraduzPalavra("cadastrada com esta descrição"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtNOME.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.NomeNaoInformado
+            Case Estacoes.ResultadoGravacaoEstacao.NomeVazio
                 MessageBox.Show(DLLSessao.TraduzPalavra("Preencha o campo") & " " & DLLSessao.TraduzPalavra("nome"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtNOME.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.NomeInvalido
+            Case Estacoes.ResultadoGravacaoEstacao.NomeCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Nome") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtNOME.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.EnderecoInvalido
+            Case Estacoes.ResultadoGravacaoEstacao.EnderecoCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Endereço") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtENDERECO.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.BairroInvalido
+            Case Estacoes.ResultadoGravacaoEstacao.BairroCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Bairro") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtBAIRRO.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.CidadeInvalida
+            Case Estacoes.ResultadoGravacaoEstacao.CidadeCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Cidade") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtCIDADE.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.CepInvalido
+            Case Estacoes.ResultadoGravacaoEstacao.CepCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("CEP") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 mskCEP.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.EstadoInvalido
+            Case Estacoes.ResultadoGravacaoEstacao.UFCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Estado") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtUF.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.TelefoneInvalido
+            Case Estacoes.ResultadoGravacaoEstacao.TelefoneCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Telefone") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtFONE.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.FaxInvalido
+            Case Estacoes.ResultadoGravacaoEstacao.FaxCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Fax") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtFAX.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.ObsInvalido
+            Case Estacoes.ResultadoGravacaoEstacao.OBSCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Obs") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtOBS.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.ResponsavelInvalido
+            Case Estacoes.ResultadoGravacaoEstacao.ResponsavelCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Responsável") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtRESPONSAVEL.Focus()
 
-            Case Estacoes.ResultadoGravacaoEstacao.EstacaoNaoEncontrada
+            Case Estacoes.ResultadoGravacaoEstacao.RegistroNaoEncontrado
                 MessageBox.Show(DLLSessao.TraduzPalavra("Registro não encontrado"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
             Case Estacoes.ResultadoGravacaoEstacao.UsuarioNaoEncontrado
                 MessageBox.Show(DLLSessao.TraduzPalavra("Usuário não encontrado"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
-            Case Estacoes.ResultadoGravacaoEstacao.PermissoesNaoMarcadas
+            Case Estacoes.ResultadoGravacaoEstacao.NenhumaOpcaoAtivada
                 MessageBox.Show(DLLSessao.TraduzPalavra("Selecione ao menos uma das opções de permissões para a estação"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
-            Case Estacoes.ResultadoGravacaoEstacao.LimiteDeEstacoesAtingido
+            Case Estacoes.ResultadoGravacaoEstacao.LimiteEstacoesAtingido
                 MessageBox.Show(DLLSessao.TraduzPalavra("O limite de estações foi atingido"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
             Case Else

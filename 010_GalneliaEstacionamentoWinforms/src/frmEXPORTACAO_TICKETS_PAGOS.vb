@@ -101,13 +101,13 @@ Public Class frmEXPORTACAO_TICKETS_PAGOS
         Dim resultado = m_exportacaoTicketsPagos.GerarTicket(filtros, caminho)
 
         Select Case resultado
-            Case Estacionamento.ExportacaoTicketsPagos.ResultadoGeracaoTicket.Sucesso
+            Case Estacionamento.ExportacaoTicketsPagos.ResultadoGeracaoTicket.Ok
                 MsgBox(DLLSessao.TraduzPalavra("Processo concluído"), MsgBoxStyle.Information)
 
-            Case Estacionamento.ExportacaoTicketsPagos.ResultadoGeracaoTicket.FalhaAoMontarLayouts
+            Case Estacionamento.ExportacaoTicketsPagos.ResultadoGeracaoTicket.FalhaAoMontarLayout
                 MsgBox(DLLSessao.TraduzPalavra("Falha ao montar o layout") & "." & vbCrLf & DLLSessao.TraduzPalavra("Verifique o log de erros para maiores detalhes") & ".", MsgBoxStyle.Information)
 
-            Case Estacionamento.ExportacaoTicketsPagos.ResultadoGeracaoTicket.FalhaAoSalvarArquivo
+            Case Estacionamento.ExportacaoTicketsPagos.ResultadoGeracaoTicket.FalhaAoEscreverEmArquivo
                 MsgBox(DLLSessao.TraduzPalavra("Falha ao salvar o arquivo") & "." & vbCrLf & DLLSessao.TraduzPalavra("Verifique o log de erros para maiores detalhes") & ".", MsgBoxStyle.Information)
 
         End Select

@@ -135,7 +135,7 @@ Public Class frmEXPORTACAO_TICKETS_PAGOS_LAYOUT
             ' empty setting.
             If item.Ordem = Short.MaxValue Then
                 btnEXCLUIR.Enabled = False
-                cboCAMPO.SelectedValue = Estacionamento.ExportacaoTicketsPagosLayout.TipoCampo.Espaco
+                cboCAMPO.SelectedValue = Estacionamento.ExportacaoTicketsPagosLayout.TipoCampo.GeralEspacos
             Else
 
                 btnEXCLUIR.Enabled = True

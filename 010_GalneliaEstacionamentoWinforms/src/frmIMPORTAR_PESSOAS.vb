@@ -119,15 +119,15 @@ Public Class frmIMPORTAR_PESSOAS
                 Case ImportacaoPessoas.TipoRespostaImportacao.ArquivoNaoEncontrado
                     MENS = DLLSessao.TraduzPalavra("Arquivo de importação não encontrado", False, False) & "."
                     MsgBox(MENS, vbExclamation)
-                Case ImportacaoPessoas.TipoRespostaImportacao.ErroAbertura
+                Case ImportacaoPessoas.TipoRespostaImportacao.ErroAoAbrirArquivo
                     MENS = DLLSessao.TraduzPalavra("Erro ao abrir arquivo de importação. Verifique se o usuário tem permissão de leitura ou se o arquivo está sendo usado por outro usuário.", False, False)
                     MsgBox(MENS, vbExclamation)
-                Case ImportacaoPessoas.TipoRespostaImportacao.Erro
+                Case ImportacaoPessoas.TipoRespostaImportacao.ErroInesperadoDuranteImportacao
                     MENS = DLLSessao.TraduzPalavra("Houve um erro inesperado durante a importação de dados", False, False)
                     MsgBox(MENS, vbExclamation)
                 ' No message box here, since btnCANCELAR_Click has already written "Cancelado" to
                 ' the label.
-                Case ImportacaoPessoas.TipoRespostaImportacao.Cancelou
+                Case ImportacaoPessoas.TipoRespostaImportacao.ImportacaoCancelada
                     MENS = DLLSessao.TraduzPalavra("A importação foi cancelada", False, False)
                 Case Else
                     objARQ_Processo(0, 0, DLLSessao.TraduzPalavra("Pronto", False, False))

@@ -303,7 +303,7 @@ Public Class frmIMPORTAR_PESSOAS_CONFIG
         ' Only the connecting word differs between cases, chosen to agree with the field name
         ' added at the end.
         Select Case CType(cboCAMPO.SelectedValue, ImportacaoPessoas.TipoCampo)
-            Case ImportacaoPessoas.TipoCampo.Situacao
+            Case ImportacaoPessoas.TipoCampo.Estado
                 lblDICA.Text = m_mensagem & " " & DLLSessao.TraduzPalavra("da") & " "
 
             Case ImportacaoPessoas.TipoCampo.Admissao
@@ -312,7 +312,7 @@ Public Class frmIMPORTAR_PESSOAS_CONFIG
             Case ImportacaoPessoas.TipoCampo.TituloEleitor
                 lblDICA.Text = m_mensagem & " " & DLLSessao.TraduzPalavra("da") & " "
 
-            Case ImportacaoPessoas.TipoCampo.DataDeNascimento
+            Case ImportacaoPessoas.TipoCampo.Nascimento
                 lblDICA.Text = m_mensagem & " " & DLLSessao.TraduzPalavra("da") & " "
 
             Case ImportacaoPessoas.TipoCampo.UsaCotaAlmoco

@@ -146,7 +146,7 @@ Public Class frmIMPOSTOS
             For Each row As DataGridViewRow In dgvGRADE.SelectedRows
                 resultado = imposto.ExcluirImposto(CInt(row.Cells(0).Value))
                 Select Case resultado
-                    Case Impostos.ResultadoExclusaoImposto.ImpostoInexistente
+                    Case Impostos.ResultadoExclusaoImposto.RegistroNaoEncontrado
                         modPRINCIPAL.MsgBox(modPRINCIPAL.DLLSessao.TraduzPalavra("Registro não encontrado", False, False), vbExclamation)
                         ' The loop stops at the first failure. Rows already deleted stay deleted,
                         ' and the grid is still reloaded.

@@ -58,28 +58,28 @@ Public Class frmIMPOSTOS_DADOS
 
         Select Case iResultado
 
-            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.NomeJaCadastrado
+            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.NomeJaExistente
                 MessageBox.Show(DLLSessao.TraduzPalavra("Já existe um") & " " & _
                                                             DLLSessao.TraduzPalavra("imposto", True, False) & " " & _
                                                             DLLSessao.TraduzPalavra("cadastrada com esta descrição"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.txtNOME.Focus()
 
-            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.NomeNaoPreenchido
+            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.NomeVazio
                 MessageBox.Show(DLLSessao.TraduzPalavra("Preencha o campo") & " " & _
                                                         DLLSessao.TraduzPalavra("nome"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.txtNOME.Focus()
 
-            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.NomeContemCaracteresInvalidos
+            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.NomeCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Nome") & "' " & _
                                                         DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & _
                                                         MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.txtNOME.Focus()
 
-            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.BaseNaoPreenchida
+            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.BaseInvalida
                 MessageBox.Show(DLLSessao.TraduzPalavra("A base informada deve ser maior do que zero"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.txtBASE.Focus()
 
-            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.AliquotaNaoPreenchida
+            Case Galnelia.Estacionamento.Impostos.ResultadoGravacaoImposto.AliquotaInvalida
                 MessageBox.Show(DLLSessao.TraduzPalavra("A alíquota informada deve ser maior do que zero"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.txtALIQUOTA.Focus()
 

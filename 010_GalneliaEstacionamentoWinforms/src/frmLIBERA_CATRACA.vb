@@ -152,9 +152,9 @@ Public Class frmLIBERA_CATRACA
         ' list.
         Dim equipamentosAgrupados = equipamentosChecked.GroupBy(Function(x) x.Id).ToDictionary(
             Function(x) x.Key,
-            Function(x) New With {.Perifericos = From equipamento In x
+            Function(x) New With {.Perifericos = (From equipamento In x
                                                  Where equipamento.Periferico > 0
-                                                 Select equipamento.Periferico,
+                                                 Select equipamento.Periferico),
                                   .Descricoes = From equipamento In x
                                                 Select equipamento.Descricao})
 

@@ -120,7 +120,7 @@ Public Class frmLOCAIS
             For Each row As DataGridViewRow In Me.dgvGRADE.SelectedRows
 
                 Select Case LOCAIS.ExcluirLocal(CInt(row.Cells("id").Value))
-                    Case Locais.ResultadoExclusaoLocal.ExisteOcorrenciaComLocal
+                    Case Locais.ResultadoExclusaoLocal.RegistrosEmOcorrencias
                         MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este", False, False) & " '" & DLLSessao.TraduzPalavra("Local", False, False) & "' " & DLLSessao.TraduzPalavra("pois existem", False, False) & " '" & DLLSessao.TraduzPalavra("Ocorrências", False, False) & "' " & DLLSessao.TraduzPalavra("cadastradas com ele", False, False), MsgBoxStyle.Exclamation)
                         Exit For
                     Case Locais.ResultadoExclusaoLocal.RegistroNaoEncontrado

@@ -88,16 +88,16 @@ Public Class frmLOCAIS_DADOS
             nResultadoAlteracao = bllLocais.AlterarLocal(xID_LOCAL, xLocal)
         End If
         Select Case nResultadoAlteracao
-            Case Locais.ResultadoGravacaoLocal.CamposComCaracteresInvalidos
+            Case Locais.ResultadoGravacaoLocal.DescricaoCaracteresInvalidos
                 MsgBox(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Descrição") &
                        "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & Chr(13) & MsgCaracteresInvalidos(), MsgBoxStyle.Exclamation)
                 txtDESCRICAO.Focus()
 
-            Case Locais.ResultadoGravacaoLocal.LocalJaCadastrado
+            Case Locais.ResultadoGravacaoLocal.DescricaoJaExiste
                 MsgBox(DLLSessao.TraduzPalavra("Já existe um") & " '" & DLLSessao.TraduzPalavra("Local") & "' " & DLLSessao.TraduzPalavra("cadastrado com esta descrição"), MsgBoxStyle.Exclamation)
                 txtDESCRICAO.Focus()
 
-            Case Locais.ResultadoGravacaoLocal.CamposObrigatoriosNaoPreenchidos
+            Case Locais.ResultadoGravacaoLocal.DescricaoVazia
                 MsgBox(DLLSessao.TraduzPalavra("Preencha o campo") & " " & DLLSessao.TraduzPalavra("Descrição"), MsgBoxStyle.Exclamation)
                 txtDESCRICAO.Focus()
 
@@ -107,7 +107,7 @@ Public Class frmLOCAIS_DADOS
             Case Locais.ResultadoGravacaoLocal.UsuarioNaoEncontrado
                 MsgBox(DLLSessao.TraduzPalavra("Usuário não encontrado"), MsgBoxStyle.Exclamation)
 
-            Case Locais.ResultadoGravacaoLocal.Consistido
+            Case Locais.ResultadoGravacaoLocal.OK
 
                 ' The list grid is refreshed before closing so the new or changed entry shows
                 ' there.

@@ -359,7 +359,7 @@ Public Class frmMANUTENCAO_TICKETS
         m_dadosPesquisa = m_manutencaoTickets.PesquisarTickets(m_filtro)
 
         ' On a rejected search the grid and totals keep the previous result.
-        If m_dadosPesquisa.ResultadoPesquisa <> ManutencaoTickets.ResultadoPesquisa.Sucesso Then
+        If m_dadosPesquisa.ResultadoPesquisa <> ManutencaoTickets.ResultadoPesquisa.Ok Then
             TratarResultadoPesquisa(m_dadosPesquisa.ResultadoPesquisa)
             Exit Sub
         End If
@@ -386,11 +386,11 @@ Public Class frmMANUTENCAO_TICKETS
                 MsgBox(DLLSessao.TraduzPalavra("Você deve informar a data final corretamente", False, False), MsgBoxStyle.Exclamation)
                 mskDATA_FIM.Focus()
 
-            Case ManutencaoTickets.ResultadoPesquisa.DataInicialMaiorQueDataFinal
+            Case ManutencaoTickets.ResultadoPesquisa.DataInicialMaiorQueFinal
                 MsgBox(DLLSessao.TraduzPalavra("A data inicial deve ser menor que a data final", False, False), MsgBoxStyle.Exclamation)
                 mskDATA_INI.Focus()
 
-            Case ManutencaoTickets.ResultadoPesquisa.EstacaoInvalida
+            Case ManutencaoTickets.ResultadoPesquisa.EstacaoVazia
                 MsgBox(DLLSessao.TraduzPalavra("Selecione uma", False, False) & " " & lblESTACAO.Text & " " & DLLSessao.TraduzPalavra("corretamente", False, False), MsgBoxStyle.Exclamation)
                 cboESTACAO.Focus()
 
@@ -399,7 +399,7 @@ Public Class frmMANUTENCAO_TICKETS
                 pnlFILTROS.Visible = True
                 txtTICKET_ID.Focus()
 
-            Case ManutencaoTickets.ResultadoPesquisa.NumeroIdentificadorInvalido
+            Case ManutencaoTickets.ResultadoPesquisa.TicketNroIdentificadorCaracsInvalidos
                 MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & lblNRO_IDENTIFICADOR.Text & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & vbCr & MsgCaracteresInvalidos(), MsgBoxStyle.Exclamation)
                 pnlFILTROS.Visible = True
                 txtNRO_IDENTIFICADOR.Focus()

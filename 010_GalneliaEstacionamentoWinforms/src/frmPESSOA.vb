@@ -91,7 +91,7 @@ Public Class frmPESSOA
         ' only colors rows when they are shown.
         If chkEXIBIR_DESLIGADOS.Checked = False Then
             SQL.Append("AND PESSOAS.ESTADO <> ")
-            SQL.Append(CInt(Pessoas.EstadoPessoa.Desligado).ToString)
+            SQL.Append(CInt(Comum.TipoEstadoPessoa.Desligado).ToString)
             SQL.Append(" ")
         End If
 
@@ -159,7 +159,7 @@ Public Class frmPESSOA
     Private Sub PintaGrade()
         If chkEXIBIR_DESLIGADOS.Checked = True Then
             For Each Row As DataGridViewRow In dgvGRADE.Rows
-                If CInt(Row.Cells(5).Value) = Pessoas.EstadoPessoa.Desligado Then
+                If CInt(Row.Cells(5).Value) = Comum.TipoEstadoPessoa.Desligado Then
                     Row.DefaultCellStyle.BackColor = System.Drawing.Color.LightGray
                 End If
             Next
@@ -280,29 +280,29 @@ Public Class frmPESSOA
         Select Case Retorno
             Case Pessoas.ResultadoExclusaoPessoa.RegistroNaoEncontrado
                 msg = DLLSessao.TraduzPalavra("Registro não encontrado", False, False)
-            Case Pessoas.ResultadoExclusaoPessoa.Alertas
+            Case Pessoas.ResultadoExclusaoPessoa.RegistrosEmMensagens
                 ' The message is the prefix plus the lowercased item plus the suffix, for example
                 ' "...registros em mensagens específicas associados a ele".
                 msg += (DLLSessao.TraduzPalavra("mensagens específicas", False, False)).ToLower & " " & msg2
-            Case Pessoas.ResultadoExclusaoPessoa.Usuario
+            Case Pessoas.ResultadoExclusaoPessoa.UsuarioNaoEncontrado
                 msg = DLLSessao.TraduzPalavra("Usuário não encontrado", False, False)
-            Case Pessoas.ResultadoExclusaoPessoa.RegistroImagens
+            Case Pessoas.ResultadoExclusaoPessoa.RegistrosEmEventosImagens
                 msg += (DLLSessao.TraduzPalavra("registros de imagens", False, False)).ToLower & " " & msg2
-            Case Pessoas.ResultadoExclusaoPessoa.AvisosProcessos
+            Case Pessoas.ResultadoExclusaoPessoa.RegistrosEmAvisosProcessos
                 msg += (DLLSessao.TraduzPalavra("avisos de processos", False, False)).ToLower & " " & msg2
-            Case Pessoas.ResultadoExclusaoPessoa.Biometria
+            Case Pessoas.ResultadoExclusaoPessoa.RegistrosEmDigitais
                 msg += (DLLSessao.TraduzPalavra("biometrias", False, False)).ToLower & " " & msg2
-            Case Pessoas.ResultadoExclusaoPessoa.Ocorrencias
+            Case Pessoas.ResultadoExclusaoPessoa.RegistrosEmOcorrencias
                 msg += (DLLSessao.TraduzPalavra("ocorrências", False, False)).ToLower & " " & msg2
-            Case Pessoas.ResultadoExclusaoPessoa.Identificadores
+            Case Pessoas.ResultadoExclusaoPessoa.RegistrosEmVariosNumeros
                 msg += (DLLSessao.TraduzPalavra("vários números identificadores", False, False)).ToLower & " " & msg2
-            Case Pessoas.ResultadoExclusaoPessoa.LiberacoesManuais
+            Case Pessoas.ResultadoExclusaoPessoa.RegistrosEmLiberacoesManuais
                 msg += (DLLSessao.TraduzPalavra("liberações manuais", False, False)).ToLower
         End Select
 
         ' Returns an empty string only for RegistroExcluido. Any result not listed above returns
         ' the generic prefix on its own.
-        If Retorno <> Pessoas.ResultadoExclusaoPessoa.RegistroExcluido Then
+        If Retorno <> Pessoas.ResultadoExclusaoPessoa.OK Then
             Return msg
         Else
             Return ""

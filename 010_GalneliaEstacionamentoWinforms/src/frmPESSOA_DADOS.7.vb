@@ -270,56 +270,56 @@ Partial Public Class frmPESSOA_DADOS
         FecharTodosPainels()
 
         Select Case intResultado
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomeInvalido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomeVazio
                 Mens_erro($"{DLLSessao.TraduzPalavra("Preencha o campo")} {DLLSessao.TraduzPalavra("nome")} {DLLSessao.TraduzPalavra("corretamente")}", False, txtNOME)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Bairro_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.BairroCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Bairro")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtBAIRRO)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Cargo_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CargoCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Cargo")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtCARGO)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Celular_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CelularCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Celular")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtCELULAR)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Cep_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CepCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("CEP")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, mskCEP)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Cidade_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CidadeCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Cidade")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtCIDADE)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Classificacao_Invalida
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.ClassificacaoIDVazia
                 Mens_erro($"{DLLSessao.TraduzPalavra("Preencha o campo")} '{DLLSessao.TraduzPalavra("Classificação")}'", False, cboCLASSIF)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Cpf_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CPFCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Cpf")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtCPF)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Email_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.EmailCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("E-Mail")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtEMAIL)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.EmpresaFone_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.EmpresaFoneCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Telefone")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtEMPRESA_FONE)
                 pnlADICIONAIS.Visible = True
                 txtEMPRESA_FONE.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Empresa_invalida
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.EmpresaIDVazia
                 Mens_erro($"{DLLSessao.TraduzPalavra("Preencha o campo")} '{DLLSessao.TraduzPalavra("Empresa")}'", False, cboEMPRESA)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.EmpresaNome_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.EmpresaNomeCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Nome da Empresa")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtNOME_EMPRESA)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Endereco_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.EnderecoCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Endereço")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtENDERECO)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.EstadoCivilInvalido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.EstadoCivilIDVazio
                 Mens_erro($"{DLLSessao.TraduzPalavra("Preencha o campo")} '{DLLSessao.TraduzPalavra("Estado Civil")}'", True, cboESTADO_CIVIL)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Horario_Invalido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.HorarioIDVazio
                 Mens_erro($"{DLLSessao.TraduzPalavra("Preencha o campo")} '{DLLSessao.TraduzPalavra("Horário")}'", False, cboHORARIO)
 
             ' The provisional panel is made visible before the message, so the date field can
             ' receive focus.
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Inconsistencia_Dat_Prov
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.InconsistenciaDatasProvisorio
                 pnlPROVISORIO.Visible = True
 
                 strMens.Append(DLLSessao.TraduzPalavra("Inconsistência nas datas"))
@@ -330,46 +330,46 @@ Partial Public Class frmPESSOA_DADOS
                 strMens.Append(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório"))
                 Mens_erro(strMens.ToString, False, mskPROVISORIO_INICIO)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Inconsistencia_Datas
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.InconsistenciaDatasValidade
                 Mens_erro($"{DLLSessao.TraduzPalavra("Inconsistência nas datas de validade")}", False, mskDATA_INI)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Naturalidade_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NaturalidadeCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Naturalidade")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtNATURALIDADE)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NFolha_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NFolhaCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório"))}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", False, txtFOLHA)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NFolha_repetido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NFolhaJaExistente
                 Mens_erro($"{DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este")} {DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório")}", False, txtFOLHA)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificador_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificadorCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório"))}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", False, txtMATRICULA)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificador_repetido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificadorJaExistenteEmNIdentificador
                 Mens_erro($"{DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este")} {DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório"))}", False, txtMATRICULA)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificador_repetido_em_NProvisorio
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificadorJaExistenteEmNProvisorio
                 Mens_erro($"{DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este")} {DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")} em {DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório")}", False, txtMATRICULA)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Nivel_Invalido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NivelIDVazio
                 Mens_erro($"{DLLSessao.TraduzPalavra("Preencha o campo")} 'Nível'", False, cboNIVEL)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Nome_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomeCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Nome")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", False, txtNOME)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomeMae_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomeMaeCaracsInvalidos
                 pnlADICIONAIS.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Nome da Mãe")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtMAE)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomePai_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomePaiCaracsInvalidos
                 pnlADICIONAIS.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Nome do Pai")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtPAI)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NProvisorio_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NProvisorioCaracsInvalidos
                 pnlPROVISORIO.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", False, txtPROVISORIO)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NProvisorio_repetido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NProvisorioJaExistenteEmNIdentificador
                 pnlPROVISORIO.Visible = True
                 strMens.Append(DLLSessao.TraduzPalavra("Esse"))
                 strMens.Append(" ")
@@ -384,7 +384,7 @@ Partial Public Class frmPESSOA_DADOS
 
             ' When the provisional number is already in use by someone else, the user can release
             ' it from that person instead of getting an error.
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NProvisorio_repetido_em_uso
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NProvisorioJaExistenteEmNProvisorio
                 Dim dadosPessoaDest As New Estacionamento.Pessoas.stuPESSOA_REDUZIDO
                 dadosPessoaDest = objDados.RetornarPessoaNProvisorioUsado(dadosPessoa.NProvisorio)
 
@@ -418,44 +418,44 @@ Partial Public Class frmPESSOA_DADOS
                     txtPROVISORIO.Focus()
                 End If
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Obs_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.OBSCaracsInvalidos
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Obs")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", False, txtOBS)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Pais_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.PaisCaracsInvalidos
                 pnlADICIONAIS.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Nacionalidade")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtNACIONALIDADE)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Ramal_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.RamalCaracsInvalidos
                 pnlADICIONAIS.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Ramal")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtEMPRESA_RAMAL)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Registro_Nao_Encontrado
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.RegistroNaoEncontrado
                 Mens_erro($"{DLLSessao.TraduzPalavra("Registro não encontrado")}", False, Nothing)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Rg_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.RGCaracsInvalidos
                 pnlADICIONAIS.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("RG")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtRG)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Rg_repetido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.RGJaExistente
                 pnlADICIONAIS.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("Já existe um registro com o RG informado")}", True, txtRG)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.SSP_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.RGSSPCaracsInvalidos
                 pnlADICIONAIS.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("SSP")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtSSP)
 
             ' This result shows no message, but the save still fails at the Sucesso check below.
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Senha_repetido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.SenhaCaracsInvalidos
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Telefone_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.TelefoneCaracsInvalidos
                 pnlADICIONAIS.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Telefone")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtTELEFONE)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Estado_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.UFCaracsInvalidos
                 pnlADICIONAIS.Visible = True
                 Mens_erro($"{DLLSessao.TraduzPalavra("O campo")} '{DLLSessao.TraduzPalavra("Estado")}' {DLLSessao.TraduzPalavra("contém caracteres inválidos")}{vbCr}{modPRINCIPAL.MsgCaracteresInvalidos()}", True, txtESTADO)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Usuario_Nao_Encontrado
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.UsuarioNaoEncontrado
                 Mens_erro($"{DLLSessao.TraduzPalavra("Usuário não encontrado")}", False, Nothing)
 
             ' These results show no message, but the save still fails at the Sucesso check below.
@@ -465,17 +465,17 @@ Partial Public Class frmPESSOA_DADOS
             Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.AutoCobranca_SemEndereco
                 'Até o momento não gera erro
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NFolha_invalida
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NFolhaVazio
                 Mens_erro($"{DLLSessao.TraduzPalavra("Preencha o campo")} '{DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório"))}' {DLLSessao.TraduzPalavra("corretamente")}", True, txtFOLHA)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificador_deve_ser_diferente_de_NProvisorio
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificadorIgualProvisorio
                 ' The message uses the labels' current text rather than RetornaNomeCampo.
                 Mens_erro($"{DLLSessao.TraduzPalavra("O")} {Me.lblN_IDENTIFICADOR.Text} {DLLSessao.TraduzPalavra("deve ser diferente de")} {Me.lblPROVISORIO.Text}", False, txtMATRICULA)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificador_Nao_Pode_Ser_Removido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.PerigoDigitaisCadastradas
                 Mens_erro($"{DLLSessao.TraduzPalavra("Não é possível limpar o campo")} {DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")} {DLLSessao.TraduzPalavra("enquanto houver biometrias cadastradas para esta pessoa.")}", False, Nothing)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Bairro_Cobranca_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CobrancaBairroCaracsInvalidos
                 ' Mens_erro gets no control here. The billing panel sits inside the additional
                 ' panel, so both are shown and brought forward, and focus is set by hand.
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("Bairro") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(),
@@ -485,7 +485,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtCOBRANCA_BAIRRO.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Cep_Cobranca_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CobrancaCEPCaracsInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("CEP") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -493,7 +493,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtCOBRANCA_CEP.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Cidade_Cobranca_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CobrancaCidadeCaracsInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("Cidade") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -501,7 +501,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtCOBRANCA_CIDADE.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Endereco_Cobranca_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CobrancaEnderecoCaracsInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("Endereco") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -509,7 +509,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtCOBRANCA_ENDERECO.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Estado_Cobranca_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CobrancaEstadoCaracsInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("Estado") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -517,7 +517,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtCOBRANCA_ESTADO.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Agencia_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.AgenciaCaracsInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("Agência") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -525,7 +525,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtAGENCIA.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Agencia_digito_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.AgenciaDigitoCaracInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("Agência Dígito") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -533,7 +533,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtAGENCIA_DIGITO.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Conta_Corrente_digito_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.ContaCorrenteDigitoCaracsInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("Conta Corrente Dígito") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -541,7 +541,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtCONTA_CORRENTE_DIGITO.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Conta_Corrente_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.ContaCorrenteNumeroCaracsInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("Nº Conta Corrente") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -549,7 +549,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtN_CONTA_CORRENTE.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Agencia_Invalida
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.AgenciaVazia
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha a") + " '" + DLLSessao.TraduzPalavra("Agência") + "' " + DLLSessao.TraduzPalavra("corretamente"),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -557,7 +557,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtAGENCIA.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Agencia_Digito_Invalido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.AgenciaDigitoVazio
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha o") + " '" + DLLSessao.TraduzPalavra("Dígito da Agência") + "' " + DLLSessao.TraduzPalavra("corretamente"),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -565,7 +565,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtAGENCIA_DIGITO.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Conta_Corrente_Invalida
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.ContaCorrenteVazia
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha a") + " '" + DLLSessao.TraduzPalavra("Conta Corrente") + "' " + DLLSessao.TraduzPalavra("corretamente"),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -573,7 +573,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtN_CONTA_CORRENTE.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Conta_Corrente_Digito_Invalida
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.ContaCorrenteDigitoVazio
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha o") + " '" + DLLSessao.TraduzPalavra("Dígito da Conta Corrente") + "' " + DLLSessao.TraduzPalavra("corretamente"),
             False, Nothing)
                 pnlADICIONAIS.Visible = True
@@ -581,50 +581,50 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.BringToFront()
                 txtCONTA_CORRENTE_DIGITO.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Pai_Invalido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomePaiResponsavelVazio
                 ' Focus is set by hand after showing the additional panel, because Mens_erro gets
                 ' no control here.
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha o campo") + " " + DLLSessao.TraduzPalavra("Pai") + " " + DLLSessao.TraduzPalavra("corretamente"), False, Nothing)
                 pnlADICIONAIS.Visible = True
                 txtPAI.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Mae_Invalida
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomeMaeResponsavelVazio
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha o campo") + " " + DLLSessao.TraduzPalavra("Mãe") + " " + DLLSessao.TraduzPalavra("corretamente"), False, Nothing)
                 pnlADICIONAIS.Visible = True
                 txtMAE.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Responsavel_Invalido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomeResponsavelVazio
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha o campo") + " " + DLLSessao.TraduzPalavra("Nome") + " " + DLLSessao.TraduzPalavra("corretamente"), False, Nothing)
                 pnlADICIONAIS.Visible = True
                 pnlCOBRANCA.Visible = True
                 pnlCOBRANCA.BringToFront()
                 txtRESPONSAVEL_NOME.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.Responsavel_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NomeResponsavelCaracsInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("Nome") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(), False, Nothing)
                 pnlADICIONAIS.Visible = True
                 pnlCOBRANCA.Visible = True
                 pnlCOBRANCA.BringToFront()
                 txtRESPONSAVEL_NOME.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.ResponsavelDoc_Invalido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CPFResponsavelVazio
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha o campo") + " " + DLLSessao.TraduzPalavra("CPF") + " " + DLLSessao.TraduzPalavra("corretamente"), False, Nothing)
                 pnlADICIONAIS.Visible = True
                 pnlCOBRANCA.Visible = True
                 pnlCOBRANCA.BringToFront()
                 txtRESPONSAVEL_CPF.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.ResponsavelDoc_caracteres_invalidos
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.CPFResponsavelCaracsInvalidos
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") + " '" + DLLSessao.TraduzPalavra("CPF") + "' " + DLLSessao.TraduzPalavra("contém caracteres inválidos") + vbCr + MsgCaracteresInvalidos(), False, Nothing)
                 pnlADICIONAIS.Visible = True
                 pnlCOBRANCA.Visible = True
                 pnlCOBRANCA.BringToFront()
                 txtRESPONSAVEL_CPF.Focus()
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificador_Varios_Numeros_repetido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NIdentificadorJaExistenteEmVariosNumeros
                 Mens_erro(DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este") + " " + DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório") + " " + DLLSessao.TraduzPalavra("em") + " " + DLLSessao.TraduzPalavra("Vários Números Identificadores"), False, Nothing)
 
-            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NProvisorio_Varios_Numeros_repetido
+            Case Estacionamento.Pessoas.ResultadoGravacaoPessoa.NProvisorioJaExistenteEmVariosNumeros
                 Mens_erro(DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este") + " " + DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório") + " " + DLLSessao.TraduzPalavra("em") + " " + DLLSessao.TraduzPalavra("Vários Números Identificadores"), False, Nothing)
                 pnlPROVISORIO.Visible = True
                 txtPROVISORIO.Focus()
@@ -633,7 +633,7 @@ Partial Public Class frmPESSOA_DADOS
 
         ' Every result other than Sucesso stops here. This includes results whose case shows no
         ' message, and results that match no case at all.
-        If intResultado <> Estacionamento.Pessoas.ResultadoGravacaoPessoa.Sucesso Then Return False
+        If intResultado <> Estacionamento.Pessoas.ResultadoGravacaoPessoa.OK Then Return False
 
         ' A read-only identifier showing the translated "(Automático)" text means the number is
         ' generated when the record is saved. The new ID is fetched, and the generated

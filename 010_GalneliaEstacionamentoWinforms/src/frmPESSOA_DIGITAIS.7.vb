@@ -479,7 +479,7 @@ Partial Public Class frmPESSOA_DIGITAIS
                         End If
                     End If
                 ElseIf Me.optCOM_RECEBER.Checked = True Then
-                    stuRESP = ObjComu.ReceberDigitaisPessoa(idsEQUIPs(cont), Me.PessoaNIdentificador)
+                    stuRESP = ObjComu.ReceberDigitaisPessoa(idsEQUIPs(cont), Me.PessoaNIdentificador, False)
                 ElseIf Me.optCOM_CADASTRAR.Checked = True Then
                     stuRESP = ObjComu.CadastrarBiometria(idsEQUIPs(cont), Me.PessoaNIdentificador)
                 End If

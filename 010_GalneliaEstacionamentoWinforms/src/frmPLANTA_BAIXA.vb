@@ -512,12 +512,12 @@ Public Class frmPLANTA_BAIXA
                     ' any other setting keeps every event type.
                     Select Case liEQUIPS(idx).config.ExibirSentido
                         Case PlantaConfigEquipSentidos.Entrada
-                            If tipo_acesso <> TipoRegistro.Entrada AndAlso tipo_acesso <> TipoRegistro.AcessoNegado Then
+                            If tipo_acesso <> TipoRegistro.AcessoEntrada AndAlso tipo_acesso <> TipoRegistro.AcessoNegado Then
                                 ok = False
                             End If
 
                         Case PlantaConfigEquipSentidos.Saida
-                            If tipo_acesso <> TipoRegistro.Saida AndAlso tipo_acesso <> TipoRegistro.AcessoNegado Then
+                            If tipo_acesso <> TipoRegistro.AcessoSaida AndAlso tipo_acesso <> TipoRegistro.AcessoNegado Then
                                 ok = False
                             End If
                     End Select

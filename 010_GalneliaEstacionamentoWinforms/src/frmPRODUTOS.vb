@@ -122,7 +122,7 @@ Public Class frmPRODUTOS
         ' so rows deleted before it stay deleted and later ones are never tried.
         For Each row As DataGridViewRow In dgvGRADE.SelectedRows
             Select Case oProduto.ExcluirProduto(CInt(row.Cells("id").Value))
-                Case ResultadoExclusaoProduto.ProdutoEmEstoque
+                Case ResultadoExclusaoProduto.RegistrosEmConsumoEstoque
                     MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este") & " '" & DLLSessao.TraduzPalavra("Produto") & "' " & DLLSessao.TraduzPalavra("pois existem") & " " & DLLSessao.TraduzPalavra("lançamentos no estoque") & " " & DLLSessao.TraduzPalavra("cadastrados nele"), MsgBoxStyle.Exclamation)
                     Exit For
                 Case ResultadoExclusaoProduto.RegistroNaoEncontrado

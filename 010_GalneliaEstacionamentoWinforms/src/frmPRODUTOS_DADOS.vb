@@ -144,15 +144,15 @@ Public Class frmPRODUTOS_DADOS
             ResultadoTIPO = DLL_PE.IncluirTipoProduto(TIPO)
 
             Select Case ResultadoTIPO
-                Case TiposProdutos.ResultadoGravacaoTipoProduto.PossuiCaracteresInvalidos
+                Case TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoCaracteresInvalidos
                     MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Tipo", False, False) & "' " & DLLSessao.TraduzPalavra("possui caracteres inválidos", False, False) & vbCr & MsgCaracteresInvalidos(), MsgBoxStyle.Exclamation)
                     cboTIPO.Focus()
                     Return False
-                Case TiposProdutos.ResultadoGravacaoTipoProduto.JaExistente
+                Case TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoJaExiste
                     MsgBox(DLLSessao.TraduzPalavra("Já existe um", False, False) & " '" & DLLSessao.TraduzPalavra("Tipo", False, False) & "' " & DLLSessao.TraduzPalavra("cadastrado com esta", False, False) & " " & DLLSessao.TraduzPalavra("descrição", False, False).ToLower, MsgBoxStyle.Exclamation)
                     cboTIPO.Focus()
                     Return False
-                Case TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoNaoInformada
+                Case TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoVazia
                     MsgBox(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " '" & DLLSessao.TraduzPalavra("Tipo", False, False) & "'", MsgBoxStyle.Exclamation)
                     cboTIPO.Focus()
                     Return False
@@ -208,39 +208,39 @@ Public Class frmPRODUTOS_DADOS
         End If
 
         Select Case ResultadoGravacao
-            Case Produtos.ResultadoGravacaoProduto.PossuiCaracteresInvalidos_Codigo
+            Case Produtos.ResultadoGravacaoProduto.CodigoCaracteresInvalidos
                 MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Código", False, False) & "' " & DLLSessao.TraduzPalavra("possui caracteres inválidos", False, False) & vbCr & MsgCaracteresInvalidos(), MsgBoxStyle.Exclamation)
                 txtCODIGO.Focus()
                 Return False
-            Case Produtos.ResultadoGravacaoProduto.JaExistente_Codigo
+            Case Produtos.ResultadoGravacaoProduto.CodigoJaExiste
                 MsgBox(DLLSessao.TraduzPalavra("Já existe um", False, False) & " " & DLLSessao.TraduzPalavra("Produto", False, False) & " " & DLLSessao.TraduzPalavra("cadastrado com este", False, False) & " " & DLLSessao.TraduzPalavra("Código", False, False), MsgBoxStyle.Exclamation)
                 txtCODIGO.Focus()
                 Return False
-            Case Produtos.ResultadoGravacaoProduto.CodigoNaoInformado
+            Case Produtos.ResultadoGravacaoProduto.CodigoVazio
                 MsgBox(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " '" & DLLSessao.TraduzPalavra("Código", False, False) & "'", MsgBoxStyle.Exclamation)
                 txtCODIGO.Focus()
                 Return False
-            Case Produtos.ResultadoGravacaoProduto.PossuiCaracteresInvalidos_Descricao
+            Case Produtos.ResultadoGravacaoProduto.DescricaoCaracteresInvalidos
                 MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Descrição", False, False) & "' " & DLLSessao.TraduzPalavra("possui caracteres inválidos", False, False) & vbCr & MsgCaracteresInvalidos(), MsgBoxStyle.Exclamation)
                 txtDESCRICAO.Focus()
                 Return False
-            Case Produtos.ResultadoGravacaoProduto.JaExistente_Descricao
+            Case Produtos.ResultadoGravacaoProduto.DescricaoJaExiste
                 MsgBox(DLLSessao.TraduzPalavra("Já existe um", False, False) & " " & DLLSessao.TraduzPalavra("Produto", False, False) & " " & DLLSessao.TraduzPalavra("cadastrado com esta", False, False) & " " & DLLSessao.TraduzPalavra("Descrição", False, False), MsgBoxStyle.Exclamation)
                 txtDESCRICAO.Focus()
                 Return False
-            Case Produtos.ResultadoGravacaoProduto.DescricaoNaoInformada
+            Case Produtos.ResultadoGravacaoProduto.DescricaoVazia
                 MsgBox(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " '" & DLLSessao.TraduzPalavra("Descrição", False, False) & "'", MsgBoxStyle.Exclamation)
                 txtDESCRICAO.Focus()
                 Return False
-            Case Produtos.ResultadoGravacaoProduto.EstoqueMinimoNaoInformado
+            Case Produtos.ResultadoGravacaoProduto.EstoqueMinimoMenorZero
                 MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " " & DLLSessao.TraduzPalavra("Estoque Mínimo", False, False) & " " & DLLSessao.TraduzPalavra("deve ser maior do que zero", False, False), MsgBoxStyle.Exclamation)
                 txtESTOQUE_MINIMO.Focus()
                 Return False
-            Case Produtos.ResultadoGravacaoProduto.ValorNaoInformado
+            Case Produtos.ResultadoGravacaoProduto.ValorMenorZero
                 MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " " & DLLSessao.TraduzPalavra("Valor", False, False) & " " & DLLSessao.TraduzPalavra("deve ser maior do que zero", False, False), MsgBoxStyle.Exclamation)
                 txtVALOR.Focus()
                 Return False
-            Case Produtos.ResultadoGravacaoProduto.TipoProdutoNaoInformado
+            Case Produtos.ResultadoGravacaoProduto.TipoProdutoNaoExiste
                 MsgBox(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " '" & DLLSessao.TraduzPalavra("Tipo", False, False) & "' " & DLLSessao.TraduzPalavra("corretamente", False, False).ToLower, MsgBoxStyle.Exclamation)
                 cboTIPO.Focus()
                 Return False

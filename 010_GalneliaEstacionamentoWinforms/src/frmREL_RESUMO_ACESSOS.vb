@@ -205,8 +205,8 @@ Public Class frmREL_RESUMO_ACESSOS
         dt.Columns.Add("descricao", GetType(String))
         ' The enum values are stored in a Byte column, and SelectedValue is passed unchanged as
         ' TipoCalculoTempoAcumulado.
-        dt.Rows.Add(Estacionamento.Relatorios.TipoCalculoTempoAcumulado.BatidasSequencia, DLLSessao.TraduzPalavra("Batidas em sequência"))
-        dt.Rows.Add(Estacionamento.Relatorios.TipoCalculoTempoAcumulado.PorSentido, DLLSessao.TraduzPalavra("De acordo com o sentido"))
+        dt.Rows.Add(Estacionamento.Relatorios.TipoCalculoTempoAcumulado.BatidasEmSequencia, DLLSessao.TraduzPalavra("Batidas em sequência"))
+        dt.Rows.Add(Estacionamento.Relatorios.TipoCalculoTempoAcumulado.DeAcordoComSentido, DLLSessao.TraduzPalavra("De acordo com o sentido"))
 
         With cboCALCULO_TEMPO_ACUMULADO
             .ValueMember = "id"

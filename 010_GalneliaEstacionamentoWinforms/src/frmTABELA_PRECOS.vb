@@ -125,7 +125,7 @@ Public Class frmTABELA_PRECOS
                 resultado = tp.ExcluirTabelaDePreco(CInt(LINHA.Cells(0).Value))
 
                 Select Case resultado
-                    Case ResultadoExclusaoTabelaDePreco.ErroUtilizacao
+                    Case ResultadoExclusaoTabelaDePreco.TarifaVinculada
                         MessageBox.Show(DLLSessao.TraduzPalavra("Não é possivel excluir o registros pois ela já está sendo utilizado.", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         ' Stops at the first table that is in use. Tables deleted earlier in the
                         ' loop stay deleted, and the grid is refreshed either way.

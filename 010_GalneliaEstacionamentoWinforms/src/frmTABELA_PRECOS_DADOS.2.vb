@@ -11,11 +11,11 @@ Partial Public Class frmTABELA_PRECOS_DADOS
         ' A new table is valid on all seven weekdays and on holidays until the user clears any of
         ' them.
         Me._diasSemanaMarcados.Add(DiaSemana.Domingo, True)
-        Me._diasSemanaMarcados.Add(DiaSemana.SegundaFeira, True)
-        Me._diasSemanaMarcados.Add(DiaSemana.TercaFeira, True)
-        Me._diasSemanaMarcados.Add(DiaSemana.QuartaFeira, True)
-        Me._diasSemanaMarcados.Add(DiaSemana.QuintaFeira, True)
-        Me._diasSemanaMarcados.Add(DiaSemana.SextaFeira, True)
+        Me._diasSemanaMarcados.Add(DiaSemana.Segunda, True)
+        Me._diasSemanaMarcados.Add(DiaSemana.Terca, True)
+        Me._diasSemanaMarcados.Add(DiaSemana.Quarta, True)
+        Me._diasSemanaMarcados.Add(DiaSemana.Quinta, True)
+        Me._diasSemanaMarcados.Add(DiaSemana.Sexta, True)
         Me._diasSemanaMarcados.Add(DiaSemana.Sabado, True)
         Me._diasSemanaMarcados.Add(DiaSemana.Feriado, True)
 
@@ -300,8 +300,8 @@ Partial Public Class frmTABELA_PRECOS_DADOS
         dtbBaseAr.Columns.Add("valor", GetType(TabelaPrecos.BasearEm))
         dtbBaseAr.Columns.Add("descricao", GetType(String))
 
-        dtbBaseAr.Rows.Add(TabelaPrecos.BasearEm.Personalizado, DLLSessao.TraduzPalavra(Galnelia.Comum.modPUBLICO.RetornaDescricaoValorEnum(TabelaPrecos.BasearEm.Personalizado)))
-        dtbBaseAr.Rows.Add(TabelaPrecos.BasearEm.Diario, DLLSessao.TraduzPalavra(Galnelia.Comum.modPUBLICO.RetornaDescricaoValorEnum(TabelaPrecos.BasearEm.Diario)))
+        dtbBaseAr.Rows.Add(TabelaPrecos.BasearEm.HoraPagamento, DLLSessao.TraduzPalavra(Galnelia.Comum.modPUBLICO.RetornaDescricaoValorEnum(TabelaPrecos.BasearEm.HoraPagamento)))
+        dtbBaseAr.Rows.Add(TabelaPrecos.BasearEm.HoraEntrada, DLLSessao.TraduzPalavra(Galnelia.Comum.modPUBLICO.RetornaDescricaoValorEnum(TabelaPrecos.BasearEm.HoraEntrada)))
 
         Me.cboBASEAR.DisplayMember = "descricao"
         Me.cboBASEAR.ValueMember = "valor"

@@ -69,15 +69,15 @@ Partial Public Class frmTABELA_PRECOS_DADOS
         btnCONCLUIR.Enabled = True
 
         Select Case retorno
-            Case Galnelia.Estacionamento.TabelaPrecos.ResultadoGravacaoTabelaDePreco.CaracteresInvalidos
+            Case Galnelia.Estacionamento.TabelaPrecos.ResultadoGravacaoTabelaDePreco.DescricaoCaracsInvalidos
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Descrição", False, False) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & vbCr & modPRINCIPAL.MsgCaracteresInvalidos, DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtDESCRICAO.Focus()
 
-            Case Galnelia.Estacionamento.TabelaPrecos.ResultadoGravacaoTabelaDePreco.JaExiste
+            Case Galnelia.Estacionamento.TabelaPrecos.ResultadoGravacaoTabelaDePreco.DescricaoJaExistente
                 MessageBox.Show(DLLSessao.TraduzPalavra("Já existe uma Tarifa cadastrado com esta Descrição", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtDESCRICAO.Focus()
 
-            Case Galnelia.Estacionamento.TabelaPrecos.ResultadoGravacaoTabelaDePreco.NaoPreencheu
+            Case Galnelia.Estacionamento.TabelaPrecos.ResultadoGravacaoTabelaDePreco.DescricaoVazio
                 MessageBox.Show(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " " & DLLSessao.TraduzPalavra("Descrição", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtDESCRICAO.Focus()
 
@@ -85,7 +85,7 @@ Partial Public Class frmTABELA_PRECOS_DADOS
                 MessageBox.Show(DLLSessao.TraduzPalavra("Registro não Encontrado", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Case Galnelia.Estacionamento.TabelaPrecos.ResultadoGravacaoTabelaDePreco.UsuarioNaoEncontrado
                 MessageBox.Show(DLLSessao.TraduzPalavra("Usuário não Encontrado", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Case Galnelia.Estacionamento.TabelaPrecos.ResultadoGravacaoTabelaDePreco.ModoVigenciaNaoMarcado
+            Case Galnelia.Estacionamento.TabelaPrecos.ResultadoGravacaoTabelaDePreco.DiasNaoSelecionados
                 MessageBox.Show(DLLSessao.TraduzPalavra("Informe ao menos um dia no campo vigência", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 pnlVIGENCIA.Visible = True
             Case Else
@@ -119,19 +119,19 @@ Partial Public Class frmTABELA_PRECOS_DADOS
                     dtITENS.Rows(linha)("estrutura") = stuTABELAITENS
 
                     Select Case retornoTABELAITENS
-                        Case ResultadoGravacaoItensTabelaPrecos.CaracteresInvalidosAté
+                        Case ResultadoGravacaoItensTabelaPrecos.AteCaracsInvalidos
                             MessageBox.Show(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Até", False, False) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & vbCr & modPRINCIPAL.MsgCaracteresInvalidos, DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             AvisoInconsistencia(linha, mskATE)
                             btnCONCLUIR.Enabled = True
                             Exit Sub
 
-                        Case ResultadoGravacaoItensTabelaPrecos.CaracteresInvalidosDe
+                        Case ResultadoGravacaoItensTabelaPrecos.DeCaracsInvalidos
                             MessageBox.Show(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("De", False, False) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & vbCr & modPRINCIPAL.MsgCaracteresInvalidos, DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             AvisoInconsistencia(linha, mskDE)
                             btnCONCLUIR.Enabled = True
                             Exit Sub
 
-                        Case ResultadoGravacaoItensTabelaPrecos.NaoPreencheuDe
+                        Case ResultadoGravacaoItensTabelaPrecos.DeVazio
                             MessageBox.Show(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " " & DLLSessao.TraduzPalavra("De", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             AvisoInconsistencia(linha, mskDE)
                             btnCONCLUIR.Enabled = True
@@ -151,7 +151,7 @@ Partial Public Class frmTABELA_PRECOS_DADOS
                 For Each id In m_listaIdFaixasExcluidos
                     Dim retornoExclusao = dllTABELAITENS.ExcluirItemTabela(id)
 
-                    If retornoExclusao = ResultadoExclusaoItensTabelaPrecos.ExisteUtilizacao Then
+                    If retornoExclusao = ResultadoExclusaoItensTabelaPrecos.TarifaFaixaVinculada Then
                         MessageBox.Show(DLLSessao.TraduzPalavra("Não é possivel excluir a faixa pois ela já está sendo utilizada.", False, False),
                                    DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         ' Exit Select leaves the whole Case Else. The remaining deletions, the

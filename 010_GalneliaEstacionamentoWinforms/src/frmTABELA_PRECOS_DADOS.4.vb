@@ -237,7 +237,7 @@ Partial Public Class frmTABELA_PRECOS_DADOS
         If (Me.dtITENS.Rows.Count = 2) Then
             Dim stuFaixaPrecoAcimaDe As TabelaPrecosItens.stuTABELAITENS = CType(Me.dtITENS.Rows(1)("estrutura"), TabelaPrecosItens.stuTABELAITENS)
             If (stuFaixaPrecoAcimaDe.Ate = "" And stuFaixaPrecoAcimaDe.Valor = 0) Then
-                stuFaixaPrecoAcimaDe.TipoValor = TabelaPrecosItens.TipoValorFaixa.ValorAdicional
+                stuFaixaPrecoAcimaDe.TipoValor = TabelaPrecosItens.TipoValorFaixa.Adicionado
                 Me.dtITENS.Rows(1)("estrutura") = stuFaixaPrecoAcimaDe
             End If
         End If
@@ -342,7 +342,7 @@ Partial Public Class frmTABELA_PRECOS_DADOS
             Me.dtITENS.Rows(i)("estrutura") = itemStruct
             Me.dtITENS.Rows(i)("periodo") = sb.ToString
 
-            If itemStruct.TipoValor = TabelaPrecosItens.TipoValorFaixa.ValorFixo Then
+            If itemStruct.TipoValor = TabelaPrecosItens.TipoValorFaixa.Exato Then
                 Me.dtITENS.Rows(i)("tipo_valor") = "="
             Else
                 Me.dtITENS.Rows(i)("tipo_valor") = "+"

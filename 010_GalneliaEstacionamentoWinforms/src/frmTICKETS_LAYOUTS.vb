@@ -333,13 +333,13 @@ Public Class frmTICKETS_LAYOUTS
         realTicket = New Tickets(DLLSessao, False)
 
         ' Gerencia tickets preview with the last internal ticket. Every other type uses the last
-        ' single (avulso) ticket.
+        ' concluded ticket.
         If (tipoTicket = TicketsLayouts.TipoTicket.Gerencia) Then
             m_dadosUltimoTicket = realTicket.RetornarDadosUltimoTicket(Tickets.TipoEstadoTicket.Interna)
             Exit Sub
         End If
 
-        m_dadosUltimoTicket = realTicket.RetornarDadosUltimoTicket(Tickets.TipoEstadoTicket.Avulso)
+        m_dadosUltimoTicket = realTicket.RetornarDadosUltimoTicket(Tickets.TipoEstadoTicket.Concluido)
 
     End Sub
 
@@ -481,7 +481,7 @@ Public Class frmTICKETS_LAYOUTS
             cboTIPO_ALINHAMENTO.SelectedValue = CType(Convert.ToByte(dgvITENS.CurrentRow.Cells("alinhamento").Value), Estacionamento.TicketsLayouts.TipoAlinhamento)
             txtFORMATO.Text = Convert.ToString(dgvITENS.CurrentRow.Cells("formato").Value)
 
-            If (Convert.ToInt16(dgvITENS.CurrentRow.Cells("tipo_campo").Value) = Estacionamento.TicketsLayouts.TipoCampo.ImagemTicket) Then
+            If (Convert.ToInt16(dgvITENS.CurrentRow.Cells("tipo_campo").Value) = Estacionamento.TicketsLayouts.TipoCampo.GeralImagem) Then
                 If (Not IsDBNull(dgvITENS.CurrentRow.Cells("dados").Value)) Then
                     Dim buffer() As Byte = dgvITENS.CurrentRow.Cells("dados").Value
                     Dim ms As New System.IO.MemoryStream(buffer)
@@ -641,12 +641,12 @@ Public Class frmTICKETS_LAYOUTS
 
     Private Sub ExibirCamposPropriedadesImagemTicket()
 
-        If (BuscarTipoCampoItemSelecionado() = Estacionamento.TicketsLayouts.TipoCampo.ImagemTicket) Then
+        If (BuscarTipoCampoItemSelecionado() = Estacionamento.TicketsLayouts.TipoCampo.GeralImagem) Then
             pnlCampos.Visible = False
             pnlImagem.Visible = True
             cboTIPO_ALINHAMENTO.Enabled = False
             ' Image items are always centred, and the user cannot change their alignment.
-            cboTIPO_ALINHAMENTO.SelectedValue = Estacionamento.TicketsLayouts.TipoAlinhamento.centro
+            cboTIPO_ALINHAMENTO.SelectedValue = Estacionamento.TicketsLayouts.TipoAlinhamento.Centralizado
         Else
             pnlImagem.Visible = False
             pnlCampos.Visible = True
@@ -683,7 +683,7 @@ Public Class frmTICKETS_LAYOUTS
             itemLayout.Formato = txtFORMATO.Text
         End If
 
-        If (itemLayout.TipoCampo = Estacionamento.TicketsLayouts.TipoCampo.ImagemTicket) Then
+        If (itemLayout.TipoCampo = Estacionamento.TicketsLayouts.TipoCampo.GeralImagem) Then
             If Not picIMAGEM_TICKET.Image Is Nothing Then
                 Dim ms As New System.IO.MemoryStream
                 ' The image is stored as BMP bytes in Dados. CarregarConfiguracoesLinhaSelecionada
@@ -750,7 +750,7 @@ Public Class frmTICKETS_LAYOUTS
         tipoTicketSelecionado = BuscarTipoTicketSelecionado()
         tipoCampoSelecionado = BuscarTipoCampoItemSelecionado()
 
-        If (tipoCampoSelecionado = TicketsLayouts.TipoCampo.ImagemTicket) Then
+        If (tipoCampoSelecionado = TicketsLayouts.TipoCampo.GeralImagem) Then
 
             Dim larguraImagem As Integer
 
@@ -763,12 +763,12 @@ Public Class frmTICKETS_LAYOUTS
 
             resultadoConsistirImagemTicket = m_ticketsLayouts.ConsistirDadosItemImagem(tipoTicketSelecionado, tipoCampoSelecionado, larguraImagem)
 
-            If (resultadoConsistirImagemTicket = TicketsLayouts.ResultadoConsistirDadosItemImagem.LarguraExcedeLimite) Then
+            If (resultadoConsistirImagemTicket = TicketsLayouts.ResultadoConsistirDadosItemImagem.LarguraInvalida) Then
                 MsgBox(DLLSessao.TraduzPalavra("A largura da imagem excede o limite permitido", False, False), MsgBoxStyle.Exclamation)
                 Return False
             End If
 
-            If (resultadoConsistirImagemTicket = TicketsLayouts.ResultadoConsistirDadosItemImagem.FormatoInvalido) Then
+            If (resultadoConsistirImagemTicket = TicketsLayouts.ResultadoConsistirDadosItemImagem.ArquivoInvalido) Then
                 MsgBox(DLLSessao.TraduzPalavra("Formato de arquivo inválido", False, False), MsgBoxStyle.Exclamation)
                 Return False
             End If
@@ -787,7 +787,7 @@ Public Class frmTICKETS_LAYOUTS
             Return False
         End If
 
-        If (resultadoConsistirItemTicket = TicketsLayouts.ResultadoConsistenciaItemTicket.TamanhoExcedeLimite) Then
+        If (resultadoConsistirItemTicket = TicketsLayouts.ResultadoConsistenciaItemTicket.TamanhoMaiorQuePermitido) Then
             MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Tamanho", False, False) & "' " & DLLSessao.TraduzPalavra("deve ser menor ou igual à", False, False) & " " & m_ticketsLayouts.BuscarTamanhoLinha(tipoTicketSelecionado).ToString(), MsgBoxStyle.Exclamation)
             txtTAMANHO.Focus()
             Return False
@@ -799,7 +799,7 @@ Public Class frmTICKETS_LAYOUTS
             Return False
         End If
 
-        If (resultadoConsistirItemTicket = TicketsLayouts.ResultadoConsistenciaItemTicket.FormatoComCaractesInvalidos) Then
+        If (resultadoConsistirItemTicket = TicketsLayouts.ResultadoConsistenciaItemTicket.FormatoCaracteresInvalidos) Then
             MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Formato", False, False) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & vbCr & MsgCaracteresInvalidos(), MsgBoxStyle.Exclamation)
             txtFORMATO.Focus()
             Return False
@@ -836,7 +836,7 @@ Public Class frmTICKETS_LAYOUTS
 
     Private Function BuscarTipoTicketUnico(tipoCampoSelecionado As Estacionamento.TicketsLayouts.TipoCampo) As Boolean
 
-        Return (tipoCampoSelecionado = TicketsLayouts.TipoCampo.ImagemTicket OrElse tipoCampoSelecionado = TicketsLayouts.TipoCampo.QuantidadeTicket)
+        Return (tipoCampoSelecionado = TicketsLayouts.TipoCampo.GeralImagem OrElse tipoCampoSelecionado = TicketsLayouts.TipoCampo.QuantidadeTicket)
 
     End Function
 

@@ -175,34 +175,34 @@ Public Class frmTIPOSVEICULOS
                 retorno = Obj.ExcluirTipoVeiculo(linha.Cells(0).Value)
 
                 Select Case retorno
-                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.HaPrecos
+                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.RegistrosEmTabelasPrecos
                         If Comum.modPUBLICO.ESPECIAL_MODO_BILHETERIA = True Then
                             MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este", False, False) & " " & DLLSessao.TraduzPalavra("tipo de ingresso", False, False).ToLower & ", " & DLLSessao.TraduzPalavra("pois há registros em", False, False) & " " & DLLSessao.TraduzPalavra("tabelas de preços", False, False) & " " & DLLSessao.TraduzPalavra("ligados à ele", False, False), MsgBoxStyle.Exclamation)
                         Else
                             MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este", False, False) & " " & DLLSessao.TraduzPalavra("tipo de veículo", False, False).ToLower & ", " & DLLSessao.TraduzPalavra("pois há registros em", False, False) & " " & DLLSessao.TraduzPalavra("tabelas de preços", False, False) & " " & DLLSessao.TraduzPalavra("ligados à ele", False, False), MsgBoxStyle.Exclamation)
                         End If
                         Exit For
-                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.HaVeiculos
+                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.RegistrosEmVeiculos
                         If Comum.modPUBLICO.ESPECIAL_MODO_BILHETERIA = True Then
                             MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este", False, False) & " " & DLLSessao.TraduzPalavra("tipo de ingresso", False, False).ToLower & ", " & DLLSessao.TraduzPalavra("pois há registros em", False, False) & " " & DLLSessao.TraduzPalavra("veículos", False, False) & " " & DLLSessao.TraduzPalavra("ligados à ele", False, False), MsgBoxStyle.Exclamation)
                         Else
                             MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este", False, False) & " " & DLLSessao.TraduzPalavra("tipo de veículo", False, False).ToLower & ", " & DLLSessao.TraduzPalavra("pois há registros em", False, False) & " " & DLLSessao.TraduzPalavra("veículos", False, False) & " " & DLLSessao.TraduzPalavra("ligados à ele", False, False), MsgBoxStyle.Exclamation)
                         End If
                         Exit For
-                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.NaoEncontrado
+                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.RegistroNaoEncontrado
                         MsgBox("Registro não encontrado", MsgBoxStyle.Exclamation)
                         Exit For
                     Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.UsuarioNaoEncontrado
                         MsgBox("Usuário não encontrado", MsgBoxStyle.Exclamation)
                         Exit For
-                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.HaEquipamentos
+                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.RegistrosEmEquipamentos
                         If Comum.modPUBLICO.ESPECIAL_MODO_BILHETERIA = True Then
                             MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este", False, False) & " " & DLLSessao.TraduzPalavra("tipo de ingresso", False, False).ToLower & ", " & DLLSessao.TraduzPalavra("pois há registros em", False, False) & " " & DLLSessao.TraduzPalavra("equipamentos", False, False) & " " & DLLSessao.TraduzPalavra("ligados à ele", False, False), MsgBoxStyle.Exclamation)
                         Else
                             MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este", False, False) & " " & DLLSessao.TraduzPalavra("tipo de veículo", False, False).ToLower & ", " & DLLSessao.TraduzPalavra("pois há registros em", False, False) & " " & DLLSessao.TraduzPalavra("equipamentos", False, False) & " " & DLLSessao.TraduzPalavra("ligados à ele", False, False), MsgBoxStyle.Exclamation)
                         End If
                         Exit For
-                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.HaTickets
+                    Case TiposVeiculos.ResultadoExclusaoTipoVeiculo.RegistrosEmTickets
                         If Comum.modPUBLICO.ESPECIAL_MODO_BILHETERIA = True Then
                             MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este", False, False) & " " & DLLSessao.TraduzPalavra("tipo de ingresso", False, False).ToLower & ", " & DLLSessao.TraduzPalavra("pois há registros em", False, False) & " " & DLLSessao.TraduzPalavra("tickets", False, False) & " " & DLLSessao.TraduzPalavra("ligados à ele", False, False), MsgBoxStyle.Exclamation)
                         Else

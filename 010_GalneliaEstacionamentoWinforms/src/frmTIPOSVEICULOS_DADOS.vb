@@ -95,17 +95,17 @@ Public Class frmTIPOSVEICULOS_DADOS
         End If
 
         Select Case resultadoGravacao
-            Case Estacionamento.TiposVeiculos.ResultadoGravacaoTipoVeiculo.CaracteresInvalidos
+            Case Estacionamento.TiposVeiculos.ResultadoGravacaoTipoVeiculo.DescricaoCaracteresInvalidos
                 MessageBox.Show("O campo 'Descrição' contém caracteres inválidos " & Chr(13) & modPRINCIPAL.MsgCaracteresInvalidos, DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txtDESCRICAO.Focus()
-            Case Estacionamento.TiposVeiculos.ResultadoGravacaoTipoVeiculo.Existente
+            Case Estacionamento.TiposVeiculos.ResultadoGravacaoTipoVeiculo.DescricaoJaExiste
                 If Comum.modPUBLICO.ESPECIAL_MODO_BILHETERIA Then
                     MessageBox.Show("Já existe um tipo de ingresso cadastrado com esta descrição", DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Else
                     MessageBox.Show("Já existe um tipo de veículo cadastrado com esta descrição", DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
                 txtDESCRICAO.Focus()
-            Case Estacionamento.TiposVeiculos.ResultadoGravacaoTipoVeiculo.CampoObrigatorioNaoPreenchido
+            Case Estacionamento.TiposVeiculos.ResultadoGravacaoTipoVeiculo.DescricaoVazia
                 MessageBox.Show("Preencha o campo descrição", DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txtDESCRICAO.Focus()
             Case Estacionamento.TiposVeiculos.ResultadoGravacaoTipoVeiculo.RegistroNaoEncontrado

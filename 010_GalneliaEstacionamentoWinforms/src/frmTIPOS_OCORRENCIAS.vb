@@ -115,11 +115,11 @@ Public Class frmTIPOS_OCORRENCIAS
             ' Continue For, so the first refusal ends the loop and later rows are not attempted.
             For Each row As DataGridViewRow In dgvGRADE.SelectedRows
                 Select Case tiposOcorrencia.ExcluirTipoOcorrencia(row.Cells("id").Value)
-                    Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoExclusaoTipoOcorrencia.ExistemOcorrenciasComEsteTipo
+                    Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoExclusaoTipoOcorrencia.RegistrosEmOcorrencias
                         MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este") & " '" & DLLSessao.TraduzPalavra("Tipo de Ocorrência") &
                                "' " & DLLSessao.TraduzPalavra("pois existem") & " '" & DLLSessao.TraduzPalavra("Ocorrências") & "' " & DLLSessao.TraduzPalavra("cadastradas com ele"), MsgBoxStyle.Exclamation)
 
-                    Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoExclusaoTipoOcorrencia.NaoEncontrado
+                    Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoExclusaoTipoOcorrencia.RegistroNaoEncontrado
                         MsgBox(DLLSessao.TraduzPalavra("Registro não encontrado"), MsgBoxStyle.Exclamation)
 
                     Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoExclusaoTipoOcorrencia.UsuarioNaoEncontrado

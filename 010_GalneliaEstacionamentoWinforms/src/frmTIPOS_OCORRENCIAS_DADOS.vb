@@ -103,20 +103,20 @@ Public Class frmTIPOS_OCORRENCIAS_DADOS
 
         Select Case Res
 
-            Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoGravacaoTipoOcorrencia.caracteresInvalidos
+            Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoGravacaoTipoOcorrencia.DescricaoCaracteresInvalidos
                 Call MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Descrição", False, False) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & vbCr & MsgCaracteresInvalidos(), MsgBoxStyle.Exclamation)
                 txtDESCRICAO.Focus()
 
-            Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoGravacaoTipoOcorrencia.descricaoJaCadastrada
+            Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoGravacaoTipoOcorrencia.DescricaoJaExiste
                 Call MsgBox(DLLSessao.TraduzPalavra("Já existe um", False, False) & " '" & DLLSessao.TraduzPalavra("Tipo de Ocorrência", False, False) & "' " & DLLSessao.TraduzPalavra("cadastrado com esta descrição", False, False), MsgBoxStyle.Exclamation)
                 txtDESCRICAO.Focus()
 
-            Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoGravacaoTipoOcorrencia.faltaDescricao
+            Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoGravacaoTipoOcorrencia.DescricaoVazia
                 Call MsgBox(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " " & DLLSessao.TraduzPalavra("Descrição", False, False), MsgBoxStyle.Exclamation)
                 txtDESCRICAO.Focus()
 
             ' On not-found results the form stays open and nothing is saved.
-            Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoGravacaoTipoOcorrencia.naoEncontrado
+            Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoGravacaoTipoOcorrencia.RegistroNaoEncontrado
                 Call MsgBox(DLLSessao.TraduzPalavra("Registro não encontrado", False, False), MsgBoxStyle.Exclamation)
 
             Case Galnelia.Estacionamento.TiposOcorrencias.ResultadoGravacaoTipoOcorrencia.usuarioNaoEncontrado

@@ -102,13 +102,13 @@ Public Class frmTIPOS_PRODUTOS
                 ' listed here pass on silently to the next row.
                 For Each r As DataGridViewRow In dgvGRADE.SelectedRows
                     Select Case tiposProdutos.ExcluirTipoProduto(CInt(r.Cells("id").Value))
-                        Case Estacionamento.TiposProdutos.ResultadoExclusaoTipoProduto.VINCULO_EXISTENTE
+                        Case Estacionamento.TiposProdutos.ResultadoExclusaoTipoProduto.RegistrosEmProdutos
                             MsgBox(DLLSessao.TraduzPalavra("Não é possível excluir este", False, False) & " '" & DLLSessao.TraduzPalavra("Tipo de Produto", False, False) & "' " & DLLSessao.TraduzPalavra("pois existem", False, False) & " '" & DLLSessao.TraduzPalavra("Produtos", False, False) & "' " & DLLSessao.TraduzPalavra("cadastrados nele", False, False), MsgBoxStyle.Exclamation)
                             Exit For
-                        Case Estacionamento.TiposProdutos.ResultadoExclusaoTipoProduto.RESGISTRO_NAO_ENCONTRADO
+                        Case Estacionamento.TiposProdutos.ResultadoExclusaoTipoProduto.RegistroNaoEncontrado
                             MsgBox(DLLSessao.TraduzPalavra("Registro não encontrado", False, False), MsgBoxStyle.Exclamation)
                             Exit For
-                        Case Estacionamento.TiposProdutos.ResultadoExclusaoTipoProduto.USUARIO_NAO_ENCONTRADO
+                        Case Estacionamento.TiposProdutos.ResultadoExclusaoTipoProduto.UsuarioNaoEncontrado
                             MsgBox(DLLSessao.TraduzPalavra("Usuário não encontrado", False, False), MsgBoxStyle.Exclamation)
                             Exit For
 

@@ -91,15 +91,15 @@ Public Class frmTIPOS_PRODUTOS_DADOS
 
 		Select Case xRetorno
 
-			Case Estacionamento.TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoInvalida
+			Case Estacionamento.TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoCaracteresInvalidos
 				MsgBox(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Descrição", False, False) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & vbCr & MsgCaracteresInvalidos(), MsgBoxStyle.Exclamation)
 				txtDESCRICAO.Focus()
 
-			Case Estacionamento.TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoJaCadastrada
+			Case Estacionamento.TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoJaExiste
 				MsgBox(DLLSessao.TraduzPalavra("Já existe um", False, False) & " '" & DLLSessao.TraduzPalavra("Tipo de Produto", False, False) & "' " & DLLSessao.TraduzPalavra("cadastrado com esta descrição", False, False), MsgBoxStyle.Exclamation)
 				txtDESCRICAO.Focus()
 
-			Case Estacionamento.TiposProdutos.ResultadoGravacaoTipoProduto.CamposObrigatorios
+			Case Estacionamento.TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoVazia
 				MsgBox(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " " & DLLSessao.TraduzPalavra("Descrição", False, False), MsgBoxStyle.Exclamation)
 				txtDESCRICAO.Focus()
 
@@ -111,7 +111,7 @@ Public Class frmTIPOS_PRODUTOS_DADOS
 
 			' Only a successful save refreshes the list and closes; every other outcome keeps the
 			' dialog open for correction.
-			Case Estacionamento.TiposProdutos.ResultadoGravacaoTipoProduto.SemErros
+			Case Estacionamento.TiposProdutos.ResultadoGravacaoTipoProduto.OK
 				frmTIPOS_PRODUTOS.AtualizaGrade()
 				Close()
 

@@ -60,4 +60,8 @@ Partial Class frmUSUARIOS_DADOS
     Friend WithEvents lnkRESTRI_EQUIPAMENTOS As System.Windows.Forms.LinkLabel
     Friend WithEvents chkBloquearEstado As System.Windows.Forms.CheckBox
     Friend WithEvents chkBLOQUEAR_PRINCIPAL As System.Windows.Forms.CheckBox
+    ' The PDV permissions (permissao_pdv, permissao_pdv_pedido) have no place on this screen's
+    ' layout; they are kept here so a user's stored values are read and written back unchanged.
+    Friend WithEvents rdbPdvPerm As New System.Windows.Forms.RadioButton
+    Friend WithEvents rdbPdvComandaSim As New System.Windows.Forms.RadioButton
 End Class

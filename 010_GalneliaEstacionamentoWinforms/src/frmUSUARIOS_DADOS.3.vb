@@ -35,6 +35,8 @@ Partial Public Class frmUSUARIOS_DADOS
 
             chkBloquearEstado.Checked = xDADOS.BloquearEstadoPessoas
             chkBLOQUEAR_PRINCIPAL.Checked = xDADOS.BloquearPrincipal
+            rdbPdvPerm.Checked = xDADOS.PermissaoPdv
+            rdbPdvComandaSim.Checked = xDADOS.PermissaoPdvPedido
             ' A zero account leaves the checkbox unchecked and keeps the first account that
             ' Ajusta_Tela selected.
             If xDADOS.ContaCorrente <> 0 Then

@@ -116,6 +116,8 @@ Public MustInherit Class clsBANCO
             dado = ConverteValor(dado, v.Tipo.Value)
         ElseIf dado Is Nothing Then
             dado = DBNull.Value
+        ElseIf TypeOf dado Is [Enum] Then
+            dado = Convert.ToInt32(dado)
         End If
         If TypeOf dado Is Date Then dado = Date.SpecifyKind(CDate(dado), DateTimeKind.Unspecified)
         par.Value = dado

@@ -1,7 +1,8 @@
 ' Stands in for the server that keeps the ControliD terminals connected online (GerenciadorControliD);
-' ControliD itself is the project's own class in Galnelia.Comum. No terminal is attached here: it
-' answers as present and idle (commands succeed, nothing is kept on the device, no record is
-' pending); the online events never fire.
+' ControliD itself is the project's own class in Galnelia.Comum. Sending people and collecting the
+' stored records go to the terminal through ControliD (HTTP), the records kept per equipment until
+' ApagarListaDadosOffline. Everything else answers as present and idle (commands succeed, nothing
+' is kept on the device); the online events never fire.
 
 Public Class GerenciadorControliD
 
@@ -11,17 +12,20 @@ Public Class GerenciadorControliD
     Public Event RegistroOffline(dadosEquipamento As stuEQUIPAMENTO)
     Public Event RegistroOnline(dadosEquipamento As stuEQUIPAMENTO, dadosAcesso As ControliD.DadosAcessoOnline)
 
-    Private ReadOnly _dadosOffline As New List(Of stuDADOSOFFLINE)
+    Private ReadOnly _sessao As Sessao
+    Private ReadOnly _dadosOffline As New Dictionary(Of Integer, List(Of stuDADOSOFFLINE))
 
     Public Sub New(sessao As Sessao)
+        _sessao = sessao
     End Sub
 
     Public Function RetornarListaDadosOffline(equipamentoId As Integer) As List(Of stuDADOSOFFLINE)
-        Return _dadosOffline
+        Dim lista As List(Of stuDADOSOFFLINE) = Nothing
+        Return If(_dadosOffline.TryGetValue(equipamentoId, lista), lista, New List(Of stuDADOSOFFLINE))
     End Function
 
     Public Sub ApagarListaDadosOffline(equipamentoId As Integer)
-        _dadosOffline.Clear()
+        _dadosOffline.Remove(equipamentoId)
     End Sub
 
     Public Function EnviarDataHora(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
@@ -29,11 +33,14 @@ Public Class GerenciadorControliD
     End Function
 
     Public Function EnviarPessoas(dadosEquipamento As stuEQUIPAMENTO, somenteSemDigital As Boolean, ignorarBloqueados As Boolean, enviarInadimplentesBloqueado As Boolean) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).EnviarPessoas(dadosEquipamento, somenteSemDigital, ignorarBloqueados, enviarInadimplentesBloqueado)
     End Function
 
     Public Function ReceberRegistrosOffline(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Dim terminal As New ControliD(_sessao)
+        Dim resposta = terminal.RecebeRegistrosOffline(dadosEquipamento)
+        If Not resposta.ErroComunicacao Then _dadosOffline(dadosEquipamento.ID) = terminal.RetornaListaDadosOffline()
+        Return resposta
     End Function
 
     Public Function EnviarConfiguracoes(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE

@@ -51,14 +51,17 @@ Public Class InnerNativo
 
     ''' <summary>Template biométrico de tamanho variável a incluir num usuário do Inner.</summary>
     Public Class IncluirUsuarioBiometricoVariavel
-        Public Property Template As Byte()
+        Public Property Matricula As String
+        Public Property Template1 As Byte()
+        Public Property Template2 As Byte()
 
+        ''' <summary>Os dois templates (dois dedos, ou o mesmo duas vezes) em sequência.</summary>
         Public Function RetornarBytesLC() As Byte()
-            Return If(Template, New Byte() {})
+            Return If(Template1, New Byte() {}).Concat(If(Template2, New Byte() {})).ToArray()
         End Function
 
         Public Function RetornarBytesNitgen() As Byte()
-            Return If(Template, New Byte() {})
+            Return RetornarBytesLC()
         End Function
     End Class
 

@@ -38,12 +38,8 @@ Public Class Vetronic
     End Function
 
     ''' <summary>Junta as capturas de uma digital num só template (concatenação).</summary>
-    Public Function UnirTemplates(primeiro As Byte(), outros As List(Of Byte())) As Byte()
-        Dim resultado As New List(Of Byte)(primeiro)
-        For Each t In outros
-            resultado.AddRange(t)
-        Next
-        Return resultado.ToArray
+    Public Function UnirTemplates(primeiro As Byte(), segundo As Byte()) As Byte()
+        Return If(primeiro, New Byte() {}).Concat(If(segundo, New Byte() {})).ToArray()
     End Function
 
     Public Event Mensagem(texto As String)

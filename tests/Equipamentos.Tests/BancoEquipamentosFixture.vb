@@ -14,7 +14,7 @@ Public Class BancoEquipamentosFixture
     Public ReadOnly CaminhoApp As String
     Public ReadOnly Sessao As Sessao
 
-    Private Shared ReadOnly PastaScripts As String = "/work/main/013_ConfiguradorBancoDeDados/src/scripts/Oracle"
+    Private Shared ReadOnly PastaScripts As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "013_ConfiguradorBancoDeDados", "src", "scripts", "Oracle")
 
     Private Shared Function DadosConexao() As ConexaoBancoDeDados.stuCONFIG_BANCO
         Return New ConexaoBancoDeDados.stuCONFIG_BANCO With {

@@ -56,9 +56,16 @@ Public Class BancoEstacaoFixture
         Sessao.InserirValoresIniciais()
         Sessao.DadosUsuario = New Usuarios.stuUSUARIOS With {.ID = 1, .Nome = "system"}
 
-        ' A station and a vehicle type, as the main program registers them.
+        ' A station of an installed base (the unregistered system may register none: Estacoes.Checa_Dados)
+        ' and a vehicle type, as the main program registers it.
+        Dim db = modPUBLICO.Cria_Database(Sessao)
+        db.Inicia_Insert("estacoes")
+        db.Insere_Campo("nome", "Caixa 1", Galnelia.DBA.TiposCampos.Texto)
+        For Each opcao In {"permite_entrada", "permite_saida", "controla_caixa"}
+            db.Insere_Campo(opcao, True, Galnelia.DBA.TiposCampos.Booleano)
+        Next
+        db.Atualiza()
         Dim estacoes As New Estacoes(Sessao)
-        estacoes.IncluirEstacao(New Estacoes.stuESTACAO With {.Nome = "Caixa 1", .PermiteEntrada = True, .PermiteSaida = True, .ControlaCaixa = True})
         estacoes.LocalizarEstacao(estacoes.RetornaID("Caixa 1"), DadosEstacao)
         Dim tipos As New TiposVeiculos(Sessao)
         tipos.IncluirTipoVeiculo(New TiposVeiculos.stuTIPO_VEICULO With {.Descricao = "Carro de teste", .Ordem = 99})

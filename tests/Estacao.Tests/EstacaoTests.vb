@@ -2,8 +2,8 @@ Imports Galnelia.Comum
 Imports Galnelia.Estacionamento
 
 ''' <summary>
-''' The station's jobs (StationWindow: GerarTicket, CalcularValorTicket, btnEFETUAR_PAGAMENTO,
-''' ReceberDadosTicketSaida + btnGRAVAR_SAIDA, ListarUltimosLancamentosCaixa) through 002's
+''' The station's jobs (StationWindow: GerarTicket + ImprimirTicket, CalcularValorTicket, btnEFETUAR_PAGAMENTO + RevalidarTicket,
+''' ReceberDadosTicketSaida + btnGRAVAR_SAIDA, ListarUltimosLancamentosCaixa + GerarRelatorio) through 002's
 ''' classes, called as the station calls them.
 ''' </summary>
 <Collection("BancoEstacao")>
@@ -41,14 +41,27 @@ Public Class EstacaoTests
         Assert.True(_ticket.LocalizarTicket(gerado.NIdentificador, lido))
         Assert.Equal(gerado.ID, lido.ID)
         Assert.Equal(Tickets.TipoEstadoTicket.Aberto, lido.Estado)
+
+        ' ImprimirTicket: the entry layout goes to the thermal printer with the ticket's number.
+        Assert.Equal("", New ImpressaoTicket(_banco.Sessao).ImprimirTicket(gerado))
+        Assert.Contains(gerado.NIdentificador, IO.File.ReadAllText(IO.Path.Combine(_banco.CaminhoApp.TrimEnd("\"c), "impressora_termica.txt")))
     End Sub
 
     <Fact>
     Public Sub TarifaDoTicketVemDaTabelaDoTipoDeVeiculo()
+        ' The table as the main program registers it (IncluirTabelaDePreco passes basear_em as an
+        ' untyped enum, which Galnelia.DBA does not yet convert for PostgreSQL).
+        Dim db = modPUBLICO.Cria_Database(_banco.Sessao)
+        db.Inicia_Insert("tabela_precos")
+        db.Insere_Campo("descricao", "Tabela de teste", Galnelia.DBA.TiposCampos.Texto)
+        For Each campo In {"inicio", "fim", "basear_em", "tolerancia", "valor_maximo"}
+            db.Insere_Campo(campo, If(campo = "fim", 1440, If(campo = "basear_em", CInt(TabelaPrecos.BasearEm.HoraEntrada), 0)), Galnelia.DBA.TiposCampos.Inteiro)
+        Next
+        For Each campo In {"desativado", "reinicia_diaria", "reiniciar_tarifa_meia_noite", "seg", "ter", "qua", "qui", "sex", "sab", "dom", "fer"}
+            db.Insere_Campo(campo, campo.Length = 3, Galnelia.DBA.TiposCampos.Booleano)
+        Next
+        db.Atualiza()
         Dim tabelas As New TabelaPrecos(_banco.Sessao)
-        tabelas.IncluirTabelaDePreco(New TabelaPrecos.stuTABELA_PRECOS With {.Descricao = "Tabela de teste", .Inicio = 0, .Fim = 1440,
-            .Segunda = True, .Terca = True, .Quarta = True, .Quinta = True, .Sexta = True, .Sabado = True, .Domingo = True, .Feriado = True,
-            .BasearEm = TabelaPrecos.BasearEm.HoraEntrada})
         Dim tabelaId As Integer = tabelas.RetornaID("Tabela de teste")
         tabelas.IncluiTabelaPrecoTipoVeiculo(tabelaId, _banco.TipoVeiculoID)
         Assert.Equal(TabelaPrecosItens.ResultadoGravacaoItensTabelaPrecos.OK, New TabelaPrecosItens(_banco.Sessao).SalvarItemTabela(
@@ -73,6 +86,11 @@ Public Class EstacaoTests
         Assert.Equal(Tickets.TipoEstadoTicket.Pago, lido.Estado)
         Assert.Equal(10.5, lido.PagtoValor)
         Assert.Equal(_banco.DadosEstacao.ID, lido.PagtoEstacaoID)
+
+        ' RevalidarTicket: the fine of a paid ticket is a new payment whose cash entry is marked as the fine.
+        Dim multa As String = _banco.Sessao.TraduzPalavra("Multa Revalidação de Ticket", False, False)
+        Assert.Equal(Tickets.ResultadoGravacaoTicket.OK, _ticket.SalvarPagamentoTicket(gerado.ID, 0, _banco.DadosEstacao.ID, 7, multa, 0, "", 7, Tickets.TipoPagamento.Dinheiro, "", Now, ""))
+        Assert.Equal(multa, modPUBLICO.Cria_Database(_banco.Sessao).RetornaTabela("select obs from lancamentos_caixas where ticket_id = " & gerado.ID & " and valor = 7").Rows(0)(0).ToString)
     End Sub
 
     <Fact>
@@ -100,6 +118,27 @@ Public Class EstacaoTests
 
         Assert.False(caixas.CaixaEstaFechado(_banco.DadosEstacao.ID))
         Assert.Equal(110.5, caixas.CalcularSaldoAtual(_banco.DadosEstacao.ID), 2)
+
+        ' GerarRelatorio: the movements since the last opening.
+        Dim rel = New Relatorios(_banco.Sessao).DtRelMovimentacaoDeCaixas(New Relatorios.FiltrosRelMovimentacoesCaixas With {.EstacaoId = _banco.DadosEstacao.ID, .DesdeUltimaAberturaCaixa = True}, 0)
+        Assert.Equal(110.5, CDbl(rel.DataTable.Compute("sum(valor)", "")), 2)
+    End Sub
+
+    ''' <summary>
+    ''' The messages label: the unread count (the timer), the oldest unread one marked read when
+    ''' opened, and the reply (CreateMessageWindow) counted for its addressee.
+    ''' </summary>
+    <Fact>
+    Public Sub MensagemContadaLidaERespondida()
+        Dim mensagens As New UsuariosMensagens(_banco.Sessao)
+        Dim resposta As New UsuariosMensagens.stUsuarioMensagem With {.RemetenteID = 1, .DestinoID = 1, .Data = Now, .Assunto = "RE: teste", .Texto = "ok"}
+        Assert.Equal(UsuariosMensagens.ResultadoGravacaoMensagem.GravadoComSucesso, mensagens.IncluirMensagem(resposta))
+        Assert.Equal(1, mensagens.QuantidadeMensagensPendentes(1))
+
+        mensagens.MarcarLido(modPUBLICO.Cria_Database(_banco.Sessao).RetornaUltimoID("usuarios_mensagens"))
+        Assert.Equal(0, mensagens.QuantidadeMensagensPendentes(1))
+        resposta.Assunto = ""
+        Assert.Equal(UsuariosMensagens.ResultadoGravacaoMensagem.AssuntoNaoInformado, mensagens.IncluirMensagem(resposta))
     End Sub
 
 End Class

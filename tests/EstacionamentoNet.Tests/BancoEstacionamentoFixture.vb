@@ -33,6 +33,9 @@ Public Class BancoEstacionamentoFixture
     End Function
 
     Public Sub New()
+        ' The program reads and writes dates as dd/MM/yyyy (Brazilian Portuguese).
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("pt-BR")
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.DefaultThreadCurrentCulture
         ApagaBanco()
         CriouBanco = ExecutaScripts(frmEXEC_SCRIPT.TAcao.CriarBanco)
     End Sub
@@ -57,4 +60,13 @@ Public Class BancoEstacionamentoFixture
         ApagaBanco()
     End Sub
 
+End Class
+
+''' <summary>
+''' Every test class of this project: they share the one database and the program's single
+''' session (modPRINCIPAL.DLLSessao), so they run one after the other.
+''' </summary>
+<CollectionDefinition("BancoEstacionamento")>
+Public Class ColecaoBancoEstacionamento
+    Implements ICollectionFixture(Of BancoEstacionamentoFixture)
 End Class

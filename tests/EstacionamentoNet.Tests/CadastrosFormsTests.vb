@@ -3,45 +3,16 @@ Imports ConfiguradorBancoDeDados
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
-''' <summary>
-''' Creates galnelia_formsa_test as the configurator does and drops it at the end; its own name,
-''' so it runs beside the other fixtures of this project.
-''' </summary>
-Public Class BancoCadastrosFormsFixture
-    Implements IDisposable
+''' <summary>The registration screens of group A (issue 11), each job through the form's own buttons.</summary>
+<Collection("BancoEstacionamento")>
+Public Class CadastrosFormsTests
 
-    Public Const NomeBanco As String = "galnelia_formsa_test"
-    Public ReadOnly CriouBanco As Boolean
-
-    Public Sub New()
-        Dispose()
-        Dim dados = BancoEstacionamentoFixture.DadosConexao(NomeBanco)
-        Using frm As New frmEXEC_SCRIPT
-            frm.InformaAcao(BancoEstacionamentoFixture.Sessao(dados, True), frmEXEC_SCRIPT.TAcao.CriarBanco, dados)
-            GetType(frmEXEC_SCRIPT).GetField("CaminhoAPP", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, BancoEstacionamentoFixture.PastaPrograma)
-            frm.cmdEXECUTA(Nothing, Nothing, True)
-            CriouBanco = frm.CriouBancoComSucesso
-        End Using
-        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(dados, False)
+    Public Sub New(ByVal banco As BancoEstacionamentoFixture)
+        Assert.True(banco.CriouBanco)
+        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
         Dim usuario As New Usuarios.stuUSUARIOS
         Call New Usuarios(modPRINCIPAL.DLLSessao).TentaLogin("admin", "admin", usuario)
         modPRINCIPAL.DLLSessao.DadosUsuario = usuario
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Dim admin = Cria_Database(BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao("postgres"), False))
-        admin.LimparPoolDeConexoes()
-        admin.RetornaTabela("DROP DATABASE IF EXISTS " & NomeBanco & " WITH (FORCE)")
-    End Sub
-
-End Class
-
-''' <summary>The registration screens of group A (issue 11), each job through the form's own buttons.</summary>
-Public Class CadastrosFormsTests
-    Implements IClassFixture(Of BancoCadastrosFormsFixture)
-
-    Public Sub New(ByVal banco As BancoCadastrosFormsFixture)
-        Assert.True(banco.CriouBanco)
     End Sub
 
     Private Shared Function Valor(ByVal sql As String) As Object

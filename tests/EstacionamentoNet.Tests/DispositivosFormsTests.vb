@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports Galnelia.DBA
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
@@ -6,8 +7,8 @@ Imports Galnelia.EstacionamentoWinforms
 ''' Device and camera configuration dialogs (group D of issue 11) and the fingerprint maintenance
 ''' of the system: each edits its row and is read back through the same code.
 ''' </summary>
+<Collection("BancoEstacionamento")>
 Public Class DispositivosFormsTests
-    Implements IClassFixture(Of BancoEstacionamentoFixture)
 
     Private ReadOnly _banco As BancoEstacionamentoFixture
 

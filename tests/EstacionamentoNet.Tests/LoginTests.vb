@@ -1,8 +1,8 @@
 Imports System.Reflection
 Imports Galnelia.EstacionamentoWinforms
 
+<Collection("BancoEstacionamento")>
 Public Class LoginTests
-    Implements IClassFixture(Of BancoEstacionamentoFixture)
 
     Private ReadOnly _banco As BancoEstacionamentoFixture
 

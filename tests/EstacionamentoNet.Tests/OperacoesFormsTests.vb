@@ -4,8 +4,8 @@ Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
 ''' <summary>Group B forms (operations, tools and notices): one job each, through the form.</summary>
+<Collection("BancoEstacionamento")>
 Public Class OperacoesFormsTests
-    Implements IClassFixture(Of BancoEstacionamentoFixture)
 
     Private ReadOnly _banco As BancoEstacionamentoFixture
 

@@ -3,8 +3,8 @@ Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
 ''' <summary>Group C forms (report filters): one job each, through the form, down to the rows the report shows.</summary>
+<Collection("BancoEstacionamento")>
 Public Class RelatoriosFormsTests
-    Implements IClassFixture(Of BancoEstacionamentoFixture)
 
     Private ReadOnly _banco As BancoEstacionamentoFixture
 

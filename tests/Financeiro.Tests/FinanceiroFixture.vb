@@ -15,7 +15,7 @@ Public Class FinanceiroFixture
     Public ReadOnly ErrosScripts As New List(Of String)
     Public ReadOnly Sessao As Sessao
 
-    Private Shared ReadOnly Raiz As String = If(Environment.GetEnvironmentVariable("GALNELIA_RAIZ"), "/work/main")
+    Private Shared ReadOnly Raiz As String = If(Environment.GetEnvironmentVariable("GALNELIA_RAIZ"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
 
     Public Shared Function DadosConexao() As ConexaoBancoDeDados.stuCONFIG_BANCO
         Return New ConexaoBancoDeDados.stuCONFIG_BANCO With {

@@ -65,7 +65,7 @@ Public Class WpfPartsTests
     ''' <summary>
     ''' 008 (frmPRINCIPAL.EfetuarPagamento): PagamentoCartao's file exchange with the TEF client.
     ''' The stand-in declines (the kiosk shows an error); set to approve, the payment is confirmed
-    ''' (CNF) after the receipt from the response is printed.
+    ''' (CNF) after the slip from the response is printed, and the kiosk's receipt follows it.
     ''' </summary>
     <Fact>
     Public Sub PagamentoComCartaoRecusadoEAprovado()
@@ -79,7 +79,16 @@ Public Class WpfPartsTests
             tef.Aprovar = True
             dados = New PagamentoCartao.DadosPagamento With {.Valor = "1250", .Identificacao = 1001, .Pagamento = PagamentoCartao.TipoPagamento.Debito}
             Assert.Equal(PagamentoCartao.ResultadoDoPagamento.OK, pagamento.EfetuarComunicacao(dados))
-            Assert.Contains("1001", dados.Comprovante.ToString)
+
+            ' FinalizarPagamento: after the card slip, ImprimirReciboPagamento prints the receipt.
+            Dim sessao = _banco.CriarSessao()
+            Dim recibo As New Recibos.DadosRecibos With {.EstacaoNome = "Totem 1", .TotalPago = "12,50",
+                .DadosTickets = New Tickets.stuTICKET With {.NIdentificador = "1001", .EntradaDataHora = Now.AddHours(-1), .PagtoDataHora = Now}}
+            Call New Empresas(sessao).LocalizarEmpresa(1, recibo.DadosEmpresas)
+            Call New Recibos(sessao).ImprimirReciboEstacionamento(recibo)
+            Dim impresso = IO.File.ReadAllText(IO.Path.Combine(_banco.CaminhoApp.TrimEnd("\"c), "impressora_termica.txt"))
+            Assert.Contains("IDENTIFICACAO: 1001", impresso)
+            Assert.Matches("Nro Ticket: +1001", impresso)
         Finally
             tef.Parar()
         End Try

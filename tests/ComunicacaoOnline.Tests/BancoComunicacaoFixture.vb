@@ -1,0 +1,65 @@
+Imports System.IO
+Imports System.Text
+Imports Galnelia.Comum
+
+''' <summary>
+''' Banco galnelia_comunicacaoonline_test criado pelo caminho do configurador (conexao_db.ini na
+''' pasta do programa, Consultas.ExecutaScripts com o script de criação e o de atualização) e a
+''' sessão montada pelo próprio serviço online (IniciaSessao); apaga o banco no fim.
+''' </summary>
+Public Class BancoComunicacaoFixture
+    Implements IDisposable
+
+    Public Const NomeBanco As String = "galnelia_comunicacaoonline_test"
+    Public ReadOnly CaminhoApp As String
+    Public ReadOnly Sessao As Sessao
+
+    Private Shared ReadOnly PastaScripts As String = Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "..", "..", "013_ConfiguradorBancoDeDados", "src", "scripts", "Oracle")
+
+    Private Shared Function DadosConexao() As ConexaoBancoDeDados.stuCONFIG_BANCO
+        Return New ConexaoBancoDeDados.stuCONFIG_BANCO With {
+            .TipoBancoDados = TiposBancoDeDados.PostgreSQL,
+            .NomeServidor = If(Environment.GetEnvironmentVariable("PGHOST"), "127.0.0.1"),
+            .NomeBanco = NomeBanco,
+            .Usuario = If(Environment.GetEnvironmentVariable("PGUSER"), "galnelia"),
+            .Senha = If(Environment.GetEnvironmentVariable("PGPASSWORD"), "galnelia"),
+            .VersaoDataAccess = "", .CaminhoNBackup = ""}
+    End Function
+
+    Public Sub New()
+        Dim pasta As String = Path.Combine(Path.GetTempPath(), "comunicacaoonline_tests_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(pasta)
+        CaminhoApp = pasta & "\"
+        ApagaBanco()
+
+        Dim criacao As New Sessao With {.CaminhoApp = CaminhoApp}
+        Dim conexao As New ConexaoBancoDeDados(criacao)
+        conexao.SalvaArquivo(DadosConexao(), CaminhoApp & "conexao_db.ini")
+        criacao.TipoBancoDeDados = TiposBancoDeDados.PostgreSQL
+        criacao.ConexaoBancoDeDados = conexao.RetornaStringConexao(DadosConexao(), True)
+        For Each script In {"1 - criacao ORACLE.sql", "2 - atualiza ORACLE.sql"}
+            Using leitor As New StreamReader(Path.Combine(PastaScripts, script), Encoding.Default)
+                Dim consultas As New Consultas(criacao, False) With {.TimeOutResposta = 300}
+                consultas.ExecutaScripts(leitor.ReadToEnd, NomeBanco)
+            End Using
+        Next
+
+        Sessao = Galnelia.EstacionamentoNetSOnlineAgente.modPRINCIPAL.IniciaSessao(CaminhoApp)
+        Sessao.InserirValoresIniciais()
+    End Sub
+
+    Private Sub ApagaBanco()
+        Dim admin As New Sessao With {.TipoBancoDeDados = TiposBancoDeDados.PostgreSQL}
+        Dim dados = DadosConexao()
+        dados.NomeBanco = "postgres"
+        admin.ConexaoBancoDeDados = New ConexaoBancoDeDados(admin).RetornaStringConexao(dados, False)
+        Dim db = modPUBLICO.Cria_Database(admin)
+        db.LimparPoolDeConexoes()
+        db.RetornaTabela("drop database if exists " & NomeBanco & " with (force)")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ApagaBanco()
+        Directory.Delete(CaminhoApp.TrimEnd("\"c), True)
+    End Sub
+End Class

@@ -1,0 +1,147 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.ServiceModel
+Imports System.Threading
+Imports Galnelia.Comum
+Imports Galnelia.Comum.Equipamentos
+Imports Galnelia.DBA
+Imports Galnelia.Estacionamento
+Imports Galnelia.EstacionamentoNetSOnlineAgente
+Imports Newtonsoft.Json.Linq
+
+''' <summary>
+''' The online service as the program runs it (modPRINCIPAL.Executar, stopped by Parar as
+''' "-parar" does) answering 010's calls through ComunicacaoOffline, and a ControliD terminal at
+''' 127.0.0.1 (stubs/ControliDDevice) served by ComunicacaoOffline's send and collect jobs.
+''' </summary>
+Public Class ComunicacaoOnlineTests
+    Implements IClassFixture(Of BancoComunicacaoFixture), IDisposable
+
+    Private ReadOnly m_banco As BancoComunicacaoFixture
+    Private ReadOnly m_sessao As Sessao
+    Private ReadOnly m_dispositivo As New ControliDDevice.Dispositivo()
+    Private ReadOnly m_endereco As String
+
+    Public Sub New(banco As BancoComunicacaoFixture)
+        m_banco = banco
+        m_sessao = banco.Sessao
+        m_endereco = m_dispositivo.Iniciar(0)
+    End Sub
+
+    ''' <summary>A ControliD iDAccess at 127.0.0.1 answered by the device stand-in.</summary>
+    Private Function IncluiControliD(codigo As String, online As Boolean) As Integer
+        Dim config = New ControliD(m_sessao).ConverterConfiguracao(New ControliD.DadosConfiguracao With {.PortaWeb = New Uri(m_endereco).Port})
+        Dim cadastro As New Equipamentos(m_sessao)
+        cadastro.IncluirEquipamento(New stuEQUIPAMENTO With {
+            .Codigo = codigo, .Descricao = "ControliD " & codigo, .Tipo = TipoEquipamento.ControliDiDAccess,
+            .TipoComunicacao = TipoComunicacao.TCP, .IP = "127.0.0.1", .Config = config, .Online = online})
+        Return cadastro.RetornaID(codigo)
+    End Function
+
+    <Fact>
+    Public Sub ServicoOnline_AtendeALiberacaoManualPeloComunicacaoOfflineAteSerParado()
+        Dim livre As New TcpListener(IPAddress.Loopback, 0)
+        livre.Start()
+        Dim porta = CType(livre.LocalEndpoint, IPEndPoint).Port
+        livre.Stop()
+        m_sessao.SalvarConfig("PortaServidorOnline", porta.ToString)
+        m_sessao.SalvarConfig("IPServidor_Manualmente", "True")
+        m_sessao.SalvarConfig("IPServidorOnline", "127.0.0.1")
+        Dim online = IncluiControliD("01", True)
+        Dim semOnline = IncluiControliD("03", False)
+
+        Dim executou As Boolean
+        Dim servico As New Thread(Sub() executou = modPRINCIPAL.Executar(m_banco.CaminhoApp))
+        servico.Start()
+        Try
+            Dim limite = Date.Now.AddSeconds(30)
+            While Not modPUBLICO.ServicoRodando(m_sessao) AndAlso Date.Now < limite
+                Thread.Sleep(200)
+            End While
+
+            ' As frmSTATUS_COMUNICACAO asks (no timeout); the idle terminal manager never reports a connection.
+            Dim status As New ComunicacaoOffline(m_sessao)
+            Assert.False(status.AbrirCanalComunicacaoOnline(0, Nothing).VerificaStatusEquipamentoServidor(online))
+            status.FecharCanalComunicacaoOnline()
+
+            ' As frmLIBERA_CATRACA releases: only an equipment the service keeps online.
+            Dim comunicacao As New ComunicacaoOffline(m_sessao)
+            Dim canal = comunicacao.AbrirCanalComunicacaoOnline(0, TimeSpan.FromSeconds(30))
+            Assert.True(canal.LiberarAcessoContinuo(online))
+            Assert.False(canal.LiberarAcessoContinuo(semOnline))
+            comunicacao.FecharCanalComunicacaoOnline()
+        Finally
+            Assert.True(modPRINCIPAL.Parar(m_banco.CaminhoApp))
+            Assert.True(servico.Join(30000))
+        End Try
+        Assert.True(executou)
+        Assert.False(modPUBLICO.ServicoRodando(m_sessao))
+
+        ' Stopped, the status screen finds no service.
+        Dim depois As New ComunicacaoOffline(m_sessao)
+        Assert.Throws(Of EndpointNotFoundException)(Function() depois.AbrirCanalComunicacaoOnline(0, Nothing).VerificaStatusEquipamentoServidor(online))
+        depois.FecharCanalComunicacaoOnline()
+    End Sub
+
+    <Fact>
+    Public Sub ControliD_RecebePessoasEDevolveOsAcessosEmEventosRegistros()
+        Dim db = modPUBLICO.Cria_Database(m_sessao)
+        db.Inicia_Insert("classificacoes")
+        db.Insere_Campo("descricao", "Mensalista", TiposCampos.Texto)
+        db.Atualiza()
+        Dim classificacao = CInt(db.RetornaTabela("select max(id) from classificacoes").Rows(0)(0))
+        For Each pessoa In {New With {.Nome = "Ana", .Numero = "123"}, New With {.Nome = "Bruno", .Numero = "456"}}
+            db.Inicia_Insert("pessoas")
+            db.Insere_Campo("nome", pessoa.Nome, TiposCampos.Texto)
+            db.Insere_Campo("n_identificador", pessoa.Numero, TiposCampos.Texto)
+            db.Insere_Campo("horario_id", 1, TiposCampos.Inteiro)
+            db.Insere_Campo("classificacao_id", classificacao, TiposCampos.Inteiro)
+            db.Insere_Campo("estado", 0, TiposCampos.Inteiro)
+            db.Atualiza()
+        Next
+        Dim equipamento = IncluiControliD("02", False)
+        Dim comunicacao As New ComunicacaoOffline(m_sessao)
+
+        Dim resposta = comunicacao.EnviarPessoas(equipamento, False, False, False)
+
+        Assert.False(resposta.ErroComunicacao, resposta.MensagemErro)
+        Assert.Equal({"Ana", "Bruno"}, Carregar("users").Select(Function(u) u.Value(Of String)("name")).OrderBy(Function(n) n))
+
+        Dim hora = New DateTimeOffset(2024, 3, 5, 8, 30, 15, TimeSpan.Zero).ToUnixTimeSeconds()
+        ' Two passages and one access the terminal denied (not confirmed, so not written).
+        Criar("access_logs", New JObject From {{"time", hora}, {"event", 7}, {"user_id", 123}, {"portal_id", 1}},
+                             New JObject From {{"time", hora + 30}, {"event", 6}, {"user_id", 123}, {"portal_id", 1}},
+                             New JObject From {{"time", hora + 60}, {"event", 7}, {"user_id", 456}, {"portal_id", 1}})
+
+        resposta = comunicacao.RecebeRegistros(equipamento)
+
+        Assert.False(resposta.ErroComunicacao, resposta.MensagemErro)
+        Assert.Equal(3, resposta.RegistrosProcessados)
+        Dim eventos = db.RetornaTabela("select e.n_identificador, e.data, e.hora, p.nome from eventos_registros e join pessoas p on p.id = e.pessoa_id where e.equipamento_id = " & equipamento & " order by e.hora")
+        Assert.Equal({"123:Ana", "456:Bruno"}, eventos.Rows.Cast(Of DataRow).Select(Function(r) r("n_identificador").ToString & ":" & r("nome").ToString))
+        Assert.Equal(New Date(2024, 3, 5), CDate(eventos.Rows(0)("data")))
+        Assert.Equal(8 * 3600 + 30 * 60 + 15, CInt(eventos.Rows(0)("hora")))
+    End Sub
+
+    ''' <summary>The device's own API, as a second client of the stand-in would use it.</summary>
+    Private Function Chamar(endpoint As String, corpo As JObject) As JObject
+        Using cliente As New WebClient()
+            cliente.Headers(HttpRequestHeader.ContentType) = "application/json"
+            Dim sessao = JObject.Parse(cliente.UploadString(m_endereco & "login.fcgi", "{""login"":""admin"",""password"":""admin""}")).Value(Of String)("session")
+            cliente.Headers(HttpRequestHeader.ContentType) = "application/json"
+            Return JObject.Parse(cliente.UploadString($"{m_endereco}{endpoint}?session={sessao}", corpo.ToString()))
+        End Using
+    End Function
+
+    Private Function Carregar(objeto As String) As List(Of JObject)
+        Return Chamar("load_objects.fcgi", New JObject From {{"object", objeto}})(objeto).Cast(Of JObject).ToList()
+    End Function
+
+    Private Sub Criar(objeto As String, ParamArray valores As JObject())
+        Chamar("create_objects.fcgi", New JObject From {{"object", objeto}, {"values", New JArray(valores)}})
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_dispositivo.Parar()
+    End Sub
+End Class
