@@ -42,13 +42,15 @@ Public Class BiometriaWeb
         Dim resposta As New stuRESPOSTA_OFFLINE With {.MensagemErro = ""}
         Dim digitais As New PessoasDigitais(minhaSESSAO)
 
-        For Each biometria In Biometrias
+        ' Os excluídos saem da lista: o chamador pode repassar a mesma lista, acrescida, a cada exclusão.
+        For Each biometria In Biometrias.ToList
             Dim item As stuRESPOSTA_OFFLINE = Executar(Sub(servidor) servidor.ExcluirFace(biometria.IdExterno))
             If item.ErroComunicacao Then
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = item.MensagemErro
             Else
                 digitais.ExcluirDigital(biometria.BiometriaID)
+                Biometrias.Remove(biometria)
                 resposta.RegistrosProcessados += 1
             End If
         Next

@@ -400,12 +400,12 @@ Partial Public Class frmCONFIG_ESPECIAIS
         Me.Close()
     End Sub
 
-    Private Sub frmCONFIG_ESPECIAIS_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmCONFIG_ESPECIAIS_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Drops the form's reference to objH7X when the window closes.
         objH7X = Nothing
     End Sub
 
-    Private Sub frmRECEPCAO_CONFIG_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmRECEPCAO_CONFIG_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Every section panel is placed at the same point beside the list, so they overlap in one
         ' area.
         pnlPASTAS_SISTEMA.Location = New Point(202, 32)

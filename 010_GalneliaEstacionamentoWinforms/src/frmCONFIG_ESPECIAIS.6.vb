@@ -116,9 +116,9 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
     Private Sub lnkGER_AGENTE_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkGER_AGENTE.LinkClicked
 
-        ' The path is wrapped in quotes so a folder containing spaces still starts the right
-        ' program.
-        Process.Start("""" & DLLSessao.CaminhoApp & "EstacionamentoNetGerTarefas_Agente.exe""", "1")
+        ' Process.Start takes the path whole, spaces included; quotes would become part of the
+        ' name on Mono.
+        Process.Start(DLLSessao.CaminhoApp & "EstacionamentoNetGerTarefas_Agente.exe", "1")
 
     End Sub
 

@@ -101,7 +101,7 @@ Partial Public Class frmCONTAS_PAGAR
         cboCONTA_CORRENTE.DataSource = dt
         cboCONTA_CORRENTE.DisplayMember = "descricao"
         cboCONTA_CORRENTE.ValueMember = "id"
-        cboCONTA_CORRENTE.SelectedIndex = 0
+        If cboCONTA_CORRENTE.Items.Count > 0 Then cboCONTA_CORRENTE.SelectedIndex = 0
 
         cboTIPO_CREDOR.Items.Clear()
         cboTIPO_CREDOR.Items.Add(DLLSessao.TraduzPalavra("Empresa"))
@@ -400,7 +400,7 @@ Partial Public Class frmCONTAS_PAGAR
         txtJUROS.Text = ""
         txtDESCONTO.Text = ""
         cboTIPO_PAGTO.SelectedIndex = 0
-        cboCONTA_CORRENTE.SelectedIndex = 0
+        If cboCONTA_CORRENTE.Items.Count > 0 Then cboCONTA_CORRENTE.SelectedIndex = 0
         txtOBS.Text = ""
         txtALTERACAO.Text = ""
         pnlCONTA.Tag = Nothing

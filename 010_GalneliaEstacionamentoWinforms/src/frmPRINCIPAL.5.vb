@@ -644,7 +644,7 @@ Partial Public Class frmPRINCIPAL
         If Testa_Senha(Comum.Usuarios.TipoSenha.SO_ATWEB) Then
             Try
                 ' A failure to start the agent is ignored without any message.
-                System.Diagnostics.Process.Start(Chr(34) & DLLSessao.CaminhoApp & "EstacionamentoNet_SOnline_Agente.exe" & Chr(34), "1")
+                System.Diagnostics.Process.Start(DLLSessao.CaminhoApp & "EstacionamentoNet_SOnline_Agente.exe", "1")
             Catch ex As Exception
 
             End Try

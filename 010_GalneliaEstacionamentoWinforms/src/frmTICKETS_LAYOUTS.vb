@@ -253,7 +253,8 @@ Public Class frmTICKETS_LAYOUTS
         dgvITENS.Columns("tipo_campo").Visible = False
         dgvITENS.Columns("alinhamento").Visible = False
         dgvITENS.Columns("formato").Visible = False
-        dgvITENS.Columns("dados").Visible = False
+        ' Mono's grid makes no column for a Byte() field.
+        If dgvITENS.Columns.Contains("dados") Then dgvITENS.Columns("dados").Visible = False
 
         dgvITENS.Columns("tipo_campo_descricao").HeaderText = DLLSessao.TraduzPalavra("Campo", False, False)
         ' The three visible columns take 49%, 20% and 30% of the grid width. With the designer

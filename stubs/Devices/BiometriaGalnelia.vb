@@ -51,11 +51,17 @@ Public Class BiometriaGalnelia
     Public Function RetornaConfiguracaoGeral() As ConfiguracaoGeral
         Return New ConfiguracaoGeral With {
             .QualidadeMinima = Val(_sessao.LerConfig("BiometriaGalneliaQualidadeMinima")),
-            .MinimoCapturaDigitais = Val(_sessao.LerConfig("BiometriaGalneliaMinimoCapturaDigitais")),
+            .MinimoCapturaDigitais = LerNumero("BiometriaGalneliaMinimoCapturaDigitais", 3),
             .DesativarConferencia = _sessao.LerConfig("BiometriaGalneliaDesativarConferencia") = "TRUE",
-            .Tolerancia = Val(_sessao.LerConfig("BiometriaGalneliaTolerancia")),
-            .RotacaoMaxima = Val(_sessao.LerConfig("BiometriaGalneliaRotacaoMaxima")),
+            .Tolerancia = LerNumero("BiometriaGalneliaTolerancia", 70),
+            .RotacaoMaxima = LerNumero("BiometriaGalneliaRotacaoMaxima", 90),
             .ChaveLicenca = _sessao.LerConfig("BiometriaGalneliaChaveLicenca")}
+    End Function
+
+    ''' <summary>A setting never saved gives the default the settings screen restores.</summary>
+    Private Function LerNumero(nome As String, padrao As Integer) As Integer
+        Dim valor As String = _sessao.LerConfig(nome)
+        Return If(String.IsNullOrEmpty(valor), padrao, CInt(Val(valor)))
     End Function
 
     Public Sub SalvarConfiguracaoGeral(configuracao As ConfiguracaoGeral)

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports ConfiguradorBancoDeDados
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
@@ -34,7 +33,7 @@ Public Class CadastrosFormsTests
         Dim frm As New frmCLASSIFICACAO
         frm.Show()
         frm.btnINCLUIR.PerformClick()
-        Assert.Contains("Preencha", RespondeMensagem(Sub() frm.btnCONCLUIR.PerformClick()))
+        Assert.Contains("Preencha", Responde(Sub() frm.btnCONCLUIR.PerformClick()).Mensagem)
 
         frm.txtDESCRICAO.Text = "Mensalista"
         frm.chkEXIGIR_SERVICO.Checked = True
@@ -59,7 +58,7 @@ Public Class CadastrosFormsTests
         frm.txtDESCRICAO.Text = "Farmácia"
         frm.cboTIPO.SelectedValue = CInt(Galnelia.Estacionamento.Convenios.TipoConvenio.DescontoEmMinutos)
         frm.txtVALOR.Text = "dez"
-        Assert.Contains("Valor", RespondeMensagem(Sub() frm.btnCONCLUIR.PerformClick()))
+        Assert.Contains("Valor", Responde(Sub() frm.btnCONCLUIR.PerformClick()).Mensagem)
         Assert.Null(Valor("select id from convenios where descricao = 'Farmácia'"))
 
         frm.txtVALOR.Text = "30"
@@ -93,11 +92,11 @@ Public Class CadastrosFormsTests
         frm.Show()
         frm.txtDESCRICAO.Text = "Portaria"
         frm.chkUSAR_ROTA.Checked = True
-        frm.cboEQUIPAMENTO.SelectedIndex = 1
+        frm.cboEQUIPAMENTO.SelectedIndex = frm.cboEQUIPAMENTO.FindStringExact("Catraca B")
         frm.btnADICIONAR.PerformClick()
-        frm.cboEQUIPAMENTO.SelectedIndex = 0
+        frm.cboEQUIPAMENTO.SelectedIndex = frm.cboEQUIPAMENTO.FindStringExact("Catraca A")
         frm.btnADICIONAR.PerformClick()
-        Assert.Contains("já está", RespondeMensagem(Sub() frm.btnADICIONAR.PerformClick()))
+        Assert.Contains("já está", Responde(Sub() frm.btnADICIONAR.PerformClick()).Mensagem)
         frm.btnCONCLUIR.PerformClick()
 
         Assert.Equal("Catraca B", Valor("select e.descricao from niveis_itens i inner join niveis n on n.id = i.nivel_id inner join equipamentos e on e.id = i.equipamento_id where n.descricao = 'Portaria' and i.rota_ordem = 1"))
@@ -199,24 +198,5 @@ Public Class CadastrosFormsTests
             Assert.False(frm.btnRESPONDER.Visible)
         End Using
     End Sub
-
-    ''' <summary>Runs the action, closes the first message box it opens and returns that box's text.</summary>
-    Private Shared Function RespondeMensagem(ByVal acao As Action) As String
-        Dim texto As String = ""
-        Using relogio As New Timer With {.Interval = 100}
-            AddHandler relogio.Tick,
-                Sub()
-                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name.Contains("MessageBox")).ToList
-                        texto = String.Join(" ", janela.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
-                                                Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(janela))))
-                        relogio.Stop()
-                        janela.Close()
-                    Next
-                End Sub
-            relogio.Start()
-            acao()
-        End Using
-        Return texto
-    End Function
 
 End Class

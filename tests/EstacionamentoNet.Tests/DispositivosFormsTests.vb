@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Galnelia.DBA
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
@@ -35,10 +34,11 @@ Public Class DispositivosFormsTests
 
         Using frm As New frmCONFIG_CONTROL_ID
             frm.AbrirConfiguracoes(id)
+            frm.Show()
             Assert.Equal(80D, frm.nudPORTA_WEB.Value)
             frm.nudPORTA_WEB.Value = 8080
             frm.cboSENTIDO_CARTAO.SelectedIndex = CInt(ControliD.DadosAcesso.SentidoLeitora.Saida)
-            frm.btnOK.PerformClick()
+            Responde(Sub() frm.btnOK.PerformClick())
         End Using
 
         Dim equipamento As New Equipamentos.stuEQUIPAMENTO
@@ -60,10 +60,11 @@ Public Class DispositivosFormsTests
 
         Using frm As New frmH7XCONFIG(False)
             frm.AbreConfiguracoes(id)
+            frm.Show()
             frm.cboMODO_COMUNICACAO.SelectedIndex = 1
             frm.chkSERIAL485.Checked = True
             frm.nudPORTA_TCPIP.Value = 3000
-            frm.btnOK.PerformClick()
+            Responde(Sub() frm.btnOK.PerformClick())
         End Using
         Assert.StartsWith("1;1;0;3000;", New Equipamentos(modPRINCIPAL.DLLSessao).RetornaConfig(id))
 
@@ -88,7 +89,7 @@ Public Class DispositivosFormsTests
             frm.CarregarDados(id)
             frm.Show()
             frm.txtEQUIPAMENTO_LIBERAR.Text = "NAOEXISTE"
-            Assert.Contains("não encontrado", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+            Assert.Contains("não encontrado", Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
             Assert.Equal("", New Equipamentos(modPRINCIPAL.DLLSessao).RetornaConfig(id))
 
             frm.txtEQUIPAMENTO_LIBERAR.Text = "D4"
@@ -112,6 +113,7 @@ Public Class DispositivosFormsTests
 
         Using frm As New frmCONFIG_DIGIFORT
             frm.InformaCamera(id)
+            frm.Show()
             frm.txtIP.Text = "10.0.0.5"
             frm.nudPORTA.Value = 8601
             frm.txtCAMERA.Text = "Entrada"
@@ -154,33 +156,11 @@ Public Class DispositivosFormsTests
             Assert.Equal(1, frm.dgvSISTEMA.Rows.Count)
             Assert.Equal("SIS1", frm.dgvSISTEMA.Rows(0).Cells("template_codigo").Value)
             frm.dgvSISTEMA.Rows(0).Selected = True
-            RespondeMensagem(Sub() frm.btnEXCLUIR.PerformClick(), DialogResult.Yes)
+            Responde(Sub() frm.btnEXCLUIR.PerformClick(), DialogResult.Yes)
             Assert.Equal(0, frm.dgvSISTEMA.Rows.Count)
         End Using
         Assert.Equal(0, New PessoasDigitais(modPRINCIPAL.DLLSessao).RetornaID("SIS1"))
         Assert.NotEqual(0, New PessoasDigitais(modPRINCIPAL.DLLSessao).RetornaID("OUT1"))
     End Sub
-
-    ''' <summary>
-    ''' Runs the action, answers the first message box it opens and returns that box's text.
-    ''' </summary>
-    Private Shared Function RespondeMensagem(ByVal acao As Action, Optional ByVal resposta As DialogResult = DialogResult.OK) As String
-        Dim texto As String = ""
-        Using relogio As New Timer With {.Interval = 100}
-            AddHandler relogio.Tick,
-                Sub()
-                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name.Contains("MessageBox")).ToList
-                        texto = String.Join(" ", janela.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
-                                                Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(janela))))
-                        relogio.Stop()
-                        janela.DialogResult = resposta
-                        janela.Close()
-                    Next
-                End Sub
-            relogio.Start()
-            acao()
-        End Using
-        Return texto
-    End Function
 
 End Class

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Galnelia.EstacionamentoWinforms
 
 <Collection("BancoEstacionamento")>
@@ -24,7 +23,7 @@ Public Class LoginTests
         frm.Show()
         frm.txtUSUARIO.Text = "admin"
         frm.txtSENHA.Text = "errada"
-        Assert.Contains("Senha inválida", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+        Assert.Contains("Senha inválida", Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
         Assert.Equal(0, modPRINCIPAL.DLLSessao.DadosUsuario.ID)
         Assert.False(frm.IsDisposed)
 
@@ -35,26 +34,5 @@ Public Class LoginTests
         Assert.True(frm.IsDisposed)
         Assert.True(Galnelia.Comum.Cria_Database(modPRINCIPAL.DLLSessao).TemRegistros("select id from usuarios where id = 2 and ultimo_login is not null"))
     End Sub
-
-    ''' <summary>
-    ''' Runs the action, closes the first message box it opens and returns that box's text.
-    ''' </summary>
-    Private Shared Function RespondeMensagem(ByVal acao As Action) As String
-        Dim texto As String = ""
-        Using relogio As New Timer With {.Interval = 100}
-            AddHandler relogio.Tick,
-                Sub()
-                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name.Contains("MessageBox")).ToList
-                        texto = String.Join(" ", janela.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
-                                                Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(janela))))
-                        relogio.Stop()
-                        janela.Close()
-                    Next
-                End Sub
-            relogio.Start()
-            acao()
-        End Using
-        Return texto
-    End Function
 
 End Class

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
@@ -25,7 +24,7 @@ Public Class OperacoesFormsTests
         Dim frm As New frmAGENDA_TAREFAS_DADOS
         frm.InformarTipo(AgendaTarefas.TipoTarefa.ImportarPessoas)
         frm.Show()
-        Assert.Contains("Hora", RespondeMensagem(Sub() frm.btnCONCLUIR.PerformClick()))
+        Assert.Contains("Hora", Responde(Sub() frm.btnCONCLUIR.PerformClick()).Mensagem)
         Assert.False(frm.IsDisposed)
 
         frm.mskHORA.Text = "10:30"
@@ -40,7 +39,7 @@ Public Class OperacoesFormsTests
         Dim frm As New frmOCORRENCIAS
         frm.Show()
         frm.btnINCLUIR.PerformClick()
-        Assert.Contains("Vigilante", RespondeMensagem(Sub() frm.btnCONCLUIR.PerformClick()))
+        Assert.Contains("Vigilante", Responde(Sub() frm.btnCONCLUIR.PerformClick()).Mensagem)
         Assert.False(Cria_Database(modPRINCIPAL.DLLSessao).TemRegistros("select id from ocorrencias"))
         frm.Close()
     End Sub
@@ -91,23 +90,5 @@ Public Class OperacoesFormsTests
         Assert.Equal("Formato inválido", CStr(frm.dgvREJEITADOS.Rows(0).Cells("motivo").Value))
         frm.Close()
     End Sub
-
-    Private Shared Function RespondeMensagem(ByVal acao As Action) As String
-        Dim texto As String = ""
-        Using relogio As New Timer With {.Interval = 100}
-            AddHandler relogio.Tick,
-                Sub()
-                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name.Contains("MessageBox")).ToList
-                        texto = String.Join(" ", janela.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
-                                                Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(janela))))
-                        relogio.Stop()
-                        janela.Close()
-                    Next
-                End Sub
-            relogio.Start()
-            acao()
-        End Using
-        Return texto
-    End Function
 
 End Class

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
@@ -24,9 +23,9 @@ Public Class RelatoriosFormsTests
         Call New Consultas(modPRINCIPAL.DLLSessao).RetornaTabela("insert into veiculos (placa, marca, modelo, cor) values ('REL1C23', 'Marca C', 'Modelo C', 'Azul')")
         Dim frm As New frmREL_VEICULOS
         frm.Show()
-        Assert.Contains(AbreRelatorio(Sub() frm.btnOK.PerformClick()).Rows.Cast(Of DataRow), Function(r) CStr(r("placa")) = "REL1C23")
+        Assert.Contains(Responde(Sub() frm.btnOK.PerformClick()).Relatorio.Rows.Cast(Of DataRow), Function(r) CStr(r("placa")) = "REL1C23")
         frm.txtPLACA.Text = "ZZZ"
-        Assert.Equal(0, AbreRelatorio(Sub() frm.btnOK.PerformClick()).Rows.Count)
+        Assert.Equal(0, Responde(Sub() frm.btnOK.PerformClick()).Relatorio.Rows.Count)
         frm.Close()
     End Sub
 
@@ -38,37 +37,39 @@ Public Class RelatoriosFormsTests
         consultas.RetornaTabela("insert into produtos (codigo, descricao, tipo_produto_id, valor_venda, qt_minimo, qt_disponivel) select 'C1', 'Produto C', max(id), 7.5, 0, 3 from produtos_tipos")
         Dim frm As New frmREL_PRODUTOS
         frm.Show()
-        Assert.Contains(AbreRelatorio(Sub() frm.btnOK.PerformClick()).Rows.Cast(Of DataRow), Function(r) CStr(r("descricao")) = "Produto C")
+        Assert.Contains(Responde(Sub() frm.btnOK.PerformClick()).Relatorio.Rows.Cast(Of DataRow), Function(r) CStr(r("descricao")) = "Produto C")
 
         Dim id = CInt(consultas.RetornaTabela("select id from produtos where codigo = 'C1'").Rows(0)(0))
         frm.InformaProdutoFluxoEstoque(id)
         Assert.True(frm.optFLUXO.Checked)
         Assert.Equal(id, CInt(frm.cboPRODUTO.SelectedValue))
         ' The stock flow needs its period.
-        Assert.Contains("data inicial", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+        Assert.Contains("data inicial", Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
         frm.Close()
     End Sub
 
-    ''' <summary>Reports over a period refuse an empty date and open nothing.</summary>
+    ''' <summary>Reports over a period refuse an empty date; with the period filled the report opens.</summary>
     <Fact>
     Public Sub AcessosEquipamento_RecusaDataVazia()
         Dim frm As New frmACESSOEQUIP
         frm.Show()
-        Assert.Contains("data inicial", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+        Assert.Contains("data inicial", Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
         frm.mskDATA_INI.Text = "01/01/2024"
         frm.mskDATA_FIM.Text = "31/12/2024"
-        Assert.Equal(0, AbreRelatorio(Sub() frm.btnOK.PerformClick()).Rows.Count)
+        Assert.Equal(0, Responde(Sub() frm.btnOK.PerformClick()).Relatorio.Rows.Count)
         frm.Close()
     End Sub
 
-    ''' <summary>The manual-release report needs at least one equipment checked.</summary>
+    ''' <summary>With the period and hours filled, the manual-release report still needs at least one equipment checked.</summary>
     <Fact>
     Public Sub LiberacoesManuais_RecusaSemEquipamento()
         Dim frm As New frmREL_LIBERACOES_MANUAIS
         frm.Show()
         frm.mskDATA_INI.Text = "01/01/2024"
         frm.mskDATA_FIM.Text = "31/12/2024"
-        Assert.Contains("equipamento", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+        frm.mskHORA_INI.Text = "0800"
+        frm.mskHORA_FIM.Text = "1800"
+        Assert.Contains("equipamento", Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
         frm.Close()
     End Sub
 
@@ -79,59 +80,8 @@ Public Class RelatoriosFormsTests
         consultas.RetornaTabela("insert into etiquetas (nome, tipo_folha, margem_superior, margem_esquerda, etiqueta_altura, etiqueta_largura, etiquetas_horizontais, etiquetas_verticais, paisagem) values ('Crachá C', 1, 1, 1, 5, 9, 2, 5, false)")
         Dim frm As New frmETIQUETAS
         frm.Show()
-        Assert.Contains("pessoa", RespondeMensagem(Sub() frm.btnOK.PerformClick()))
+        Assert.Contains("pessoa", Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
         frm.Close()
     End Sub
-
-    ''' <summary>
-    ''' Runs the action and returns the table the report window (the Stimulsoft stand-in) shows
-    ''' first, closing that window.
-    ''' </summary>
-    Private Shared Function AbreRelatorio(ByVal acao As Action) As DataTable
-        Dim tabela As DataTable = Nothing
-        Using relogio As New Timer With {.Interval = 100}
-            AddHandler relogio.Tick,
-                Sub()
-                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "JanelaRelatorio").ToList
-                        tabela = CType(Grade(janela).DataSource, DataTable)
-                        relogio.Stop()
-                        janela.Close()
-                    Next
-                End Sub
-            relogio.Start()
-            acao()
-        End Using
-        Return tabela
-    End Function
-
-    Private Shared Function Grade(ByVal controle As Control) As DataGridView
-        If TypeOf controle Is DataGridView Then Return CType(controle, DataGridView)
-        For Each filho As Control In controle.Controls
-            Dim achou = Grade(filho)
-            If achou IsNot Nothing Then Return achou
-        Next
-        Return Nothing
-    End Function
-
-    ''' <summary>
-    ''' Runs the action, closes the first message box it opens and returns that box's text.
-    ''' </summary>
-    Private Shared Function RespondeMensagem(ByVal acao As Action) As String
-        Dim texto As String = ""
-        Using relogio As New Timer With {.Interval = 100}
-            AddHandler relogio.Tick,
-                Sub()
-                    For Each janela In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name.Contains("MessageBox")).ToList
-                        texto = String.Join(" ", janela.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
-                                                Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(janela))))
-                        relogio.Stop()
-                        janela.Close()
-                    Next
-                End Sub
-            relogio.Start()
-            acao()
-        End Using
-        Return texto
-    End Function
 
 End Class
