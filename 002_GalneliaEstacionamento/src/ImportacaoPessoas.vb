@@ -786,15 +786,23 @@ Public Class ImportacaoPessoas
             If Not existe Then
                 Return ResultadoGravacaoLayout.RegistroNaoEncontrado
             End If
-        ElseIf m_bancoDeDados.TemRegistros("SELECT id FROM layout_importacao_pessoa WHERE campo = " & layout.Campo) Then
+        ElseIf ExisteLayout("campo = @campo", layout) Then
             Return ResultadoGravacaoLayout.CpoJaIncluiado
         End If
 
-        If m_bancoDeDados.TemRegistros("SELECT id FROM layout_importacao_pessoa WHERE posicao = " & layout.Posicao & " AND campo <> " & layout.Campo) Then
+        If ExisteLayout("posicao = @posicao AND campo <> @campo", layout) Then
             Return ResultadoGravacaoLayout.PosicaoJaIncluiada
         End If
 
         Return ResultadoGravacaoLayout.OK
+    End Function
+
+    ''' <summary>True quando há linha do layout que atende à condição (@campo e @posicao: os do layout).</summary>
+    Private Function ExisteLayout(condicao As String, layout As DadosLayout) As Boolean
+        m_bancoDeDados.PreparaSelectComando("SELECT id FROM layout_importacao_pessoa WHERE " & condicao, 1)
+        m_bancoDeDados.Insere_Parametro("@campo", layout.Campo, DBA.TiposCampos.Inteiro)
+        If condicao.Contains("@posicao") Then m_bancoDeDados.Insere_Parametro("@posicao", layout.Posicao, DBA.TiposCampos.Inteiro)
+        Return m_bancoDeDados.RetornaSelectComando().Rows.Count > 0
     End Function
 
     Private Function ListarCamposLayout() As DataTable

@@ -208,7 +208,10 @@ Public Class ListaEquipamentosDisponiveis
         Dim m = Localizar(Tipo)
         Dim marca = m.Marca
         If marca = "Modelo" AndAlso Not AgruparModelos Then
-            Using dt As DataTable = Cria_Database(minhaSESSAO).RetornaTabela("select marca from equipamentos_modelos where id = " & Tipo.ToString)
+            Dim db As IDBConnection = Cria_Database(minhaSESSAO)
+            db.PreparaSelectComando("select marca from equipamentos_modelos where id = @id", 1)
+            db.Insere_Parametro("@id", Tipo, TiposCampos.Inteiro)
+            Using dt As DataTable = db.RetornaSelectComando()
                 If dt.Rows.Count > 0 Then marca = dt.Rows(0)(0).ToString
             End Using
         End If

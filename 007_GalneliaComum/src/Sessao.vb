@@ -18,8 +18,17 @@ Public Class Sessao
 
     Private m_traducao As New Galnelia.Traducao.Traducao
 
-    ''' <summary>Pasta do programa, terminada em "\".</summary>
-    Public Property CaminhoApp As String = ""
+    ''' <summary>Pasta do programa, terminada em "\" (no Mono, em "/": um programa iniciado por
+    ''' "pasta\X.exe" tomaria a pasta acima como a sua).</summary>
+    Public Property CaminhoApp As String
+        Get
+            Return m_caminhoApp
+        End Get
+        Set(ByVal value As String)
+            m_caminhoApp = If(IO.Path.DirectorySeparatorChar = "\"c OrElse value Is Nothing, value, value.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        End Set
+    End Property
+    Private m_caminhoApp As String = ""
     Public Property NomeSistema As String = ""
     Public Property TipoSistema As TiposSistema = TiposSistema.AcessoNet
     Public Property TipoBancoDeDados As TiposBancoDeDados
@@ -293,14 +302,9 @@ Public Class Sessao
             Not titulo.Equals(TraduzPalavra(TituloPadrao()), StringComparison.OrdinalIgnoreCase)
     End Function
 
+    ''' <summary>Título padrão dos programas que perguntam (todos do Estacionamento.Net).</summary>
     Private Function TituloPadrao() As String
-        Select Case TipoSistema
-            Case TiposSistema.EstacionamentoNet : Return "Estacionamento.Net"
-            Case TiposSistema.ClubeNet : Return "Clube.Net"
-            Case TiposSistema.AcademiaNet : Return "Academia.Net"
-            Case TiposSistema.EscolaNet : Return "Escola.Net"
-            Case Else : Return "Acesso.Net"
-        End Select
+        Return "Estacionamento.Net"
     End Function
 
 #End Region

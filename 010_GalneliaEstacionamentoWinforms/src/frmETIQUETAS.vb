@@ -48,15 +48,17 @@ Public Class frmETIQUETAS
 
     Private Sub btnPESQUISAR_Click(sender As Object, e As EventArgs) Handles btnPESQUISAR.Click
         ' Lists the people that are not switched off, narrowed by company, classification and the
-        ' start of the name; the name goes as a parameter.
+        ' start of the name; the values go as parameters.
         Dim sql As New StringBuilder("select id, nome from pessoas where estado <> " & CInt(Comum.TipoEstadoPessoa.Desligado))
-        If CInt(cboEMPRESA.SelectedValue) > 0 Then sql.Append(" and empresa_id = " & CInt(cboEMPRESA.SelectedValue))
-        If CInt(cboCLASSIFICACAO.SelectedValue) > 0 Then sql.Append(" and classificacao_id = " & CInt(cboCLASSIFICACAO.SelectedValue))
+        If CInt(cboEMPRESA.SelectedValue) > 0 Then sql.Append(" and empresa_id = @empresa")
+        If CInt(cboCLASSIFICACAO.SelectedValue) > 0 Then sql.Append(" and classificacao_id = @classificacao")
         If txtNOME.Text.Trim <> "" Then sql.Append(" and upper(nome) like upper(@nome)")
         sql.Append(" order by nome")
 
         Dim consultas As New Comum.Consultas(DLLSessao)
         consultas.PreparaSelectComando(sql.ToString)
+        If CInt(cboEMPRESA.SelectedValue) > 0 Then consultas.Insere_Parametro("@empresa", CInt(cboEMPRESA.SelectedValue), DBA.TiposCampos.Inteiro)
+        If CInt(cboCLASSIFICACAO.SelectedValue) > 0 Then consultas.Insere_Parametro("@classificacao", CInt(cboCLASSIFICACAO.SelectedValue), DBA.TiposCampos.Inteiro)
         If txtNOME.Text.Trim <> "" Then consultas.Insere_Parametro("@nome", txtNOME.Text.Trim & "%", DBA.TiposCampos.Texto)
         clbPESSOAS.DataSource = consultas.RetornaSelectComando()
         clbPESSOAS.ValueMember = "id"

@@ -76,6 +76,8 @@ Public Module modPRINCIPAL
             Return False
         End If
 
+        ' Relógio voltado para trás (RFT): como no Gerenciador de Tarefas, o serviço não inicia.
+        If sessao.RFT Then Mensagem(sessao.RM) : Return False
         File.WriteAllText(trava, Process.GetCurrentProcess.Id.ToString)
         Dim servico As New ComunicacaoOnline(sessao)
         AddHandler servico.GerouException, Sub(ex) GravaErro(sessao, ex)

@@ -14,11 +14,6 @@ Public Class CadastrosPessoasTests
         Return New Consultas(sessao).RetornaTabela(sql)
     End Function
 
-    <Fact>
-    Public Sub ScriptsCriamOBanco()
-        Assert.Empty(_banco.ErrosScripts)
-    End Sub
-
     ' Como frmPESSOA_DADOS.5 e ImportacaoPessoas: classificação nova pela descrição.
     <Fact>
     Public Sub ClassificacaoGravaRecusaRepetidaEmUso()

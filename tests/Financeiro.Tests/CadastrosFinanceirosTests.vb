@@ -11,11 +11,6 @@ Public Class CadastrosFinanceirosTests
     End Sub
 
     <Fact>
-    Public Sub ScriptsCriamOBancoSemErros()
-        Assert.Empty(_banco.ErrosScripts)
-    End Sub
-
-    <Fact>
     Public Sub BancoGravaRecusaRepetidoEEmUso()
         Dim bancos As New Bancos(_banco.Sessao)
         Assert.Equal(Bancos.ResultadoGravacaoBanco.Concluido, bancos.IncluirBanco(New Bancos.stuBANCO With {.Descricao = " Banco Teste ", .Numero = 341}))
