@@ -60,17 +60,17 @@ Partial Public Class frmPESSOA_DADOS
         ' leaves Estado at its default value.
         Select Case cboESTADO.SelectedIndex
             Case 0
-                dadosPessoa.Estado = TipoEstadoPessoa.Bloqueado
+                dadosPessoa.Estado = TipoEstadoPessoa.Ativo
             Case 1
-                dadosPessoa.Estado = TipoEstadoPessoa.Liberado
+                dadosPessoa.Estado = TipoEstadoPessoa.Bloqueado
             Case 2
-                dadosPessoa.Estado = TipoEstadoPessoa.Inativo
+                dadosPessoa.Estado = TipoEstadoPessoa.Livre
             Case 3
                 dadosPessoa.Estado = TipoEstadoPessoa.Desligado
         End Select
 
 
-        If dadosPessoa.Estado = TipoEstadoPessoa.Bloqueado Then
+        If dadosPessoa.Estado = TipoEstadoPessoa.Ativo Then
             If cboHORARIO.SelectedIndex <> -1 Then
                 dadosPessoa.HorarioID = cboHORARIO.SelectedValue
             End If
