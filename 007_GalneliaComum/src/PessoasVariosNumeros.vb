@@ -67,7 +67,7 @@ Public Class PessoasVariosNumeros
 
             If PesExiste(DB, "select id from pessoas where n_identificador = @p0 and id <> @p1", texto, pessoaID) Then retorno.NumeroIdentificadorRecusados &= texto & ","
             If PesExiste(DB, "select id from pessoas where n_provisorio = @p0 and id <> @p1", texto, pessoaID) Then retorno.NumeroProvisorioRecusados &= texto & ","
-            If PesExiste(DB, "select id from pessoas_varios_numeros where numero = @p0 and pessoa_id <> @p1", valor, pessoaID) Then retorno.NumeroAdicionalRecusados &= texto & ","
+            If PesExiste(DB, "select id from pessoas_varios_numeros where numero = @p0 and pessoa_id <> @p1", texto, pessoaID) Then retorno.NumeroAdicionalRecusados &= texto & ","
         Next
 
         If retorno.NumeroIdentificadorRecusados.Length > 0 Then
@@ -87,7 +87,7 @@ Public Class PessoasVariosNumeros
         Dim DB As IDBConnection = Cria_Database(minhaSESSAO)
         DB.Inicia_Insert("pessoas_varios_numeros")
         DB.Insere_Campo("pessoa_id", Dados.PessoaID, TiposCampos.Inteiro)
-        DB.Insere_Campo("numero", valor, TiposCampos.Inteiro)
+        DB.Insere_Campo("numero", valor.ToString, TiposCampos.Texto)
         DB.Insere_Campo("nivel_id", If(Dados.NivelID > 0, CObj(Dados.NivelID), DBNull.Value), TiposCampos.Inteiro)
         DB.Insere_Campo("processo_id_liberado", If(Dados.ProcessoLiberado > 0, CObj(Dados.ProcessoLiberado), DBNull.Value), TiposCampos.Inteiro)
         DB.Insere_Campo("processo_id_negado", If(Dados.ProcessoNegado > 0, CObj(Dados.ProcessoNegado), DBNull.Value), TiposCampos.Inteiro)

@@ -252,16 +252,16 @@ Partial Public Class frmCONFIG_ESPECIAIS
             If pessoas.CarregarPadroes(padraoPessoa) Then
                 Procura_Item_Combo(cboCLASSIF, padraoPessoa.ClassificacaoID.ToString())
                 Procura_Item_Combo(cboEMPRESA, padraoPessoa.EmpresaID.ToString())
-                ' The combo items must be in the order Apto, Suspenso, Inativo, Bloqueado (indexes
+                ' The combo items must be in the order Ativo, Bloqueado, Livre, Desligado (indexes
                 ' 0 to 3). Any other Estado leaves the current selection as it is.
                 Select Case padraoPessoa.Estado
                     Case TipoEstadoPessoa.Apto
                         cboESTADO.SelectedIndex = 0
                     Case TipoEstadoPessoa.Suspenso
                         cboESTADO.SelectedIndex = 1
-                    Case TipoEstadoPessoa.Inativo
+                    Case TipoEstadoPessoa.Livre
                         cboESTADO.SelectedIndex = 2
-                    Case TipoEstadoPessoa.Bloqueado
+                    Case TipoEstadoPessoa.Desligado
                         cboESTADO.SelectedIndex = 3
                 End Select
                 Procura_Item_Combo(cboHORARIO, padraoPessoa.HorarioID.ToString())

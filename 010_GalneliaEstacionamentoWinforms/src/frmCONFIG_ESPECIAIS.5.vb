@@ -126,11 +126,11 @@ Partial Public Class frmCONFIG_ESPECIAIS
                 Case 0
                     novoPadrao.Estado = TipoEstadoPessoa.Normal
                 Case 1
-                    novoPadrao.Estado = TipoEstadoPessoa.Liberado
+                    novoPadrao.Estado = TipoEstadoPessoa.Bloqueado
                 Case 2
                     novoPadrao.Estado = TipoEstadoPessoa.Provisorio
                 Case 3
-                    novoPadrao.Estado = TipoEstadoPessoa.Bloqueado
+                    novoPadrao.Estado = TipoEstadoPessoa.Desligado
             End Select
 
             If novoPadrao.Estado = TipoEstadoPessoa.Normal Then

@@ -993,7 +993,7 @@ create table pessoas_varios_numeros (
     n_provisorio text,
     nivel_id integer,
     nome text,
-    numero integer,
+    numero text,
     pessoa_id integer,
     processo_id_liberado integer,
     processo_id_negado integer,
