@@ -199,4 +199,30 @@ Public Class CadastrosFormsTests
         End Using
     End Sub
 
+    ''' <summary>A new active person is saved through Concluir and reopens as active.</summary>
+    <Fact>
+    Public Sub PessoaDados_IncluiEReabreAtiva()
+        Call New TiposFotos(modPRINCIPAL.DLLSessao).IncluirTipoFoto(New TiposFotos.stuFOTO With {.Descricao = "Rosto", .Ordem = 1})
+        Call New Classificacoes(modPRINCIPAL.DLLSessao).IncluirClassificacao(New Classificacoes.stuCLASSIF With {.Descricao = "Morador"})
+        Call New Galnelia.Estacionamento.Niveis(modPRINCIPAL.DLLSessao).IncluirNivelDeAcesso(New Galnelia.Estacionamento.Niveis.stuNIVEL With {.Descricao = "Garagem"})
+        Dim frm As New frmPESSOA_DADOS
+        frm.Show()
+        frm.Carrega_Dados_Padroes()
+        frm.txtMATRICULA.Text = "4321"
+        frm.txtNOME.Text = "Rui Inclusao"
+        frm.cboCLASSIF.SelectedIndex = frm.cboCLASSIF.FindStringExact("Morador")
+        frm.cboESTADO.SelectedIndex = 0
+        frm.cboHORARIO.SelectedIndex = 0
+        frm.cboNIVEL.SelectedIndex = frm.cboNIVEL.FindStringExact("Garagem")
+        Dim respostas = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, respostas.Mensagem)
+        Dim id = CInt(Valor("select id from pessoas where nome = 'Rui Inclusao' and n_identificador = '4321' and estado = " & CInt(TipoEstadoPessoa.Ativo)))
+
+        frm = New frmPESSOA_DADOS
+        frm.Show()
+        frm.Carrega_dados(id)
+        Assert.Equal(0, frm.cboESTADO.SelectedIndex)
+        frm.Close()
+    End Sub
+
 End Class
