@@ -225,4 +225,23 @@ Public Class CadastrosFormsTests
         frm.Close()
     End Sub
 
+    ''' <summary>The default person's state picked in the special settings is saved as that state and shown again.</summary>
+    <Fact>
+    Public Sub ConfigEspeciais_PadraoPessoaGravaEMostraOEstado()
+        Dim frm As New frmCONFIG_ESPECIAIS
+        frm.Show()
+        frm.chkPessoas_Padroes.Checked = True
+        frm.cboESTADO.SelectedIndex = 3
+        Dim respostas = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, respostas.Mensagem)
+        Dim padrao As New Galnelia.Estacionamento.Pessoas.stuPESSOA_PADRAO
+        Assert.True(New Galnelia.Estacionamento.Pessoas(modPRINCIPAL.DLLSessao).CarregarPadroes(padrao))
+        Assert.Equal(TipoEstadoPessoa.Desligado, padrao.Estado)
+
+        Using frm2 As New frmCONFIG_ESPECIAIS
+            frm2.Show()
+            Assert.Equal(3, frm2.cboESTADO.SelectedIndex)
+        End Using
+    End Sub
+
 End Class
