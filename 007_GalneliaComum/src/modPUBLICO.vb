@@ -218,16 +218,16 @@ Partial Public Module modPUBLICO
     End Function
 
     ''' <summary>
-    ''' Lê um valor com "." ou "," como separador decimal e o devolve no formato da cultura atual
-    ''' (ex.: "12.5" → "12,5" em pt-BR).
+    ''' Lê um valor com "." ou "," como separador decimal e o devolve no formato da cultura atual,
+    ''' com duas casas decimais e sem separador de milhar (ex.: "12.5" → "12,50" em pt-BR).
     ''' </summary>
     Public Function AcertaSeparador(ByVal Valor As Object) As String
-        Return LeDecimal(Valor).ToString(CultureInfo.CurrentCulture)
+        Return LeDecimal(Valor).ToString("0.00", CultureInfo.CurrentCulture)
     End Function
 
-    ''' <summary>Como AcertaSeparador, com duas casas decimais (ex.: 21 → "21,00").</summary>
+    ''' <summary>O mesmo que AcertaSeparador, com o nome que parte dos chamadores usa.</summary>
     Public Function AcertarSeparador(ByVal Valor As Object) As String
-        Return LeDecimal(Valor).ToString("0.00", CultureInfo.CurrentCulture)
+        Return AcertaSeparador(Valor)
     End Function
 
     Private Function LeDecimal(ByVal Valor As Object) As Decimal
