@@ -63,34 +63,67 @@ Public Class WpfPartsTests
     End Sub
 
     ''' <summary>
-    ''' 008 (frmPRINCIPAL.EfetuarPagamento): PagamentoCartao's file exchange with the TEF client.
-    ''' The stand-in declines (the kiosk shows an error); set to approve, the payment is confirmed
-    ''' (CNF) after the slip from the response is printed, and the kiosk's receipt follows it.
+    ''' 008 (frmPRINCIPAL) on its station, the Estacao of Autoatendimento.exe.config that
+    ''' IniciarPrograma looks up by name: btnEFETUAR_PAGAMENTO sends the ticket's total
+    ''' (CalcularValorTicket) in cents to the TEF client through PagamentoCartao. The stand-in
+    ''' declines (the kiosk shows an error); set to approve, the payment is confirmed (CNF) after the
+    ''' card slip is printed, PagamentoCompleto leaves the ticket paid with a cash entry on the
+    ''' station, and the receipt (ImprimirReciboPagamento) names the station.
     ''' </summary>
     <Fact>
     Public Sub PagamentoComCartaoRecusadoEAprovado()
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
         Dim tef As New TefDial.ClienteTefDial(PagamentoCartao.Constantes.PASTA_TEF)
         tef.Iniciar()
         Try
-            Dim pagamento As New PagamentoCartao(_banco.CriarSessao())
-            Dim dados As New PagamentoCartao.DadosPagamento With {.Valor = "1250", .Identificacao = 1001, .Pagamento = PagamentoCartao.TipoPagamento.Credito}
-            Assert.Equal(PagamentoCartao.ResultadoDoPagamento.Erro, pagamento.EfetuarComunicacao(dados))
+            Dim sessao = _banco.CriarSessao()
+            sessao.DadosUsuario = New Usuarios.stuUSUARIOS With {.ID = 1}
+            Incluir(modPUBLICO.Cria_Database(sessao), "estacoes", {"nome", "Totem 1", "controla_caixa", True})
+            Dim estacao As New Estacoes.stuESTACAO
+            Assert.True(New Estacoes(sessao).LocalizarEstacao("Totem 1", estacao))
+            Dim tickets As New Tickets(sessao)
+            Dim ticket As New Tickets.stuTICKET With {.NIdentificador = "1001", .EntradaDataHora = Now.AddHours(-1), .EntradaUsuarioID = 1,
+                                                      .EntradaConfirmado = True, .Estado = Tickets.TipoEstadoTicket.Aberto}
+            Assert.Equal(Tickets.ResultadoGravacaoTicket.OK, tickets.IncluirTicket(ticket))
+            Assert.True(tickets.LocalizarTicket("1001", ticket))
+
+            ' CalcularValorTicket with a fare of 12,50 (no taxes registered), then the button.
+            Dim imposto = modPUBLICO.AcertaSeparador(New Impostos(sessao).CalcularImpostos(12.5))
+            Dim total = modPUBLICO.AcertaSeparador(12.5 + CDbl(imposto))
+            Dim clique = Function() New PagamentoCartao.DadosPagamento With {.Valor = total.Replace(",", ""),
+                .Identificacao = Convert.ToInt64(ticket.NIdentificador), .Pagamento = PagamentoCartao.TipoPagamento.Credito}
+            Assert.Equal("1250", clique().Valor)
+            Dim pagamento As New PagamentoCartao(sessao)
+            Assert.Equal(PagamentoCartao.ResultadoDoPagamento.Erro, pagamento.EfetuarComunicacao(clique()))
 
             tef.Aprovar = True
-            dados = New PagamentoCartao.DadosPagamento With {.Valor = "1250", .Identificacao = 1001, .Pagamento = PagamentoCartao.TipoPagamento.Debito}
-            Assert.Equal(PagamentoCartao.ResultadoDoPagamento.OK, pagamento.EfetuarComunicacao(dados))
+            Assert.Equal(PagamentoCartao.ResultadoDoPagamento.OK, pagamento.EfetuarComunicacao(clique()))
+            Dim impresso = Function() IO.File.ReadAllText(IO.Path.Combine(_banco.CaminhoApp.TrimEnd("\"c), "impressora_termica.txt"))
+            Assert.Matches("VALOR: 12[.,]50", impresso())
 
-            ' FinalizarPagamento: after the card slip, ImprimirReciboPagamento prints the receipt.
-            Dim sessao = _banco.CriarSessao()
-            Dim recibo As New Recibos.DadosRecibos With {.EstacaoNome = "Totem 1", .TotalPago = "12,50",
-                .DadosTickets = New Tickets.stuTICKET With {.NIdentificador = "1001", .EntradaDataHora = Now.AddHours(-1), .PagtoDataHora = Now}}
+            ' PagamentoCompleto
+            Dim totalPago As Double
+            Double.TryParse(total, totalPago)
+            Assert.Equal(Tickets.ResultadoGravacaoTicket.OK, tickets.SalvarPagamentoTicket(ticket.ID, 0, estacao.ID, totalPago, "Tabela de teste", 0, "", 0,
+                                                                                          Tickets.TipoPagamento.CartaoCredito, "", Now, ""))
+            Dim pago As New Tickets.stuTICKET
+            tickets.LocalizarTicket(ticket.ID, pago)
+            Assert.Equal(Tickets.TipoEstadoTicket.Pago, pago.Estado)
+            Assert.Equal(estacao.ID, pago.PagtoEstacaoID)
+            Dim caixa = modPUBLICO.Cria_Database(sessao).RetornaTabela("select estacao_id, valor from lancamentos_caixas where ticket_id = " & ticket.ID)
+            Assert.Equal(estacao.ID, CInt(caixa.Rows(0)("estacao_id")))
+            Assert.Equal(12.5, CDbl(caixa.Rows(0)("valor")))
+
+            ' ImprimirReciboPagamento
+            Dim recibo As New Recibos.DadosRecibos With {.EstacaoNome = estacao.Nome, .TotalPago = total, .DadosTickets = pago}
             Call New Empresas(sessao).LocalizarEmpresa(1, recibo.DadosEmpresas)
             Call New Recibos(sessao).ImprimirReciboEstacionamento(recibo)
-            Dim impresso = IO.File.ReadAllText(IO.Path.Combine(_banco.CaminhoApp.TrimEnd("\"c), "impressora_termica.txt"))
-            Assert.Contains("IDENTIFICACAO: 1001", impresso)
-            Assert.Matches("Nro Ticket: +1001", impresso)
+            Assert.Matches("Nro Ticket: +1001", impresso())
+            Assert.Contains("Totem 1", impresso())
         Finally
             tef.Parar()
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
         End Try
     End Sub
 
