@@ -484,4 +484,14 @@ Partial Public Class frmPRINCIPAL
 
     End Sub
 
+    ''' <summary>Another user, as the station's Trocar: the login as a dialog (TelaJaAberta).</summary>
+    Private Sub lblTROCAR_MouseLeftButtonUp(sender As Object, e As MouseButtonEventArgs) Handles lblTROCAR.MouseLeftButtonUp
+        Dim frm As New frmLOGIN With {.TelaJaAberta = True, .Owner = Me}
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub lblSair_MouseLeftButtonUp(sender As Object, e As MouseButtonEventArgs) Handles lblSair.MouseLeftButtonUp
+        Me.Close()
+    End Sub
+
 End Class
