@@ -43,7 +43,8 @@ Partial Public Class GerenciadorTarefas
     Private Function EstaNaHora(ByVal linha As DataRow, ByVal momento As Object) As Boolean
         Dim previsto As Date? = AgendaTarefas.RetornarUltimoMomentoPrevisto(CType(If(IsDBNull(momento), 0, CInt(momento)), AgendaTarefas.TipoMomento),
                                                                              If(IsDBNull(linha("data")), Date.MinValue, CDate(linha("data"))), linha("hora").ToString,
-                                                                             If(IsDBNull(linha("repeticao_minutos")), 0, CInt(linha("repeticao_minutos"))), Now)
+                                                                             If(IsDBNull(linha("repeticao_minutos")), 0, CInt(linha("repeticao_minutos"))), Now,
+                                                                             IsDBNull(linha("ultima_execucao")))
         Return previsto.HasValue AndAlso (IsDBNull(linha("ultima_execucao")) OrElse CDate(linha("ultima_execucao")) < previsto.Value)
     End Function
 

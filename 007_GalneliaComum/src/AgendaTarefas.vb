@@ -151,7 +151,7 @@ Public Class AgendaTarefas
     Friend Shared Sub MarcarSeNaoExecutada(ByVal minhaDB As IDBConnection, ByVal tabela As String, ByVal linha As DataRow, ByVal momento As TipoMomento)
         Dim data As Date = If(IsDBNull(linha("data")), Date.MinValue, CDate(linha("data")))
         Dim repeticao As Integer = If(IsDBNull(linha("repeticao_minutos")), 0, CInt(linha("repeticao_minutos")))
-        Dim previsto As Date? = RetornarUltimoMomentoPrevisto(momento, data, linha("hora").ToString, repeticao, Now)
+        Dim previsto As Date? = RetornarUltimoMomentoPrevisto(momento, data, linha("hora").ToString, repeticao, Now, IsDBNull(linha("ultima_execucao")))
         If Not previsto.HasValue Then Exit Sub
 
         If Not IsDBNull(linha("ultima_execucao")) AndAlso CDate(linha("ultima_execucao")) >= previsto.Value Then Exit Sub
@@ -167,13 +167,15 @@ Public Class AgendaTarefas
     ''' <summary>
     ''' Último horário em que a tarefa devia ter rodado até agora, ou Nothing (sem hora, ainda não
     ''' começou ou mensal sem data). Ex.: diária às 10:00, agora 09:00 do dia 5 → dia 4 às 10:00.
+    ''' Sem data, uma tarefa que nunca rodou só começa hoje (não se sabe desde quando existe):
+    ''' no mesmo exemplo, Nothing.
     ''' </summary>
     Public Shared Function RetornarUltimoMomentoPrevisto(ByVal momento As TipoMomento, ByVal data As Date, ByVal hora As String,
-                                                         ByVal repeticao As Integer, ByVal agora As Date) As Date?
+                                                         ByVal repeticao As Integer, ByVal agora As Date, ByVal NuncaExecutada As Boolean) As Date?
         Dim horario As TimeSpan
         If String.IsNullOrEmpty(hora) OrElse Not TimeSpan.TryParse(hora, horario) Then Return Nothing
 
-        Dim inicio As Date = If(data = Date.MinValue, Date.MinValue, data.Date + horario)
+        Dim inicio As Date = If(data <> Date.MinValue, data.Date + horario, If(NuncaExecutada, agora.Date, Date.MinValue))
         Dim dia As Date = agora.Date
 
         ' Procura para trás o último dia em que a tarefa vale (até 31 dias cobre a mensal).
