@@ -47,9 +47,23 @@ Public Module ServicoGerTarefas
         Return Esperar(False)
     End Function
 
+    ''' <summary>
+    ''' O serviço roda e já passou de OnStart: o mono-service grava o pid antes de chamar OnStart (que
+    ''' ainda pode falhar, sem conexao_db.ini, e encerrar o processo) e só trata o SIGTERM (bit 15 de
+    ''' SigCgt) depois que OnStart retorna.
+    ''' </summary>
+    Private Function Iniciado() As Boolean
+        Dim pid As Integer = RetornarPid()
+        Try
+            Return pid <> 0 AndAlso File.ReadAllLines("/proc/" & pid & "/status").Any(Function(l) l.StartsWith("SigCgt:") AndAlso (Convert.ToUInt64(l.Substring(7).Trim, 16) And &H4000UL) <> 0)
+        Catch ex As IOException
+            Return False ' o processo acabou de terminar
+        End Try
+    End Function
+
     Private Function Esperar(ByVal Rodando As Boolean) As Boolean
         For i As Integer = 1 To 100
-            If EstaRodando() = Rodando Then Return True
+            If If(Rodando, Iniciado(), Not EstaRodando()) Then Return True
             Threading.Thread.Sleep(100)
         Next
         Return False
