@@ -55,6 +55,10 @@ Public MustInherit Class clsBANCO
         cmd.CommandText = nome
     End Sub
 
+    ''' <summary>Ajusta um parâmetro de tipo texto (o SQL Server converte texto comparado com número).</summary>
+    Protected Overridable Sub ParametroTexto(ByVal par As DbParameter)
+    End Sub
+
     ''' <summary>Tipo do parâmetro de data e hora (TiposCampos.DataHora).</summary>
     Protected Overridable Function TipoDataHora() As DbType
         Return DbType.DateTime
@@ -113,6 +117,7 @@ Public MustInherit Class clsBANCO
         Dim dado As Object = v.Dado
         If v.Tipo.HasValue Then
             par.DbType = If(v.Tipo.Value = TiposCampos.DataHora, TipoDataHora(), TipoDb(v.Tipo.Value))
+            If par.DbType = DbType.String Then ParametroTexto(par)
             dado = ConverteValor(dado, v.Tipo.Value)
         ElseIf dado Is Nothing Then
             dado = DBNull.Value

@@ -24,6 +24,11 @@ Public Class clsPOSTGRESQL
         cmd.CommandText = "CALL " & nome & "(" & String.Join(", ", argumentos) & ")"
     End Sub
 
+    ''' <summary>Texto vai sem tipo (unknown): o PostgreSQL o lê no tipo da coluna com que é comparado ou gravado.</summary>
+    Protected Overrides Sub ParametroTexto(ByVal par As DbParameter)
+        CType(par, NpgsqlParameter).NpgsqlDbType = NpgsqlTypes.NpgsqlDbType.Unknown
+    End Sub
+
     ''' <summary>timestamp sem fuso (DbType.DateTime seria timestamptz no Npgsql 6).</summary>
     Protected Overrides Function TipoDataHora() As DbType
         Return DbType.DateTime2
