@@ -163,6 +163,7 @@ Public Class frmREL_LIBERACOES_EXTRAS
                 If mskDATA_INI.Text <> "__/__/____" And mskDATA_FIM.Text <> "__/__/____" Then
                     .DataInicial = CDate(mskDATA_INI.Text)
                     .DataFinal = CDate(mskDATA_FIM.Text)
+                    .TipoData = cboDATA.SelectedIndex
 
                     With sbSubtitulo
                         If .ToString.Length > 0 Then
