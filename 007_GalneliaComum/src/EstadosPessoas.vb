@@ -41,10 +41,14 @@ Public NotInheritable Class EstadosPessoas
     End Sub
 End Class
 
-''' <summary>Estados de pessoas.estado usados no relatório de presença (Relatorios2).</summary>
+''' <summary>
+''' Estados de pessoas.estado usados nos relatórios de Relatorios2. Bloqueado é o estado de quem
+''' tem o acesso controlado pelo horário: Ativo, o único que as telas de pessoas e os padrões de
+''' pessoas gravam com horário e nível (os equipamentos dão a esse estado o horário da pessoa).
+''' </summary>
 Public NotInheritable Class EstadosPis
     Public Const Livre As Integer = TipoEstadoPessoa.Livre
-    Public Const Bloqueado As Integer = TipoEstadoPessoa.Bloqueado
+    Public Const Bloqueado As Integer = TipoEstadoPessoa.Ativo
     Public Const Inativo As Integer = TipoEstadoPessoa.Inativo
     Private Sub New()
     End Sub
