@@ -1,0 +1,96 @@
+Imports Galnelia.Comum
+Imports Galnelia.Estacionamento
+Imports Galnelia.EstacionamentoWinforms
+
+''' <summary>Extra grants by end date, schedule distribution and labels (issue 26): each report through its filter form, down to the rows it shows.</summary>
+<Collection("BancoEstacionamento")>
+Public Class RelatoriosLiberacoesHorariosEtiquetasTests
+
+    Public Sub New(ByVal banco As BancoEstacionamentoFixture)
+        Assert.True(banco.CriouBanco)
+        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
+        Dim login As New frmLOGIN With {.TelaJaAberta = True}
+        login.Show()
+        login.txtUSUARIO.Text = "admin"
+        login.txtSENHA.Text = "admin"
+        login.btnOK.PerformClick()
+    End Sub
+
+    Private Shared Function Valor(ByVal sql As String) As Integer
+        Return CInt(New Consultas(modPRINCIPAL.DLLSessao).RetornaTabela(sql).Rows(0)(0))
+    End Function
+
+    ''' <summary>A person of company 1 in a classification of its own, in the given state and schedule.</summary>
+    Private Shared Function NovaPessoa(ByVal nome As String, ByVal estado As TipoEstadoPessoa, ByVal horarioId As Integer) As Integer
+        Dim consultas As New Consultas(modPRINCIPAL.DLLSessao)
+        consultas.RetornaTabela("insert into classificacoes (descricao) values ('" & nome & "')")
+        consultas.RetornaTabela("insert into pessoas (nome, empresa_id, classificacao_id, estado, horario_id, nivel_id) select '" & nome & "', 1, max(id), " & CInt(estado) & ", " & horarioId & ", 1 from classificacoes")
+        Return Valor("select id from pessoas where nome = '" & nome & "'")
+    End Function
+
+    ''' <summary>"Data Final" filters the grants on their end date, "Data Inicial" on their start date.</summary>
+    <Fact>
+    Public Sub LiberacoesExtras_FiltraPelaDataEscolhida()
+        Dim liberacoes As New LiberacoesExtras(modPRINCIPAL.DLLSessao)
+        Dim inclui = Sub(nome As String, inicio As Date) Assert.Equal(LiberacoesExtras.ResultadoGravacaoLibExtra.OK, liberacoes.IncluirLiberacaoExtra(New LiberacoesExtras.stuLIBEXTRA With {
+                         .PessoaID = NovaPessoa(nome, TipoEstadoPessoa.Ativo, 1), .DataInicio = inicio, .DataFim = inicio.AddDays(1), .HoraInicio = "00:00", .HoraFim = "23:59"}))
+        ' One grant ends on 19/12, the other starts on it.
+        inclui("Lia Termina 26", #12/18/2031#)
+        inclui("Leo Comeca 26", #12/19/2031#)
+        Dim frm As New frmREL_LIBERACOES_EXTRAS
+        frm.Show()
+        frm.mskDATA_INI.Text = "19/12/2031"
+        frm.mskDATA_FIM.Text = "19/12/2031"
+        frm.cboDATA.SelectedIndex = 1
+        Assert.Equal({"Lia Termina 26"}, Responde(Sub() frm.btnOK.PerformClick()).Relatorio.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nome"))))
+        frm.cboDATA.SelectedIndex = 0
+        Assert.Equal({"Leo Comeca 26"}, Responde(Sub() frm.btnOK.PerformClick()).Relatorio.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nome"))))
+        frm.Close()
+    End Sub
+
+    ''' <summary>Active people, as the person screen saves them with a schedule, are listed under their schedule; one schedule picked lists only its people.</summary>
+    <Fact>
+    Public Sub DistribuicaoHorarios_ListaAtivosPorHorario()
+        Dim consultas As New Consultas(modPRINCIPAL.DLLSessao)
+        consultas.RetornaTabela("insert into horarios (nome) values ('Manha 26'), ('Tarde 26')")
+        Dim manha = Valor("select id from horarios where nome = 'Manha 26'")
+        NovaPessoa("Ana Manha 26", TipoEstadoPessoa.Ativo, manha)
+        NovaPessoa("Rui Tarde 26", TipoEstadoPessoa.Ativo, Valor("select id from horarios where nome = 'Tarde 26'"))
+        NovaPessoa("Eva Bloqueada 26", TipoEstadoPessoa.Bloqueado, 1)
+        Dim frm As New frmREL_DISTRIBUICAO_HORARIOS
+        frm.Show()
+
+        Dim todos = Responde(Sub() frm.btnOK.PerformClick()).Relatorio.Rows.Cast(Of DataRow).
+            Where(Function(r) CStr(r("nome")).EndsWith(" 26")).Select(Function(r) CStr(r("nome")) & " | " & CStr(r("horario")))
+        Assert.Equal({"Ana Manha 26 | Manha 26", "Rui Tarde 26 | Tarde 26"}, todos.OrderBy(Function(t) t))
+
+        frm.cboHORARIO.SelectedValue = manha
+        Assert.Equal({"Ana Manha 26"}, Responde(Sub() frm.btnOK.PerformClick()).Relatorio.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nome"))))
+        frm.Close()
+    End Sub
+
+    ''' <summary>A saved layout with its fields prints the checked people.</summary>
+    <Fact>
+    Public Sub Etiquetas_LayoutComCamposImprimePessoasMarcadas()
+        Dim etiquetas As New ConfigEtiquetas(modPRINCIPAL.DLLSessao)
+        Assert.Equal(ConfigEtiquetas.ResultadoGravacaoEtiqueta.OK, etiquetas.IncluirEtiqueta(New ConfigEtiquetas.stuETIQUETA With {
+            .Nome = "Cracha 26", .TipoFolha = ConfigEtiquetas.TFolha.A4, .MargemSuperior = 1, .MargemEsquerda = 1,
+            .EtiquetaAltura = 5, .EtiquetaLargura = 9, .EtiquetasHorizontais = 2, .EtiquetasVerticais = 5}))
+        Dim layout = etiquetas.RetornaID("Cracha 26")
+        etiquetas.IncluirItemEtiqueta(layout, New ConfigEtiquetas.stuETIQUETA_ITEM With {.TipoCampo = ConfigEtiquetas.TCampoEtiqueta.Nome, .Topo = 1, .Esquerda = 1, .Altura = 1, .Largura = 7})
+        etiquetas.IncluirItemEtiqueta(layout, New ConfigEtiquetas.stuETIQUETA_ITEM With {.TipoCampo = ConfigEtiquetas.TCampoEtiqueta.NIdentificador, .Topo = 3, .Esquerda = 1, .Altura = 1, .Largura = 7})
+        NovaPessoa("Etiqueta Um 26", TipoEstadoPessoa.Ativo, 1)
+        NovaPessoa("Etiqueta Dois 26", TipoEstadoPessoa.Ativo, 1)
+
+        Dim frm As New frmETIQUETAS
+        frm.Show()
+        frm.cboLAYOUT.SelectedValue = layout
+        frm.txtNOME.Text = "Etiqueta"
+        frm.btnPESQUISAR.PerformClick()
+        frm.chkTODAS.Checked = True
+        Dim respostas = Responde(Sub() frm.btnOK.PerformClick())
+        Assert.Equal({"Etiqueta Dois 26", "Etiqueta Um 26"}, respostas.Relatorio.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nome"))))
+        frm.Close()
+    End Sub
+
+End Class
