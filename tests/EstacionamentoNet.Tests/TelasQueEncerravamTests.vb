@@ -1,0 +1,63 @@
+Imports Galnelia.Comum
+Imports Galnelia.Estacionamento
+Imports Galnelia.EstacionamentoWinforms
+
+''' <summary>Screens that ended the program under Mono (issue 23, items 1 to 6), each through its own buttons.</summary>
+<Collection("BancoEstacionamento")>
+Public Class TelasQueEncerravamTests
+
+    Public Sub New(ByVal banco As BancoEstacionamentoFixture)
+        Assert.True(banco.CriouBanco)
+        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
+        Dim usuario As New Usuarios.stuUSUARIOS
+        Call New Usuarios(modPRINCIPAL.DLLSessao).TentaLogin("admin", "admin", usuario)
+        modPRINCIPAL.DLLSessao.DadosUsuario = usuario
+    End Sub
+
+    Private Shared Function Valor(ByVal sql As String) As Object
+        Dim t = Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela(sql)
+        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0))
+    End Function
+
+    ''' <summary>A company with a CPF is shown again as CPF on Alterar, and Concluir saves it.</summary>
+    <Fact>
+    Public Sub Empresa_AlterarMostraEGravaOTipoDeDocumento()
+        Dim frm As New frmEMPRESA_DADOS
+        frm.Show()
+        frm.txtNOME.Text = "Empresa CPF"
+        frm.cboTIPO_DOCUMENTO.SelectedIndex = 1
+        frm.mskDOCUMENTO.Text = "52998224725"
+        Dim r = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, r.Mensagem)
+        Dim id = CInt(Valor("select id from empresas where nome = 'Empresa CPF'"))
+
+        frm = New frmEMPRESA_DADOS
+        frm.Show()
+        frm.Carrega_dados(id)
+        Assert.Equal(1, frm.cboTIPO_DOCUMENTO.SelectedIndex)
+        frm.txtCIDADE.Text = "Curitiba"
+        r = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, r.Mensagem)
+        Assert.Equal(1, CInt(Valor("select tipo_documento from empresas where id = " & id & " and cidade = 'Curitiba'")))
+    End Sub
+
+    ''' <summary>A price table based on the entry time is shown so on Alterar, and Concluir keeps it.</summary>
+    <Fact>
+    Public Sub Tarifa_AlterarMostraEGravaOBasearEm()
+        Dim tabelas As New TabelaPrecos(modPRINCIPAL.DLLSessao)
+        tabelas.IncluirTabelaDePreco(New TabelaPrecos.stuTABELA_PRECOS With {.Descricao = "Diurna", .Fim = 1439, .BasearEm = TabelaPrecos.BasearEm.HoraEntrada,
+                                     .Segunda = True, .Terca = True, .Quarta = True, .Quinta = True, .Sexta = True, .Sabado = True, .Domingo = True, .Feriado = True})
+        Dim id = tabelas.RetornaID("Diurna")
+        Call New TabelaPrecosItens(modPRINCIPAL.DLLSessao).SalvarItemTabela(New TabelaPrecosItens.stuTABELAITENS With {
+            .TabelaPrecosID = id, .De = "00:00", .Ate = "23:59", .TipoValor = TabelaPrecosItens.TipoValorFaixa.Exato, .Valor = 10})
+
+        Dim frm As New frmTABELA_PRECOS_DADOS
+        frm.Show()
+        frm.Carrega_dados(id)
+        Assert.Equal(1, frm.cboBASEAR.SelectedIndex)
+        Dim r = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, r.Mensagem)
+        Assert.Equal("1", Valor("select basear_em from tabela_precos where id = " & id).ToString)
+    End Sub
+
+End Class
