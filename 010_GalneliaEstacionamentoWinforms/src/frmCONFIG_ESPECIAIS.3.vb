@@ -362,8 +362,8 @@ Partial Public Class frmCONFIG_ESPECIAIS
         If (tem_topdata) Then
             Dim dtModeloBio As New DataTable
 
-            ' The id column is typed as the enum, so SelectedValue is a TModuloBiometrico and not
-            ' an integer.
+            ' The id column is typed as the enum but keeps its underlying Integer, so SelectedValue
+            ' is an integer.
             dtModeloBio.Columns.Add("id", GetType(TModuloBiometrico))
             dtModeloBio.Columns.Add("descricao", GetType(String))
             dtModeloBio.Rows.Add(TModuloBiometrico.Nitgen, "Nitgen")

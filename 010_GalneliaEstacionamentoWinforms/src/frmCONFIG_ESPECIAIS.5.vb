@@ -317,7 +317,9 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
         If tem_topdata Then
             DLLSessao.SalvarConfig("PortaServidorTopdata", txtPORTA_SERVIDOR_TOPDATA.Text)
-            DLLSessao.SalvarConfig("ModeloHamsterTopdata", cboMODELO_HAMSTER_TOPDATA.SelectedValue.ToString())
+            ' The default model (innFacial) is no item of the combo: with none chosen the setting
+            ' stays blank, which loads that default again.
+            DLLSessao.SalvarConfig("ModeloHamsterTopdata", Convert.ToString(cboMODELO_HAMSTER_TOPDATA.SelectedValue))
             DLLSessao.SalvarConfig("GravarLogTopdata", chkGRAVAR_FLUXO_COMUNICACAO_LOG_TOPDATA.Checked.ToString())
         End If
 

@@ -60,4 +60,34 @@ Public Class TelasQueEncerravamTests
         Assert.Equal("1", Valor("select basear_em from tabela_precos where id = " & id).ToString)
     End Sub
 
+    ''' <summary>
+    ''' With a Topdata equipment the special settings save with the Topdata panel never opened, and a
+    ''' reader model chosen there is saved and shown again.
+    ''' </summary>
+    <Fact>
+    Public Sub ConfigEspeciais_ComTopdataGravaEMostraOModeloDoLeitor()
+        Dim equipamentos As New Equipamentos(modPRINCIPAL.DLLSessao)
+        equipamentos.IncluirEquipamento(New Equipamentos.stuEQUIPAMENTO With {.Codigo = "77", .Descricao = "Inner", .Tipo = TipoEquipamento.GerenciadorInners})
+        Try
+            Dim frm As New frmCONFIG_ESPECIAIS
+            frm.Show()
+            Dim r = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+            Assert.True(frm.IsDisposed, r.Mensagem)
+
+            frm = New frmCONFIG_ESPECIAIS
+            frm.Show()
+            frm.cboMODELO_HAMSTER_TOPDATA.SelectedIndex = 1
+            r = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+            Assert.True(frm.IsDisposed, r.Mensagem)
+            Assert.Equal("1", modPRINCIPAL.DLLSessao.LerConfig("ModeloHamsterTopdata"))
+
+            Using frm2 As New frmCONFIG_ESPECIAIS
+                frm2.Show()
+                Assert.Equal("LC", frm2.cboMODELO_HAMSTER_TOPDATA.Text)
+            End Using
+        Finally
+            equipamentos.ExcluirEquipamento(equipamentos.RetornaID("77"))
+        End Try
+    End Sub
+
 End Class
