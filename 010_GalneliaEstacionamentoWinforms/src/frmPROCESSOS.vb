@@ -27,7 +27,7 @@ Public Class frmPROCESSOS
 
         dgvITENS.Columns.Add("numero", DLLSessao.TraduzPalavra("Número"))
         Dim colTIPO As New DataGridViewComboBoxColumn With {.Name = "tipo", .HeaderText = DLLSessao.TraduzPalavra("Ação"), .DataSource = acoes,
-                                                           .DisplayMember = "descricao", .ValueMember = "id", .Width = 160}
+                                                           .DisplayMember = "descricao", .ValueMember = "descricao", .Width = 160}
         dgvITENS.Columns.Add(colTIPO)
         dgvITENS.Columns.Add("config", DLLSessao.TraduzPalavra("Configuração"))
         dgvITENS.Columns.Add("proximo", DLLSessao.TraduzPalavra("Próximo"))
@@ -57,7 +57,7 @@ Public Class frmPROCESSOS
             CONSULTAS.Insere_Parametro("@id", xID, TiposCampos.Inteiro)
             Using tabela As DataTable = CONSULTAS.RetornaSelectComando()
                 For Each r As DataRow In tabela.Rows
-                    dgvITENS.Rows.Add(r("numero"), CInt(r("tipo")), r("config").ToString, r("proximo").ToString, r("proximo_alt").ToString)
+                    dgvITENS.Rows.Add(r("numero"), Acao("id", CInt(r("tipo")))("descricao"), r("config").ToString, r("proximo").ToString, r("proximo_alt").ToString)
                 Next
             End Using
         End If
@@ -65,6 +65,20 @@ Public Class frmPROCESSOS
         lblSTATUS.Text = DLLSessao.TraduzPalavra(If(xID = 0, "Incluir", "Editar"))
         txtDESCRICAO.Focus()
 
+    End Sub
+
+    ''' <summary>
+    ''' The action's row, by id or by text. A step's cell holds the action's text: Mono's grid keeps the
+    ''' text of the item picked in a combo cell and can't parse another text into an id it holds.
+    ''' </summary>
+    Private Function Acao(ByVal coluna As String, ByVal valor As Object) As DataRow
+        Return CType(CType(dgvITENS.Columns("tipo"), DataGridViewComboBoxColumn).DataSource, DataTable).Rows.Cast(Of DataRow).First(Function(a) a(coluna).Equals(valor))
+    End Function
+
+    Private Sub dgvITENS_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvITENS.EditingControlShowing
+        ' Mono's combo editor opens on the first action, and leaving it keeps that one: it opens on
+        ' the step's.
+        If TypeOf e.Control Is ComboBox AndAlso dgvITENS.CurrentCell.Value IsNot Nothing Then CType(e.Control, ComboBox).SelectedValue = dgvITENS.CurrentCell.Value
     End Sub
 
     Private Sub dgvPROCESSOS_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvPROCESSOS.CellClick
@@ -104,7 +118,7 @@ Public Class frmPROCESSOS
                 dgvITENS.CurrentCell = row.Cells("numero")
                 Exit Sub
             End If
-            itens.Add(New Processos.stuITEM_PROCESSO With {.Numero = numero, .Tipo = CType(CInt(row.Cells("tipo").Value), Processos.TiposAcoes),
+            itens.Add(New Processos.stuITEM_PROCESSO With {.Numero = numero, .Tipo = CType(Acao("descricao", row.Cells("tipo").Value)("id"), Processos.TiposAcoes),
                                                             .Config = Convert.ToString(row.Cells("config").Value), .Proximo = Convert.ToString(row.Cells("proximo").Value),
                                                             .ProximoAlternativo = Convert.ToString(row.Cells("proximo_alt").Value)})
         Next

@@ -90,4 +90,40 @@ Public Class TelasQueEncerravamTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A process of two steps whose actions are picked in the grid's combo is saved with those actions;
+    ''' shown again, a step changed in the combo is saved changed and a step whose combo is only opened keeps its action.
+    ''' </summary>
+    <Fact>
+    Public Sub Processo_DuasEtapasEscolhidasNaGradeGravaAsAcoes()
+        Dim frm As New frmPROCESSOS
+        frm.Show()
+        frm.btnINCLUIR.PerformClick()
+        frm.txtDESCRICAO.Text = "Abrir portão"
+        Dim grade = frm.dgvITENS
+        Dim escolhe = Sub(linha As Integer, acao As Integer)
+                          grade.CurrentCell = grade.Rows(linha).Cells("tipo")
+                          grade.BeginEdit(True)
+                          If acao >= 0 Then CType(grade.EditingControl, ComboBox).SelectedIndex = acao
+                          grade.CurrentCell = grade.Rows(linha).Cells("config")
+                      End Sub
+        For i = 0 To 1
+            grade.CurrentCell = grade.Rows(i).Cells("numero")
+            grade.BeginEdit(True)
+            grade.EditingControl.Text = (i + 1).ToString
+            escolhe(i, 2 * i)
+        Next
+        Dim acoes = Function() String.Join(",", Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela(
+            "select i.tipo from processos_itens i inner join processos p on p.id = i.processo_id where p.descricao = 'Abrir portão' order by i.numero").
+            Rows.Cast(Of DataRow).Select(Function(l) l(0).ToString))
+        Dim r = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.Equal("1,3", acoes() & r.Mensagem)
+
+        escolhe(0, 1)
+        escolhe(1, -1)
+        frm.btnCONCLUIR.PerformClick()
+        Assert.Equal("2,3", acoes())
+        frm.Close()
+    End Sub
+
 End Class
