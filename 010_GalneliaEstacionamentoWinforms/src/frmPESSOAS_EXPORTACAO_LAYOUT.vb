@@ -78,9 +78,7 @@ Public Class frmPESSOAS_EXPORTACAO_LAYOUT
         dgvGRADE.Columns("Valor").Width = dgvGRADE.Width / 2 + 20
         ' The hidden id and TipoCampo columns carry the data that save, delete and load read by
         ' column name.
-        dgvGRADE.Columns("id").Width = 0
         dgvGRADE.Columns("id").Visible = False
-        dgvGRADE.Columns("TipoCampo").Width = 0
         dgvGRADE.Columns("TipoCampo").Visible = False
 
         EncherCombos()

@@ -126,4 +126,17 @@ Public Class TelasQueEncerravamTests
         frm.Close()
     End Sub
 
+    ''' <summary>The people export layout opens, and a field added on its "new line" row is saved and listed.</summary>
+    <Fact>
+    Public Sub LayoutExportacaoPessoas_AbreEGravaUmCampo()
+        Using frm As New frmPESSOAS_EXPORTACAO_LAYOUT
+            frm.Show()
+            frm.cboCAMPO.SelectedIndex = 1
+            frm.txtCONFIG.Text = "10"
+            frm.btnSALVAR.PerformClick()
+            Assert.Equal(frm.cboCAMPO.Text, frm.dgvGRADE.Rows(0).Cells("Campo").Value)
+            Assert.Equal("10", Valor("select valor from exportacao_pessoas_layout where campo = " & CInt(frm.cboCAMPO.SelectedValue)))
+        End Using
+    End Sub
+
 End Class
