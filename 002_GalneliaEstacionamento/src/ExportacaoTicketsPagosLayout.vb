@@ -313,7 +313,7 @@ Public Class ExportacaoTicketsPagosLayout
 
       Dim lista As List(Of KeyValuePair(Of TipoCampo, String)) = dict.ToList()
       ' Sorted by the translated text for display, not by enum value.
-      Return lista.OrderBy(Function(x) x.Value)
+      Return lista.OrderBy(Function(x) x.Value).ToList()
    End Function
 
    Public Sub Cancelar()

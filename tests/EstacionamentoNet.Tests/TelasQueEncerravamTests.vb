@@ -139,4 +139,17 @@ Public Class TelasQueEncerravamTests
         End Using
     End Sub
 
+    ''' <summary>The paid tickets export layout opens, and a fixed text added to the header is saved and listed.</summary>
+    <Fact>
+    Public Sub LayoutExportacaoTicketsPagos_AbreEGravaUmTextoFixo()
+        Using frm As New frmEXPORTACAO_TICKETS_PAGOS_LAYOUT
+            frm.Show()
+            frm.cboCAMPO.SelectedValue = ExportacaoTicketsPagosLayout.TipoCampo.GeralTextoFixo
+            frm.txtCONFIG.Text = "PAGOS"
+            frm.btnSALVAR.PerformClick()
+            Assert.Equal("PAGOS", frm.dgvGRADE.Rows(0).Cells("campo_configuracao").Value)
+            Assert.Equal("PAGOS", Valor("select configuracao from exp_tickets_pagos_layout where tipo_campo = " & CInt(ExportacaoTicketsPagosLayout.TipoCampo.GeralTextoFixo)))
+        End Using
+    End Sub
+
 End Class
