@@ -71,7 +71,7 @@ Public Class frmIMPORTAR_PESSOAS_CONFIG
 
             .DataSource = tabelaFinal
 
-            .Columns("campo_id").HeaderText = "campo_id"
+            .Columns("Campo_id").HeaderText = "campo_id"
             .Columns("Campo").HeaderText = DLLSessao.TraduzPalavra("Campo")
             .Columns("Posicao").HeaderText = DLLSessao.TraduzPalavra("Posição")
             .Columns("Tamanho").HeaderText = DLLSessao.TraduzPalavra("Tamanho")
