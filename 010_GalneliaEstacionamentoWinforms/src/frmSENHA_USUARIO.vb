@@ -11,21 +11,44 @@ Public Class frmSENHA_USUARIO
 
     ''' <summary>
     ''' Takes the logged user's password for the kind of operation (the passwords of the user
-    ''' record: cadastro, alteração, exclusão, comunicação). False when that password is blank or
-    ''' the kind has none: Testa_Senha then lets the operation go on without asking.
+    ''' record: cadastro, alteração, exclusão, comunicação, and those of the receivables' actions).
+    ''' False when that password is blank: Testa_Senha then lets the operation go on without asking.
     ''' </summary>
     Public Function InformarTipoSenha(ByVal Tipo As Usuarios.TipoSenha) As Boolean
         Dim usuario As Usuarios.stuUSUARIOS = DLLSessao.DadosUsuario
 
+        ' The other kinds name a level or a screen: each takes the password of what its callers do
+        ' (save a record, open the special settings, delete, talk to the equipment, the
+        ' receivables' own actions).
         Select Case Tipo
-            Case Usuarios.TipoSenha.Cadastro, Usuarios.TipoSenha.Inclusao, Usuarios.TipoSenha.Gravacao
+            Case Usuarios.TipoSenha.Cadastro, Usuarios.TipoSenha.Inclusao, Usuarios.TipoSenha.Gravacao,
+                 Usuarios.TipoSenha.Operador, Usuarios.TipoSenha.Supervisor, Usuarios.TipoSenha.Gerente,
+                 Usuarios.TipoSenha.SuperSenha, Usuarios.TipoSenha.PorHierarquia, Usuarios.TipoSenha.Especial,
+                 Usuarios.TipoSenha.Atualizacao, Usuarios.TipoSenha.Tabelas, Usuarios.TipoSenha.TabelaPrecos,
+                 Usuarios.TipoSenha.Ambientes, Usuarios.TipoSenha.Estacoes, Usuarios.TipoSenha.CadastroFeriados,
+                 Usuarios.TipoSenha.Grade, Usuarios.TipoSenha.Habilitacao
                 SenhaEsperada = usuario.SenhaCadastro
-            Case Usuarios.TipoSenha.Alteracao
+            Case Usuarios.TipoSenha.Alteracao, Usuarios.TipoSenha.CONFIG_ESPECIAL
                 SenhaEsperada = usuario.SenhaAlteracao
-            Case Usuarios.TipoSenha.Exclusao
+            Case Usuarios.TipoSenha.Exclusao, Usuarios.TipoSenha.Administrador, Usuarios.TipoSenha.Nivel4,
+                 Usuarios.TipoSenha.SenhaMaster, Usuarios.TipoSenha.Ajustes, Usuarios.TipoSenha.Empresa,
+                 Usuarios.TipoSenha.Cadastro_de_Horarios, Usuarios.TipoSenha.Funcao, Usuarios.TipoSenha.ExclusaoPDV,
+                 Usuarios.TipoSenha.ExcluirPessoasDigitais
                 SenhaEsperada = usuario.SenhaExclusao
-            Case Usuarios.TipoSenha.SO_ATWEB
+            Case Usuarios.TipoSenha.SO_ATWEB, Usuarios.TipoSenha.UTILITARIOS
                 SenhaEsperada = usuario.SenhaComunicacao
+            Case Usuarios.TipoSenha.Estacionamento_alt_conta, Usuarios.TipoSenha.ParcelasPagamento
+                SenhaEsperada = usuario.SenhaIncluirContas
+            Case Usuarios.TipoSenha.ContasReceberEdicao
+                SenhaEsperada = usuario.SenhaAlterarContas
+            Case Usuarios.TipoSenha.ContasReceberExclusao
+                SenhaEsperada = usuario.SenhaExcluirContas
+            Case Usuarios.TipoSenha.Incluir_pagto_contas
+                SenhaEsperada = usuario.SenhaIncluirPagtos
+            Case Usuarios.TipoSenha.EDITAR_FATURAS_PAGAS
+                SenhaEsperada = usuario.SenhaAlterarPagtos
+            Case Usuarios.TipoSenha.Excluir_pagto_contas
+                SenhaEsperada = usuario.SenhaExcluirPagtos
             Case Else
                 SenhaEsperada = ""
         End Select
