@@ -94,10 +94,11 @@ Public Class ArquivoImportacao
     ''' Grava uma batida por linha: a pessoa pelo número identificador, o equipamento pelo código
     ''' (sem campo de equipamento, o primeiro cadastrado) e o sentido pelos textos de entrada e
     ''' saída do layout (outro texto, ou sem campo, grava um registro sem sentido). Batidas já
-    ''' recebidas, de números não cadastrados ou com data/hora inválidas são rejeitadas. Com
-    ''' Renomear, o arquivo importado ganha a extensão ".importado".
+    ''' recebidas, de números não cadastrados ou com data/hora inválidas são rejeitadas. Sem
+    ''' NaoRenomear (a caixa "Não renomear o arquivo após a importação", configuração
+    ''' ImpRegRenomear), o arquivo importado ganha a extensão ".importado".
     ''' </summary>
-    Public Function ImportarArquivo(ByVal Arquivo As String, ByVal Renomear As Boolean) As stuRESPOSTA_IMPORTACAO
+    Public Function ImportarArquivo(ByVal Arquivo As String, ByVal NaoRenomear As Boolean) As stuRESPOSTA_IMPORTACAO
         Dim retorno As New stuRESPOSTA_IMPORTACAO With {.Rejeitados = New DataTableRejeitados(minhaSESSAO)}
         Dim rejeitados = DirectCast(retorno.Rejeitados, DataTableRejeitados)
         m_cancelar = False
@@ -185,7 +186,7 @@ Public Class ArquivoImportacao
             eventos.IncluirRegistro(registro)
         Next
 
-        If Renomear AndAlso Not m_cancelar Then
+        If Not NaoRenomear AndAlso Not m_cancelar Then
             If File.Exists(Arquivo & ".importado") Then File.Delete(Arquivo & ".importado")
             File.Move(Arquivo, Arquivo & ".importado")
         End If
