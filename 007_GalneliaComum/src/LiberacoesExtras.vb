@@ -68,9 +68,8 @@ Public Class LiberacoesExtras
         DB.Insere_Campo("grupo_extra_id", If(Dados.GrupoExtraID > 0, CObj(Dados.GrupoExtraID), DBNull.Value), TiposCampos.Inteiro)
         DB.Insere_Campo("data_inicio", Dados.DataInicio.Date, TiposCampos.DataHora)
         DB.Insere_Campo("data_fim", Dados.DataFim.Date, TiposCampos.DataHora)
-        ' Hours keep only the time of day (date 01/01/0001), which reads back as "HH:mm:ss".
-        DB.Insere_Campo("hora_inicio", New Date(CDate(Dados.HoraInicio).TimeOfDay.Ticks), TiposCampos.DataHora)
-        DB.Insere_Campo("hora_fim", New Date(CDate(Dados.HoraFim).TimeOfDay.Ticks), TiposCampos.DataHora)
+        DB.Insere_Campo("hora_inicio", CDate(Dados.HoraInicio).ToString("HH:mm"), TiposCampos.Texto)
+        DB.Insere_Campo("hora_fim", CDate(Dados.HoraFim).ToString("HH:mm"), TiposCampos.Texto)
         DB.Insere_Campo("sentido", CInt(Dados.Sentido), TiposCampos.Inteiro)
         DB.Insere_Campo("n_acessos", If(IsNumeric(Dados.NumeroAcessos), CObj(CInt(Dados.NumeroAcessos)), DBNull.Value), TiposCampos.Inteiro)
         DB.Insere_Campo("equipamentos", TextoOuNulo(Dados.Equipamentos), TiposCampos.Texto)
