@@ -91,6 +91,7 @@ Partial Class frmPLANTA_BAIXA
         'lnkCONFIGURAR
         '
         Me.lnkCONFIGURAR.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lnkCONFIGURAR.AutoSize = True
         Me.lnkCONFIGURAR.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lnkCONFIGURAR.Location = New System.Drawing.Point(590, 58)
         Me.lnkCONFIGURAR.Name = "lnkCONFIGURAR"
@@ -98,7 +99,6 @@ Partial Class frmPLANTA_BAIXA
         Me.lnkCONFIGURAR.TabIndex = 14
         Me.lnkCONFIGURAR.TabStop = True
         Me.lnkCONFIGURAR.Text = "Configurar"
-        Me.lnkCONFIGURAR.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'Label7
         '

@@ -31,11 +31,27 @@ Partial Class frmPLANTA_BAIXA_DADOS
         Me.btnIMAGEM = New Galnelia.ControlsNet.secBOTAO()
         Me.btnIMAGEM_LIMPAR = New Galnelia.ControlsNet.secBOTAO()
         Me.picIMAGEM = New System.Windows.Forms.PictureBox()
+        Me.lblITENS = New System.Windows.Forms.Label()
+        Me.cboITEM_TIPO = New Galnelia.ControlsNet.secCOMBOBOX()
+        Me.cboITEM = New Galnelia.ControlsNet.secCOMBOBOX()
+        Me.lblPOSICAO = New System.Windows.Forms.Label()
+        Me.txtPOS_X = New Galnelia.ControlsNet.secTEXT()
+        Me.txtPOS_Y = New Galnelia.ControlsNet.secTEXT()
+        Me.lblACESSOS = New System.Windows.Forms.Label()
+        Me.txtACESSOS = New Galnelia.ControlsNet.secTEXT()
+        Me.lblSENTIDO = New System.Windows.Forms.Label()
+        Me.cboSENTIDO = New Galnelia.ControlsNet.secCOMBOBOX()
+        Me.lblAVISO = New System.Windows.Forms.Label()
+        Me.txtAVISO = New Galnelia.ControlsNet.secTEXT()
+        Me.btnITEM_ADICIONAR = New Galnelia.ControlsNet.secBOTAO()
+        Me.btnITEM_REMOVER = New Galnelia.ControlsNet.secBOTAO()
+        Me.dgvITENS = New System.Windows.Forms.DataGridView()
         Me.btnCONCLUIR = New Galnelia.ControlsNet.secBOTAO()
         Me.btnCANCELAR = New Galnelia.ControlsNet.secBOTAO()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picCOR, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picIMAGEM, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dgvITENS, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SecPANEL1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -65,7 +81,7 @@ Partial Class frmPLANTA_BAIXA_DADOS
         '
         Me.SecPANEL1.Location = New System.Drawing.Point(12, 59)
         Me.SecPANEL1.Name = "SecPANEL1"
-        Me.SecPANEL1.Size = New System.Drawing.Size(536, 280)
+        Me.SecPANEL1.Size = New System.Drawing.Size(536, 500)
         Me.SecPANEL1.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.SecPANEL1.BackColor = System.Drawing.Color.White
         Me.SecPANEL1.Controls.Add(Me.lblNOME)
@@ -79,6 +95,21 @@ Partial Class frmPLANTA_BAIXA_DADOS
         Me.SecPANEL1.Controls.Add(Me.btnIMAGEM)
         Me.SecPANEL1.Controls.Add(Me.btnIMAGEM_LIMPAR)
         Me.SecPANEL1.Controls.Add(Me.picIMAGEM)
+        Me.SecPANEL1.Controls.Add(Me.lblITENS)
+        Me.SecPANEL1.Controls.Add(Me.cboITEM_TIPO)
+        Me.SecPANEL1.Controls.Add(Me.cboITEM)
+        Me.SecPANEL1.Controls.Add(Me.lblPOSICAO)
+        Me.SecPANEL1.Controls.Add(Me.txtPOS_X)
+        Me.SecPANEL1.Controls.Add(Me.txtPOS_Y)
+        Me.SecPANEL1.Controls.Add(Me.lblACESSOS)
+        Me.SecPANEL1.Controls.Add(Me.txtACESSOS)
+        Me.SecPANEL1.Controls.Add(Me.lblSENTIDO)
+        Me.SecPANEL1.Controls.Add(Me.cboSENTIDO)
+        Me.SecPANEL1.Controls.Add(Me.lblAVISO)
+        Me.SecPANEL1.Controls.Add(Me.txtAVISO)
+        Me.SecPANEL1.Controls.Add(Me.btnITEM_ADICIONAR)
+        Me.SecPANEL1.Controls.Add(Me.btnITEM_REMOVER)
+        Me.SecPANEL1.Controls.Add(Me.dgvITENS)
         '
         'lblNOME
         '
@@ -163,9 +194,117 @@ Partial Class frmPLANTA_BAIXA_DADOS
         Me.picIMAGEM.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.picIMAGEM.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         '
+        'lblITENS
+        '
+        Me.lblITENS.Location = New System.Drawing.Point(10, 284)
+        Me.lblITENS.Name = "lblITENS"
+        Me.lblITENS.AutoSize = True
+        Me.lblITENS.Text = "Item"
+        '
+        'cboITEM_TIPO
+        '
+        Me.cboITEM_TIPO.Location = New System.Drawing.Point(130, 280)
+        Me.cboITEM_TIPO.Name = "cboITEM_TIPO"
+        Me.cboITEM_TIPO.Size = New System.Drawing.Size(110, 21)
+        Me.cboITEM_TIPO.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        '
+        'cboITEM
+        '
+        Me.cboITEM.Location = New System.Drawing.Point(246, 280)
+        Me.cboITEM.Name = "cboITEM"
+        Me.cboITEM.Size = New System.Drawing.Size(274, 21)
+        Me.cboITEM.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        '
+        'lblPOSICAO
+        '
+        Me.lblPOSICAO.Location = New System.Drawing.Point(10, 311)
+        Me.lblPOSICAO.Name = "lblPOSICAO"
+        Me.lblPOSICAO.AutoSize = True
+        Me.lblPOSICAO.Text = "Posição (X, Y)"
+        '
+        'txtPOS_X
+        '
+        Me.txtPOS_X.Location = New System.Drawing.Point(130, 307)
+        Me.txtPOS_X.Name = "txtPOS_X"
+        Me.txtPOS_X.Size = New System.Drawing.Size(50, 21)
+        '
+        'txtPOS_Y
+        '
+        Me.txtPOS_Y.Location = New System.Drawing.Point(186, 307)
+        Me.txtPOS_Y.Name = "txtPOS_Y"
+        Me.txtPOS_Y.Size = New System.Drawing.Size(50, 21)
+        '
+        'lblACESSOS
+        '
+        Me.lblACESSOS.Location = New System.Drawing.Point(300, 311)
+        Me.lblACESSOS.Name = "lblACESSOS"
+        Me.lblACESSOS.AutoSize = True
+        Me.lblACESSOS.Text = "Acessos exibidos"
+        '
+        'txtACESSOS
+        '
+        Me.txtACESSOS.Location = New System.Drawing.Point(470, 307)
+        Me.txtACESSOS.Name = "txtACESSOS"
+        Me.txtACESSOS.Size = New System.Drawing.Size(50, 21)
+        '
+        'lblSENTIDO
+        '
+        Me.lblSENTIDO.Location = New System.Drawing.Point(10, 338)
+        Me.lblSENTIDO.Name = "lblSENTIDO"
+        Me.lblSENTIDO.AutoSize = True
+        Me.lblSENTIDO.Text = "Acessos de"
+        '
+        'cboSENTIDO
+        '
+        Me.cboSENTIDO.Location = New System.Drawing.Point(130, 334)
+        Me.cboSENTIDO.Name = "cboSENTIDO"
+        Me.cboSENTIDO.Size = New System.Drawing.Size(110, 21)
+        Me.cboSENTIDO.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        '
+        'lblAVISO
+        '
+        Me.lblAVISO.Location = New System.Drawing.Point(250, 338)
+        Me.lblAVISO.Name = "lblAVISO"
+        Me.lblAVISO.AutoSize = True
+        Me.lblAVISO.Text = "Aviso"
+        '
+        'txtAVISO
+        '
+        Me.txtAVISO.Location = New System.Drawing.Point(300, 334)
+        Me.txtAVISO.Name = "txtAVISO"
+        Me.txtAVISO.Size = New System.Drawing.Size(220, 21)
+        '
+        'btnITEM_ADICIONAR
+        '
+        Me.btnITEM_ADICIONAR.Location = New System.Drawing.Point(130, 361)
+        Me.btnITEM_ADICIONAR.Name = "btnITEM_ADICIONAR"
+        Me.btnITEM_ADICIONAR.Size = New System.Drawing.Size(81, 20)
+        Me.btnITEM_ADICIONAR.Text = "Adicionar"
+        Me.btnITEM_ADICIONAR.UseVisualStyleBackColor = True
+        '
+        'btnITEM_REMOVER
+        '
+        Me.btnITEM_REMOVER.Location = New System.Drawing.Point(217, 361)
+        Me.btnITEM_REMOVER.Name = "btnITEM_REMOVER"
+        Me.btnITEM_REMOVER.Size = New System.Drawing.Size(81, 20)
+        Me.btnITEM_REMOVER.Text = "Remover"
+        Me.btnITEM_REMOVER.UseVisualStyleBackColor = True
+        '
+        'dgvITENS
+        '
+        Me.dgvITENS.Location = New System.Drawing.Point(130, 387)
+        Me.dgvITENS.Name = "dgvITENS"
+        Me.dgvITENS.Size = New System.Drawing.Size(390, 100)
+        Me.dgvITENS.AllowUserToAddRows = False
+        Me.dgvITENS.AllowUserToDeleteRows = False
+        Me.dgvITENS.ReadOnly = True
+        Me.dgvITENS.RowHeadersVisible = False
+        Me.dgvITENS.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgvITENS.MultiSelect = False
+        '
         'btnCONCLUIR
         '
-        Me.btnCONCLUIR.Location = New System.Drawing.Point(380, 349)
+        Me.btnCONCLUIR.Location = New System.Drawing.Point(380, 569)
         Me.btnCONCLUIR.Name = "btnCONCLUIR"
         Me.btnCONCLUIR.Size = New System.Drawing.Size(81, 20)
         Me.btnCONCLUIR.Text = "Concluir"
@@ -174,7 +313,7 @@ Partial Class frmPLANTA_BAIXA_DADOS
         '
         'btnCANCELAR
         '
-        Me.btnCANCELAR.Location = New System.Drawing.Point(467, 349)
+        Me.btnCANCELAR.Location = New System.Drawing.Point(467, 569)
         Me.btnCANCELAR.Name = "btnCANCELAR"
         Me.btnCANCELAR.Size = New System.Drawing.Size(81, 20)
         Me.btnCANCELAR.Text = "Cancelar"
@@ -186,7 +325,7 @@ Partial Class frmPLANTA_BAIXA_DADOS
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.ClientSize = New System.Drawing.Size(560, 380)
+        Me.ClientSize = New System.Drawing.Size(560, 600)
         Me.Controls.Add(Me.PictureBox1)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.lblSTATUS)
@@ -201,6 +340,7 @@ Partial Class frmPLANTA_BAIXA_DADOS
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picCOR, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picIMAGEM, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dgvITENS, System.ComponentModel.ISupportInitialize).EndInit()
         Me.SecPANEL1.ResumeLayout(False)
         Me.SecPANEL1.PerformLayout()
         Me.ResumeLayout(False)
@@ -222,6 +362,21 @@ Partial Class frmPLANTA_BAIXA_DADOS
     Friend WithEvents btnIMAGEM As Galnelia.ControlsNet.secBOTAO
     Friend WithEvents btnIMAGEM_LIMPAR As Galnelia.ControlsNet.secBOTAO
     Friend WithEvents picIMAGEM As System.Windows.Forms.PictureBox
+    Friend WithEvents lblITENS As System.Windows.Forms.Label
+    Friend WithEvents cboITEM_TIPO As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents cboITEM As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents lblPOSICAO As System.Windows.Forms.Label
+    Friend WithEvents txtPOS_X As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents txtPOS_Y As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblACESSOS As System.Windows.Forms.Label
+    Friend WithEvents txtACESSOS As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblSENTIDO As System.Windows.Forms.Label
+    Friend WithEvents cboSENTIDO As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents lblAVISO As System.Windows.Forms.Label
+    Friend WithEvents txtAVISO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents btnITEM_ADICIONAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnITEM_REMOVER As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents dgvITENS As System.Windows.Forms.DataGridView
     Friend WithEvents btnCONCLUIR As Galnelia.ControlsNet.secBOTAO
     Friend WithEvents btnCANCELAR As Galnelia.ControlsNet.secBOTAO
 End Class

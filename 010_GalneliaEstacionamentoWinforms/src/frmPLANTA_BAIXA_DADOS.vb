@@ -4,6 +4,8 @@ Public Class frmPLANTA_BAIXA_DADOS
 
     ''' <summary>0 while a new floor plan is typed; otherwise the one loaded by CarregaDados.</summary>
     Dim xID_PLANTA As Integer = 0
+    ''' <summary>The equipments and cameras on the plan; Concluir writes them again.</summary>
+    Private dtItens As DataTable
 
     Public Sub CarregaDados(ByVal xID As Integer)
 
@@ -16,6 +18,15 @@ Public Class frmPLANTA_BAIXA_DADOS
             cboTAMANHO.SelectedValue = CInt(dados.TamanhoImagem)
             picIMAGEM.Image = dados.ImagemPlanta
             lblSTATUS.Text = DLLSessao.TraduzPalavra("Editar")
+
+            Dim bll As New PlantasBaixas(DLLSessao)
+            For Each item As PlantasBaixas.stuITEM_PLANTA In bll.RetornaItensPlantaBaixa(xID)
+                If item.Tipo = PlantasBaixas.TipoItemPlantaBaixa.Equipamento Then
+                    AdicionaItem(item.Tipo, bll.RetornaConfigEquipamento(item.Config).EquipamentoID, item.Localizacao, item.Config)
+                Else
+                    AdicionaItem(item.Tipo, bll.RetornaConfigCamera(item.Config).CameraID, item.Localizacao, item.Config)
+                End If
+            Next
         End If
 
     End Sub
@@ -34,6 +45,72 @@ Public Class frmPLANTA_BAIXA_DADOS
         cboTAMANHO.DisplayMember = "descricao"
         cboTAMANHO.ValueMember = "id"
 
+        ' In the order of PlantasBaixas.TipoItemPlantaBaixa and PlantaConfigEquipSentidos.
+        cboITEM_TIPO.Items.AddRange(New Object() {DLLSessao.TraduzPalavra("Equipamento"), DLLSessao.TraduzPalavra("Câmera")})
+        cboSENTIDO.Items.AddRange(New Object() {DLLSessao.TraduzPalavra("Todos"), DLLSessao.TraduzPalavra("Entrada"), DLLSessao.TraduzPalavra("Saída")})
+        cboSENTIDO.SelectedIndex = 0
+        cboITEM_TIPO.SelectedIndex = 0
+
+        dtItens = New DataTable
+        dtItens.Columns.Add("tipo", GetType(Integer))
+        dtItens.Columns.Add("config", GetType(String))
+        dtItens.Columns.Add("descricao", GetType(String))
+        dtItens.Columns.Add("x", GetType(Integer))
+        dtItens.Columns.Add("y", GetType(Integer))
+        dgvITENS.DataSource = dtItens
+        dgvITENS.Columns("tipo").Visible = False
+        dgvITENS.Columns("config").Visible = False
+        dgvITENS.Columns("descricao").HeaderText = DLLSessao.TraduzPalavra("Item")
+        dgvITENS.Columns("descricao").Width = 250
+        dgvITENS.Columns("x").HeaderText = "X"
+        dgvITENS.Columns("x").Width = 60
+        dgvITENS.Columns("y").HeaderText = "Y"
+        dgvITENS.Columns("y").Width = 60
+
+    End Sub
+
+    Private Sub cboITEM_TIPO_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboITEM_TIPO.SelectedIndexChanged
+        Dim equipamento As Boolean = cboITEM_TIPO.SelectedIndex = PlantasBaixas.TipoItemPlantaBaixa.Equipamento
+
+        cboITEM.DataSource = New Consultas(DLLSessao).RetornaTabela("select id, descricao from " & If(equipamento, "equipamentos", "cameras") & " order by descricao")
+        cboITEM.DisplayMember = "descricao"
+        cboITEM.ValueMember = "id"
+
+        ' Only an equipment shows its accesses and a notice.
+        txtACESSOS.Enabled = equipamento
+        cboSENTIDO.Enabled = equipamento
+        txtAVISO.Enabled = equipamento
+    End Sub
+
+    Private Sub AdicionaItem(ByVal Tipo As PlantasBaixas.TipoItemPlantaBaixa, ByVal ID As Integer, ByVal Local As Point, ByVal Config As String)
+        Dim descricao As String
+        If Tipo = PlantasBaixas.TipoItemPlantaBaixa.Equipamento Then
+            descricao = DLLSessao.TraduzPalavra("Equipamento") & ": " & New Equipamentos(DLLSessao).RetornaDescricao(ID)
+        Else
+            descricao = DLLSessao.TraduzPalavra("Câmera") & ": " & New Cameras(DLLSessao).RetornaDescricao(ID)
+        End If
+        dtItens.Rows.Add(Tipo, Config, descricao, Local.X, Local.Y)
+    End Sub
+
+    Private Sub btnITEM_ADICIONAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnITEM_ADICIONAR.Click
+        If cboITEM.SelectedIndex = -1 OrElse Not IsNumeric(txtPOS_X.Text) OrElse Not IsNumeric(txtPOS_Y.Text) Then
+            MsgBox(DLLSessao.TraduzPalavra("Preencha o item e a posição"), MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
+
+        Dim tipo As PlantasBaixas.TipoItemPlantaBaixa = CType(cboITEM_TIPO.SelectedIndex, PlantasBaixas.TipoItemPlantaBaixa)
+        Dim id As Integer = CInt(cboITEM.SelectedValue)
+        ' As PlantasBaixas.RetornaConfigEquipamento / RetornaConfigCamera read it back.
+        Dim config As String = id.ToString
+        If tipo = PlantasBaixas.TipoItemPlantaBaixa.Equipamento Then
+            config = String.Join(";", id, CInt(Val(txtACESSOS.Text)), cboSENTIDO.SelectedIndex, txtAVISO.Text)
+        End If
+
+        AdicionaItem(tipo, id, New Point(CInt(txtPOS_X.Text), CInt(txtPOS_Y.Text)), config)
+    End Sub
+
+    Private Sub btnITEM_REMOVER_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnITEM_REMOVER.Click
+        If dgvITENS.CurrentRow IsNot Nothing Then dtItens.Rows.RemoveAt(dgvITENS.CurrentRow.Index)
     End Sub
 
     Private Sub btnCOR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCOR.Click
@@ -77,6 +154,15 @@ Public Class frmPLANTA_BAIXA_DADOS
             txtNOME.Focus()
             Exit Sub
         End If
+
+        If xID_PLANTA = 0 Then xID_PLANTA = bll.RetornaID(dados.Nome)
+        bll.ApagarItensPlantaBaixa(xID_PLANTA)
+        For Each linha As DataRow In dtItens.Rows
+            bll.IncluiItensPlantaBaixa(New PlantasBaixas.stuITEM_PLANTA With {.PlantaBaixaID = xID_PLANTA,
+                                                                              .Tipo = CType(linha("tipo"), PlantasBaixas.TipoItemPlantaBaixa),
+                                                                              .Localizacao = New Point(CInt(linha("x")), CInt(linha("y"))),
+                                                                              .Config = linha("config").ToString})
+        Next
 
         If frmPLANTA_BAIXA.IsHandleCreated Then frmPLANTA_BAIXA.CarregaLista()
         Me.Close()
