@@ -15,10 +15,16 @@ Public Class Equipamentos
         Desativado = 3
     End Enum
 
+    ''' <summary>Os números que a tela de equipamentos (SalvarDados) lê.</summary>
     Public Enum ResultadoGravacaoEquipamento
         Sucesso = 0
-        CodigoJaExiste = 1
-        RegistroNaoLocalizado = 2
+        CodigoVazio = 1
+        DescricaoVazia = 3
+        DescricaoJaExiste = 4
+        IPVazio = 9
+        IPJaExiste = 10
+        RegistroNaoLocalizado = 17
+        LimiteEquipamentosAtingido = 19
     End Enum
 
     ''' <summary>Tipos de equipamento como os nomeiam as telas, nos ids de TipoEquipamento.</summary>
@@ -135,7 +141,8 @@ Public Class Equipamentos
     End Function
 
     Public Function IncluirEquipamento(ByVal Registro As stuEQUIPAMENTO) As ResultadoGravacaoEquipamento
-        If RetornaID(Registro.Codigo) > 0 Then Return ResultadoGravacaoEquipamento.CodigoJaExiste
+        Dim resultado = Checa_Dados(Registro, 0)
+        If resultado <> ResultadoGravacaoEquipamento.Sucesso Then Return resultado
         Dim db = Cria_Database(minhaSESSAO)
         db.Inicia_Insert("equipamentos")
         InsereCampos(db, Registro)
@@ -144,13 +151,32 @@ Public Class Equipamentos
     End Function
 
     Public Function AlterarEquipamento(ByVal ID As Integer, ByVal Registro As stuEQUIPAMENTO) As ResultadoGravacaoEquipamento
-        Dim outro = RetornaID(Registro.Codigo)
-        If outro > 0 AndAlso outro <> ID Then Return ResultadoGravacaoEquipamento.CodigoJaExiste
+        Dim resultado = Checa_Dados(Registro, ID)
+        If resultado <> ResultadoGravacaoEquipamento.Sucesso Then Return resultado
         Dim db = Cria_Database(minhaSESSAO)
         db.Inicia_Update("equipamentos")
         InsereCampos(db, Registro)
         db.Insere_Where("id", ID, TiposCampos.Int32Type)
         If db.Atualiza() = 0 Then Return ResultadoGravacaoEquipamento.RegistroNaoLocalizado
+        Return ResultadoGravacaoEquipamento.Sucesso
+    End Function
+
+    ''' <summary>
+    ''' Limite do registro (equipamentos e estações, como Estacoes.Checa_Dados), código e descrição
+    ''' preenchidos, descrição sem repetir em outro equipamento; na comunicação que usa o IP (Tcp/Ip,
+    ''' ou o telefone no modem), IP preenchido e sem repetir.
+    ''' </summary>
+    Private Function Checa_Dados(ByVal Registro As stuEQUIPAMENTO, ByVal ID As Integer) As ResultadoGravacaoEquipamento
+        Dim configs = New RegistroSistema(minhaSESSAO).RetornaConfigsDLL(True)
+        If ID = 0 Then configs.SistemaNEquips += 1
+        If configs.SistemaNEquips > configs.NEquipamentos Then Return ResultadoGravacaoEquipamento.LimiteEquipamentosAtingido
+        If String.IsNullOrWhiteSpace(Registro.Codigo) Then Return ResultadoGravacaoEquipamento.CodigoVazio
+        If String.IsNullOrWhiteSpace(Registro.Descricao) Then Return ResultadoGravacaoEquipamento.DescricaoVazia
+        If Not {0, ID}.Contains(RetornaID(Registro.Descricao)) Then Return ResultadoGravacaoEquipamento.DescricaoJaExiste
+        If Registro.TipoComunicacao = TipoComunicacao.TCP OrElse Registro.TipoComunicacao = TipoComunicacao.Modem Then
+            If String.IsNullOrWhiteSpace(Registro.IP) Then Return ResultadoGravacaoEquipamento.IPVazio
+            If Not {0, ID}.Contains(Numero(Campo("select id from equipamentos where ip = @valor", Registro.IP, TiposCampos.StringType), 0)) Then Return ResultadoGravacaoEquipamento.IPJaExiste
+        End If
         Return ResultadoGravacaoEquipamento.Sucesso
     End Function
 
@@ -194,9 +220,9 @@ Public Class Equipamentos
         db.Insere_Campo("exigir_primeiro_acesso", r.ExigirPrimeiroAcessoEntrada, TiposCampos.Logico)
     End Sub
 
-    ''' <summary>Id do equipamento com esse código; 0 quando não há.</summary>
-    Public Function RetornaID(ByVal Codigo As String) As Integer
-        Return CInt(Numero(Campo("select id from equipamentos where codigo = @valor", Codigo, TiposCampos.StringType), 0))
+    ''' <summary>Id do equipamento com essa descrição; 0 quando não há.</summary>
+    Public Function RetornaID(ByVal Descricao As String) As Integer
+        Return CInt(Numero(Campo("select id from equipamentos where descricao = @valor", Descricao, TiposCampos.StringType), 0))
     End Function
 
     Public Function RetornaDescricao(ByVal ID As Integer) As String

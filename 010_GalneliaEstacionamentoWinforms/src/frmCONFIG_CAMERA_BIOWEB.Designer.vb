@@ -75,7 +75,7 @@ Partial Class frmCONFIG_CAMERA_BIOWEB
         Me.lblEQUIPAMENTO_LIBERAR.AutoSize = True
         Me.lblEQUIPAMENTO_LIBERAR.Location = New System.Drawing.Point(12, 48)
         Me.lblEQUIPAMENTO_LIBERAR.Name = "lblEQUIPAMENTO_LIBERAR"
-        Me.lblEQUIPAMENTO_LIBERAR.Text = "Equipamento liberado no acesso (código)"
+        Me.lblEQUIPAMENTO_LIBERAR.Text = "Equipamento liberado no acesso (descrição)"
         Me.txtEQUIPAMENTO_LIBERAR.Location = New System.Drawing.Point(240, 45)
         Me.txtEQUIPAMENTO_LIBERAR.Name = "txtEQUIPAMENTO_LIBERAR"
         Me.txtEQUIPAMENTO_LIBERAR.Size = New System.Drawing.Size(200, 21)

@@ -13,7 +13,7 @@ Public Class frmCONFIG_CAMERA_BIOWEB
         xID_EQUIPAMENTO = EquipamentoID
         Dim valores() As String = New Equipamentos(DLLSessao).RetornaConfig(EquipamentoID).Split(";"c)
         Dim equipamento As New Equipamentos.stuEQUIPAMENTO
-        If New Equipamentos(DLLSessao).LocalizarEquipamento(CInt(Val(Valor(valores, 0))), equipamento) Then txtEQUIPAMENTO_LIBERAR.Text = equipamento.Codigo
+        If New Equipamentos(DLLSessao).LocalizarEquipamento(CInt(Val(Valor(valores, 0))), equipamento) Then txtEQUIPAMENTO_LIBERAR.Text = equipamento.Descricao
     End Sub
 
     Private Shared Function Valor(ByVal valores() As String, ByVal indice As Integer) As String

@@ -46,6 +46,8 @@ Public Class BancoComunicacaoFixture
 
         Sessao = Galnelia.EstacionamentoNetSOnlineAgente.modPRINCIPAL.IniciaSessao(CaminhoApp)
         Sessao.InserirValoresIniciais()
+        ' Registrar o sistema > Configurar: o registro admite cinquenta equipamentos e estações.
+        Call New RegistroSistema(Sessao).SalvarConfigRegistro(RegistroSistema.TiposQuantidadesPessoas.LimiteEmpresas, 50, 0, False, Nothing, False, RegistroSistema.ModalidadeRegistro.Normal, "")
     End Sub
 
     Private Sub ApagaBanco()

@@ -28,14 +28,14 @@ Public Class ComunicacaoOnlineTests
         m_endereco = m_dispositivo.Iniciar(0)
     End Sub
 
-    ''' <summary>A ControliD iDAccess at 127.0.0.1 answered by the device stand-in.</summary>
-    Private Function IncluiControliD(codigo As String, online As Boolean) As Integer
+    ''' <summary>A ControliD iDAccess at 127.0.0.1 answered by the device stand-in (others, which never reach it, at another IP: the registration refuses a repeated IP).</summary>
+    Private Function IncluiControliD(codigo As String, online As Boolean, Optional ip As String = "127.0.0.1") As Integer
         Dim config = New ControliD(m_sessao).ConverterConfiguracao(New ControliD.DadosConfiguracao With {.PortaWeb = New Uri(m_endereco).Port})
         Dim cadastro As New Equipamentos(m_sessao)
         cadastro.IncluirEquipamento(New stuEQUIPAMENTO With {
             .Codigo = codigo, .Descricao = "ControliD " & codigo, .Tipo = TipoEquipamento.ControliDiDAccess,
-            .TipoComunicacao = TipoComunicacao.TCP, .IP = "127.0.0.1", .Config = config, .Online = online})
-        Return cadastro.RetornaID(codigo)
+            .TipoComunicacao = TipoComunicacao.TCP, .IP = ip, .Config = config, .Online = online})
+        Return cadastro.RetornaID("ControliD " & codigo)
     End Function
 
     <Fact>
@@ -47,8 +47,8 @@ Public Class ComunicacaoOnlineTests
         m_sessao.SalvarConfig("PortaServidorOnline", porta.ToString)
         m_sessao.SalvarConfig("IPServidor_Manualmente", "True")
         m_sessao.SalvarConfig("IPServidorOnline", "127.0.0.1")
-        Dim online = IncluiControliD("01", True)
-        Dim semOnline = IncluiControliD("03", False)
+        Dim online = IncluiControliD("01", True, "127.0.0.2")
+        Dim semOnline = IncluiControliD("03", False, "127.0.0.3")
 
         Dim executou As Boolean
         Dim servico As New Thread(Sub() executou = modPRINCIPAL.Executar(m_banco.CaminhoApp))

@@ -51,6 +51,8 @@ Public Class BancoEquipamentosFixture
         Sessao.ConexaoBancoDeDados = conexao.RetornaStringConexao(dados, False)
         Sessao.IniciaEspeciais()
         Sessao.InserirValoresIniciais()
+        ' Registrar o sistema > Configurar: o registro admite cinquenta equipamentos e estações.
+        Call New RegistroSistema(Sessao).SalvarConfigRegistro(RegistroSistema.TiposQuantidadesPessoas.LimiteEmpresas, 50, 0, False, Nothing, False, RegistroSistema.ModalidadeRegistro.Normal, "")
     End Sub
 
     Private Sub ApagaBanco()

@@ -35,7 +35,7 @@ Partial Public Class ControliDTests
         cadastro.IncluirEquipamento(New stuEQUIPAMENTO With {
             .Codigo = "01", .Descricao = "ControliD", .Tipo = TipoEquipamento.ControliDiDAccess,
             .TipoComunicacao = TipoComunicacao.TCP, .IP = "127.0.0.1", .Config = config})
-        cadastro.LocalizarEquipamento(cadastro.RetornaID("01"), m_equipamento)
+        cadastro.LocalizarEquipamento(cadastro.RetornaID("ControliD"), m_equipamento)
 
         ' Level 1 reaches this equipment on schedule 1 (free).
         db.RetornaTabela("delete from niveis_itens")

@@ -49,6 +49,8 @@ Public Class BancoEstacionamentoFixture
         Sessao.ConexaoBancoDeDados = New ConexaoBancoDeDados(Sessao).RetornaStringConexao(dados, False)
         Sessao.IniciaEspeciais()
         Sessao.InserirValoresIniciais()
+        ' Registrar o sistema > Configurar: o registro admite cinquenta equipamentos e estações.
+        Call New RegistroSistema(Sessao).SalvarConfigRegistro(RegistroSistema.TiposQuantidadesPessoas.LimiteEmpresas, 50, 0, False, Nothing, False, RegistroSistema.ModalidadeRegistro.Normal, "")
         Sessao.DadosUsuario = New Usuarios.stuUSUARIOS With {.ID = 1, .Nome = "system"}
     End Sub
 

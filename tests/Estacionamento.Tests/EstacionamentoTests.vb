@@ -13,7 +13,7 @@ Public Class EstacionamentoTests
     Private Function IncluirEquipamento(codigo As String, tipo As Integer) As Integer
         Dim equipamentos As New Equipamentos(_banco.Sessao)
         equipamentos.IncluirEquipamento(New Equipamentos.stuEQUIPAMENTO With {.Codigo = codigo, .Descricao = "Cancela " & codigo, .Tipo = tipo})
-        Return equipamentos.RetornaID(codigo)
+        Return equipamentos.RetornaID("Cancela " & codigo)
     End Function
 
     ''' <summary>Cadastro de locais: inclusão, leitura, alteração e exclusão, e as recusas.</summary>

@@ -38,6 +38,8 @@ Public Class BancoEstacionamentoFixture
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.DefaultThreadCurrentCulture
         ApagaBanco()
         CriouBanco = ExecutaScripts(frmEXEC_SCRIPT.TAcao.CriarBanco)
+        ' Registrar o sistema > Configurar: o registro admite cinquenta equipamentos e estações.
+        If CriouBanco Then Call New RegistroSistema(Sessao(DadosConexao(), False)).SalvarConfigRegistro(RegistroSistema.TiposQuantidadesPessoas.LimiteEmpresas, 50, 0, False, Nothing, False, RegistroSistema.ModalidadeRegistro.Normal, "")
     End Sub
 
     Private Function ExecutaScripts(ByVal acao As frmEXEC_SCRIPT.TAcao) As Boolean

@@ -20,7 +20,7 @@ Public Class DispositivosFormsTests
     Private Shared Function NovoEquipamento(ByVal codigo As String, ByVal tipo As Integer, Optional ByVal config As String = "") As Integer
         Dim equipamentos As New Equipamentos(modPRINCIPAL.DLLSessao)
         equipamentos.IncluirEquipamento(New Equipamentos.stuEQUIPAMENTO With {.Codigo = codigo, .Descricao = "Equipamento " & codigo, .Tipo = tipo, .IP = "127.0.0.1", .Config = config})
-        Return equipamentos.RetornaID(codigo)
+        Return equipamentos.RetornaID("Equipamento " & codigo)
     End Function
 
     ''' <summary>
@@ -77,7 +77,7 @@ Public Class DispositivosFormsTests
     End Sub
 
     ''' <summary>
-    ''' Check-in: the equipment to release is typed by its code and kept as its id; an unknown code
+    ''' Check-in: the equipment to release is typed by its description and kept as its id; an unknown one
     ''' is refused and nothing is written.
     ''' </summary>
     <Fact>
@@ -92,14 +92,14 @@ Public Class DispositivosFormsTests
             Assert.Contains("não encontrado", Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
             Assert.Equal("", New Equipamentos(modPRINCIPAL.DLLSessao).RetornaConfig(id))
 
-            frm.txtEQUIPAMENTO_LIBERAR.Text = "D4"
+            frm.txtEQUIPAMENTO_LIBERAR.Text = "Equipamento D4"
             frm.btnOK.PerformClick()
         End Using
         Assert.Equal(liberar.ToString, New Equipamentos(modPRINCIPAL.DLLSessao).RetornaConfig(id))
 
         Using frm As New frmCONFIG_CHECKIN
             frm.CarregarDados(id)
-            Assert.Equal("D4", frm.txtEQUIPAMENTO_LIBERAR.Text)
+            Assert.Equal("Equipamento D4", frm.txtEQUIPAMENTO_LIBERAR.Text)
         End Using
     End Sub
 

@@ -44,6 +44,8 @@ Public Class BancoGerTarefasFixture
         Next
 
         Gerenciador = New GerenciadorTarefas(EstacionamentoNetGerTarefas.IniciaSessao(CaminhoApp))
+        ' Registrar o sistema > Configurar: o registro admite cinquenta equipamentos e estações.
+        Call New RegistroSistema(Gerenciador.Sessao).SalvarConfigRegistro(RegistroSistema.TiposQuantidadesPessoas.LimiteEmpresas, 50, 0, False, Nothing, False, RegistroSistema.ModalidadeRegistro.Normal, "")
     End Sub
 
     ''' <summary>Agenda uma tarefa diária que ficou na hora um minuto atrás.</summary>

@@ -4,7 +4,8 @@ Imports Galnelia.Comum.Equipamentos
 ''' <summary>
 ''' Agendamento de comunicação pelo ciclo do serviço: roda ComunicacaoOffline (002) para os
 ''' equipamentos do agendamento e grava o resultado. O ControliD ativo responde pelo stand-in
-''' do aparelho (ControliDDevice) em 127.0.0.1.
+''' do aparelho (ControliDDevice) em 127.0.0.1; o desativado, que não comunica, tem outro IP (o
+''' cadastro não repete IP).
 ''' </summary>
 <Collection("BancoGerTarefas")>
 Public Class ComunicacaoAgendadaTests
@@ -21,8 +22,8 @@ Public Class ComunicacaoAgendadaTests
         Dim cadastro As New Equipamentos(_banco.Gerenciador.Sessao)
         Dim config As String = New ControliD(_banco.Gerenciador.Sessao).ConverterConfiguracao(New ControliD.DadosConfiguracao With {.PortaWeb = New Uri(m_endereco).Port})
         cadastro.IncluirEquipamento(New stuEQUIPAMENTO With {.Codigo = Codigo, .Descricao = "ControliD " & Codigo, .Tipo = TipoEquipamento.ControliDiDAccess,
-                                                             .TipoComunicacao = TipoComunicacao.TCP, .IP = "127.0.0.1", .Config = config, .Desativado = Desativado})
-        Return cadastro.RetornaID(Codigo)
+                                                             .TipoComunicacao = TipoComunicacao.TCP, .IP = If(Desativado, "127.0.0.2", "127.0.0.1"), .Config = config, .Desativado = Desativado})
+        Return cadastro.RetornaID("ControliD " & Codigo)
     End Function
 
     <Fact>
