@@ -103,6 +103,7 @@ Public Class HenryPrisma
 End Class
 
 Public Class HenryPrimmeAcesso
+    Implements IEquipamentoComunicacaoUsb
 
     Public Enum ConfiguracoesLeitores As Integer
         Desativado = 0
@@ -147,7 +148,7 @@ Public Class HenryPrimmeAcesso
         Public EhMaster As Boolean
     End Structure
 
-    Public Event Mensagem(texto As String)
+    Public Event Mensagem As IEquipamentoOffline.MensagemEventHandler Implements IEquipamentoComunicacaoUsb.Mensagem
     Public Event BiometriasEnviadas(equipamentoId As Integer, listaDigitaisId As List(Of Integer))
     Public Event MudouEstadoOnline(conectado As Boolean, equipamentoId As Integer)
     Public Event RegistroOnline(registro As sAcessoOnline)
@@ -251,6 +252,70 @@ Public Class HenryPrimmeAcesso
     Public Function ImprimirTicketAcesso(dadosEquipamento As stuEQUIPAMENTO, linhas As List(Of String), codigoBarras As String) As Boolean
         Return True
     End Function
+
+#Region "IEquipamentoComunicacaoUsb"
+    ' The terminal's pendrive files are not stood in: no Henry equipment is taken as USB here, so
+    ' ComunicacaoOffline.BuscarInstanciaComunicacaoUsb passes it by and the Henry goes the ordinary
+    ' offline way, where this class answers as present and idle. The pendrive members are never reached.
+
+    Public Function EhComunicacaoUsb(equipamentoId As Integer) As Boolean Implements IEquipamentoComunicacaoUsb.EhComunicacaoUsb
+        Return False
+    End Function
+
+    Public ReadOnly Property PermiteManutencaoBiometriasUsb As Boolean Implements IEquipamentoComunicacaoUsb.PermiteManutencaoBiometriasUsb
+        Get
+            Throw New NotSupportedException()
+        End Get
+    End Property
+
+    Public Function ObterPastaPendrive(dadosEquipamento As stuEQUIPAMENTO, idDispositivo As String) As String Implements IEquipamentoComunicacaoUsb.ObterPastaPendrive
+        Throw New NotSupportedException()
+    End Function
+
+    Public Function ObterCaminhoArquivoBatidasPendrive(dadosEquipamento As stuEQUIPAMENTO, idDispositivo As String) As String Implements IEquipamentoComunicacaoUsb.ObterCaminhoArquivoBatidasPendrive
+        Throw New NotSupportedException()
+    End Function
+
+    Public Function EnviarListaPessoasUsb(dadosEquipamento As stuEQUIPAMENTO, opcoes As IEquipamentoComunicacaoUsb.OpcoesEnviarListaPessoasUsb) As stuRESPOSTA_OFFLINE Implements IEquipamentoComunicacaoUsb.EnviarListaPessoasUsb
+        Throw New NotSupportedException()
+    End Function
+
+    Public Function ConverterArquivoUsbParaBatidas(dadosEquipamento As stuEQUIPAMENTO, caminhoArquivo As String) As List(Of stuDADOSOFFLINE) Implements IEquipamentoComunicacaoUsb.ConverterArquivoUsbParaBatidas
+        Throw New NotSupportedException()
+    End Function
+
+    Public Sub SalvarArquivoSincronizacaoUsb(dadosEquipamento As stuEQUIPAMENTO, caminhoArquivo As String) Implements IEquipamentoComunicacaoUsb.SalvarArquivoSincronizacaoUsb
+        Throw New NotSupportedException()
+    End Sub
+
+    Public Function RetornarArquivoSincronizacaoUsb(dadosEquipamento As stuEQUIPAMENTO) As String Implements IEquipamentoComunicacaoUsb.RetornarArquivoSincronizacaoUsb
+        Throw New NotSupportedException()
+    End Function
+
+    Public Sub IniciarOnline() Implements IEquipamentoComunicacaoUsb.IniciarOnline
+        Throw New NotSupportedException()
+    End Sub
+
+    Public Sub PararOnline() Implements IEquipamentoComunicacaoUsb.PararOnline
+        Throw New NotSupportedException()
+    End Sub
+
+    Public Sub GirouBracoCatraca(sentido As ControliD.DadosAcesso.SentidoGiroBracoCatraca) Implements IEquipamentoComunicacaoUsb.GirouBracoCatraca
+        Throw New NotSupportedException()
+    End Sub
+
+    Public Sub InformarRespostaAcessoOnline(respostaOnline As stuRESPOSTA_ONLINE) Implements IEquipamentoComunicacaoUsb.InformarRespostaAcessoOnline
+        Throw New NotSupportedException()
+    End Sub
+
+    Public Function ResponderAcessoOnline(dadosAcesso As ControliD.DadosAcesso) As ControliD.MensagemRetornoComunicacao Implements IEquipamentoComunicacaoUsb.ResponderAcessoOnline
+        Throw New NotSupportedException()
+    End Function
+
+    Public Function RetornarMensagemAcessoNegado(mensagem As String) As ControliD.MensagemRetornoComunicacao Implements IEquipamentoComunicacaoUsb.RetornarMensagemAcessoNegado
+        Throw New NotSupportedException()
+    End Function
+#End Region
 
 End Class
 
