@@ -92,7 +92,7 @@ Public Class ListaEquipamentosDisponiveis
                        New With {.Id = CInt(TipoEquipamento.iDAccessNano), .Descricao = "iDAccess Nano"}, New With {.Id = CInt(TipoEquipamento.iDAccessX), .Descricao = "iDAccess X"},
                        New With {.Id = CInt(TipoEquipamento.iDUHF), .Descricao = "iDUHF"}}
             l.Add(New Modelo With {.Id = m.Id, .Marca = "Control ID", .Descricao = m.Descricao, .Comunicacoes = "T", .Digital = m.Id <> TipoEquipamento.iDUHF, .Biometria = ScannersDigitais.TiposBiometrias.ControliD,
-                                   .EnvConfig = True, .UsaTempoOnline = True, .Senha = 8, .ProvisorioComVirgula = True, .MensagemEspecifica = True, .ComunicarServidor = True, .ReportarEventosOnline = True})
+                                   .EnvConfig = True, .UsaTempoOnline = True, .Senha = 8, .ProvisorioComVirgula = True, .ComunicarServidor = True, .ReportarEventosOnline = True})
         Next
         ' Outras marcas
         l.Add(New Modelo With {.Id = TipoEquipamento.AnvizFacial, .Marca = "Anviz", .Descricao = "Facial", .Comunicacoes = "TU", .Digital = True, .Biometria = ScannersDigitais.TiposBiometrias.Anviz, .Senha = 6})
