@@ -50,7 +50,8 @@ Public Class Equipamentos
     Public Structure stuEQUIPAMENTO
         ''' <summary>Tipos de equipamento tratados à parte pela comunicação online.</summary>
         Public Enum tiposEQUIPAMENTOS As Integer
-            HenryMicroAcessoPrimme = TipoEquipamento.HenryMicroAcessoPrimme
+            ' O Primme (17): a comunicação online guarda os dele em objPRIMME e libera por eles.
+            HenryMicroAcessoPrimme = TipoEquipamento.Primme
             Catraca_Tempo_Real_ZK_TS_1000 = TipoEquipamento.Catraca_Tempo_Real_ZK_TS_1000
             Catraca_Tempo_Real_ZK_TS_2000 = TipoEquipamento.Catraca_Tempo_Real_ZK_TS_2000
             CatracasMecanicas_I = TipoEquipamento.CatracasMecanicas_I
@@ -126,7 +127,7 @@ Public Class Equipamentos
             .SolicitarSenha = Logico(linha("solicita_senha"))
             .Config = Texto(linha("config"))
             .VersaoEpron = Numero(linha("versao_epron"), Integer.MinValue)
-            .TempoMsg = Numero(linha("tempo_msg"), Integer.MinValue)
+            .TempoMsg = Numero(linha("tempo_msg"), 0)
             .AmbienteID = Numero(linha("ambiente_id"), Integer.MinValue)
             .CameraID = Numero(linha("camera_id"), 0)
             .ProcessoConectadoID = Numero(linha("processo_id_conectado"), 0)

@@ -1,6 +1,8 @@
 ' Stands in for the Henry terminal drivers other than the 7x line: 6x, Prisma, Primme Acesso, SF and
 ' the P controller board. No device is attached here: each answers as present and idle (commands
-' succeed, nothing is kept on the device, no record is pending); the online events never fire.
+' succeed, nothing is kept on the device, no record is pending); the Primme Acesso reports itself
+' connected when the online service starts it and disconnected when it is stopped; no other online
+' event fires.
 
 Public Class Henry6x
 
@@ -225,10 +227,14 @@ Public Class HenryPrimmeAcesso
     Public Sub ContinuarComunicacaoOnline()
     End Sub
 
+    ''' <summary>The terminal is present: it connects as soon as the online service connects to it.</summary>
     Public Sub IniciaOnline(dadosEquipamento As stuEQUIPAMENTO)
+        DadosEquipamentoOnline = dadosEquipamento
+        RaiseEvent MudouEstadoOnline(True, dadosEquipamento.ID)
     End Sub
 
     Public Sub FinalizaOnline()
+        RaiseEvent MudouEstadoOnline(False, DadosEquipamentoOnline.ID)
     End Sub
 
     Public Sub RespostaOnline(respostaOnline As stuRESPOSTA_ONLINE, periferico As TiposPerifericos)
