@@ -1,8 +1,8 @@
 ' Stands in for the server that keeps the ControliD terminals connected online (GerenciadorControliD);
-' ControliD itself is the project's own class in Galnelia.Comum. Sending people and collecting the
-' stored records go to the terminal through ControliD (HTTP), the records kept per equipment until
-' ApagarListaDadosOffline. Everything else answers as present and idle (commands succeed, nothing
-' is kept on the device); the online events never fire.
+' ControliD itself is the project's own class in Galnelia.Comum. The offline jobs (date and time,
+' people, stored records, settings, fingerprints) go to the terminal through ControliD (HTTP), the
+' records kept per equipment until ApagarListaDadosOffline. The online members answer as present and
+' idle (commands succeed, nothing is kept on the device); the online events never fire.
 
 Public Class GerenciadorControliD
 
@@ -29,7 +29,7 @@ Public Class GerenciadorControliD
     End Sub
 
     Public Function EnviarDataHora(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).EnviaDataHora(dadosEquipamento)
     End Function
 
     Public Function EnviarPessoas(dadosEquipamento As stuEQUIPAMENTO, somenteSemDigital As Boolean, ignorarBloqueados As Boolean, enviarInadimplentesBloqueado As Boolean) As stuRESPOSTA_OFFLINE
@@ -44,35 +44,35 @@ Public Class GerenciadorControliD
     End Function
 
     Public Function EnviarConfiguracoes(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).EnviaConfiguracoes(dadosEquipamento)
     End Function
 
     Public Function ReceberConfiguracoes(ByRef dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).RecebeConfiguracoes(dadosEquipamento)
     End Function
 
     Public Function EnviarDigitais(dadosEquipamento As stuEQUIPAMENTO, lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).EnviarDigitais(dadosEquipamento, lista)
     End Function
 
     Public Function ReceberDigitais(dadosEquipamento As stuEQUIPAMENTO, lista As DataTableListaDigitais, deveListarBiometrias As Boolean) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).ReceberDigitais(dadosEquipamento, lista, deveListarBiometrias)
     End Function
 
     Public Function ReceberListaDigitais(dadosEquipamento As stuEQUIPAMENTO, lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).ReceberListaDigitais(dadosEquipamento, lista)
     End Function
 
     Public Function ApagarTodasDigitais(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).ApagarTodasDigitais(dadosEquipamento)
     End Function
 
     Public Function ApagarDigitais(dadosEquipamento As stuEQUIPAMENTO, templatesCodigos() As String) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).ApagarDigitais(dadosEquipamento, templatesCodigos)
     End Function
 
     Public Function CapturarBiometriaEquipamento(dadosEquipamento As stuEQUIPAMENTO, pessoaId As Integer) As stuRESPOSTA_OFFLINE
-        Return New stuRESPOSTA_OFFLINE
+        Return New ControliD(_sessao).CapturarBiometriaEquipamento(dadosEquipamento, pessoaId)
     End Function
 
     Public Sub IniciarServidorEndPoint()

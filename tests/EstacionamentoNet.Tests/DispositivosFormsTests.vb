@@ -25,27 +25,31 @@ Public Class DispositivosFormsTests
 
     ''' <summary>
     ''' ControliD: the dialog reads the config through ControliD.ConverterConfiguracao and writes
-    ''' it back in the same format, keeping what it does not show (the readers).
+    ''' it back in the same format, keeping what it does not show (the readers), then sends it to the
+    ''' terminal (the device stand-in at 127.0.0.1 on the port typed in).
     ''' </summary>
     <Fact>
     Public Sub ControliD_GravaNoFormatoDoEquipamento()
         Dim id = NovoEquipamento("D1", 30)
         Dim controlId As New ControliD(modPRINCIPAL.DLLSessao)
+        Dim dispositivo As New ControliDDevice.Dispositivo()
+        Dim porta = New Uri(dispositivo.Iniciar(0)).Port
 
         Using frm As New frmCONFIG_CONTROL_ID
             frm.AbrirConfiguracoes(id)
             frm.Show()
             Assert.Equal(80D, frm.nudPORTA_WEB.Value)
-            frm.nudPORTA_WEB.Value = 8080
+            frm.nudPORTA_WEB.Value = porta
             frm.cboSENTIDO_CARTAO.SelectedIndex = CInt(ControliD.DadosAcesso.SentidoLeitora.Saida)
             Responde(Sub() frm.btnOK.PerformClick())
         End Using
+        dispositivo.Parar()
 
         Dim equipamento As New Equipamentos.stuEQUIPAMENTO
         Assert.True(New Equipamentos(modPRINCIPAL.DLLSessao).LocalizarEquipamento(id, equipamento))
         controlId.CarregarConfiguracoes(equipamento)
         Dim lido = controlId.ConverterConfiguracao(equipamento.Config)
-        Assert.Equal(8080, lido.PortaWeb)
+        Assert.Equal(porta, lido.PortaWeb)
         Assert.Equal(ControliD.DadosAcesso.SentidoLeitora.Saida, lido.TipoRespostaAcessoCartao)
         Assert.Equal(4, lido.Leitoras.Count)
     End Sub
