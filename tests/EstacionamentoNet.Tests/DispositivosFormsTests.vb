@@ -20,32 +20,36 @@ Public Class DispositivosFormsTests
     Private Shared Function NovoEquipamento(ByVal codigo As String, ByVal tipo As Integer, Optional ByVal config As String = "") As Integer
         Dim equipamentos As New Equipamentos(modPRINCIPAL.DLLSessao)
         equipamentos.IncluirEquipamento(New Equipamentos.stuEQUIPAMENTO With {.Codigo = codigo, .Descricao = "Equipamento " & codigo, .Tipo = tipo, .IP = "127.0.0.1", .Config = config})
-        Return equipamentos.RetornaID(codigo)
+        Return equipamentos.RetornaID("Equipamento " & codigo)
     End Function
 
     ''' <summary>
     ''' ControliD: the dialog reads the config through ControliD.ConverterConfiguracao and writes
-    ''' it back in the same format, keeping what it does not show (the readers).
+    ''' it back in the same format, keeping what it does not show (the readers), then sends it to the
+    ''' terminal (the device stand-in at 127.0.0.1 on the port typed in).
     ''' </summary>
     <Fact>
     Public Sub ControliD_GravaNoFormatoDoEquipamento()
         Dim id = NovoEquipamento("D1", 30)
         Dim controlId As New ControliD(modPRINCIPAL.DLLSessao)
+        Dim dispositivo As New ControliDDevice.Dispositivo()
+        Dim porta = New Uri(dispositivo.Iniciar(0)).Port
 
         Using frm As New frmCONFIG_CONTROL_ID
             frm.AbrirConfiguracoes(id)
             frm.Show()
             Assert.Equal(80D, frm.nudPORTA_WEB.Value)
-            frm.nudPORTA_WEB.Value = 8080
+            frm.nudPORTA_WEB.Value = porta
             frm.cboSENTIDO_CARTAO.SelectedIndex = CInt(ControliD.DadosAcesso.SentidoLeitora.Saida)
             Responde(Sub() frm.btnOK.PerformClick())
         End Using
+        dispositivo.Parar()
 
         Dim equipamento As New Equipamentos.stuEQUIPAMENTO
         Assert.True(New Equipamentos(modPRINCIPAL.DLLSessao).LocalizarEquipamento(id, equipamento))
         controlId.CarregarConfiguracoes(equipamento)
         Dim lido = controlId.ConverterConfiguracao(equipamento.Config)
-        Assert.Equal(8080, lido.PortaWeb)
+        Assert.Equal(porta, lido.PortaWeb)
         Assert.Equal(ControliD.DadosAcesso.SentidoLeitora.Saida, lido.TipoRespostaAcessoCartao)
         Assert.Equal(4, lido.Leitoras.Count)
     End Sub
@@ -77,7 +81,7 @@ Public Class DispositivosFormsTests
     End Sub
 
     ''' <summary>
-    ''' Check-in: the equipment to release is typed by its code and kept as its id; an unknown code
+    ''' Check-in: the equipment to release is typed by its description and kept as its id; an unknown one
     ''' is refused and nothing is written.
     ''' </summary>
     <Fact>
@@ -92,14 +96,14 @@ Public Class DispositivosFormsTests
             Assert.Contains("não encontrado", Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
             Assert.Equal("", New Equipamentos(modPRINCIPAL.DLLSessao).RetornaConfig(id))
 
-            frm.txtEQUIPAMENTO_LIBERAR.Text = "D4"
+            frm.txtEQUIPAMENTO_LIBERAR.Text = "Equipamento D4"
             frm.btnOK.PerformClick()
         End Using
         Assert.Equal(liberar.ToString, New Equipamentos(modPRINCIPAL.DLLSessao).RetornaConfig(id))
 
         Using frm As New frmCONFIG_CHECKIN
             frm.CarregarDados(id)
-            Assert.Equal("D4", frm.txtEQUIPAMENTO_LIBERAR.Text)
+            Assert.Equal("Equipamento D4", frm.txtEQUIPAMENTO_LIBERAR.Text)
         End Using
     End Sub
 
