@@ -153,8 +153,9 @@ Partial Public Class frmPESSOA_DADOS
                 Array.Resize(mudouFoto, cboFOTOS.Items.Count)
             End If
             .SelectedIndex = .FindStringExact(L)
-            ' Falls back to the first photo type. If FOTOS_CADASTRO is empty, setting index 0
-            ' throws, and Load logs it, leaving the later combos unfilled.
+            ' Falls back to the first photo type (the update script puts one in a database without
+            ' any). If FOTOS_CADASTRO is emptied, setting index 0 throws, and Load logs it, leaving
+            ' the later combos unfilled.
             If .SelectedIndex = -1 Then .SelectedIndex = 0
         End With
 

@@ -202,7 +202,6 @@ Public Class CadastrosFormsTests
     ''' <summary>A new active person is saved through Concluir and reopens as active.</summary>
     <Fact>
     Public Sub PessoaDados_IncluiEReabreAtiva()
-        Call New TiposFotos(modPRINCIPAL.DLLSessao).IncluirTipoFoto(New TiposFotos.stuFOTO With {.Descricao = "Rosto", .Ordem = 1})
         Call New Classificacoes(modPRINCIPAL.DLLSessao).IncluirClassificacao(New Classificacoes.stuCLASSIF With {.Descricao = "Morador"})
         Call New Galnelia.Estacionamento.Niveis(modPRINCIPAL.DLLSessao).IncluirNivelDeAcesso(New Galnelia.Estacionamento.Niveis.stuNIVEL With {.Descricao = "Garagem"})
         Dim frm As New frmPESSOA_DADOS

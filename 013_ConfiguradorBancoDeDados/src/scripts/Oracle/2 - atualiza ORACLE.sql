@@ -134,6 +134,11 @@ select setval(pg_get_serial_sequence('horarios', 'id'), (select max(id) from hor
 select setval(pg_get_serial_sequence('niveis', 'id'), (select max(id) from niveis));
 select setval(pg_get_serial_sequence('empresas', 'id'), (select max(id) from empresas))
 GO
+-- A photo type: the people screen selects the first one (fotos_cadastro by ordem) when it opens.
+insert into fotos_cadastro (id, descricao, ordem) overriding system value
+select 1, 'Foto', 1 where not exists (select 1 from fotos_cadastro);
+select setval(pg_get_serial_sequence('fotos_cadastro', 'id'), (select max(id) from fotos_cadastro))
+GO
 -- Finance columns (accounts, services, receivables, payables, bill layouts)
 alter table contas_correntes
     add column if not exists agencia text,
