@@ -194,10 +194,10 @@ Partial Public Module modPUBLICO
         Return If(sb.Length = 0, "0", sb.ToString)
     End Function
 
-    ''' <summary>Tira os zeros à esquerda; só zeros dá "0".</summary>
+    ''' <summary>Tira os zeros à esquerda; só zeros dá "0", vazio fica vazio.</summary>
     Public Function TiraZerosEsquerda(ByVal Texto As String) As String
         Dim resultado As String = If(Texto, "").TrimStart("0"c)
-        Return If(resultado.Length = 0, "0", resultado)
+        Return If(resultado.Length = 0 AndAlso Not String.IsNullOrEmpty(Texto), "0", resultado)
     End Function
 
     ''' <summary>Texto centralizado numa linha de Tamanho caracteres (cortado se maior).</summary>
