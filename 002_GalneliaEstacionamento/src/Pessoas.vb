@@ -1337,7 +1337,7 @@ Public Class Pessoas
                 End If
 
                 If Not IsNothing(Foto) Then
-                    Foto.Save(xCaminhoFoto, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Foto.Save(Comum.ConexaoBancoDeDados.CaminhoLocal(xCaminhoFoto), System.Drawing.Imaging.ImageFormat.Jpeg)
                 End If
 
             End If

@@ -131,7 +131,7 @@ Public Class ConexaoBancoDeDados
     End Sub
 
     ''' <summary>Caminho com "\" (escrito para Windows) no separador do sistema.</summary>
-    Friend Shared Function CaminhoLocal(ByVal caminho As String) As String
+    Public Shared Function CaminhoLocal(ByVal caminho As String) As String
         If Path.DirectorySeparatorChar = "\"c OrElse caminho Is Nothing Then Return caminho
         Return caminho.Replace("\", Path.DirectorySeparatorChar)
     End Function
