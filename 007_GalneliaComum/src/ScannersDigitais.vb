@@ -50,8 +50,8 @@ Public Class ScannersDigitais
         RwZigLock = 31
         ZigLock_RW = 31
         ZigLock = 32
-        GalneliaBioWeb = 33
-        Galnelia_BioWeb = 33
+        GalneliaBioWeb = 34
+        Galnelia_BioWeb = 34
         BioWeb = 34
         BiometriaWeb = 34
         GalneliaWeb = 35
@@ -74,7 +74,7 @@ Public Class ScannersDigitais
         URU4000 = 51
         IDLE = 52
         Interlaken = 53
-        Face = 54
+        Face = 34
         Facial = 55
         Biofacial = 56
         Rostos = 57

@@ -252,7 +252,8 @@ Partial Public Class frmPESSOA_DIGITAIS
             ' The single scanner type becomes the selection before the Interlaken refusal and the
             ' limit check, because both read it.
             tipo_biometria_selecionada = tipos_scanner(0)
-            Me.cboTIPO_BIOMETRIA.SelectedValue = tipo_biometria_selecionada
+            ' Mono keeps the combo table's enum column as Int32 and finds an item only by an Int32.
+            Me.cboTIPO_BIOMETRIA.SelectedValue = CInt(tipo_biometria_selecionada)
 
             If tipos_scanner(0) = ScannersDigitais.TiposBiometrias.Interlaken Then
                 MsgBox(DLLSessao.TraduzPalavra("Opção indisponível para este equipamento", False), MsgBoxStyle.Exclamation)

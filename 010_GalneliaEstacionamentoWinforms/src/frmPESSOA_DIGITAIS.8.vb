@@ -260,7 +260,7 @@ Partial Public Class frmPESSOA_DIGITAIS
 
             VerificarTopdataBiometriaLC()
 
-            cboTIPO_BIOMETRIA.SelectedValue = tipo_biometria_selecionada
+            cboTIPO_BIOMETRIA.SelectedValue = CInt(tipo_biometria_selecionada)
 
             ' When the registration limit is reached, nothing else runs: no device choice is saved
             ' and no panel opens.
