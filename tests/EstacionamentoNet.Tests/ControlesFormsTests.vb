@@ -23,10 +23,7 @@ Public Class ControlesFormsTests
 
     Public Sub New(ByVal banco As BancoEstacionamentoFixture)
         Assert.True(banco.CriouBanco)
-        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
-        Dim usuario As New Usuarios.stuUSUARIOS
-        Call New Usuarios(modPRINCIPAL.DLLSessao).TentaLogin("admin", "admin", usuario)
-        modPRINCIPAL.DLLSessao.DadosUsuario = usuario
+        EntraComoAdmin()
     End Sub
 
     ' Under Xvfb there is no window manager to activate the form, and Mono's SendKeys writes to the

@@ -13,16 +13,8 @@ Public Class ImportacaoSenhaPlantaFormsTests
 
     Public Sub New(ByVal banco As BancoEstacionamentoFixture)
         Assert.True(banco.CriouBanco)
-        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
-        Dim usuario As New Usuarios.stuUSUARIOS
-        Call New Usuarios(modPRINCIPAL.DLLSessao).TentaLogin("admin", "admin", usuario)
-        modPRINCIPAL.DLLSessao.DadosUsuario = usuario
+        EntraComoAdmin()
     End Sub
-
-    Private Shared Function Valor(ByVal sql As String) As Object
-        Dim t = Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela(sql)
-        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0))
-    End Function
 
     ''' <summary>A click on a grid cell, as the user's (DataGridView has no public way to raise it).</summary>
     Private Shared Sub ClicaCelula(ByVal grade As DataGridView, ByVal linha As Integer)

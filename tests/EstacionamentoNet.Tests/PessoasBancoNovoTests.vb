@@ -9,10 +9,7 @@ Public Class PessoasBancoNovoTests
 
     Public Sub New(ByVal banco As BancoEstacionamentoFixture)
         Assert.True(banco.CriouBanco)
-        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
-        Dim usuario As New Usuarios.stuUSUARIOS
-        Call New Usuarios(modPRINCIPAL.DLLSessao).TentaLogin("admin", "admin", usuario)
-        modPRINCIPAL.DLLSessao.DadosUsuario = usuario
+        EntraComoAdmin()
     End Sub
 
     Private Shared Function ArquivoFoto(ByVal pessoaID As Integer) As String

@@ -8,16 +8,8 @@ Public Class TelasQueEncerravamTests
 
     Public Sub New(ByVal banco As BancoEstacionamentoFixture)
         Assert.True(banco.CriouBanco)
-        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
-        Dim usuario As New Usuarios.stuUSUARIOS
-        Call New Usuarios(modPRINCIPAL.DLLSessao).TentaLogin("admin", "admin", usuario)
-        modPRINCIPAL.DLLSessao.DadosUsuario = usuario
+        EntraComoAdmin()
     End Sub
-
-    Private Shared Function Valor(ByVal sql As String) As Object
-        Dim t = Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela(sql)
-        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0))
-    End Function
 
     ''' <summary>A company with a CPF is shown again as CPF on Alterar, and Concluir saves it.</summary>
     <Fact>
