@@ -12,6 +12,16 @@ Friend Module BancoTeste
         modPRINCIPAL.DLLSessao.DadosUsuario = usuario
     End Sub
 
+    ''' <summary>The program's session on the test database, admin logged in through the login screen.</summary>
+    Friend Sub EntraPeloLogin()
+        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
+        Dim login As New frmLOGIN With {.TelaJaAberta = True}
+        login.Show()
+        login.txtUSUARIO.Text = "admin"
+        login.txtSENHA.Text = "admin"
+        login.btnOK.PerformClick()
+    End Sub
+
     ''' <summary>First column of the query's first row, or Nothing.</summary>
     Friend Function Valor(ByVal sql As String) As Object
         Dim t = Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela(sql)

@@ -10,12 +10,7 @@ Public Class OperacoesFormsTests
 
     Public Sub New(ByVal banco As BancoEstacionamentoFixture)
         _banco = banco
-        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
-        Dim login As New frmLOGIN With {.TelaJaAberta = True}
-        login.Show()
-        login.txtUSUARIO.Text = "admin"
-        login.txtSENHA.Text = "admin"
-        login.btnOK.PerformClick()
+        EntraPeloLogin()
     End Sub
 
     ''' <summary>A schedule without an hour is refused; with one it is saved for the kind informed.</summary>

@@ -9,12 +9,7 @@ Public Class RelatoriosFormsTests
 
     Public Sub New(ByVal banco As BancoEstacionamentoFixture)
         _banco = banco
-        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
-        Dim login As New frmLOGIN With {.TelaJaAberta = True}
-        login.Show()
-        login.txtUSUARIO.Text = "admin"
-        login.txtSENHA.Text = "admin"
-        login.btnOK.PerformClick()
+        EntraPeloLogin()
     End Sub
 
     ''' <summary>The vehicle list shows a vehicle of the database; the plate filter leaves it out.</summary>

@@ -8,12 +8,7 @@ Public Class RelatoriosLiberacoesHorariosEtiquetasTests
 
     Public Sub New(ByVal banco As BancoEstacionamentoFixture)
         Assert.True(banco.CriouBanco)
-        modPRINCIPAL.DLLSessao = BancoEstacionamentoFixture.Sessao(BancoEstacionamentoFixture.DadosConexao(), False)
-        Dim login As New frmLOGIN With {.TelaJaAberta = True}
-        login.Show()
-        login.txtUSUARIO.Text = "admin"
-        login.txtSENHA.Text = "admin"
-        login.btnOK.PerformClick()
+        EntraPeloLogin()
     End Sub
 
     Private Shared Function Valor(ByVal sql As String) As Integer
