@@ -502,7 +502,7 @@ Partial Public Class Relatorios
         End If
 
         'Monta ordem da consulta
-        sbComando.Append("ORDER BY p.nome, h.data_inicio, h.hora_inicio, h.id")
+        sbComando.Append(" ORDER BY p.nome, h.data_inicio, h.hora_inicio, h.id")
 
 
         'Obtém dados da consulta

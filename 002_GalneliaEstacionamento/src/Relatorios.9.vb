@@ -590,7 +590,7 @@ Partial Public Class Relatorios
             TextoSubtitulo.Append(". ")
         End If
 
-        select1.Append("order by p.nome, h.data_inicio, h.hora_inicio")
+        select1.Append(" order by p.nome, h.data_inicio, h.hora_inicio")
 
         Dim relatorio As New stuRELATORIO
         relatorio.DataTable = minhasConsultas.RetornaTabela(select1.ToString, 0, False)

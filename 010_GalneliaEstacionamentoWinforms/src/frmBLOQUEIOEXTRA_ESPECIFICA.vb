@@ -53,7 +53,7 @@ Public Class frmBLOQUEIOEXTRA_ESPECIFICA
         ' The person id is joined straight into the query text, so pessoa_id must be set through
         ' InformaPessoa before the grid is loaded.
         sql.Append("where pessoa_id = " & pessoa_id.ToString())
-        sql.Append("order by data_inicio DESC, hora_inicio DESC")
+        sql.Append(" order by data_inicio DESC, hora_inicio DESC")
 
         Dim dt As New DataTable
         dt = con.RetornaTabela(sql.ToString(), 0, False)

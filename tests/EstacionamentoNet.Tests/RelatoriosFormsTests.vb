@@ -68,6 +68,36 @@ Public Class RelatoriosFormsTests
         frm.Close()
     End Sub
 
+    ''' <summary>The state history filtered by a state and the number history filtered by a person list only those rows.</summary>
+    <Fact>
+    Public Sub Historicos_FiltroPorEstado_E_PorPessoa()
+        Dim db = Cria_Database(modPRINCIPAL.DLLSessao)
+        db.RetornaTabela("insert into pessoas (nome, estado, empresa_id) values ('Hugo Historico', 0, 1), ('Ines Historico', 0, 1)")
+        Dim hugo = CInt(Valor("select id from pessoas where nome = 'Hugo Historico'"))
+        Dim ines = CInt(Valor("select id from pessoas where nome = 'Ines Historico'"))
+        db.RetornaTabela("insert into estado_historico (pessoa_id, estado, data_inicio, hora_inicio) values (" & hugo & ", 3, '2024-03-01', '08:00'), (" & ines & ", 1, '2024-03-01', '08:00')")
+        db.RetornaTabela("insert into numeros_historico (pessoa_id, tipo_numero, numero, data_inicio, hora_inicio) values (" & hugo & ", 0, '8101', '2024-03-01', '08:00'), (" & ines & ", 0, '8102', '2024-03-01', '08:00')")
+
+        Dim estados As New frmREL_HISTORICO_ESTADO
+        estados.Show()
+        estados.mskDATA_INI.Text = "01/03/2024"
+        estados.mskDATA_FIM.Text = "31/03/2024"
+        estados.cboESTADO.SelectedValue = CInt(TipoEstadoPessoa.Desligado)
+        Dim linhas = Responde(Sub() estados.btnOK.PerformClick()).Relatorio.Rows.Cast(Of DataRow).ToList
+        Assert.Equal({"Hugo Historico"}, linhas.Select(Function(r) CStr(r("nome"))))
+        estados.Close()
+
+        Dim numeros As New frmREL_HISTORICO_NUMEROS
+        numeros.Show()
+        numeros.mskDATA_INI.Text = "01/03/2024"
+        numeros.mskDATA_FIM.Text = "31/03/2024"
+        numeros.txtPESSOA.Text = "Ines Historico"
+        numeros.txtPESSOA.Tag = ines
+        linhas = Responde(Sub() numeros.btnOK.PerformClick()).Relatorio.Rows.Cast(Of DataRow).ToList
+        Assert.Equal({"8102"}, linhas.Select(Function(r) CStr(r("numero"))))
+        numeros.Close()
+    End Sub
+
     ''' <summary>Labels are refused while no person is checked.</summary>
     <Fact>
     Public Sub Etiquetas_RecusaSemPessoa()
