@@ -123,27 +123,27 @@ Public Enum TiposRespostaOnline As Integer
     Nenhuma = 0
     SemLiberacao = 0
     Nao = 0
-    NaoLiberado = 1
-    AcessoNegado = 1
-    Negada = 1
-    AcessoNaoPermitido = 1
-    Bloqueado = 1
-    NaoAcessaEste = 2
-    Liberado = 3
+    NaoLiberado = 0
+    AcessoNegado = 0
+    Negada = 0
+    AcessoNaoPermitido = 0
+    Bloqueado = 0
+    NaoAcessaEste = 0
+    Desistencia = 0
+    Liberado = 1
+    Prossiga = 1
+    Entrada = 1
+    LiberaEntrada = 1
+    LiberadoCatraca = 2
+    Saida = 2
+    Saída = 2
+    LiberaSaida = 2
+    LiberadoSaida = 2
+    Ambos = 3
+    AmbosOsLados = 3
     LiberarAcesso = 3
-    LiberadoCatraca = 3
-    Prossiga = 3
-    Entrada = 4
-    LiberaEntrada = 4
-    Saida = 5
-    Saída = 5
-    LiberaSaida = 5
-    LiberadoSaida = 5
-    Ambos = 6
-    AmbosOsLados = 6
-    LiberarContinuo = 7
-    Desistencia = 8
-    IgnoraTudo = 9
+    LiberarContinuo = 3
+    IgnoraTudo = 4
 End Enum
 
 ''' <summary>Sentido de um registro de acesso.</summary>
