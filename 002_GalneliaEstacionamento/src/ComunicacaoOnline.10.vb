@@ -105,7 +105,7 @@ Partial Public Class ComunicacaoOnline
     'Resposta para leitoras offline
     ' *******************************************************************************
 
-    Private Sub mKernel_OnExistOff(ByVal pThreadIndex As Integer, ByVal pCount As Integer, ByVal pNumRel As Byte)
+    Private Sub mKernel_OnExistOff(ByVal pThreadIndex As Integer, ByVal pCount As Integer, ByVal pNumRel As Byte) Handles mKernel.OnExistOff
 
         ' This only flags the config for a later offline collection. No records are read here.
         Dim pos_arrCONFIGS As Integer = RetornaPosicaoIndiceKernel(pThreadIndex, pNumRel)
@@ -185,7 +185,7 @@ Partial Public Class ComunicacaoOnline
     ' *******************************************************************************
     ' Leitura de cartao (Registro) ONLINE
     ' *******************************************************************************
-    Private Sub mKernel_OnRegistro(ByVal pThreadIndex As Integer)
+    Private Sub mKernel_OnRegistro(ByVal pThreadIndex As Integer) Handles mKernel.OnRegistro
 
         Try
 
@@ -554,7 +554,7 @@ NaoLibera7x:
 
     End Sub
 
-    Private Sub mKernel_OnStatus(ByVal pThreadIndex As Integer, ByVal pDeviceID As Integer, ByVal pStatus As Integer)
+    Private Sub mKernel_OnStatus(ByVal pThreadIndex As Integer, ByVal pDeviceID As Integer, ByVal pStatus As Integer) Handles mKernel.OnStatus
 
         Try
 

@@ -219,6 +219,10 @@ Namespace Global.Kernel7x
     ''' <summary>Kernel de comunicação: guarda os cartões (equipamentos) adicionados; nenhum reporta acesso.</summary>
     Public Class Alternativo
 
+        Public Event OnExistOff(pThreadIndex As Integer, pCount As Integer, pNumRel As Byte)
+        Public Event OnRegistro(pThreadIndex As Integer)
+        Public Event OnStatus(pThreadIndex As Integer, pDeviceID As Integer, pStatus As Integer)
+
         Private ReadOnly _cartoes As New List(Of Integer)
         Private ReadOnly _templates As New List(Of String)
 
