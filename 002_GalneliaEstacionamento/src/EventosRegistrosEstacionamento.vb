@@ -86,6 +86,7 @@ Public Class EventosRegistrosEstacionamento
             xDB.Insere_Campo("hora", dadosRegistro.Hora, TiposCampos.CampoNumerico)
             xDB.Insere_Campo("descricao", dadosRegistro.Descricao, TiposCampos.CampoTexto)
             xDB.Insere_Campo("tipo", CByte(dadosRegistro.Tipo), TiposCampos.CampoNumerico)
+            xDB.Insere_Campo("negado", dadosRegistro.Tipo = TipoRegistro.AcessoNegado, TiposCampos.Logico)
 
             ' ProcessoID and PessoaID become NULL when <= 0. EquipamentoID, TicketID and
             ' EstacaoID become NULL only when exactly 0, so negative values are stored as they
@@ -300,6 +301,7 @@ Public Class EventosRegistrosEstacionamento
         xDB.Inicia_Update("eventos_registros")
         xDB.Insere_Campo("descricao", acesso.Descricao, TiposCampos.CampoTexto)
         xDB.Insere_Campo("tipo", CInt(acesso.Tipo), TiposCampos.CampoNumerico)
+        xDB.Insere_Campo("negado", True, TiposCampos.Logico)
         xDB.Insere_Where("id", CInt(dt.Rows(0)("id")), TiposCampos.CampoNumerico, "=")
         xDB.Atualiza()
 
