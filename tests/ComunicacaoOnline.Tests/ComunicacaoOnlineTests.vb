@@ -123,6 +123,64 @@ Public Class ComunicacaoOnlineTests
         Assert.Equal(8 * 3600 + 30 * 60 + 15, CInt(eventos.Rows(0)("hora")))
     End Sub
 
+    ''' <summary>
+    ''' The access decision as the access viewer asks it (ProcuraPessoaServidor through the running
+    ''' service): a person in her schedule enters, one outside it and a blocked one are denied, and
+    ''' each passage is written to eventos_registros.
+    ''' </summary>
+    <Fact>
+    Public Sub ProcuraPessoaServidor_LiberaAEntradaENegaForaDoHorarioEBloqueado()
+        Dim db = modPUBLICO.Cria_Database(m_sessao)
+        Dim fora = Date.Now.AddHours(12)
+        Dim horarios As New List(Of Integer)
+        For Each faixa In {({"00:00", "23:59"}), ({fora.ToString("HH:mm"), fora.AddMinutes(1).ToString("HH:mm")})}
+            db.RetornaTabela("insert into horarios (nome) values ('Faixa " & faixa(0) & "')")
+            horarios.Add(CInt(db.RetornaTabela("select max(id) from horarios").Rows(0)(0)))
+            db.RetornaTabela("insert into horarios_itens (horario_id, inicio, fim, seg, ter, qua, qui, sex, sab, dom, fer) values (" & horarios.Last & ", '" & faixa(0) & "', '" & faixa(1) & "', true, true, true, true, true, true, true, true)")
+        Next
+        db.RetornaTabela("insert into classificacoes (descricao) values ('Funcionario')")
+        Dim classificacao = CInt(db.RetornaTabela("select max(id) from classificacoes").Rows(0)(0))
+        For Each pessoa In {New With {.Numero = "701", .Horario = horarios(0), .Estado = 0},
+                            New With {.Numero = "702", .Horario = horarios(1), .Estado = 0},
+                            New With {.Numero = "703", .Horario = horarios(0), .Estado = 1}}
+            db.RetornaTabela("insert into pessoas (nome, n_identificador, horario_id, classificacao_id, estado) values ('Pessoa " & pessoa.Numero & "', '" & pessoa.Numero & "', " & pessoa.Horario & ", " & classificacao & ", " & pessoa.Estado & ")")
+        Next
+        Dim equipamento = IncluiControliD("04", False, "127.0.0.4")
+        Dim livre As New TcpListener(IPAddress.Loopback, 0)
+        livre.Start()
+        m_sessao.SalvarConfig("PortaServidorOnline", CType(livre.LocalEndpoint, IPEndPoint).Port.ToString)
+        livre.Stop()
+        m_sessao.SalvarConfig("IPServidor_Manualmente", "True")
+        m_sessao.SalvarConfig("IPServidorOnline", "127.0.0.1")
+
+        Dim respostas As New List(Of stuRESPOSTA_ONLINE)
+        Dim servico As New Thread(Sub() modPRINCIPAL.Executar(m_banco.CaminhoApp))
+        servico.Start()
+        Try
+            Dim limite = Date.Now.AddSeconds(30)
+            While Not modPUBLICO.ServicoRodando(m_sessao) AndAlso Date.Now < limite
+                Thread.Sleep(200)
+            End While
+            Dim visualizador As New ComunicacaoOffline(m_sessao)
+            Dim canal = visualizador.AbrirCanalComunicacaoOnline(0, TimeSpan.FromSeconds(30))
+            For Each numero In {"701", "702", "703"}
+                respostas.Add(canal.ProcuraPessoaServidor(numero, equipamento))
+            Next
+            visualizador.FecharCanalComunicacaoOnline()
+        Finally
+            Assert.True(modPRINCIPAL.Parar(m_banco.CaminhoApp))
+            Assert.True(servico.Join(30000))
+        End Try
+
+        ' The values the callers read (ConsultaTemplateAcessoSuprema, the Henry 7x answer): 1 entry, 0 denied.
+        Assert.Equal({1, 0, 0}, respostas.Select(Function(r) CInt(r.Liberacao)))
+        Assert.Contains("Fora do horario", respostas(1).Mensagem)
+        Dim eventos = db.RetornaTabela("select n_identificador, descricao, negado from eventos_registros where equipamento_id = " & equipamento & " order by id")
+        Assert.Equal({"701", "702", "703"}, eventos.Rows.Cast(Of DataRow).Select(Function(r) r("n_identificador").ToString))
+        Assert.Equal({False, True, True}, eventos.Rows.Cast(Of DataRow).Select(Function(r) CBool(r("negado"))))
+        Assert.Equal("Entrada", eventos.Rows(0)("descricao").ToString)
+    End Sub
+
     ''' <summary>The device's own API, as a second client of the stand-in would use it.</summary>
     Private Function Chamar(endpoint As String, corpo As JObject) As JObject
         Using cliente As New WebClient()
