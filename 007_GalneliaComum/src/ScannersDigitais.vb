@@ -123,14 +123,14 @@ Public Class ScannersDigitais
     ''' <summary>Resultado de uma captura de digital.</summary>
     <DataContract>
     <KnownType(GetType(Bitmap))>
-    Public Class TemplateScanner
+    Public Structure TemplateScanner
         <DataMember> Public Property Template As Byte()
         <DataMember> Public Property Qualidade As Integer
         <DataMember> Public Property Imagem As Image
         <DataMember> Public Property BytesImagem As Byte()
         <DataMember> Public Property Falha As Boolean
         <DataMember> Public Property MensagemFalha As String
-    End Class
+    End Structure
 
     Public Sub New(ByVal Sessao As Sessao)
         minhaSESSAO = Sessao

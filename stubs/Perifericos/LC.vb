@@ -15,7 +15,7 @@ Public Class LC
 
     Public Function ObterTemplateParaSalvar(ByVal amostras As IEnumerable(Of ScannersDigitais.TemplateScanner)) As ScannersDigitais.TemplateScanner
         Dim melhor = amostras.Where(Function(a) a.Template IsNot Nothing AndAlso a.Template.Length > 0).OrderByDescending(Function(a) a.Qualidade).FirstOrDefault()
-        If melhor Is Nothing Then
+        If melhor.Template Is Nothing Then
             Return New ScannersDigitais.TemplateScanner With {.Falha = True, .MensagemFalha = _sessao.TraduzPalavra("Leitor biométrico não conectado", False, False)}
         End If
         Return New ScannersDigitais.TemplateScanner With {.Template = melhor.Template, .BytesImagem = melhor.Template, .Qualidade = melhor.Qualidade}
