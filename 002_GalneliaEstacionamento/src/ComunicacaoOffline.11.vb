@@ -54,7 +54,7 @@ Partial Public Class ComunicacaoOffline
                 Return 10
             Case ScannersDigitais.TiposBiometrias.Biofacial
                 Return 9
-            Case ScannersDigitais.TiposBiometrias.Anviz
+            Case ScannersDigitais.TiposBiometrias.ControliD
                 Return 10
             Case ScannersDigitais.TiposBiometrias.Galnelia
                 Return 5
@@ -98,7 +98,7 @@ Partial Public Class ComunicacaoOffline
         If objConsultas.TemRegistros("select id from equipamentos where tipo = 34 " & filtroEquipamento, 1) = True Then listaScanners.Add(TiposBiometrias.HenryBioLeitor)
         If objConsultas.TemRegistros("select id from equipamentos where tipo = 35 " & filtroEquipamento, 1) = True Then listaScanners.Add(TiposBiometrias.Madis)
         If objConsultas.TemRegistros("select id from equipamentos where tipo = 37 " & filtroEquipamento, 1) = True Then listaScanners.Add(TiposBiometrias.Biofacial)
-        If objConsultas.TemRegistros("select id from equipamentos where tipo in (30, 39, 42) " & filtroEquipamento, 1) = True Then listaScanners.Add(TiposBiometrias.Anviz)
+        If objConsultas.TemRegistros("select id from equipamentos where tipo in (30, 39, 42) " & filtroEquipamento, 1) = True Then listaScanners.Add(TiposBiometrias.ControliD)
         ' BioWeb depends on configuration instead of equipment: any non-empty CodigoClienteBioWeb
         ' adds it.
         If String.IsNullOrEmpty(minhaSESSAO.LerConfig("CodigoClienteBioWeb")) = False Then listaScanners.Add(TiposBiometrias.BioWeb)

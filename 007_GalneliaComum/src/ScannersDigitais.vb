@@ -14,12 +14,13 @@ Public Class ScannersDigitais
         DESCONHECIDO = 0
         NaoInformado = 0
         Galnelia = 1
-        ControliD = 2
+        ' ControliD 14 e Tecnibra 4: os números que a tela de digitais compara (cmbSEL_EQUIP).
+        ControliD = 14
         Primme = 3
-        Anviz = 4
+        Anviz = 6
         Anviz_640 = 5
-        Tecnibra = 6
-        IHM = 6
+        Tecnibra = 4
+        IHM = 4
         Topdata = 7
         Inners = 8
         TopDataNitgem = 9
@@ -28,8 +29,8 @@ Public Class ScannersDigitais
         Topdata7x = 11
         TopDataDoisDedos = 12
         DigitalPersona = 13
-        Handkey = 14
-        IRHand = 14
+        Handkey = 2
+        IRHand = 2
         Sagem = 15
         TrixNeokoros = 16
         Neokoros = 16
