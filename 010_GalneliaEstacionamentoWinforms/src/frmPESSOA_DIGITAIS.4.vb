@@ -437,7 +437,7 @@ Partial Public Class frmPESSOA_DIGITAIS
             ' The combo is locked so the user confirms the equipment already implied by the
             ' selected type.
             cmbSEL_EQUIP.Enabled = False
-            cmbSEL_EQUIP.SelectedValue = tipo_biometria_selecionada
+            cmbSEL_EQUIP.SelectedValue = CInt(tipo_biometria_selecionada)
         Else
             ' These three types capture a single finger right away without showing the capture
             ' panel.
