@@ -519,8 +519,10 @@ Public Class frmENVIAR_RECEBER
     ''' </summary>
     Private Sub AtivarBarraProgressiva()
 
-        If prbPROC.InvokeRequired Then
-            prbPROC.Invoke(New dlgCHAMA_SUB_SIMPLES(AddressOf AtivarBarraProgressiva))
+        ' Asked of the form, not of the bar: the bar is hidden until the first run and has no handle
+        ' yet, so it would be made on that run's thread and later runs would invoke a finished thread.
+        If Me.InvokeRequired Then
+            Me.Invoke(New dlgCHAMA_SUB_SIMPLES(AddressOf AtivarBarraProgressiva))
         Else
             If prbPROC.Visible Then
                 prbPROC.Visible = False

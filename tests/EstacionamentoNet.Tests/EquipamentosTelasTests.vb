@@ -57,8 +57,9 @@ Public Class EquipamentosTelasTests
     End Sub
 
     ''' <summary>
-    ''' Enviar e Receber with a ControliD selected: the people go to the terminal and its access log
-    ''' comes back into eventos_registros.
+    ''' Enviar e Receber with a ControliD selected, two runs in one window: the first sends date/time
+    ''' and the people to the terminal, the second brings its access log into eventos_registros (under
+    ''' Mono the second run hung on the progress bar made on the first run's thread).
     ''' </summary>
     <Fact>
     Public Sub EnviarReceber_ControliD_EnviaPessoasERecebeOsAcessos()
@@ -78,19 +79,30 @@ Public Class EquipamentosTelasTests
             frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = id).Selected = True
             frm.btnCOMUNICAR.PerformClick()
             Assert.True(frm.pnlCOMU.Visible)
+            ' A run has ended when its "comunicação concluída" is written and Iniciar is enabled again.
+            Dim concluida = modPRINCIPAL.DLLSessao.TraduzPalavra("comunicação concluída")
+            Dim Iniciar = Sub(vezes As Integer)
+                              frm.btnINICIAR.PerformClick()
+                              Dim limite = Date.Now.AddSeconds(60)
+                              Do
+                                  Application.DoEvents()
+                                  Threading.Thread.Sleep(50)
+                              Loop Until (frm.rtbCOMU.Text.Split({concluida}, StringSplitOptions.None).Length > vezes AndAlso frm.btnINICIAR.Enabled) OrElse Date.Now > limite
+                          End Sub
+            frm.chkDATAHORA.Checked = True
             frm.chkPESSOAS.Checked = True
-            frm.chkBATIDAS.Checked = True
-            frm.btnINICIAR.PerformClick()
-            Dim limite = Date.Now.AddSeconds(60)
-            Do
-                Application.DoEvents()
-                Threading.Thread.Sleep(50)
-            Loop Until frm.rtbCOMU.Text.Contains(modPRINCIPAL.DLLSessao.TraduzPalavra("comunicação concluída")) OrElse Date.Now > limite
-            frm.Close()
-
+            Iniciar(1)
             Dim nomes = Chamar(endereco, "load_objects.fcgi", New JObject From {{"object", "users"}})("users").Select(Function(u) u.Value(Of String)("name"))
             Assert.Contains("Rui Envio", nomes)
             Assert.Contains("Sara Envio", nomes)
+
+            frm.chkDATAHORA.Checked = False
+            frm.chkPESSOAS.Checked = False
+            frm.chkBATIDAS.Checked = True
+            Iniciar(2)
+            Assert.True(frm.btnINICIAR.Enabled)
+            frm.Close()
+            Assert.True(frm.IsDisposed)
             Assert.Equal({"7701"}, Linhas("select n_identificador from eventos_registros where equipamento_id = " & id))
         Finally
             dispositivo.Parar()
