@@ -25,6 +25,9 @@ Partial Class frmETIQUETAS
         Me.mc = New System.Windows.Forms.MonthCalendar()
         Me.lblLAYOUT = New System.Windows.Forms.Label()
         Me.cboLAYOUT = New Galnelia.ControlsNet.secCOMBOBOX()
+        Me.btnLAYOUT_INCLUIR = New Galnelia.ControlsNet.secBOTAO()
+        Me.btnLAYOUT_ALTERAR = New Galnelia.ControlsNet.secBOTAO()
+        Me.btnLAYOUT_EXCLUIR = New Galnelia.ControlsNet.secBOTAO()
         Me.lblEMPRESA = New System.Windows.Forms.Label()
         Me.cboEMPRESA = New Galnelia.ControlsNet.secCOMBOBOX()
         Me.lblCLASSIFICACAO = New System.Windows.Forms.Label()
@@ -55,6 +58,9 @@ Partial Class frmETIQUETAS
         Me.SecPANEL1.BackColor = System.Drawing.Color.White
         Me.SecPANEL1.Controls.Add(Me.lblLAYOUT)
         Me.SecPANEL1.Controls.Add(Me.cboLAYOUT)
+        Me.SecPANEL1.Controls.Add(Me.btnLAYOUT_INCLUIR)
+        Me.SecPANEL1.Controls.Add(Me.btnLAYOUT_ALTERAR)
+        Me.SecPANEL1.Controls.Add(Me.btnLAYOUT_EXCLUIR)
         Me.SecPANEL1.Controls.Add(Me.lblEMPRESA)
         Me.SecPANEL1.Controls.Add(Me.cboEMPRESA)
         Me.SecPANEL1.Controls.Add(Me.lblCLASSIFICACAO)
@@ -67,7 +73,7 @@ Partial Class frmETIQUETAS
         Me.SecPANEL1.Controls.Add(Me.lblINICIAR)
         Me.SecPANEL1.Controls.Add(Me.txtINICIAR)
         Me.SecPANEL1.Location = New System.Drawing.Point(12, 55)
-        Me.SecPANEL1.Size = New System.Drawing.Size(440, 339)
+        Me.SecPANEL1.Size = New System.Drawing.Size(440, 366)
         Me.SecPANEL1.Name = "SecPANEL1"
         Me.lblLAYOUT.Location = New System.Drawing.Point(15, 19)
         Me.lblLAYOUT.Name = "lblLAYOUT"
@@ -78,63 +84,75 @@ Partial Class frmETIQUETAS
         Me.cboLAYOUT.Size = New System.Drawing.Size(260, 21)
         Me.cboLAYOUT.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboLAYOUT.TabIndex = 0
-        Me.lblEMPRESA.Location = New System.Drawing.Point(15, 46)
+        Me.btnLAYOUT_INCLUIR.Location = New System.Drawing.Point(150, 42)
+        Me.btnLAYOUT_INCLUIR.Name = "btnLAYOUT_INCLUIR"
+        Me.btnLAYOUT_INCLUIR.Size = New System.Drawing.Size(84, 20)
+        Me.btnLAYOUT_INCLUIR.Text = "Incluir"
+        Me.btnLAYOUT_ALTERAR.Location = New System.Drawing.Point(238, 42)
+        Me.btnLAYOUT_ALTERAR.Name = "btnLAYOUT_ALTERAR"
+        Me.btnLAYOUT_ALTERAR.Size = New System.Drawing.Size(84, 20)
+        Me.btnLAYOUT_ALTERAR.Text = "Alterar"
+        Me.btnLAYOUT_EXCLUIR.Location = New System.Drawing.Point(326, 42)
+        Me.btnLAYOUT_EXCLUIR.Name = "btnLAYOUT_EXCLUIR"
+        Me.btnLAYOUT_EXCLUIR.Size = New System.Drawing.Size(84, 20)
+        Me.btnLAYOUT_EXCLUIR.Text = "Excluir"
+        Me.lblEMPRESA.Location = New System.Drawing.Point(15, 73)
         Me.lblEMPRESA.Name = "lblEMPRESA"
         Me.lblEMPRESA.AutoSize = True
         Me.lblEMPRESA.Text = "Empresa"
-        Me.cboEMPRESA.Location = New System.Drawing.Point(150, 42)
+        Me.cboEMPRESA.Location = New System.Drawing.Point(150, 69)
         Me.cboEMPRESA.Name = "cboEMPRESA"
         Me.cboEMPRESA.Size = New System.Drawing.Size(260, 21)
         Me.cboEMPRESA.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboEMPRESA.TabIndex = 1
-        Me.lblCLASSIFICACAO.Location = New System.Drawing.Point(15, 73)
+        Me.lblCLASSIFICACAO.Location = New System.Drawing.Point(15, 100)
         Me.lblCLASSIFICACAO.Name = "lblCLASSIFICACAO"
         Me.lblCLASSIFICACAO.AutoSize = True
         Me.lblCLASSIFICACAO.Text = "Classificação"
-        Me.cboCLASSIFICACAO.Location = New System.Drawing.Point(150, 69)
+        Me.cboCLASSIFICACAO.Location = New System.Drawing.Point(150, 96)
         Me.cboCLASSIFICACAO.Name = "cboCLASSIFICACAO"
         Me.cboCLASSIFICACAO.Size = New System.Drawing.Size(260, 21)
         Me.cboCLASSIFICACAO.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboCLASSIFICACAO.TabIndex = 2
-        Me.lblNOME.Location = New System.Drawing.Point(15, 100)
+        Me.lblNOME.Location = New System.Drawing.Point(15, 127)
         Me.lblNOME.Name = "lblNOME"
         Me.lblNOME.AutoSize = True
         Me.lblNOME.Text = "Nome"
-        Me.txtNOME.Location = New System.Drawing.Point(150, 96)
+        Me.txtNOME.Location = New System.Drawing.Point(150, 123)
         Me.txtNOME.Name = "txtNOME"
         Me.txtNOME.Size = New System.Drawing.Size(230, 21)
         Me.txtNOME.MaxLength = 100
         Me.txtNOME.TabIndex = 3
-        Me.btnPESQUISAR.Location = New System.Drawing.Point(385, 96)
+        Me.btnPESQUISAR.Location = New System.Drawing.Point(385, 123)
         Me.btnPESQUISAR.Name = "btnPESQUISAR"
         Me.btnPESQUISAR.Size = New System.Drawing.Size(80, 20)
         Me.btnPESQUISAR.Text = "Pesquisar"
         Me.btnPESQUISAR.TabIndex = 4
-        Me.clbPESSOAS.Location = New System.Drawing.Point(15, 123)
+        Me.clbPESSOAS.Location = New System.Drawing.Point(15, 150)
         Me.clbPESSOAS.Name = "clbPESSOAS"
         Me.clbPESSOAS.Size = New System.Drawing.Size(405, 160)
         Me.clbPESSOAS.CheckOnClick = True
         Me.clbPESSOAS.TabIndex = 5
-        Me.chkTODAS.Location = New System.Drawing.Point(15, 287)
+        Me.chkTODAS.Location = New System.Drawing.Point(15, 314)
         Me.chkTODAS.Name = "chkTODAS"
         Me.chkTODAS.AutoSize = True
         Me.chkTODAS.Text = "Marcar todas"
         Me.chkTODAS.TabIndex = 6
-        Me.lblINICIAR.Location = New System.Drawing.Point(15, 316)
+        Me.lblINICIAR.Location = New System.Drawing.Point(15, 343)
         Me.lblINICIAR.Name = "lblINICIAR"
         Me.lblINICIAR.AutoSize = True
         Me.lblINICIAR.Text = "Iniciar na etiqueta nº"
-        Me.txtINICIAR.Location = New System.Drawing.Point(150, 312)
+        Me.txtINICIAR.Location = New System.Drawing.Point(150, 339)
         Me.txtINICIAR.Name = "txtINICIAR"
         Me.txtINICIAR.Size = New System.Drawing.Size(50, 21)
         Me.txtINICIAR.MaxLength = 3
         Me.txtINICIAR.TabIndex = 7
-        Me.btnOK.Location = New System.Drawing.Point(12, 404)
+        Me.btnOK.Location = New System.Drawing.Point(12, 431)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(84, 20)
         Me.btnOK.Text = "OK"
         Me.btnOK.TabIndex = 8
-        Me.btnCANCELAR.Location = New System.Drawing.Point(102, 404)
+        Me.btnCANCELAR.Location = New System.Drawing.Point(102, 431)
         Me.btnCANCELAR.Name = "btnCANCELAR"
         Me.btnCANCELAR.Size = New System.Drawing.Size(84, 20)
         Me.btnCANCELAR.Text = "Fechar"
@@ -144,7 +162,7 @@ Partial Class frmETIQUETAS
         Me.mc.Visible = False
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.ClientSize = New System.Drawing.Size(464, 436)
+        Me.ClientSize = New System.Drawing.Size(464, 463)
         Me.Controls.Add(Me.mc)
         Me.Controls.Add(Me.SecPANEL1)
         Me.Controls.Add(Me.btnOK)
@@ -173,6 +191,9 @@ Partial Class frmETIQUETAS
     Friend WithEvents mc As System.Windows.Forms.MonthCalendar
     Friend WithEvents lblLAYOUT As System.Windows.Forms.Label
     Friend WithEvents cboLAYOUT As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents btnLAYOUT_INCLUIR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnLAYOUT_ALTERAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnLAYOUT_EXCLUIR As Galnelia.ControlsNet.secBOTAO
     Friend WithEvents lblEMPRESA As System.Windows.Forms.Label
     Friend WithEvents cboEMPRESA As Galnelia.ControlsNet.secCOMBOBOX
     Friend WithEvents lblCLASSIFICACAO As System.Windows.Forms.Label

@@ -3,7 +3,8 @@ Imports Stimulsoft.Report
 Imports System.Text
 
 ''' <summary>
-''' Prints the chosen people on a sheet of labels laid out by a saved label layout (ConfigEtiquetas).
+''' Prints the chosen people on a sheet of labels laid out by a saved label layout (ConfigEtiquetas);
+''' the buttons under the layout make, alter (frmETIQUETAS_DADOS) and delete the layouts.
 ''' </summary>
 Public Class frmETIQUETAS
 
@@ -15,13 +16,49 @@ Public Class frmETIQUETAS
 
     Private Sub EncherCombos()
         Dim usuarios As New Comum.Usuarios(DLLSessao)
+        CarregaLayouts()
+        EncherCombo(cboEMPRESA, "select id, nome from empresas" & Restricao(usuarios.RetornaRestricoesEmpresas(DLLSessao.DadosUsuario.ID)) & " order by nome", "Todas")
+        EncherCombo(cboCLASSIFICACAO, "select id, descricao from classificacoes" & Restricao(usuarios.RetornaRestricoesClassif(DLLSessao.DadosUsuario.ID)) & " order by descricao", "Todas")
+        txtINICIAR.Text = "1"
+    End Sub
+
+    ''' <summary>
+    ''' The saved layouts; the layout editor (frmETIQUETAS_DADOS) reloads them after saving.
+    ''' </summary>
+    Public Sub CarregaLayouts()
         Dim layouts As DataTable = New Comum.Consultas(DLLSessao).RetornaTabela("select id, nome from etiquetas order by nome")
         cboLAYOUT.DataSource = layouts
         cboLAYOUT.ValueMember = "id"
         cboLAYOUT.DisplayMember = "nome"
-        EncherCombo(cboEMPRESA, "select id, nome from empresas" & Restricao(usuarios.RetornaRestricoesEmpresas(DLLSessao.DadosUsuario.ID)) & " order by nome", "Todas")
-        EncherCombo(cboCLASSIFICACAO, "select id, descricao from classificacoes" & Restricao(usuarios.RetornaRestricoesClassif(DLLSessao.DadosUsuario.ID)) & " order by descricao", "Todas")
-        txtINICIAR.Text = "1"
+    End Sub
+
+    Private Sub btnLAYOUT_INCLUIR_Click(sender As Object, e As EventArgs) Handles btnLAYOUT_INCLUIR.Click
+        frmETIQUETAS_DADOS.Show()
+    End Sub
+
+    Private Sub btnLAYOUT_ALTERAR_Click(sender As Object, e As EventArgs) Handles btnLAYOUT_ALTERAR.Click
+        If cboLAYOUT.SelectedValue Is Nothing Then
+            Beep()
+            Exit Sub
+        End If
+        frmETIQUETAS_DADOS.Show()
+        frmETIQUETAS_DADOS.CarregaDados(CInt(cboLAYOUT.SelectedValue))
+    End Sub
+
+    Private Sub btnLAYOUT_EXCLUIR_Click(sender As Object, e As EventArgs) Handles btnLAYOUT_EXCLUIR.Click
+        If cboLAYOUT.SelectedValue Is Nothing Then
+            Beep()
+            Exit Sub
+        End If
+        If MessageBox.Show(DLLSessao.TraduzPalavra("Deseja excluir", False, False) & " '" & cboLAYOUT.Text & "' ?", DLLSessao.TituloAplicacao, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            Select Case New Estacionamento.ConfigEtiquetas(DLLSessao).ExcluirEtiqueta(CInt(cboLAYOUT.SelectedValue))
+                Case Estacionamento.ConfigEtiquetas.ResultadoExclusaoEtiqueta.RegistroNaoEncontrado
+                    MsgBox(DLLSessao.TraduzPalavra("Registro não encontrado", False, False), MsgBoxStyle.Exclamation)
+                Case Estacionamento.ConfigEtiquetas.ResultadoExclusaoEtiqueta.UsuarioNaoEncontrado
+                    MsgBox(DLLSessao.TraduzPalavra("Usuário não encontrado", False, False), MsgBoxStyle.Exclamation)
+            End Select
+            CarregaLayouts()
+        End If
     End Sub
 
     ''' <summary>
