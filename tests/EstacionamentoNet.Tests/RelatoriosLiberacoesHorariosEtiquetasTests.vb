@@ -64,27 +64,72 @@ Public Class RelatoriosLiberacoesHorariosEtiquetasTests
         frm.Close()
     End Sub
 
-    ''' <summary>A saved layout with its fields prints the checked people.</summary>
+    ''' <summary>The screen's Incluir makes a layout with two fields (an empty name is refused first) and the checked people print from it.</summary>
     <Fact>
-    Public Sub Etiquetas_LayoutComCamposImprimePessoasMarcadas()
-        Dim etiquetas As New ConfigEtiquetas(modPRINCIPAL.DLLSessao)
-        Assert.Equal(ConfigEtiquetas.ResultadoGravacaoEtiqueta.OK, etiquetas.IncluirEtiqueta(New ConfigEtiquetas.stuETIQUETA With {
-            .Nome = "Cracha 26", .TipoFolha = ConfigEtiquetas.TFolha.A4, .MargemSuperior = 1, .MargemEsquerda = 1,
-            .EtiquetaAltura = 5, .EtiquetaLargura = 9, .EtiquetasHorizontais = 2, .EtiquetasVerticais = 5}))
-        Dim layout = etiquetas.RetornaID("Cracha 26")
-        etiquetas.IncluirItemEtiqueta(layout, New ConfigEtiquetas.stuETIQUETA_ITEM With {.TipoCampo = ConfigEtiquetas.TCampoEtiqueta.Nome, .Topo = 1, .Esquerda = 1, .Altura = 1, .Largura = 7})
-        etiquetas.IncluirItemEtiqueta(layout, New ConfigEtiquetas.stuETIQUETA_ITEM With {.TipoCampo = ConfigEtiquetas.TCampoEtiqueta.NIdentificador, .Topo = 3, .Esquerda = 1, .Altura = 1, .Largura = 7})
+    Public Sub Etiquetas_LayoutFeitoNaTelaImprimePessoasMarcadas()
         NovaPessoa("Etiqueta Um 26", TipoEstadoPessoa.Ativo, 1)
         NovaPessoa("Etiqueta Dois 26", TipoEstadoPessoa.Ativo, 1)
-
-        Dim frm As New frmETIQUETAS
+        Dim frm = Galnelia.EstacionamentoWinforms.My.Forms.frmETIQUETAS
         frm.Show()
-        frm.cboLAYOUT.SelectedValue = layout
+        frm.btnLAYOUT_INCLUIR.PerformClick()
+        Dim dados = Galnelia.EstacionamentoWinforms.My.Forms.frmETIQUETAS_DADOS
+        dados.txtMARGEM_SUPERIOR.Text = "1"
+        dados.txtMARGEM_ESQUERDA.Text = "1"
+        dados.txtETIQUETA_ALTURA.Text = "5"
+        dados.txtETIQUETA_LARGURA.Text = "9"
+        dados.txtHORIZONTAIS.Text = "2"
+        dados.txtVERTICAIS.Text = "5"
+        For Each campo In {ConfigEtiquetas.TCampoEtiqueta.Nome, ConfigEtiquetas.TCampoEtiqueta.TextoFixo}
+            dados.cboCAMPO.SelectedValue = CInt(campo)
+            dados.txtTOPO.Text = If(campo = ConfigEtiquetas.TCampoEtiqueta.Nome, "1", "3")
+            dados.txtESQUERDA.Text = "1"
+            dados.txtALTURA.Text = "1"
+            dados.txtLARGURA.Text = "7"
+            dados.txtTEXTO.Text = "Visitante"
+            dados.btnITEM_ADICIONAR.PerformClick()
+        Next
+        Dim antes = Valor("select count(*) from etiquetas")
+        Assert.Contains("Preencha o campo Nome", Responde(Sub() dados.btnCONCLUIR.PerformClick()).Mensagem)
+        Assert.Equal(antes, Valor("select count(*) from etiquetas"))
+
+        dados.txtNOME.Text = "Cracha 26"
+        dados.btnCONCLUIR.PerformClick()
+        Dim layout = Valor("select id from etiquetas where nome = 'Cracha 26' and etiqueta_largura = 9 and etiquetas_horizontais = 2")
+        Assert.Equal({"3 1", "8 3"}, New Consultas(modPRINCIPAL.DLLSessao).RetornaTabela("select tipo_campo, topo from etiquetas_itens where etiqueta_id = " & layout & " order by id").
+                     Rows.Cast(Of DataRow).Select(Function(r) r("tipo_campo").ToString & " " & CInt(r("topo"))))
+        Assert.Contains("|Visitante|", BancoTeste.Valor("select config from etiquetas_itens where tipo_campo = 8 and etiqueta_id = " & layout).ToString)
+
+        Assert.Equal(layout, CInt(frm.cboLAYOUT.SelectedValue))
         frm.txtNOME.Text = "Etiqueta"
         frm.btnPESQUISAR.PerformClick()
         frm.chkTODAS.Checked = True
         Dim respostas = Responde(Sub() frm.btnOK.PerformClick())
         Assert.Equal({"Etiqueta Dois 26", "Etiqueta Um 26"}, respostas.Relatorio.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nome"))))
+        frm.Close()
+    End Sub
+
+    ''' <summary>Alterar loads the layout with its fields and saves it again keeping them; Excluir deletes it with its fields.</summary>
+    <Fact>
+    Public Sub Etiquetas_AlteraEExcluiLayout()
+        Dim etiquetas As New ConfigEtiquetas(modPRINCIPAL.DLLSessao)
+        Assert.Equal(ConfigEtiquetas.ResultadoGravacaoEtiqueta.OK, etiquetas.IncluirEtiqueta(New ConfigEtiquetas.stuETIQUETA With {
+            .Nome = "Carteira 26", .TipoFolha = ConfigEtiquetas.TFolha.A4, .EtiquetaAltura = 5, .EtiquetaLargura = 9, .EtiquetasHorizontais = 2, .EtiquetasVerticais = 5}))
+        Dim layout = etiquetas.RetornaID("Carteira 26")
+        etiquetas.IncluirItemEtiqueta(layout, New ConfigEtiquetas.stuETIQUETA_ITEM With {.TipoCampo = ConfigEtiquetas.TCampoEtiqueta.Nome, .Topo = 1, .Largura = 7})
+        Dim frm = Galnelia.EstacionamentoWinforms.My.Forms.frmETIQUETAS
+        frm.Show()
+        frm.cboLAYOUT.SelectedValue = layout
+
+        frm.btnLAYOUT_ALTERAR.PerformClick()
+        Dim dados = Galnelia.EstacionamentoWinforms.My.Forms.frmETIQUETAS_DADOS
+        Assert.Equal(1, dados.dgvITENS.Rows.Count)
+        dados.txtNOME.Text = "Carteira 26 B"
+        dados.btnCONCLUIR.PerformClick()
+        Assert.Equal(1, Valor("select count(*) from etiquetas_itens i inner join etiquetas e on e.id = i.etiqueta_id where e.nome = 'Carteira 26 B'"))
+
+        frm.cboLAYOUT.SelectedValue = layout
+        Responde(Sub() frm.btnLAYOUT_EXCLUIR.PerformClick(), DialogResult.Yes)
+        Assert.Equal(0, Valor("select count(*) from etiquetas_itens where etiqueta_id = " & layout) + Valor("select count(*) from etiquetas where id = " & layout))
         frm.Close()
     End Sub
 
