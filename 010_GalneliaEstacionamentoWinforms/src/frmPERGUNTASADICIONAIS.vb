@@ -98,6 +98,9 @@ Public Class frmPERGUNTASADICIONAIS
     Private Sub btnCONCLUIR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCONCLUIR.Click
         If Not Testa_Senha(Usuarios.TipoSenha.Cadastro) Then Exit Sub
 
+        ' Mono's NumericUpDown drops from Value the first keystroke after it writes the text it already shows ("0" on
+        ' Incluir), so the order is taken from the text shown, within the field's limits.
+        numORDEM.Value = Math.Min(numORDEM.Maximum, Math.Max(numORDEM.Minimum, CDec(Val(numORDEM.Text))))
         Dim perguntas As New PerguntasAdicionais(DLLSessao)
         Dim dados As New PerguntasAdicionais.stuPERGUNTA With {.Descricao = txtDESCRICAO.Text, .Grupo = cboGRUPO.Text, .Ordem = CInt(numORDEM.Value),
                                                               .Tamanho = CInt(numTAMANHO.Value), .NaoImprimir = chkNAO_IMPRIMIR.Checked}

@@ -88,6 +88,9 @@ Public Class frmTIPOSFOTOS
     Private Sub btnCONCLUIR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCONCLUIR.Click
         If Not Testa_Senha(Usuarios.TipoSenha.Cadastro) Then Exit Sub
 
+        ' Mono's NumericUpDown drops from Value the first keystroke after it writes the text it already shows ("0" on
+        ' Incluir), so the order is taken from the text shown, within the field's limits.
+        numORDEM.Value = Math.Min(numORDEM.Maximum, Math.Max(numORDEM.Minimum, CDec(Val(numORDEM.Text))))
         Dim tiposFotos As New TiposFotos(DLLSessao)
         Dim dados As New TiposFotos.stuFOTO With {.Descricao = txtDESCRICAO.Text, .Ordem = CInt(numORDEM.Value)}
         Dim resultado As TiposFotos.ResultadoGravacaoTiposFotos
