@@ -235,4 +235,26 @@ Public Class CadastrosFormsTests
         End Using
     End Sub
 
+    ''' <summary>The order typed on Incluir over the "0" shown is the one saved, on both screens with an order field.</summary>
+    <Fact>
+    Public Sub PerguntasETiposFotos_IncluirGravaAOrdemDigitada()
+        Dim perguntas As New frmPERGUNTASADICIONAIS
+        perguntas.Show()
+        perguntas.btnINCLUIR.PerformClick()
+        perguntas.txtDESCRICAO.Text = "Aceita newsletter"
+        perguntas.numORDEM.Text = "2"
+        Responde(Sub() perguntas.btnCONCLUIR.PerformClick())
+        Assert.Equal(2, CInt(Valor("select ordem from perguntas_adicionais where descricao = 'Aceita newsletter'")))
+        perguntas.Close()
+
+        Dim fotos As New frmTIPOSFOTOS
+        fotos.Show()
+        fotos.btnINCLUIR.PerformClick()
+        fotos.txtDESCRICAO.Text = "Documento frente"
+        fotos.numORDEM.Text = "2"
+        Responde(Sub() fotos.btnCONCLUIR.PerformClick())
+        Assert.Equal(2, CInt(Valor("select ordem from fotos_cadastro where descricao = 'Documento frente'")))
+        fotos.Close()
+    End Sub
+
 End Class
