@@ -162,7 +162,7 @@ Public Class PessoasDigitais
     ''' <summary>Equipamentos que receberam a biometria e quando (grade da tela de digitais).</summary>
     Public Function RetornaDatasEnvio(ByVal DigitalID As Integer) As DataTable
         Return PesSeleciona(Cria_Database(minhaSESSAO),
-                            "select e.descricao as equipamento, d.data_envio from pessoas_digitais_envios d left join equipamentos e on e.id = d.equipamento_id where d.digital_id = @p0 order by d.data_envio desc",
+                            "select e.codigo, e.descricao as equipamento, d.data_envio from pessoas_digitais_envios d left join equipamentos e on e.id = d.equipamento_id where d.digital_id = @p0 order by d.data_envio desc",
                             DigitalID)
     End Function
 

@@ -73,6 +73,10 @@ Public Class PessoaDigitaisControliDTests
             frm.btnALTERAR.PerformClick()
             Assert.True(frm.pnlDIGITAL.Visible)
             Assert.Equal("Control ID", frm.cboTIPO_BIOMETRIA.Text)
+            ' Its send dates list code, description and date.
+            GetType(frmPESSOA_DIGITAIS).GetMethod("lnkVER_DATAS_ENVIOS_LinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                Invoke(frm, {frm.lnkVER_DATAS_ENVIOS, New LinkLabelLinkClickedEventArgs(frm.lnkVER_DATAS_ENVIOS.Links(0))})
+            Assert.True(frm.pnlDATAS_ENVIOS.Visible)
             frm.btnDIG_FECHAR.PerformClick()
 
             frm.btnCOM_ABRIR.PerformClick()
