@@ -1,7 +1,8 @@
 ' Stands in for the server that keeps the ControliD terminals connected online (GerenciadorControliD);
 ' ControliD itself is the project's own class in Galnelia.Comum. The offline jobs (date and time,
 ' people, stored records, settings, fingerprints) go to the terminal through ControliD (HTTP), the
-' records kept per equipment until ApagarListaDadosOffline. The online members answer as present and
+' records kept per equipment until ApagarListaDadosOffline; a terminal that can't be reached is answered
+' as a failed communication with ControliD's message. The online members answer as present and
 ' idle (commands succeed, nothing is kept on the device); the online events never fire.
 
 Public Class GerenciadorControliD
@@ -29,7 +30,7 @@ Public Class GerenciadorControliD
     End Sub
 
     Public Function EnviarDataHora(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Return New ControliD(_sessao).EnviaDataHora(dadosEquipamento)
+        Return Comunicar(Function() New ControliD(_sessao).EnviaDataHora(dadosEquipamento))
     End Function
 
     Public Function EnviarPessoas(dadosEquipamento As stuEQUIPAMENTO, somenteSemDigital As Boolean, ignorarBloqueados As Boolean, enviarInadimplentesBloqueado As Boolean) As stuRESPOSTA_OFFLINE
@@ -38,17 +39,32 @@ Public Class GerenciadorControliD
 
     Public Function ReceberRegistrosOffline(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
         Dim terminal As New ControliD(_sessao)
-        Dim resposta = terminal.RecebeRegistrosOffline(dadosEquipamento)
+        Dim resposta = Comunicar(Function() terminal.RecebeRegistrosOffline(dadosEquipamento))
         If Not resposta.ErroComunicacao Then _dadosOffline(dadosEquipamento.ID) = terminal.RetornaListaDadosOffline()
         Return resposta
     End Function
 
     Public Function EnviarConfiguracoes(dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Return New ControliD(_sessao).EnviaConfiguracoes(dadosEquipamento)
+        Return Comunicar(Function() New ControliD(_sessao).EnviaConfiguracoes(dadosEquipamento))
     End Function
 
     Public Function ReceberConfiguracoes(ByRef dadosEquipamento As stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Return New ControliD(_sessao).RecebeConfiguracoes(dadosEquipamento)
+        Dim dados = dadosEquipamento
+        Dim resposta = Comunicar(Function() New ControliD(_sessao).RecebeConfiguracoes(dados))
+        dadosEquipamento = dados
+        Return resposta
+    End Function
+
+    ''' <summary>
+    ''' ControliD's settings, date and time and records calls have no Try of their own: an unreachable
+    ''' terminal (ControliDException) becomes the failed result its callers read, with its message.
+    ''' </summary>
+    Private Shared Function Comunicar(chamada As Func(Of stuRESPOSTA_OFFLINE)) As stuRESPOSTA_OFFLINE
+        Try
+            Return chamada()
+        Catch ex As ControliD.ControliDException
+            Return New stuRESPOSTA_OFFLINE With {.ErroComunicacao = True, .MensagemErro = ex.Message}
+        End Try
     End Function
 
     Public Function EnviarDigitais(dadosEquipamento As stuEQUIPAMENTO, lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
