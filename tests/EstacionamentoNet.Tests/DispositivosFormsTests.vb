@@ -55,6 +55,27 @@ Public Class DispositivosFormsTests
     End Sub
 
     ''' <summary>
+    ''' ControliD with no device listening on its port: OK shows the failure to connect and the dialog
+    ''' returns (the ControliDException used to end the program).
+    ''' </summary>
+    <Fact>
+    Public Sub ControliD_SemEquipamentoMostraAFalha()
+        Dim id = NovoEquipamento("D5", 30)
+        Dim ouvinte As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        ouvinte.Start()
+        Dim porta = CType(ouvinte.LocalEndpoint, Net.IPEndPoint).Port
+        ouvinte.Stop()
+
+        Using frm As New frmCONFIG_CONTROL_ID
+            frm.AbrirConfiguracoes(id)
+            frm.Show()
+            frm.nudPORTA_WEB.Value = porta
+            Assert.Contains(modPRINCIPAL.DLLSessao.TraduzPalavra("Falha ao conectar com o equipamento", False, False), Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
+            Assert.True(frm.IsDisposed)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A field dialog writes one value per field, in order, ";"-separated with flags as 1/0, and a
     ''' new dialog reads the same values back.
     ''' </summary>
