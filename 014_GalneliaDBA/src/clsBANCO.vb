@@ -292,12 +292,13 @@ Public MustInherit Class clsBANCO
         End Select
     End Function
 
-    ''' <summary>Leva o valor ao tipo .NET do campo; Nothing, DBNull e texto vazio em campo não texto dão NULL.</summary>
+    ''' <summary>Leva o valor ao tipo .NET do campo; Nothing, DBNull e texto vazio em campo não texto dão NULL, e Date.MinValue (data vazia) em campo de data também.</summary>
     Private Shared Function ConverteValor(ByVal valor As Object, ByVal tipo As TiposCampos) As Object
         If valor Is Nothing OrElse IsDBNull(valor) Then Return DBNull.Value
         Dim destino As DbType = TipoDb(tipo)
         If destino = DbType.String Then Return Convert.ToString(valor)
         If TypeOf valor Is String AndAlso String.IsNullOrWhiteSpace(CStr(valor)) Then Return DBNull.Value
+        If TypeOf valor Is Date AndAlso CDate(valor) = Date.MinValue AndAlso (destino = DbType.Date OrElse destino = DbType.DateTime) Then Return DBNull.Value
         Select Case destino
             Case DbType.Int32
                 Return Convert.ToInt32(valor)
