@@ -125,7 +125,7 @@ Public Class ComunicacaoOnlineTests
 
     ''' <summary>
     ''' The access decision as the access viewer asks it (ProcuraPessoaServidor through the running
-    ''' service): a person in her schedule enters, one outside it and a blocked one are denied, and
+    ''' service): a person in her schedule with no validity dates enters, one outside it and a blocked one are denied, and
     ''' each passage is written to eventos_registros.
     ''' </summary>
     <Fact>
@@ -140,8 +140,11 @@ Public Class ComunicacaoOnlineTests
         Next
         db.RetornaTabela("insert into classificacoes (descricao) values ('Funcionario')")
         Dim classificacao = CInt(db.RetornaTabela("select max(id) from classificacoes").Rows(0)(0))
-        For Each pessoa In {New With {.Numero = "701", .Horario = horarios(0), .Estado = 0},
-                            New With {.Numero = "702", .Horario = horarios(1), .Estado = 0},
+        ' The one let in is saved as the people screen saves her, without validity dates (Nothing).
+        Assert.Equal(Pessoas.ResultadoGravacaoPessoa.OK, New Pessoas(m_sessao).IncluirPessoa(New Pessoas.stuPESSOA With {
+            .Nome = "Pessoa 701", .NIdentificador = "701", .NProvisorio = "", .NFolha = "", .EmpresaID = 1, .HorarioID = horarios(0),
+            .NivelID = 1, .ClassificacaoID = classificacao, .EstadoCivilID = Integer.MinValue, .ValidadeDataIni = Nothing, .ValidadeDataFim = Nothing}))
+        For Each pessoa In {New With {.Numero = "702", .Horario = horarios(1), .Estado = 0},
                             New With {.Numero = "703", .Horario = horarios(0), .Estado = 1}}
             db.RetornaTabela("insert into pessoas (nome, n_identificador, horario_id, classificacao_id, estado) values ('Pessoa " & pessoa.Numero & "', '" & pessoa.Numero & "', " & pessoa.Horario & ", " & classificacao & ", " & pessoa.Estado & ")")
         Next
