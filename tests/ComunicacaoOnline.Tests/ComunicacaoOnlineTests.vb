@@ -40,40 +40,23 @@ Public Class ComunicacaoOnlineTests
 
     <Fact>
     Public Sub ServicoOnline_AtendeALiberacaoManualPeloComunicacaoOfflineAteSerParado()
-        Dim livre As New TcpListener(IPAddress.Loopback, 0)
-        livre.Start()
-        Dim porta = CType(livre.LocalEndpoint, IPEndPoint).Port
-        livre.Stop()
-        m_sessao.SalvarConfig("PortaServidorOnline", porta.ToString)
-        m_sessao.SalvarConfig("IPServidor_Manualmente", "True")
-        m_sessao.SalvarConfig("IPServidorOnline", "127.0.0.1")
         Dim online = IncluiControliD("01", True, "127.0.0.2")
         Dim semOnline = IncluiControliD("03", False, "127.0.0.3")
 
-        Dim executou As Boolean
-        Dim servico As New Thread(Sub() executou = modPRINCIPAL.Executar(m_banco.CaminhoApp))
-        servico.Start()
-        Try
-            Dim limite = Date.Now.AddSeconds(30)
-            While Not modPUBLICO.ServicoRodando(m_sessao) AndAlso Date.Now < limite
-                Thread.Sleep(200)
-            End While
+        Dim executou = ComServicoOnline(
+            Sub()
+                ' As frmSTATUS_COMUNICACAO asks (no timeout); the idle terminal manager never reports a connection.
+                Dim status As New ComunicacaoOffline(m_sessao)
+                Assert.False(status.AbrirCanalComunicacaoOnline(0, Nothing).VerificaStatusEquipamentoServidor(online))
+                status.FecharCanalComunicacaoOnline()
 
-            ' As frmSTATUS_COMUNICACAO asks (no timeout); the idle terminal manager never reports a connection.
-            Dim status As New ComunicacaoOffline(m_sessao)
-            Assert.False(status.AbrirCanalComunicacaoOnline(0, Nothing).VerificaStatusEquipamentoServidor(online))
-            status.FecharCanalComunicacaoOnline()
-
-            ' As frmLIBERA_CATRACA releases: only an equipment the service keeps online.
-            Dim comunicacao As New ComunicacaoOffline(m_sessao)
-            Dim canal = comunicacao.AbrirCanalComunicacaoOnline(0, TimeSpan.FromSeconds(30))
-            Assert.True(canal.LiberarAcessoContinuo(online))
-            Assert.False(canal.LiberarAcessoContinuo(semOnline))
-            comunicacao.FecharCanalComunicacaoOnline()
-        Finally
-            Assert.True(modPRINCIPAL.Parar(m_banco.CaminhoApp))
-            Assert.True(servico.Join(30000))
-        End Try
+                ' As frmLIBERA_CATRACA releases: only an equipment the service keeps online.
+                Dim comunicacao As New ComunicacaoOffline(m_sessao)
+                Dim canal = comunicacao.AbrirCanalComunicacaoOnline(0, TimeSpan.FromSeconds(30))
+                Assert.True(canal.LiberarAcessoContinuo(online))
+                Assert.False(canal.LiberarAcessoContinuo(semOnline))
+                comunicacao.FecharCanalComunicacaoOnline()
+            End Sub)
         Assert.True(executou)
         Assert.False(modPUBLICO.ServicoRodando(m_sessao))
 
@@ -149,31 +132,17 @@ Public Class ComunicacaoOnlineTests
             db.RetornaTabela("insert into pessoas (nome, n_identificador, horario_id, classificacao_id, estado) values ('Pessoa " & pessoa.Numero & "', '" & pessoa.Numero & "', " & pessoa.Horario & ", " & classificacao & ", " & pessoa.Estado & ")")
         Next
         Dim equipamento = IncluiControliD("04", False, "127.0.0.4")
-        Dim livre As New TcpListener(IPAddress.Loopback, 0)
-        livre.Start()
-        m_sessao.SalvarConfig("PortaServidorOnline", CType(livre.LocalEndpoint, IPEndPoint).Port.ToString)
-        livre.Stop()
-        m_sessao.SalvarConfig("IPServidor_Manualmente", "True")
-        m_sessao.SalvarConfig("IPServidorOnline", "127.0.0.1")
 
         Dim respostas As New List(Of stuRESPOSTA_ONLINE)
-        Dim servico As New Thread(Sub() modPRINCIPAL.Executar(m_banco.CaminhoApp))
-        servico.Start()
-        Try
-            Dim limite = Date.Now.AddSeconds(30)
-            While Not modPUBLICO.ServicoRodando(m_sessao) AndAlso Date.Now < limite
-                Thread.Sleep(200)
-            End While
-            Dim visualizador As New ComunicacaoOffline(m_sessao)
-            Dim canal = visualizador.AbrirCanalComunicacaoOnline(0, TimeSpan.FromSeconds(30))
-            For Each numero In {"701", "702", "703"}
-                respostas.Add(canal.ProcuraPessoaServidor(numero, equipamento))
-            Next
-            visualizador.FecharCanalComunicacaoOnline()
-        Finally
-            Assert.True(modPRINCIPAL.Parar(m_banco.CaminhoApp))
-            Assert.True(servico.Join(30000))
-        End Try
+        ComServicoOnline(
+            Sub()
+                Dim visualizador As New ComunicacaoOffline(m_sessao)
+                Dim canal = visualizador.AbrirCanalComunicacaoOnline(0, TimeSpan.FromSeconds(30))
+                For Each numero In {"701", "702", "703"}
+                    respostas.Add(canal.ProcuraPessoaServidor(numero, equipamento))
+                Next
+                visualizador.FecharCanalComunicacaoOnline()
+            End Sub)
 
         ' The values the callers read (ConsultaTemplateAcessoSuprema, the Henry 7x answer): 1 entry, 0 denied.
         Assert.Equal({1, 0, 0}, respostas.Select(Function(r) CInt(r.Liberacao)))
@@ -183,6 +152,34 @@ Public Class ComunicacaoOnlineTests
         Assert.Equal({False, True, True}, eventos.Rows.Cast(Of DataRow).Select(Function(r) CBool(r("negado"))))
         Assert.Equal("Entrada", eventos.Rows(0)("descricao").ToString)
     End Sub
+
+    ''' <summary>
+    ''' Runs the online service on a free port of this machine (the settings clients read) while acao
+    ''' talks to it, then stops it; returns what the service's Executar returned.
+    ''' </summary>
+    Private Function ComServicoOnline(acao As Action) As Boolean
+        Dim livre As New TcpListener(IPAddress.Loopback, 0)
+        livre.Start()
+        m_sessao.SalvarConfig("PortaServidorOnline", CType(livre.LocalEndpoint, IPEndPoint).Port.ToString)
+        livre.Stop()
+        m_sessao.SalvarConfig("IPServidor_Manualmente", "True")
+        m_sessao.SalvarConfig("IPServidorOnline", "127.0.0.1")
+
+        Dim executou As Boolean
+        Dim servico As New Thread(Sub() executou = modPRINCIPAL.Executar(m_banco.CaminhoApp))
+        servico.Start()
+        Try
+            Dim limite = Date.Now.AddSeconds(30)
+            While Not modPUBLICO.ServicoRodando(m_sessao) AndAlso Date.Now < limite
+                Thread.Sleep(200)
+            End While
+            acao()
+        Finally
+            Assert.True(modPRINCIPAL.Parar(m_banco.CaminhoApp))
+            Assert.True(servico.Join(30000))
+        End Try
+        Return executou
+    End Function
 
     ''' <summary>The device's own API, as a second client of the stand-in would use it.</summary>
     Private Function Chamar(endpoint As String, corpo As JObject) As JObject
