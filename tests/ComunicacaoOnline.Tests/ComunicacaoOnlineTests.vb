@@ -88,7 +88,8 @@ Public Class ComunicacaoOnlineTests
         Dim resposta = comunicacao.EnviarPessoas(equipamento, False, False, False)
 
         Assert.False(resposta.ErroComunicacao, resposta.MensagemErro)
-        Assert.Equal({"Ana", "Bruno"}, Carregar("users").Select(Function(u) u.Value(Of String)("name")).OrderBy(Function(n) n))
+        ' Other tests' people go too (the database is shared).
+        Assert.Superset(New HashSet(Of String) From {"Ana", "Bruno"}, Carregar("users").Select(Function(u) u.Value(Of String)("name")).ToHashSet)
 
         Dim hora = New DateTimeOffset(2024, 3, 5, 8, 30, 15, TimeSpan.Zero).ToUnixTimeSeconds()
         ' Two passages and one access the terminal denied (not confirmed, so not written).
@@ -114,15 +115,8 @@ Public Class ComunicacaoOnlineTests
     <Fact>
     Public Sub ProcuraPessoaServidor_LiberaAEntradaENegaForaDoHorarioEBloqueado()
         Dim db = modPUBLICO.Cria_Database(m_sessao)
-        Dim fora = Date.Now.AddHours(12)
-        Dim horarios As New List(Of Integer)
-        For Each faixa In {({"00:00", "23:59"}), ({fora.ToString("HH:mm"), fora.AddMinutes(1).ToString("HH:mm")})}
-            db.RetornaTabela("insert into horarios (nome) values ('Faixa " & faixa(0) & "')")
-            horarios.Add(CInt(db.RetornaTabela("select max(id) from horarios").Rows(0)(0)))
-            db.RetornaTabela("insert into horarios_itens (horario_id, inicio, fim, seg, ter, qua, qui, sex, sab, dom, fer) values (" & horarios.Last & ", '" & faixa(0) & "', '" & faixa(1) & "', true, true, true, true, true, true, true, true)")
-        Next
-        db.RetornaTabela("insert into classificacoes (descricao) values ('Funcionario')")
-        Dim classificacao = CInt(db.RetornaTabela("select max(id) from classificacoes").Rows(0)(0))
+        Dim classificacao As Integer
+        Dim horarios = IncluiHorarios(classificacao)
         ' The one let in is saved as the people screen saves her, without validity dates (Nothing).
         Assert.Equal(Pessoas.ResultadoGravacaoPessoa.OK, New Pessoas(m_sessao).IncluirPessoa(New Pessoas.stuPESSOA With {
             .Nome = "Pessoa 701", .NIdentificador = "701", .NProvisorio = "", .NFolha = "", .EmpresaID = 1, .HorarioID = horarios(0),
@@ -152,6 +146,56 @@ Public Class ComunicacaoOnlineTests
         Assert.Equal({False, True, True}, eventos.Rows.Cast(Of DataRow).Select(Function(r) CBool(r("negado"))))
         Assert.Equal("Entrada", eventos.Rows(0)("descricao").ToString)
     End Sub
+
+    ''' <summary>
+    ''' The access decision as a Henry 7x kernel record reaches it (ProcessaOnline7x passes the
+    ''' device's sentido as the function code): the person's schedule for that function lets her in
+    ''' outside her own schedule, and the passage is written.
+    ''' </summary>
+    <Fact>
+    Public Sub ProcessaAcessoOnline_ComFuncaoUsaOHorarioDaFuncao()
+        Dim db = modPUBLICO.Cria_Database(m_sessao)
+        Dim classificacao As Integer
+        Dim horarios = IncluiHorarios(classificacao)
+        Dim pessoas As New Pessoas(m_sessao)
+        Assert.Equal(Pessoas.ResultadoGravacaoPessoa.OK, pessoas.IncluirPessoa(New Pessoas.stuPESSOA With {
+            .Nome = "Pessoa 801", .NIdentificador = "801", .NProvisorio = "", .NFolha = "", .EmpresaID = 1, .HorarioID = horarios(1),
+            .NivelID = 1, .ClassificacaoID = classificacao, .EstadoCivilID = Integer.MinValue, .ValidadeDataIni = Nothing, .ValidadeDataFim = Nothing}))
+        db.RetornaTabela("insert into equipamentos_funcoes (codigo) values (1)")
+        pessoas.IncluiHorarioFuncao(CInt(db.RetornaTabela("select id from pessoas where n_identificador = '801'").Rows(0)(0)),
+                                    horarios(0), CInt(db.RetornaTabela("select max(id) from equipamentos_funcoes").Rows(0)(0)))
+        Dim equipamento = IncluiControliD("05", False, "127.0.0.5")
+
+        Dim servico As New Global.Galnelia.Estacionamento.ComunicacaoOnline(m_sessao)
+        Dim resposta As stuRESPOSTA_ONLINE
+        Assert.True(servico.Iniciar())
+        Try
+            resposta = CType(GetType(Global.Galnelia.Estacionamento.ComunicacaoOnline).GetMethod("ProcessaAcessoOnline", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                Invoke(servico, {"801", equipamento, False, CByte(1), False, Nothing, TiposPerifericos.Padrao, False, "", 0, False}), stuRESPOSTA_ONLINE)
+        Finally
+            servico.Finalizar()
+        End Try
+
+        Assert.Equal(1, CInt(resposta.Liberacao))
+        Dim eventos = db.RetornaTabela("select n_identificador, negado from eventos_registros where equipamento_id = " & equipamento)
+        Assert.Equal("801", eventos.Rows.Cast(Of DataRow).Single()("n_identificador").ToString)
+        Assert.False(CBool(eventos.Rows(0)("negado")))
+    End Sub
+
+    ''' <summary>Two schedules, all day and one minute twelve hours from now, and a classification.</summary>
+    Private Function IncluiHorarios(ByRef classificacao As Integer) As List(Of Integer)
+        Dim db = modPUBLICO.Cria_Database(m_sessao)
+        Dim fora = Date.Now.AddHours(12)
+        Dim horarios As New List(Of Integer)
+        For Each faixa In {({"00:00", "23:59"}), ({fora.ToString("HH:mm"), fora.AddMinutes(1).ToString("HH:mm")})}
+            db.RetornaTabela("insert into horarios (nome) values ('Faixa " & faixa(0) & "')")
+            horarios.Add(CInt(db.RetornaTabela("select max(id) from horarios").Rows(0)(0)))
+            db.RetornaTabela("insert into horarios_itens (horario_id, inicio, fim, seg, ter, qua, qui, sex, sab, dom, fer) values (" & horarios.Last & ", '" & faixa(0) & "', '" & faixa(1) & "', true, true, true, true, true, true, true, true)")
+        Next
+        db.RetornaTabela("insert into classificacoes (descricao) values ('Funcionario')")
+        classificacao = CInt(db.RetornaTabela("select max(id) from classificacoes").Rows(0)(0))
+        Return horarios
+    End Function
 
     ''' <summary>
     ''' Runs the online service on a free port of this machine (the settings clients read) while acao

@@ -182,3 +182,6 @@ alter table contas_pagar add column if not exists alteracao_data timestamp
 GO
 alter table boletos_layouts alter column valor type text
 GO
+-- The online access decision compares the function code with a number (TestaHorario).
+alter table equipamentos_funcoes alter column codigo type integer using nullif(codigo::text, '')::integer
+GO
