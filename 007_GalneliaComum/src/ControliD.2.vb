@@ -334,7 +334,7 @@ Partial Public Class ControliD
             ' Convert.ToInt64 throws on an empty or non-numeric value, and DBNull.ToString
             ' gives an empty string. A single such row fails the whole call through the
             ' generic catch.
-            Dim idUsuarios = identificadoresMatriculas.Select(Function(x) Convert.ToInt64(If(m_usarMascaraWiegand, x.Id, x.Matricula))).ToArray
+            Dim idUsuarios = identificadoresMatriculas.Select(Function(x) Convert.ToInt64(If(m_usarMascaraWiegand, x.Matricula, x.Id))).ToArray
 
             Dim templates = ReceberListaBiometrias(idUsuarios)
 

@@ -31,6 +31,8 @@ Public Class ComunicacaoOnlineTests
     ''' <summary>A ControliD iDAccess at 127.0.0.1 answered by the device stand-in (others, which never reach it, at another IP: the registration refuses a repeated IP).</summary>
     Private Function IncluiControliD(codigo As String, online As Boolean, Optional ip As String = "127.0.0.1") As Integer
         Dim config = New ControliD(m_sessao).ConverterConfiguracao(New ControliD.DadosConfiguracao With {.PortaWeb = New Uri(m_endereco).Port})
+        ' One terminal at a time answers at 127.0.0.1: an earlier test's registration gives its address up.
+        If ip = "127.0.0.1" Then modPUBLICO.Cria_Database(m_sessao).RetornaTabela("update equipamentos set ip = null where ip = '127.0.0.1'")
         Dim cadastro As New Equipamentos(m_sessao)
         cadastro.IncluirEquipamento(New stuEQUIPAMENTO With {
             .Codigo = codigo, .Descricao = "ControliD " & codigo, .Tipo = TipoEquipamento.ControliDiDAccess,
@@ -180,6 +182,27 @@ Public Class ComunicacaoOnlineTests
         Dim eventos = db.RetornaTabela("select n_identificador, negado from eventos_registros where equipamento_id = " & equipamento)
         Assert.Equal("801", eventos.Rows.Cast(Of DataRow).Single()("n_identificador").ToString)
         Assert.False(CBool(eventos.Rows(0)("negado")))
+    End Sub
+
+    ''' <summary>
+    ''' The Biometria screen's "Receber biometrias desta pessoa do equipamento" for a ControliD:
+    ''' the terminal user is the person's number, and its templates are stored for that person.
+    ''' </summary>
+    <Fact>
+    Public Sub ControliD_RecebeAsDigitaisDaPessoaPeloNumero()
+        Dim db = modPUBLICO.Cria_Database(m_sessao)
+        db.RetornaTabela("insert into pessoas (nome, n_identificador, horario_id, estado) values ('Ana Lima', '2001', 1, 0)")
+        Dim pessoa = CInt(db.RetornaTabela("select id from pessoas where n_identificador = '2001'").Rows(0)(0))
+        Dim equipamento = IncluiControliD("06", False)
+        Criar("users", New JObject From {{"id", 2001}, {"name", "Ana Lima"}})
+        Criar("templates", New JObject From {{"id", 7}, {"user_id", 2001}, {"finger_type", 0}, {"template", Convert.ToBase64String({1, 2, 3})}})
+
+        Dim resposta = New ComunicacaoOffline(m_sessao).ReceberDigitaisPessoa(equipamento, "2001", False)
+
+        Assert.False(resposta.ErroComunicacao, resposta.MensagemErro)
+        Dim digitais = db.RetornaTabela("select pessoa_id, template_codigo, tipo_biometria from pessoas_digitais where template_codigo like '2001 %'")
+        Assert.Equal({pessoa & ":2001 - 7:" & CInt(ScannersDigitais.TiposBiometrias.ControliD)},
+                     digitais.Rows.Cast(Of DataRow).Select(Function(r) r("pessoa_id").ToString & ":" & r("template_codigo").ToString & ":" & r("tipo_biometria").ToString))
     End Sub
 
     ''' <summary>Two schedules, all day and one minute twelve hours from now, and a classification.</summary>
