@@ -346,8 +346,8 @@ Partial Public Class ControliD
                 If Not String.IsNullOrWhiteSpace(identificadorMatricula.Id) Then
                     Dim dadosDigital = templates.Where(Function(x) x.UserId = Convert.ToInt64(identificadorMatricula.Id)).ToList
 
-                    ' The identifier must fit in an Int32 here.
-                    SalvarBiometrias(dadosDigital, Convert.ToInt32(identificadorMatricula.Id), dadosEquipamento.ID)
+                    ' Stored for the person the row's number identifies (its pessoa_id).
+                    SalvarBiometrias(dadosDigital, Convert.ToInt32(identificadorMatricula.Matricula), dadosEquipamento.ID)
                 End If
             Next
         Catch ex As Exception

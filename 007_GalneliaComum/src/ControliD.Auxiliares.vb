@@ -358,12 +358,11 @@ Partial Public Class ControliD
     End Function
 
     ''' <summary>
-    ''' Replaces the ControliD templates of the person the number identifies with those read from the device, coded
+    ''' Replaces the person's ControliD templates with those read from the device, coded
     ''' "device user id - template id" as ReceberListaDigitais lists them and ExcluirBiometrias reads
     ''' them back.
     ''' </summary>
-    Private Sub SalvarBiometrias(templates As List(Of DadosTemplate), nIdentificador As Integer, equipamentoId As Integer)
-        Dim pessoaId = CInt(BuscarPessoaId(nIdentificador.ToString))
+    Private Sub SalvarBiometrias(templates As List(Of DadosTemplate), pessoaId As Integer, equipamentoId As Integer)
         Dim banco As IDBConnection = Cria_Database(m_sessao)
 
         banco.Inicia_Delete("pessoas_digitais")
