@@ -344,7 +344,7 @@ Partial Public Class ControliD
                 RaiseEvent Mensagem(m_sessao.TraduzPalavra("Recebendo", False, False) & " " & total & " " & m_sessao.TraduzPalavra("de", False, False) & " " & tabelaBiometrias.Rows.Count)
 
                 If Not String.IsNullOrWhiteSpace(identificadorMatricula.Id) Then
-                    Dim dadosDigital = templates.Where(Function(x) x.UserId = Convert.ToInt64(identificadorMatricula.Id)).ToList
+                    Dim dadosDigital = templates.Where(Function(x) x.UserId = Convert.ToInt64(If(m_usarMascaraWiegand, identificadorMatricula.Matricula, identificadorMatricula.Id))).ToList
 
                     ' Stored for the person the row's number identifies (its pessoa_id).
                     SalvarBiometrias(dadosDigital, Convert.ToInt32(identificadorMatricula.Matricula), dadosEquipamento.ID)

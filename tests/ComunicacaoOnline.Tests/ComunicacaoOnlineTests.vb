@@ -186,22 +186,32 @@ Public Class ComunicacaoOnlineTests
 
     ''' <summary>
     ''' The Biometria screen's "Receber biometrias desta pessoa do equipamento" for a ControliD:
-    ''' the terminal user is the person's number, and its templates are stored for that person.
+    ''' the terminal user is the person's number (with the Wiegand mask, her pessoa_id), and its
+    ''' templates are stored for that person.
     ''' </summary>
-    <Fact>
-    Public Sub ControliD_RecebeAsDigitaisDaPessoaPeloNumero()
+    <Theory>
+    <InlineData(False, "2001")>
+    <InlineData(True, "2002")>
+    Public Sub ControliD_RecebeAsDigitaisDaPessoaPeloUsuarioDoTerminal(mascaraWiegand As Boolean, numero As String)
         Dim db = modPUBLICO.Cria_Database(m_sessao)
-        db.RetornaTabela("insert into pessoas (nome, n_identificador, horario_id, estado) values ('Ana Lima', '2001', 1, 0)")
-        Dim pessoa = CInt(db.RetornaTabela("select id from pessoas where n_identificador = '2001'").Rows(0)(0))
-        Dim equipamento = IncluiControliD("06", False)
-        Criar("users", New JObject From {{"id", 2001}, {"name", "Ana Lima"}})
-        Criar("templates", New JObject From {{"id", 7}, {"user_id", 2001}, {"finger_type", 0}, {"template", Convert.ToBase64String({1, 2, 3})}})
+        db.RetornaTabela("insert into pessoas (nome, n_identificador, horario_id, estado) values ('Ana Lima', '" & numero & "', 1, 0)")
+        Dim pessoa = CInt(db.RetornaTabela("select id from pessoas where n_identificador = '" & numero & "'").Rows(0)(0))
+        Dim equipamento = IncluiControliD(If(mascaraWiegand, "07", "06"), False)
+        Dim usuario = If(mascaraWiegand, pessoa.ToString, numero)
+        Criar("users", New JObject From {{"id", CLng(usuario)}, {"name", "Ana Lima"}})
+        Criar("templates", New JObject From {{"id", 7}, {"user_id", CLng(usuario)}, {"finger_type", 0}, {"template", Convert.ToBase64String({1, 2, 3})}})
 
-        Dim resposta = New ComunicacaoOffline(m_sessao).ReceberDigitaisPessoa(equipamento, "2001", False)
+        m_sessao.SalvarConfig("MascaraWiegand", mascaraWiegand.ToString)
+        Dim resposta As stuRESPOSTA_OFFLINE
+        Try
+            resposta = New ComunicacaoOffline(m_sessao).ReceberDigitaisPessoa(equipamento, numero, False)
+        Finally
+            m_sessao.SalvarConfig("MascaraWiegand", "False")
+        End Try
 
         Assert.False(resposta.ErroComunicacao, resposta.MensagemErro)
-        Dim digitais = db.RetornaTabela("select pessoa_id, template_codigo, tipo_biometria from pessoas_digitais where template_codigo like '2001 %'")
-        Assert.Equal({pessoa & ":2001 - 7:" & CInt(ScannersDigitais.TiposBiometrias.ControliD)},
+        Dim digitais = db.RetornaTabela("select pessoa_id, template_codigo, tipo_biometria from pessoas_digitais where pessoa_id = " & pessoa)
+        Assert.Equal({pessoa & ":" & usuario & " - 7:" & CInt(ScannersDigitais.TiposBiometrias.ControliD)},
                      digitais.Rows.Cast(Of DataRow).Select(Function(r) r("pessoa_id").ToString & ":" & r("template_codigo").ToString & ":" & r("tipo_biometria").ToString))
     End Sub
 
