@@ -329,12 +329,12 @@ Partial Public Class ControliD
 
             Dim identificadoresMatriculas = (
                  From x In tabelaBiometrias.Rows.Cast(Of DataRow)
-                 Select New With {.Id = x.Item("n_identificador").ToString, .Matricula = x.Item("pessoa_id").ToString}
+                 Select New With {.Id = x.Item("n_identificador").ToString, .Matricula = x.Item("pessoa_id").ToString, .Usuario = If(m_usarMascaraWiegand, .Matricula, .Id)}
             )
             ' Convert.ToInt64 throws on an empty or non-numeric value, and DBNull.ToString
             ' gives an empty string. A single such row fails the whole call through the
             ' generic catch.
-            Dim idUsuarios = identificadoresMatriculas.Select(Function(x) Convert.ToInt64(If(m_usarMascaraWiegand, x.Matricula, x.Id))).ToArray
+            Dim idUsuarios = identificadoresMatriculas.Select(Function(x) Convert.ToInt64(x.Usuario)).ToArray
 
             Dim templates = ReceberListaBiometrias(idUsuarios)
 
@@ -344,7 +344,7 @@ Partial Public Class ControliD
                 RaiseEvent Mensagem(m_sessao.TraduzPalavra("Recebendo", False, False) & " " & total & " " & m_sessao.TraduzPalavra("de", False, False) & " " & tabelaBiometrias.Rows.Count)
 
                 If Not String.IsNullOrWhiteSpace(identificadorMatricula.Id) Then
-                    Dim dadosDigital = templates.Where(Function(x) x.UserId = Convert.ToInt64(If(m_usarMascaraWiegand, identificadorMatricula.Matricula, identificadorMatricula.Id))).ToList
+                    Dim dadosDigital = templates.Where(Function(x) x.UserId = Convert.ToInt64(identificadorMatricula.Usuario)).ToList
 
                     ' Stored for the person the row's number identifies (its pessoa_id).
                     SalvarBiometrias(dadosDigital, Convert.ToInt32(identificadorMatricula.Matricula), dadosEquipamento.ID)
