@@ -144,8 +144,11 @@ Partial Public Class NumericUpDownControl
         ' Typed text is copied into TextValue before clamping. With MinValue 1 and MaxValue
         ' 99, "150" becomes "99", and "abc" parses as 0 and becomes "1".
         TextValue = NUDTextBox.Text
+        Dim digitado As String = TextValue
 
-        Integer.TryParse(TextValue, vlr)
+        If Not Integer.TryParse(TextValue, vlr) AndAlso TextValue <> "" AndAlso TextValue <> "-" Then
+            TextValue = vlr.ToString
+        End If
 
         If vlr > MaxValue Then
             TextValue = MaxValue.ToString
@@ -157,8 +160,10 @@ Partial Public Class NumericUpDownControl
         ' TextBox.Text is never Nothing, so TextValue.Length can be read here. Writing a
         ' clamped value back raises TextChanged once more, and that second pass finds the
         ' value in range.
-        NUDTextBox.SelectionStart = TextValue.Length
-        NUDTextBox.Text = TextValue
+        If TextValue <> digitado Then
+            NUDTextBox.Text = TextValue
+            NUDTextBox.SelectionStart = TextValue.Length
+        End If
     End Sub
 
     Private Sub NUDTextBox_PreviewMouseWheel(sender As Object, e As MouseWheelEventArgs) Handles NUDTextBox.PreviewMouseWheel
