@@ -61,6 +61,7 @@ Public Class LiberacoesManuaisWindow
         Dim qtdEquipsContinuosNaoLiberados  As Integer = 0
         Dim Processados                     As Integer
         Dim marcaEquipamento                As String = ""
+        Dim travaResultados                 As New Object
 
         panelComunicando.Visibility = Windows.Visibility.Visible
         btnLIBERAR.IsEnabled = False
@@ -108,20 +109,22 @@ Public Class LiberacoesManuaisWindow
 
                                                       Dim liberado As Boolean = funcLiberar.EndInvoke(iar)
 
-                                                      If Not liberado Then
-                                                          Falhas += 1
-                                                          If Falhas <= 10 Then
-                                                              Mensagem += vbCrLf & iar.AsyncState.ToString & ", "
+                                                      SyncLock travaResultados
+                                                          If Not liberado Then
+                                                              Falhas += 1
+                                                              If Falhas <= 10 Then
+                                                                  Mensagem += vbCrLf & iar.AsyncState.ToString & ", "
+                                                              End If
                                                           End If
-                                                      End If
 
-                                                      Processados += 1
+                                                          Processados += 1
+                                                      End SyncLock
 
                                                   End Sub, item.Item.Descricao)
 
         Next
 
-        While Processados <> _listaEquipamentos.Marcados.Count
+        While Thread.VolatileRead(Processados) <> _listaEquipamentos.Marcados.Count
             System.Windows.Forms.Application.DoEvents()
             Thread.Sleep(100)
         End While
@@ -189,6 +192,8 @@ Public Class LiberacoesManuaisWindow
                                                LiberacaoContinua = rbtLIBERA_CONTINUO.IsChecked
                                            End Sub))
 
+        Dim cf As ChannelFactory(Of Galnelia.Comum.IWCFServicoOnline) = Nothing
+
         Try
 
             Dim arqServidor As String = ""
@@ -197,7 +202,7 @@ Public Class LiberacoesManuaisWindow
             modPUBLICO.RetornaIPePortaServidorOnline(arqServidor, portaServidor, _sessao)
             Dim nb As NetTcpBinding = Me.MontarNetTcpBinding()
 
-            Dim cf = New ChannelFactory(Of Galnelia.Comum.IWCFServicoOnline)(nb, "net.tcp://" & arqServidor & ":" & portaServidor)
+            cf = New ChannelFactory(Of Galnelia.Comum.IWCFServicoOnline)(nb, "net.tcp://" & arqServidor & ":" & portaServidor)
             Dim iwcf As Galnelia.Comum.IWCFServicoOnline = cf.CreateChannel()
 
             If LiberaUmAcesso Then
@@ -238,6 +243,7 @@ Public Class LiberacoesManuaisWindow
 
         Catch ex As Exception
 
+            If cf IsNot Nothing Then cf.Abort()
             modPRINCIPAL.GravaErro(ex)
             Return False
 
