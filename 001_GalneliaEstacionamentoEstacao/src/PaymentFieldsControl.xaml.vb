@@ -199,6 +199,11 @@ Public Class PaymentFieldsControl
         Dim valores As New ValoresPagamento() With {.TabelaUtilizada = _sessao.TraduzPalavra("Multa Revalidação de Ticket", False, False),
                                                     .Tarifa = Galnelia.Comum.modPUBLICO.AcertaSeparador(valor)}
 
+        Dim valoresAtuais As ValoresPagamento = TryCast(Me.DataContext, ValoresPagamento)
+        If valoresAtuais IsNot Nothing Then valores.Convenio = valoresAtuais.Convenio
+        valores.Desconto = txtDesconto.Text
+        valores.Justificativa = txtJustificativa.Text
+
         Dim calculoImpostos As New Impostos(_sessao)
 
         valores.Imposto = Galnelia.Comum.modPUBLICO.AcertaSeparador(calculoImpostos.CalcularImpostos(valor))
@@ -206,8 +211,8 @@ Public Class PaymentFieldsControl
         ' total matches what is displayed.
         valores.Total = Galnelia.Comum.modPUBLICO.AcertaSeparador(valor + CDbl(valores.Imposto))
 
-        ' CamposPagamento is this control, so this replaces its whole DataContext. Convenio and
-        ' Desconto are not set on the new object, so the discount box shows empty.
+        ' CamposPagamento is this control, so this replaces its whole DataContext. Convenio,
+        ' Desconto and Justificativa are carried over to the new object.
         CamposPagamento.InformarValores(valores)
     End Sub
 
