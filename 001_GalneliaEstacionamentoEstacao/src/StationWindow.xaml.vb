@@ -13,7 +13,7 @@ Partial Public Class StationWindow
 
         ' Focus returns to the number field unless a state below allows the exit, in which case it
         ' moves to the save button.
-        Dim controleComFoco As Control = txtNumero
+        Dim controleComFoco As Control = txtSAIDA_Numero
         Dim numeroTicket As Integer
         Dim blnEncontrado As Boolean
         Dim dadosTicket As New Tickets.stuTICKET
@@ -397,7 +397,9 @@ Partial Public Class StationWindow
             End If
 
             recibo.ImprimirReciboEstacionamento(_dadosRecibos)
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            GravaErro(ex)
         End Try
 
     End Sub
