@@ -110,18 +110,18 @@ Public Class AvisosEmail
 
         If cfg.EnviarAtrasoPagto Then
             If String.IsNullOrEmpty(cfg.AtrasoPagtoAssunto) Then Return ResultadoGravacaoConfigs.AtrasoPagtoAssuntoVazio
-            If db.AntiSQLIn(cfg.AtrasoPagtoAssunto) Then Return ResultadoGravacaoConfigs.AtrasoPagtoAssuntoCaracsInvalidos
+            If db.AntiSQLIn(cfg.AtrasoPagtoAssunto) OrElse cfg.AtrasoPagtoAssunto.Contains("|") Then Return ResultadoGravacaoConfigs.AtrasoPagtoAssuntoCaracsInvalidos
             If String.IsNullOrEmpty(cfg.AtrasoPagtoTexto) Then Return ResultadoGravacaoConfigs.AtrasoPagtoTextoVazio
-            If db.AntiSQLIn(cfg.AtrasoPagtoTexto) Then Return ResultadoGravacaoConfigs.AtrasoPagtoTextoCaracsInvalidos
+            If db.AntiSQLIn(cfg.AtrasoPagtoTexto) OrElse cfg.AtrasoPagtoTexto.Contains("|") Then Return ResultadoGravacaoConfigs.AtrasoPagtoTextoCaracsInvalidos
             ' Days must be at least 1 when this reminder is enabled.
             If cfg.AtrasoPagtoNumDias < 1 Then Return ResultadoGravacaoConfigs.AtrasoPagtoNumDiasInvalido
         End If
 
         If cfg.EnviarSemAcesso Then
             If String.IsNullOrEmpty(cfg.SemAcessoAssunto) Then Return ResultadoGravacaoConfigs.SemAcessoAssuntoVazio
-            If db.AntiSQLIn(cfg.SemAcessoAssunto) Then Return ResultadoGravacaoConfigs.SemAcessoAssuntoCaracsInvalidos
+            If db.AntiSQLIn(cfg.SemAcessoAssunto) OrElse cfg.SemAcessoAssunto.Contains("|") Then Return ResultadoGravacaoConfigs.SemAcessoAssuntoCaracsInvalidos
             If String.IsNullOrEmpty(cfg.SemAcessoTexto) Then Return ResultadoGravacaoConfigs.SemAcessoTextoVazio
-            If db.AntiSQLIn(cfg.SemAcessoTexto) Then Return ResultadoGravacaoConfigs.SemAcessoTextoCaracsInvalidos
+            If db.AntiSQLIn(cfg.SemAcessoTexto) OrElse cfg.SemAcessoTexto.Contains("|") Then Return ResultadoGravacaoConfigs.SemAcessoTextoCaracsInvalidos
             If cfg.SemAcessoNumDias < 1 Then Return ResultadoGravacaoConfigs.SemAcessoNumDiasInvalido
         End If
 
