@@ -13,6 +13,8 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
         Dim objPESSOADIGI As New PessoasDigitais(minhaSESSAO)
         Dim result As New stuRESPOSTA_OFFLINE
         Dim dataAtualizacao As Date = Now
+        Dim marcouComunicando As Boolean = False
+        Dim desconectou As Boolean = False
 
         Try
 
@@ -42,6 +44,7 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
                     result.MensagemErro = MSG_JA_COMUNICANDO
                     Return result
                 End If
+                marcouComunicando = True
 
             End If
 
@@ -63,6 +66,7 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
                     If objEQUIP.Online Then
                         'DESCONECTAR DA INTERNET
                         EnviaComandoDesconectar(objEQUIP.ID)
+                        desconectou = True
                     End If
                 End If
 
@@ -77,8 +81,6 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
 
                         result = _servicoOnline.EnviaDigitais(IDEquipamento, Lista)
 
-                        FecharCanalComunicacaoOnline()
-
                     Catch ex As EndpointNotFoundException
                         result.ErroComunicacao = True
                         result.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -86,6 +88,8 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
                         GravaErro(minhaSESSAO, ex)
                         result.ErroComunicacao = True
                         result.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
+                    Finally
+                        FecharCanalComunicacaoOnline()
                     End Try
                 Else
 
@@ -348,13 +352,17 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
                 Return result
             End If
 
-            ' The busy flag is cleared only on the normal path and only when this call set it.
+            ' The busy flag is cleared here, or by the Catch on an error, only when this call set it.
             If Not ComunicandoServidor Then
                 objEQUIPAMENTOS.MarcaComunicando(IDEquipamento, False)
             End If
 
         Catch ex As Exception
             GravaErro(minhaSESSAO, ex)
+            result.ErroComunicacao = True
+            result.MensagemErro = ex.Message
+            If desconectou Then EnviaComandoConectar(objEQUIP.ID)
+            If marcouComunicando Then objEQUIPAMENTOS.MarcaComunicando(IDEquipamento, False)
         End Try
 
         Return result
@@ -366,6 +374,9 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
         Dim objEQUIPAMENTOS As New Equipamentos(minhaSESSAO)
         Dim objEQUIP As New Equipamentos.stuEQUIPAMENTO
         Dim objLISTA As New ListaEquipamentosDisponiveis(minhaSESSAO, False)
+
+        Dim marcouComunicando As Boolean = False
+        Dim desconectou As Boolean = False
 
         Try
             objEQUIPAMENTOS.LocalizarEquipamento(equipamentoId, objEQUIP)
@@ -399,6 +410,7 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
                     result.MensagemErro = MSG_JA_COMUNICANDO
                     Return result
                 End If
+                marcouComunicando = True
             End If
 
             If objEQUIP.Desativado Then
@@ -409,7 +421,10 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
 
             'Primeiro desconecta da Internet, quando for o caso
             If Not ComunicandoServidor Then
-                If objEQUIP.Online Then EnviaComandoDesconectar(objEQUIP.ID)
+                If objEQUIP.Online Then
+                    EnviaComandoDesconectar(objEQUIP.ID)
+                    desconectou = True
+                End If
             End If
 
             'Verifica se o equipamento está definido para comunicação com servidor
@@ -421,7 +436,6 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
                     ' The registration number is trimmed before it is sent to the server or to any
                     ' driver.
                     result = _servicoOnline.CadastrarUmaBiometria(equipamentoId, matricula.Trim)
-                    FecharCanalComunicacaoOnline()
 
                 Catch ex As EndpointNotFoundException
                     result.ErroComunicacao = True
@@ -431,6 +445,8 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
                     GravaErro(minhaSESSAO, ex)
                     result.ErroComunicacao = True
                     result.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
+                Finally
+                    FecharCanalComunicacaoOnline()
                 End Try
             Else
                 _comunicandoServidor = ComunicarPeloServidor(objEQUIP)
@@ -479,6 +495,10 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
 
         Catch ex As Exception
             GravaErro(minhaSESSAO, ex)
+            result.ErroComunicacao = True
+            result.MensagemErro = ex.Message
+            If desconectou Then EnviaComandoConectar(objEQUIP.ID)
+            If marcouComunicando Then objEQUIPAMENTOS.MarcaComunicando(equipamentoId, False)
         End Try
 
         Return result
@@ -528,11 +548,12 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
             Dim tempoRestante As New TimeSpan(0, 0, 10)
             _servicoOnline = AbrirCanalComunicacaoOnline(0, tempoRestante)
             Dim r = _servicoOnline.PararEquipamentoServidor(IDEquipamento)
-            FecharCanalComunicacaoOnline()
 
             Return r
         Catch ex As Exception
             Return False
+        Finally
+            FecharCanalComunicacaoOnline()
         End Try
 
     End Function
@@ -576,11 +597,12 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
             Dim tempoRestante As New TimeSpan(0, 0, 10)
             _servicoOnline = AbrirCanalComunicacaoOnline(0, tempoRestante)
             Dim r = _servicoOnline.ConectarOnlineEquipamentoServidor(IDEquipamento)
-            FecharCanalComunicacaoOnline()
 
             Return r
         Catch ex As Exception
             Return False
+        Finally
+            FecharCanalComunicacaoOnline()
         End Try
 
     End Function
@@ -617,7 +639,6 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
                 ' Messages are forwarded with 0 and Nothing as the channel arguments.
                 _servicoOnline = AbrirCanalComunicacaoOnline(0, Nothing)
                 result = _servicoOnline.EnviaMensagensEspeficicas(id_equip)
-                FecharCanalComunicacaoOnline()
 
             Catch ex As EndpointNotFoundException
                 result.ErroComunicacao = True
@@ -627,6 +648,8 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
                 GravaErro(minhaSESSAO, ex)
                 result.ErroComunicacao = True
                 result.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
 
         Else
