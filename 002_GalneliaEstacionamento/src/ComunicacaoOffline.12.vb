@@ -38,7 +38,6 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline()
                 resposta = _servicoOnline.ApagarLista(IdEquipamento, tipo)
-                FecharCanalComunicacaoOnline()
 
             Catch e As EndpointNotFoundException
                 resposta.ErroComunicacao = True
@@ -50,6 +49,8 @@ Partial Public Class ComunicacaoOffline
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
 
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             _comunicandoServidor = ComunicarPeloServidor(dadosEquipamento)
@@ -109,7 +110,6 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline()
                 resposta = _servicoOnline.EnviarMapaCartao(IdEquipamento, tipo)
-                FecharCanalComunicacaoOnline()
 
             Catch e As EndpointNotFoundException
                 resposta.ErroComunicacao = True
@@ -121,6 +121,8 @@ Partial Public Class ComunicacaoOffline
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
 
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
 
@@ -200,11 +202,12 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline()
                 _servicoOnline.CancelarComunicacaoOffline(idEquipamento)
-                FecharCanalComunicacaoOnline()
 
             Catch e As EndpointNotFoundException
             Catch ex As Exception
                 GravaErro(minhaSESSAO, ex)
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             _comunicandoServidor = ComunicarPeloServidor(dadosEquipamento)
@@ -351,6 +354,7 @@ Partial Public Class ComunicacaoOffline
 
 
     Public Sub FecharCanalComunicacaoOnline()
+        If _canalFactory Is Nothing Then Exit Sub
         Try
             _canalFactory.Close()
 
