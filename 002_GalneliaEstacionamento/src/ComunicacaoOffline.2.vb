@@ -225,6 +225,7 @@ Partial Public Class ComunicacaoOffline
                 RecebeDadosCadModelos.MensagemErro = minhaSESSAO.TraduzPalavra("Arquivo não encontrado") & ": " & caminho
             Else
                 sr = New IO.StreamReader(caminho)
+                Try
 
                 Do While Not sr.EndOfStream
 
@@ -356,8 +357,10 @@ Partial Public Class ComunicacaoOffline
 
                 Loop
 
+                Finally
                 sr.Close()
                 sr.Dispose()
+                End Try
 
                 '*******************************************************
                 'montamos o objeto de retorno com os valores recebidos do arquivo
