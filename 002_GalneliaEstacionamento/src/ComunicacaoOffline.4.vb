@@ -64,8 +64,6 @@ Partial Public Class ComunicacaoOffline
                 _servicoOnline = AbrirCanalComunicacaoOnline(0, Nothing)
 
                 resposta = _servicoOnline.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, SomenteMasters, enviarInadimplentesBloqueado)
-
-                FecharCanalComunicacaoOnline()
             Catch ex As EndpointNotFoundException
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -74,6 +72,8 @@ Partial Public Class ComunicacaoOffline
 
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             ' This is only reached with ComunicarPeloServidor True when ComunicandoServidor is
@@ -85,6 +85,7 @@ Partial Public Class ComunicacaoOffline
             ' The brand name is compared upper-cased, and within a brand the choice depends on
             ' equip.Tipo. A brand or type with no matching branch leaves resposta as it was first
             ' set.
+            Try
             Select Case tabelaEquipamentos.RetornaMarca(equip.Tipo, False, True).ToUpper
                 Case "HENRY"
                     If equip.Tipo = 17 Then 'PRIMME PROX3P/4P/5P
@@ -281,6 +282,17 @@ Partial Public Class ComunicacaoOffline
                     resposta = objBIOMTECH.EnviarPessoas(equip, enviarInadimplentesBloqueado)
 
             End Select
+            Catch
+                If Not ComunicandoServidor Then
+                    If equip.Online = True Then
+                        EnviaComandoConectar(equip.ID, True)
+                    End If
+
+                    objEquipamento.MarcaComunicando(IDEquipamento, False)
+                End If
+
+                Throw
+            End Try
         End If
 
         If equip.Desativado Then
