@@ -77,8 +77,6 @@ Partial Public Class ComunicacaoOffline
                 _servicoOnline = AbrirCanalComunicacaoOnline()
 
                 RESPOSTA = _servicoOnline.RecebeRegistros(IDEquipamento, dtREJEITADOS)
-
-                FecharCanalComunicacaoOnline()
             Catch ex As EndpointNotFoundException
                 RESPOSTA.ErroComunicacao = True
                 RESPOSTA.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor")
@@ -89,6 +87,8 @@ Partial Public Class ComunicacaoOffline
 
                 RESPOSTA.ErroComunicacao = True
                 RESPOSTA.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             ' In this branch the value is True only when the device is set for server routing and
@@ -96,6 +96,7 @@ Partial Public Class ComunicacaoOffline
             _comunicandoServidor = ComunicarPeloServidor(stuEQUIPAMENTO)
             ' The brand name is upper-cased, so every Case label must be upper case. A brand with
             ' no Case returns the empty default response with no error flag.
+            Try
             Select Case odbMarcasDisponiveis.RetornaMarca(stuEQUIPAMENTO.Tipo).ToUpper
                 Case "HENRY"
                     If stuEQUIPAMENTO.Tipo = 13 Then
@@ -365,6 +366,7 @@ Partial Public Class ComunicacaoOffline
                     If Not RESPOSTA.ErroComunicacao Then
                         RESPOSTA.RegistrosProcessados = objANVIZ.RetornaListaDadosOffline.Count
                         ProcessaRegistrosOffline(objANVIZ.RetornaListaDadosOffline, dtREJEITADOS)
+                        objANVIZ.ApagaListaDadosOffline()
                     End If
 
                 Case "CQS"
@@ -526,6 +528,17 @@ Partial Public Class ComunicacaoOffline
                         Me.objBIOMTECH.ApagarListaDadosOffline()
                     End If
             End Select
+            Catch
+                If Not ComunicandoServidor Then
+                    If stuEQUIPAMENTO.Online Then
+                        EnviaComandoConectar(stuEQUIPAMENTO.ID, True)
+                    End If
+
+                    odbEQUIPAMENTOS.MarcaComunicando(IDEquipamento, False)
+                End If
+
+                Throw
+            End Try
 
         End If
 
