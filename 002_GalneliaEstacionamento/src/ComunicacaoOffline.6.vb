@@ -277,8 +277,11 @@ Partial Public Class ComunicacaoOffline
             'Se a instalação possuir WCFs
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline(0, Nothing)
-                resposta = _servicoOnline.EnviarConfiguracoes(IDEquipamento)
-                FecharCanalComunicacaoOnline()
+                Try
+                    resposta = _servicoOnline.EnviarConfiguracoes(IDEquipamento)
+                Finally
+                    FecharCanalComunicacaoOnline()
+                End Try
             Catch ex As EndpointNotFoundException
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -396,11 +399,11 @@ Partial Public Class ComunicacaoOffline
                     ' added.
                     tabModelo = objConsultas.RetornaTabela("select prg_configuracao, buscar_diretorio_sistema from equipamentos_modelos where id = " & stuEquipamento.Tipo.ToString(), 0, False)
 
-                    If CBool(tabModelo.Rows(0).Item("buscar_diretorio_sistema")) Then
+                    If tabModelo.Rows.Count <> 0 AndAlso CBool(tabModelo.Rows(0).Item("buscar_diretorio_sistema")) Then
                         strCaminhoArquivoModelo = Me.minhaSESSAO.CaminhoApp
                     End If
 
-                    strCaminhoArquivoModelo &= tabModelo.Rows(0).Item(0).ToString
+                    If tabModelo.Rows.Count <> 0 Then strCaminhoArquivoModelo &= tabModelo.Rows(0).Item(0).ToString
 
 
                     'verifica se deve mandar o numero do equipamento, para 
