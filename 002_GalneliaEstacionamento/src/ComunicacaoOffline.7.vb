@@ -38,7 +38,6 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline()
                 minhaRESPOSTA = _servicoOnline.ReceberConfiguracoes(IDEquipamento, DadosEquip)
-                Call FecharCanalComunicacaoOnline()
             Catch ex As EndpointNotFoundException
                 minhaRESPOSTA.ErroComunicacao = True
                 minhaRESPOSTA.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor")
@@ -46,6 +45,8 @@ Partial Public Class ComunicacaoOffline
                 Call GravaErro(minhaSESSAO, ex)
                 minhaRESPOSTA.ErroComunicacao = True
                 minhaRESPOSTA.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
+            Finally
+                Call FecharCanalComunicacaoOnline()
             End Try
         Else
             ' Records whether the device is normally served through the server, even on this
@@ -186,7 +187,6 @@ Partial Public Class ComunicacaoOffline
                 Dim TamanhoMaximoResposta As Integer = 1048576 '1 MB
                 _servicoOnline = AbrirCanalComunicacaoOnline(TamanhoMaximoResposta)
                 minhaRESPOSTA = _servicoOnline.RecebeListaDigitais(IDEquipamento, Lista)
-                Call FecharCanalComunicacaoOnline()
             Catch ex As EndpointNotFoundException
                 minhaRESPOSTA.ErroComunicacao = True
                 minhaRESPOSTA.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor")
@@ -194,9 +194,12 @@ Partial Public Class ComunicacaoOffline
                 Call GravaErro(minhaSESSAO, ex)
                 minhaRESPOSTA.ErroComunicacao = True
                 minhaRESPOSTA.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
+            Finally
+                Call FecharCanalComunicacaoOnline()
             End Try
         Else
             _comunicandoServidor = ComunicarPeloServidor(DadosEquip)
+            Try
             Select Case minhaLISTA.RetornaMarca(DadosEquip.Tipo, False, True).ToUpper
                 Case "HENRY"
                     If DadosEquip.Tipo = 17 Then
@@ -353,12 +356,24 @@ Partial Public Class ComunicacaoOffline
                     minhaRESPOSTA = objPROVEU.ReceberListaDigitais(DadosEquip, Lista)
                     objPROVEU.Desconectar()
             End Select
+            Catch
+                If ComunicandoServidor = False Then
+                    If DadosEquip.Online Then EnviaComandoConectar(DadosEquip.ID, True)
+                    minhaEQUIPAMENTO.MarcaComunicando(IDEquipamento, False)
+                End If
+
+                Throw
+            End Try
         End If
 
-        ' Returns with the busy mark still set and online monitoring not resumed.
+        ' Resumes online monitoring and clears the busy mark before returning.
         If DadosEquip.Desativado Then
             minhaRESPOSTA.ErroComunicacao = True
             minhaRESPOSTA.MensagemErro = MSG_EQUIPAMENTO_DESATIVADO
+            If ComunicandoServidor = False Then
+                If DadosEquip.Online Then EnviaComandoConectar(DadosEquip.ID, True)
+                minhaEQUIPAMENTO.MarcaComunicando(IDEquipamento, False)
+            End If
             Return minhaRESPOSTA
         End If
 
