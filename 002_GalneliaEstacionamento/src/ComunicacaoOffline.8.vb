@@ -18,6 +18,7 @@ Partial Public Class ComunicacaoOffline
         Dim objEQUIP As New Galnelia.Comum.Equipamentos.stuEQUIPAMENTO
         Dim objPD As New Comum.PessoasDigitais(minhaSESSAO)
         Dim objCons As New Galnelia.Comum.Consultas(minhaSESSAO)
+        Dim blnMarcado As Boolean = False
         Equipamentos.LocalizarEquipamento(IDEquipamento, objEQUIP)
 
         ' A disabled device is rejected before the busy mark is set, so there is nothing to
@@ -28,6 +29,7 @@ Partial Public Class ComunicacaoOffline
             Return objRESP
         End If
 
+        Try
         If Not ComunicandoServidor Then
             ' MarcaComunicando returns False when the device is already marked busy. The call then
             ' ends without touching the device. Once marked, the flag is released only at the end
@@ -37,6 +39,7 @@ Partial Public Class ComunicacaoOffline
                 objRESP.MensagemErro = MSG_JA_COMUNICANDO
                 Return objRESP
             End If
+            blnMarcado = True
             ' The online session is dropped before working directly on the device. It is restored
             ' at the end only for devices flagged Online.
             If objEQUIP.Online Then EnviaComandoDesconectar(IDEquipamento, True)
@@ -50,7 +53,6 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline()
                 objRESP = _servicoOnline.ApagarDigitaisTodas(IDEquipamento)
-                FecharCanalComunicacaoOnline()
             Catch exEndPoint As System.ServiceModel.EndpointNotFoundException
                 objRESP.ErroComunicacao = True
                 objRESP.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor")
@@ -58,6 +60,8 @@ Partial Public Class ComunicacaoOffline
                 Galnelia.Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 objRESP.ErroComunicacao = True
                 objRESP.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             ' Apaga via expediente
@@ -148,7 +152,7 @@ Partial Public Class ComunicacaoOffline
                         objRESP = objCONTROLID.ApagarTodasDigitais(objEQUIP)
                     ElseIf objEQUIP.Tipo = Comum.Equipamentos.Tipos.ControlIdIDAccess OrElse objEQUIP.Tipo = Comum.Equipamentos.Tipos.ControlIdIDFlex OrElse objEQUIP.Tipo = Comum.Equipamentos.Tipos.ControlIdIDBlock Then
                         CriarInstanciaGerenciadorControliD()
-                        objGERENCIADOR_CONTROL_ID.ApagarTodasDigitais(objEQUIP)
+                        objRESP = objGERENCIADOR_CONTROL_ID.ApagarTodasDigitais(objEQUIP)
                     End If
                 Case "ANVIZ"
                     If objANVIZ Is Nothing Then objANVIZ = New Galnelia.Comum.Anviz(minhaSESSAO)
@@ -255,12 +259,15 @@ Partial Public Class ComunicacaoOffline
 
             End If
 
+        End If
+        Finally
             ' Reconnection happens before the busy mark is cleared. Neither step runs when the
             ' server is the caller, since the server's own call manages them.
-            If objEQUIP.Online Then EnviaComandoConectar(objEQUIP.ID, True)
-            Equipamentos.MarcaComunicando(IDEquipamento, False)
-
-        End If
+            If blnMarcado Then
+                If objEQUIP.Online Then EnviaComandoConectar(objEQUIP.ID, True)
+                Equipamentos.MarcaComunicando(IDEquipamento, False)
+            End If
+        End Try
 
 
         Return objRESP
@@ -309,7 +316,6 @@ Partial Public Class ComunicacaoOffline
 
                 _servicoOnline = AbrirCanalComunicacaoOnline()
                 objRESP = _servicoOnline.ApagarDigitais(IDEquipamento, ArrayDigitais)
-                FecharCanalComunicacaoOnline()
 
             Catch exEndPoint As System.ServiceModel.EndpointNotFoundException
                 objRESP.ErroComunicacao = True
@@ -318,10 +324,13 @@ Partial Public Class ComunicacaoOffline
                 Galnelia.Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 objRESP.ErroComunicacao = True
                 objRESP.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             ' Apaga via expediente
             _comunicandoServidor = ComunicarPeloServidor(objEQUIP)
+            Try
             Select Case objEQUIPS.RetornaMarca(objEQUIP.Tipo).ToUpper
                 Case "HENRY"
 
@@ -488,6 +497,14 @@ Partial Public Class ComunicacaoOffline
                     objRESP.MensagemErro = minhaSESSAO.TraduzPalavra("Equipamento não suporta este tipo de comunicação")
 
             End Select
+            Catch
+                If Not ComunicandoServidor Then
+                    If objEQUIP.Online Then EnviaComandoConectar(objEQUIP.ID, True)
+                    Equipamentos.MarcaComunicando(IDEquipamento, False)
+                End If
+
+                Throw
+            End Try
         End If
 
         If objEQUIP.Desativado Then
