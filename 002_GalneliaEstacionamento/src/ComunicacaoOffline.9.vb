@@ -50,7 +50,6 @@ Partial Public Class ComunicacaoOffline
                 _servicoOnline = AbrirCanalComunicacaoOnline()
                 ' The server's response replaces ret entirely.
                 ret = _servicoOnline.ReceberDigitaisPessoa(idEquipamento, n_identificador)
-                FecharCanalComunicacaoOnline()
             Catch ex As System.ServiceModel.EndpointNotFoundException
                 ret.ErroComunicacao = True
                 ret.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor")
@@ -58,6 +57,8 @@ Partial Public Class ComunicacaoOffline
                 GravaErro(minhaSESSAO, ex)
                 ret.ErroComunicacao = True
                 ret.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             ' Remembers whether this device is normally served by the server, although this
@@ -69,6 +70,7 @@ Partial Public Class ComunicacaoOffline
 
             ' Brands are compared in upper case, so "IR/Schlage".ToUpper matches "IR/SCHLAGE". A
             ' brand without a case leaves ret as created, with no error flag.
+            Try
             Select Case lstEqDis.RetornaMarca(reg.Tipo, , True).ToUpper
                 Case "HENRY"
                     If reg.Tipo = TECNOLOGIA_ESTRANGEIRA.PRIMME Then
@@ -244,6 +246,17 @@ Partial Public Class ComunicacaoOffline
                     ret.ErroComunicacao = True
                     ret.MensagemErro = minhaSESSAO.TraduzPalavra("Equipamento não suporta este tipo de comunicação")
             End Select
+            Catch
+                If Not comunicandoServidor Then
+                    If reg.Online Then
+                        EnviaComandoConectar(reg.ID, True)
+                    End If
+
+                    equ.MarcaComunicando(idEquipamento, False)
+                End If
+
+                Throw
+            End Try
         End If
         If reg.Desativado Then
             ret.ErroComunicacao = True
@@ -305,7 +318,6 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline()
                 ret = _servicoOnline.RecebeDigitais(IDEquipamento, Lista)
-                FecharCanalComunicacaoOnline()
             Catch ex As System.ServiceModel.EndpointNotFoundException
                 ret.ErroComunicacao = True
                 ret.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor")
@@ -313,12 +325,15 @@ Partial Public Class ComunicacaoOffline
                 GravaErro(minhaSESSAO, ex)
                 ret.ErroComunicacao = True
                 ret.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             ' Same as in the single-person transfer: records the server flag even though this
             ' transfer runs locally.
             _comunicandoServidor = ComunicarPeloServidor(reg)
 
+            Try
             Select Case lstEqDis.RetornaMarca(reg.Tipo, , True).ToUpper
                 Case "HENRY"
                     If reg.Tipo = TECNOLOGIA_ESTRANGEIRA.PRIMME Then
@@ -463,6 +478,17 @@ Partial Public Class ComunicacaoOffline
                     ret = objPROVEU.RecebeDigitais(reg, Lista)
                     objPROVEU.Desconectar()
             End Select
+            Catch
+                If Not ComunicandoServidor Then
+                    If reg.Online Then
+                        EnviaComandoConectar(reg.ID, True)
+                    End If
+
+                    equ.MarcaComunicando(IDEquipamento, False)
+                End If
+
+                Throw
+            End Try
         End If
 
         ' reg is not reloaded after the check above. Only the Else branch decides what is
