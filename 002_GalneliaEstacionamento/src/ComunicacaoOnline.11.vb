@@ -121,7 +121,7 @@ Partial Public Class ComunicacaoOnline
 
         log_comu.SalvarLinha(Comum.TipoPacoteRegistro.Requisicao, SB.ToString)
 
-        Dim TempID As Integer
+        Dim TempID As Integer = Integer.MaxValue
         Try
             'carrega o obj de Equipamentos
             Dim p As Integer
@@ -206,6 +206,7 @@ Partial Public Class ComunicacaoOnline
             If stuEquip.PessoaID = Nothing Then Exit Sub
 
             'preenche o objeto 
+            Obj_RegOn = stuEquip
             Obj_RegOn.Descricao = RetornarMensagemDisplay("MSG_Bloq_Entrada_dig").TrimStart
             EvEst.NegarAcesso(Obj_RegOn)
         Catch ex As System.Exception
@@ -242,7 +243,7 @@ Partial Public Class ComunicacaoOnline
 
     Private Sub objMCANET_MudouEstadoOnline(ByVal conectado As Boolean, ByVal equipamentoId As Integer) Handles objMCANET.MudouEstadoOnline
         Dim Texto As String
-        Dim TempId As Integer
+        Dim TempId As Integer = Integer.MaxValue
         Try
             If conectado Then
                 Texto = " - " & minhaSESSAO.TraduzPalavra("Conectado")
