@@ -121,7 +121,7 @@ Partial Public Class ComunicacaoOnline
     End Sub
 
     Private Sub objPROVEU_MudouEstadoOnline(ByVal Conectado As Boolean, ByVal EquipamentoID As Integer) Handles objPROVEU.MudouEstadoOnline
-        Dim indiceEquipamento As Integer
+        Dim indiceEquipamento As Integer = -1
         Dim txtStatus As String
 
         Try
@@ -142,9 +142,9 @@ Partial Public Class ComunicacaoOnline
             Next
 
             ' arrCONFIGS is indexed by the position found in lstEQUIPAMENTOS, so both must list
-            ' equipment in the same order. This guard only stops an index past the end of
-            ' arrCONFIGS.
-            If indiceEquipamento >= arrCONFIGS.Length Then Exit Sub
+            ' equipment in the same order. This guard stops an equipment that was not found or
+            ' an index past the end of arrCONFIGS.
+            If indiceEquipamento = -1 OrElse indiceEquipamento >= arrCONFIGS.Length Then Exit Sub
 
             arrCONFIGS(indiceEquipamento).Conectado = Conectado
 
@@ -186,7 +186,7 @@ Partial Public Class ComunicacaoOnline
             .TempoMensagem = 3
         End With
 
-        Dim stmIndiceEquipamento As Integer
+        Dim stmIndiceEquipamento As Integer = -1
         Try
             For j = 0 To lstEQUIPAMENTOS.Count - 1
                 If lstEQUIPAMENTOS(j).ID = idEquipamento Then
@@ -195,7 +195,7 @@ Partial Public Class ComunicacaoOnline
                 End If
             Next
 
-            If stmIndiceEquipamento >= lstEQUIPAMENTOS.Count Then Exit Sub
+            If stmIndiceEquipamento = -1 OrElse stmIndiceEquipamento >= lstEQUIPAMENTOS.Count Then Exit Sub
 
             log_comu.SalvarLinha(numeroCracha, Now.Date, Now.ToString("HH:mm"), lstEQUIPAMENTOS(stmIndiceEquipamento).Codigo, False, 0, False, _
                                  operacao = Comum.ProveuAcesso.TipoSentidoProveu.Saida, False, idEquipamento, _
@@ -237,7 +237,7 @@ Partial Public Class ComunicacaoOnline
             End If
 
             'Resposta para o PROVEU
-            objPROVEU.RespondeOnline(indiceProveu, liberenaoGiro, Comum.ProveuAcesso.TipoAcaoBiometria.Nada, resp.Mensagem.Substring(0, 16), resp.Mensagem.Substring(16, 16), resp.TempoMensagem)
+            objPROVEU.RespondeOnline(indiceProveu, liberenaoGiro, Comum.ProveuAcesso.TipoAcaoBiometria.Nada, resp.Mensagem.PadRight(32).Substring(0, 16), resp.Mensagem.PadRight(32).Substring(16, 16), resp.TempoMensagem)
 
             log_comu.SalvarLinha(Comum.TipoPacoteRegistro.RespostaComum2PC, CInt(resp.Liberacao).ToString & " - " & resp.Mensagem & " - " & resp.TempoMensagem.ToString)
 
@@ -597,14 +597,14 @@ Partial Public Class ComunicacaoOnline
                 equipamento.ID.ToString().PadLeft(5, "0"c) & " - Status: " & _
                 minhaSESSAO.TraduzPalavra(If(conectado, "Conectado", "Desconectado")))
 
-        Dim indiceEquipamento As Integer
+        Dim indiceEquipamento As Integer = -1
         For i As Integer = 0 To lstEQUIPAMENTOS.Count - 1
             If lstEQUIPAMENTOS(i).ID = equipamento.ID Then
                 indiceEquipamento = i
                 Exit For
             End If
         Next
-        If indiceEquipamento >= arrCONFIGS.Length Then Exit Sub
+        If indiceEquipamento = -1 OrElse indiceEquipamento >= arrCONFIGS.Length Then Exit Sub
         arrCONFIGS(indiceEquipamento).Conectado = conectado
 
         m_processos = New Processos(minhaSESSAO)
