@@ -108,7 +108,7 @@ Partial Public Class ComunicacaoOnline
         ' A time of 0 is logged as 3.
         If rtn.TempoMensagem = 0 Then rtn.TempoMensagem = 3
 
-        Dim msgLog As String = String.Format(minhaSESSAO.TraduzPalavra("Equipamento", False, False) & " ID: " & dadosRecebidos.EquipamentoID & " " & rtn.Mensagem & " " & rtn.TempoMensagem)
+        Dim msgLog As String = String.Format("{0} ID: {1} {2} {3}", minhaSESSAO.TraduzPalavra("Equipamento", False, False), dadosRecebidos.EquipamentoID, rtn.Mensagem, rtn.TempoMensagem)
         log_comu.SalvarLinha(TipoPacoteRegistro.Mensagem, msgLog)
 
     End Sub
@@ -151,7 +151,7 @@ Partial Public Class ComunicacaoOnline
         ' Set after ResponderAcesso, so it affects only the log line.
         If rtn.TempoMensagem = 0 Then rtn.TempoMensagem = 3
 
-        msg = String.Format(minhaSESSAO.TraduzPalavra("Equipamento", False, False) & " ID: " & Equipamento.ID & " " & rtn.Mensagem & " " & rtn.TempoMensagem)
+        msg = String.Format("{0} ID: {1} {2} {3}", minhaSESSAO.TraduzPalavra("Equipamento", False, False), Equipamento.ID, rtn.Mensagem, rtn.TempoMensagem)
         log_comu.SalvarLinha(TipoPacoteRegistro.Mensagem, msg)
 
 
@@ -245,7 +245,7 @@ Partial Public Class ComunicacaoOnline
 
         If rtn.TempoMensagem = 0 Then rtn.TempoMensagem = 3
 
-        Dim msg As String = String.Format(minhaSESSAO.TraduzPalavra("Equipamento", False, False) & " ID: " & Equipamento.ID & " " & rtn.Mensagem & " " & rtn.TempoMensagem)
+        Dim msg As String = String.Format("{0} ID: {1} {2} {3}", minhaSESSAO.TraduzPalavra("Equipamento", False, False), Equipamento.ID, rtn.Mensagem, rtn.TempoMensagem)
         log_comu.SalvarLinha(TipoPacoteRegistro.Mensagem, msg)
     End Sub
 
