@@ -7,7 +7,7 @@ Partial Public Class ComunicacaoOnline
 #Region "Gerenciador ZKPush"
 
     Private Sub ZKPushEstadoComunicacaoOnlineHandler(ByVal dadosEquipamento As Galnelia.Comum.Equipamentos.stuEQUIPAMENTO, ByVal conectado As Boolean) Handles m_gerenciadorZKPush.EstadoComunicacaoOnline
-        Dim idx As Integer
+        Dim idx As Integer = -1
         Try
             Dim msg As String
             If conectado Then
@@ -29,7 +29,7 @@ Partial Public Class ComunicacaoOnline
 
             ' arrCONFIGS and lstEQUIPAMENTOS are read with the same index, so both must keep their
             ' entries in the same order.
-            If idx >= arrCONFIGS.Length Then
+            If idx = -1 OrElse idx >= arrCONFIGS.Length Then
                 Return
             End If
 
@@ -200,8 +200,9 @@ Partial Public Class ComunicacaoOnline
                              Not dadosEquipamento.Catraca, dadosEquipamento.ID, 0, dadosAcesso.TipoPeriferico, "0")
         Dim RegistrosOffline As New List(Of stuDADOSOFFLINE)
         RegistrosOffline.Add(dadosAcesso)
-        Dim objCOMOFF As New ComunicacaoOffline(minhaSESSAO)
-        objCOMOFF.ProcessaRegistrosOffline(RegistrosOffline, Nothing)
+        Using objCOMOFF As New ComunicacaoOffline(minhaSESSAO)
+            objCOMOFF.ProcessaRegistrosOffline(RegistrosOffline, Nothing)
+        End Using
     End Sub
 
 #End Region
@@ -230,8 +231,9 @@ Partial Public Class ComunicacaoOnline
         log_comu.SalvarLinha(dadosAcesso.Matricula, dadosAcesso.Data, dadosAcesso.Hora, dadosEquipamento.Codigo, False, 255, False, If(dadosAcesso.TipoRegistro = TiposRegistroAcesso.Entrada, 0, 1),
                              Not dadosEquipamento.Catraca, dadosEquipamento.ID, 0, dadosAcesso.TipoPeriferico, "0")
         Dim RegistrosOffline As New List(Of stuDADOSOFFLINE) From {dadosAcesso}
-        Dim objCOMOFF As New ComunicacaoOffline(minhaSESSAO)
-        objCOMOFF.ProcessaRegistrosOffline(RegistrosOffline, Nothing)
+        Using objCOMOFF As New ComunicacaoOffline(minhaSESSAO)
+            objCOMOFF.ProcessaRegistrosOffline(RegistrosOffline, Nothing)
+        End Using
     End Sub
 
 #End Region
@@ -243,7 +245,7 @@ Partial Public Class ComunicacaoOnline
             log_comu.SalvarLinha(TipoPacoteRegistro.Informação, String.Concat(EquipamentoId.ToString("000"), " - ", minhaSESSAO.TraduzPalavra(If(Conectado, "Conectado", "Desconectado"), False, False)))
             Dim idx As Integer = lstEQUIPAMENTOS.FindIndex(Function(eq) eq.ID = EquipamentoId)
 
-            If idx >= arrCONFIGS.Length Then
+            If idx = -1 OrElse idx >= arrCONFIGS.Length Then
                 Return
             End If
 
@@ -275,7 +277,7 @@ Partial Public Class ComunicacaoOnline
         Try
             Dim idx As Integer = lstEQUIPAMENTOS.FindIndex(Function(eq) eq.ID = equipamentoId)
 
-            If idx >= lstEQUIPAMENTOS.Count Then
+            If idx = -1 OrElse idx >= lstEQUIPAMENTOS.Count Then
                 Return
             End If
 
@@ -313,7 +315,7 @@ Partial Public Class ComunicacaoOnline
         Try
             log_comu.SalvarLinha(TipoPacoteRegistro.Informação, minhaSESSAO.TraduzPalavra("Existem Registros Offline", False, False) & " - " & minhaSESSAO.TraduzPalavra("Equipamento", False, False) & " ID:" & equipamentoId.ToString("00000"))
 
-            Dim objCOMOFF As New ComunicacaoOffline(minhaSESSAO)
+            Using objCOMOFF As New ComunicacaoOffline(minhaSESSAO)
             log_comu.SalvarLinha(TipoPacoteRegistro.Informação, minhaSESSAO.TraduzPalavra("Coletar Registros Offline", False, False) & " - " & minhaSESSAO.TraduzPalavra("Equipamento", False, False) & " ID:" & equipamentoId.ToString("00000"))
 
             Dim qtRegistros As Integer
@@ -329,6 +331,7 @@ Partial Public Class ComunicacaoOnline
                 ' collection.
                 objVirdi(idxVirdi).ApagaListaDadosOffline()
             End If
+            End Using
         Catch ex As Exception
             RaiseEvent GerouException(ex)
             ReiniciarServicoOnline()
@@ -357,9 +360,9 @@ Partial Public Class ComunicacaoOnline
         objEQUIP_ONLINE(equipamento.ID).ResponderOnline(dadosRESPOSTA_ONLINE)
 
         ' With ID 7, display time 3 and release 1, the line reads "00007 <message> 003 001".
-        Dim log As String = String.Format(equipamento.ID.ToString.PadLeft(5, "0") & " " & dadosRESPOSTA_ONLINE.Mensagem & " " _
-                                          & dadosRESPOSTA_ONLINE.TempoMensagem.ToString.PadLeft(3, "0") & " " _
-                                          & CInt(dadosRESPOSTA_ONLINE.Liberacao).ToString.PadLeft(3, "0"))
+        Dim log As String = String.Format("{0} {1} {2} {3}", equipamento.ID.ToString.PadLeft(5, "0"), dadosRESPOSTA_ONLINE.Mensagem,
+                                          dadosRESPOSTA_ONLINE.TempoMensagem.ToString.PadLeft(3, "0"),
+                                          CInt(dadosRESPOSTA_ONLINE.Liberacao).ToString.PadLeft(3, "0"))
 
         log_comu.SalvarLinha(TipoPacoteRegistro.Dados, log)
     End Sub
