@@ -114,7 +114,7 @@ Partial Public Class ComunicacaoOnline
 
         Using objOFF As ComunicacaoOffline = RetornarComunicacaoOffline(IDEquipamento)
             log_comu.SalvarLinha(TipoPacoteRegistro.Comum, minhaSESSAO.TraduzPalavra("Enviar pessoas", False, False) & " ID: " & IDEquipamento.ToString("00000"))
-            Resposta = objOFF.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, enviarInadimplentesBloqueado, True, False, False)
+            Resposta = objOFF.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, enviarInadimplentesBloqueado, True, False, SomenteMasters)
         End Using
 
         Return Resposta
