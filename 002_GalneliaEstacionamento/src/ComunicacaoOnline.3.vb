@@ -188,6 +188,7 @@ Partial Public Class ComunicacaoOnline
                                             Dim endereco = Net.Dns.GetHostEntry(enderecoIP)
                                             enderecoIP = endereco.AddressList(0).ToString()
                                         Catch ex As Exception
+                                            Gravalog(minhaSESSAO, "Falha ao resolver endereco do equipamento ID " & lstEQUIPAMENTOS(cont).ID.ToString & " (" & enderecoIP & "): " & ex.Message)
                                             enderecoIP = ""
                                         End Try
                                     End If
@@ -208,7 +209,7 @@ Partial Public Class ComunicacaoOnline
                                 mKernel.SetConcentrador(valorIndice, True)
                             End If
 
-                            mKernel.SetICMPProtocol(valorIndice, False)
+                            mKernel.SetICMPProtocol(valorIndice, Not arrCONFIGS(cont).H7xConfig.DesativarICMP)
                             mKernel.SetConectado(valorIndice, True)
 
                             mKernel.SetSincronizar(valorIndice, True)
