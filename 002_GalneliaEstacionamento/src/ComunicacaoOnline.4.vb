@@ -16,20 +16,27 @@ Partial Public Class ComunicacaoOnline
 #End Region
 
     ''' <summary>
-    ''' A repeated ID keeps the instance already stored. The three handlers are attached to it again
-    ''' and IniciarOnline runs again on every call.
+    ''' A repeated ID keeps the instance already stored. The three handlers are attached only when
+    ''' the instance is added, and IniciarOnline runs again on every call.
     ''' </summary>
     Private Sub AdicionarEquipamentoOnline(ByVal dadosEquipamento As Comum.Equipamentos.stuEQUIPAMENTO, ByVal equipamentoOnline As Comum.IEquipamentoOnline)
         If objEQUIP_ONLINE Is Nothing Then objEQUIP_ONLINE = New Dictionary(Of Integer, Comum.IEquipamentoOnline)
 
         If objEQUIP_ONLINE.ContainsKey(dadosEquipamento.ID) = False Then
             objEQUIP_ONLINE.Add(dadosEquipamento.ID, equipamentoOnline)
+
+            AddHandler objEQUIP_ONLINE(dadosEquipamento.ID).RegistroOnline, AddressOf objEQUIP_ONLINE_RegistroOnline
+            AddHandler objEQUIP_ONLINE(dadosEquipamento.ID).EstadoComunicacaoOnline, AddressOf objEQUIP_ONLINE_MudouEstado
+            AddHandler objEQUIP_ONLINE(dadosEquipamento.ID).GirouBraco, AddressOf objEQUIP_ONLINE_GirouBraco
         End If
 
-        AddHandler objEQUIP_ONLINE(dadosEquipamento.ID).RegistroOnline, AddressOf objEQUIP_ONLINE_RegistroOnline
-        AddHandler objEQUIP_ONLINE(dadosEquipamento.ID).EstadoComunicacaoOnline, AddressOf objEQUIP_ONLINE_MudouEstado
-        AddHandler objEQUIP_ONLINE(dadosEquipamento.ID).GirouBraco, AddressOf objEQUIP_ONLINE_GirouBraco
         objEQUIP_ONLINE(dadosEquipamento.ID).IniciarOnline(dadosEquipamento)
+    End Sub
+
+    Private Sub RemoverHandlersEquipamentoOnline(ByVal equipamentoOnline As Comum.IEquipamentoOnline)
+        RemoveHandler equipamentoOnline.RegistroOnline, AddressOf objEQUIP_ONLINE_RegistroOnline
+        RemoveHandler equipamentoOnline.EstadoComunicacaoOnline, AddressOf objEQUIP_ONLINE_MudouEstado
+        RemoveHandler equipamentoOnline.GirouBraco, AddressOf objEQUIP_ONLINE_GirouBraco
     End Sub
 
 #Region "Public"
@@ -382,10 +389,12 @@ Partial Public Class ComunicacaoOnline
                 If IDEquipamento = 0 Then
                     For Each equipamentoOnline In objEQUIP_ONLINE.Values
                         equipamentoOnline.Finalizar()
+                        RemoverHandlersEquipamentoOnline(equipamentoOnline)
                     Next
                     objEQUIP_ONLINE.Clear()
                 ElseIf objEQUIP_ONLINE.ContainsKey(IDEquipamento) Then
                     objEQUIP_ONLINE(IDEquipamento).Finalizar()
+                    RemoverHandlersEquipamentoOnline(objEQUIP_ONLINE(IDEquipamento))
                     objEQUIP_ONLINE.Remove(IDEquipamento)
                 End If
             End If
