@@ -167,11 +167,13 @@ Public Function LiberarAcessoPessoa(ByVal IDEquipamento As Integer, ByVal pessoa
                             For i = 0 To objZK_InBio.Count - 1
                                 If objZK_InBio(i).DadosEquipamentoOnline.ID = lstEQUIPAMENTOS(contador).ID Then
                                     '' ALTERAÇÃO PARA ZK INBIO 460.
+                                    Dim falhaPorta As Boolean = False
                                     For Each porta In portas
                                         ' Each door is released separately on the same InBio
                                         ' device.
                                         Dim resultado As ZKFPLoad.INBIOAPIRET = objZK_InBio(i).LiberarAcesso(porta, lstEQUIPAMENTOS(contador))
-                                        respostaAcesso = Not resultado.ErroComunicacao
+                                        If resultado.ErroComunicacao Then falhaPorta = True
+                                        respostaAcesso = Not falhaPorta
                                     Next
                                 End If
                             Next
@@ -441,19 +443,24 @@ End Function
 
 ''' <summary>
 ''' Capture runs on a new thread, and the callback gets a ResultadoCapturarDigitalAsync holding
-''' the result. The method itself returns Nothing, so only the object given to the callback can
-''' be passed to EndCapturarUmaDigital. The callback must not be Nothing, because it is called
+''' the result. The method returns that same object, holding the state, and it is what
+''' EndCapturarUmaDigital expects. The callback must not be Nothing, because it is called
 ''' without a check.
 ''' </summary>
 Public Function BeginCapturarUmaDigital(ByVal tipoScanner As TiposBiometrias, ByVal templateComparar() As Byte, fazerCadastramento As Boolean, ByVal callback As AsyncCallback, ByVal estado As Object) As IAsyncResult Implements IWCFServicoOnline.BeginCapturarUmaDigital
+    Dim resultadoCapturarDigital = New ResultadoCapturarDigitalAsync(estado)
     Dim threadCapturarDigital As New Thread(Sub()
-                                                Dim resultadoCapturarDigital = New ResultadoCapturarDigitalAsync(Nothing)
-                                                resultadoCapturarDigital.ResultadoCaptura = Me.CapturarUmaDigital(tipoScanner, templateComparar, fazerCadastramento)
+                                                Try
+                                                    resultadoCapturarDigital.ResultadoCaptura = Me.CapturarUmaDigital(tipoScanner, templateComparar, fazerCadastramento)
+                                                Catch ex As Exception
+                                                    RaiseEvent GerouException(ex)
+                                                End Try
+                                                resultadoCapturarDigital.Concluir()
                                                 callback(resultadoCapturarDigital)
                                             End Sub)
     threadCapturarDigital.Start()
 
-    Return Nothing
+    Return resultadoCapturarDigital
 End Function
 
 Public Function EndCapturarUmaDigital(ByVal resultado As System.IAsyncResult) As TemplateScanner Implements IWCFServicoOnline.EndCapturarUmaDigital

@@ -8,7 +8,7 @@ Public Class ResultadoCapturarDigitalAsync
     Implements IAsyncResult
 
     Private ReadOnly m_estado As Object
-    Private ReadOnly m_concluido As New ManualResetEvent(True)
+    Private ReadOnly m_concluido As New ManualResetEvent(False)
 
     Public Property ResultadoCaptura As ScannersDigitais.TemplateScanner
 
@@ -34,11 +34,15 @@ Public Class ResultadoCapturarDigitalAsync
         End Get
     End Property
 
-    ''' <summary>O objeto é criado já com a captura feita, pouco antes de ir ao callback.</summary>
+    ''' <summary>A thread de captura conclui o objeto pouco antes de ir ao callback.</summary>
     Public ReadOnly Property IsCompleted As Boolean Implements IAsyncResult.IsCompleted
         Get
-            Return True
+            Return m_concluido.WaitOne(0)
         End Get
     End Property
+
+    Public Sub Concluir()
+        m_concluido.Set()
+    End Sub
 
 End Class
