@@ -346,7 +346,7 @@ ExibirBatida:
             ' *********************************************************************************************************************
             ' ** VERIFICA O STATUS DA ESTRUTURA DO EVENTOS REGISTROS
             ' *********************************************************************************************************************
-            If Equip.LadoAutomatico And i = 0 Then
+            If Equip.LadoAutomatico Then
                 VerificouLiberacaoLadoAutomatico = False
                 If ConsistenciasUtilizadas.Length = 0 Then
                     If CBool(TABELA1.Rows(0).Item("ultimo_acesso_entrada")) Then
@@ -1062,10 +1062,13 @@ ExibirBatida:
                     imagemFormatada = imagemNaoFormatada.RawFormat
 
                     If imagemNaoFormatada.Width > 300 OrElse imagemNaoFormatada.Height > 222 Then
+                        Dim imagemCarregada As Image = imagemNaoFormatada
                         RedimencionarImagem(imagemNaoFormatada, New Size(300, 222))
+                        imagemCarregada.Dispose()
                     End If
 
                     RETORNO.PessoaFoto = ImagemParaBase64String(imagemNaoFormatada, imagemFormatada)
+                    imagemNaoFormatada.Dispose()
                 End If
             End If
 
