@@ -97,8 +97,8 @@ Partial Public Class ComunicacaoOnline
 
     ''' <summary>
     ''' Works like the Tecnibra sync, but also reloads rows whose alteracao_data is later than the
-    ''' last pass. Dig_Total_Banco counts rows read and Dig_Total_Carregada counts rows the kernel
-    ''' accepted.
+    ''' last pass. Dig_Total_Banco counts new rows read and Dig_Total_Carregada counts rows the
+    ''' kernel accepted.
     ''' </summary>
     Private Sub CarregarDigitaisHenry7x()
         Dim Dt_Biom As DataTable
@@ -158,6 +158,8 @@ Partial Public Class ComunicacaoOnline
 
                 Dim Bio7x As New System.Text.StringBuilder
                 obj7x = New Hamster
+                Dim idInicial As Long = Dig_UltimoID
+                Dim novas As Integer = 0
 
                 comandos = "SELECT d.matricula_digital, d.template, d.master, d.id " & SQLDigitais.ToString & " and (d.ID > " & Dig_UltimoID.ToString
                 ' Nothing for a Date is DateTime.MinValue, so this is the same test as the one
@@ -166,6 +168,7 @@ Partial Public Class ComunicacaoOnline
                     comandos &= " OR d.alteracao_data > " & mConsultas.DataSQL(Dig_UltimaAlteracao)
                 End If
                 comandos &= ")"
+                Dim inicioConsulta As Date = Now
                 Dt_Biom = mConsultas.RetornaTabela(comandos, 0, False)
 
 
@@ -228,15 +231,16 @@ Partial Public Class ComunicacaoOnline
 
                     ' The id advances even for rejected rows. Such a row comes back only on a full
                     ' reload or after its alteracao_data changes.
-                    Dig_UltimoID = Dt_Biom.Rows(P).Item("id")
+                    If CLng(Dt_Biom.Rows(P).Item("id")) > idInicial Then novas += 1
+                    If CLng(Dt_Biom.Rows(P).Item("id")) > Dig_UltimoID Then Dig_UltimoID = Dt_Biom.Rows(P).Item("id")
 
                 Next
 
 
-                ' The timestamp is taken after the loop. The next pass filters alteracao_data
+                ' The timestamp is taken just before the load query. The next pass filters alteracao_data
                 ' against this time.
-                Dig_UltimaAlteracao = Now
-                Dig_Total_Banco += Dt_Biom.Rows.Count
+                Dig_UltimaAlteracao = inicioConsulta
+                Dig_Total_Banco += novas
                 Dt_Biom.Dispose()
                 obj7x = Nothing
 
