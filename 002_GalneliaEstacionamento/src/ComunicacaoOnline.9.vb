@@ -162,9 +162,11 @@ Partial Public Class ComunicacaoOnline
                     idsEquipamentos.Add(idEquipamento.ToString())
                 End If
             Next
-            sql.Append(" and equipamento_id IN (")
-            sql.Append(String.Join(",", idsEquipamentos))
-            sql.Append(")")
+            If idsEquipamentos.Count > 0 Then
+                sql.Append(" and equipamento_id IN (")
+                sql.Append(String.Join(",", idsEquipamentos))
+                sql.Append(")")
+            End If
         End If
 
         Return CLng(acessosDatabase.RetornaTabela(sql.ToString(), 0).Rows(0)("quantidade"))
@@ -304,7 +306,7 @@ Partial Public Class ComunicacaoOnline
                                 If String.Compare(placa, "Desconhecido", True) Then
                                     ' A timestamp that cannot be parsed is replaced by the current
                                     ' time.
-                                    If Not Date.TryParseExact(arr(0).Substring(0, 14), "yyyyMMddHHmmss", CultureInfo.InvariantCulture, DateTimeStyles.None, data_execucao) Then
+                                    If arr(0).Length < 14 OrElse Not Date.TryParseExact(arr(0).Substring(0, 14), "yyyyMMddHHmmss", CultureInfo.InvariantCulture, DateTimeStyles.None, data_execucao) Then
                                         data_execucao = Now
                                     End If
                                     EhEntrada = (arr(2) = "1")
@@ -464,7 +466,7 @@ Partial Public Class ComunicacaoOnline
             ' The ID is padded to three digits, for example 7 gives "007".
             log_comu.SalvarLinha(Con_Registros_LOG.Online, dadosEquipamento.ID.ToString("000") & complementoLog)
 
-            Dim indiceEquipamento As Integer
+            Dim indiceEquipamento As Integer = Integer.MaxValue
 
             For i As Integer = 0 To lstEQUIPAMENTOS.Count - 1
                 If lstEQUIPAMENTOS(i).ID = dadosEquipamento.ID Then
@@ -559,7 +561,7 @@ Partial Public Class ComunicacaoOnline
             Dim mensagemLogNativa As String
 
             ' Example: ID 12, time 3 and Liberacao 1 give "00012 <message> 003 001".
-            mensagemLogNativa = String.Format(dadosEquipamento.ID.ToString.PadLeft(5, "0"c) & " " & dadosOnline.Mensagem & " " & dadosOnline.TempoMensagem.ToString.PadLeft(3, "0"c) & " " & CInt(dadosOnline.Liberacao).ToString.PadLeft(3, "0"c))
+            mensagemLogNativa = String.Format("{0} {1} {2} {3}", dadosEquipamento.ID.ToString.PadLeft(5, "0"c), dadosOnline.Mensagem, dadosOnline.TempoMensagem.ToString.PadLeft(3, "0"c), CInt(dadosOnline.Liberacao).ToString.PadLeft(3, "0"c))
 
             log_comu.SalvarLinha(TipoPacoteRegistro.Acionamento, mensagemLogNativa)
         Catch ex As Exception
