@@ -1198,18 +1198,24 @@ Public Class ConfigEtiquetas
 
             Item.Fonte = New Font(Dados(5), CSng(Dados(6)), eStyle)
 
+            ' Fixed text may itself contain "|", so the alignment is then the last field and
+            ' everything between position 7 and it is the text.
+            Dim idxAlinhamento As Integer = 8
+
             If Item.TipoCampo = TCampoEtiqueta.TextoFixo Then
 
-                Item.Texto = Dados(7)
+                If Dados.Length > 9 Then idxAlinhamento = Dados.Length - 1
+
+                Item.Texto = String.Join("|", Dados, 7, idxAlinhamento - 7)
 
             End If
 
             ' A config with only eight fields keeps the default alignment. Enum.TryParse
             ' accepts the stored number; if parsing fails, the alignment becomes the enum's
             ' default value.
-            If Dados.Length > 8 Then
+            If Dados.Length > idxAlinhamento Then
 
-                [Enum].TryParse(Dados(8), Item.AlinhamentoHorizontal)
+                [Enum].TryParse(Dados(idxAlinhamento), Item.AlinhamentoHorizontal)
 
             End If
 
