@@ -73,8 +73,9 @@ Public Class Convenios
             ' works because ConsistirDados keeps descriptions unique.
             GeraLog(_sessao, 210, "ID " & RetornarIdConvenio(dadosConvenio.Descricao))
         Catch ex As Exception
-            ' Database exceptions are logged by GravaErro rather than rethrown.
+            ' Database exceptions are logged by GravaErro and then rethrown.
             GravaErro(_sessao, ex)
+            Throw
         End Try
 
         Return resultado
@@ -103,6 +104,7 @@ Public Class Convenios
             GeraLog(_sessao, 211, "ID " & RetornarIdConvenio(dadosConvenio.Descricao))
         Catch ex As Exception
             GravaErro(_sessao, ex)
+            Throw
         End Try
 
         Return resultado
@@ -127,6 +129,7 @@ Public Class Convenios
             GeraLog(_sessao, 212, "ID " & idConvenio)
         Catch ex As Exception
             GravaErro(_sessao, ex)
+            Throw
         End Try
 
         Return resultado
