@@ -13,6 +13,8 @@ Public Class Estacoes
 
         If Database.TemRegistros($"SELECT estacao_id FROM estacoes_liberacao_equipamento WHERE estacao_id = {estacaoId} AND equipamento_id = {equipamentoId}", 0) Then
             Database.Inicia_Update("estacoes_liberacao_equipamento")
+            Database.Insere_Where("estacao_id", estacaoId, TiposCampos.Inteiro, "=")
+            Database.Insere_Where("equipamento_id", equipamentoId, TiposCampos.Inteiro, "=")
         Else
 
             Database.Inicia_Insert("estacoes_liberacao_equipamento")
@@ -23,9 +25,9 @@ Public Class Estacoes
         Database.Insere_Campo("perifericos", perifericos, TiposCampos.Texto)
 
         If Database.Atualiza() Then
-            Return False
-        Else
             Return True
+        Else
+            Return False
         End If
     End Function
 
@@ -36,9 +38,9 @@ Public Class Estacoes
         Database.Insere_Where("estacao_id", estacaoId, TiposCampos.Inteiro, "=")
 
         If Database.Atualiza() Then
-            Return False
-        Else
             Return True
+        Else
+            Return False
         End If
     End Function
 
@@ -534,16 +536,24 @@ Public Class Estacoes
             If dataEntrada > dataSaida AndAlso dataEntrada > dataPagto Then
                 sbTicket.Append("select id, entrada_data_hora as data from tickets where entrada_data_hora >= ")
                 sbTicket.Append(database.DataSQL(dataEntrada))
+                sbTicket.Append(" and entrada_estacao_id = @estacao_id")
+                sbTicket.Append(" order by entrada_data_hora desc, id desc")
             ElseIf dataSaida > dataPagto Then
                 sbTicket.Append("select id, saida_data_hora as data from tickets where saida_data_hora >= ")
                 sbTicket.Append(database.DataSQL(dataSaida))
+                sbTicket.Append(" and saida_estacao_id = @estacao_id")
+                sbTicket.Append(" order by saida_data_hora desc, id desc")
             ElseIf dataPagto > Nothing Then
                 sbTicket.Append("select id, pagto_data_hora as data from tickets where pagto_data_hora >= ")
                 sbTicket.Append(database.DataSQL(dataPagto))
+                sbTicket.Append(" and pagto_estacao_id = @estacao_id")
+                sbTicket.Append(" order by pagto_data_hora desc, id desc")
             End If
 
             If sbTicket.Length > 0 Then
-                Using dtTickets As System.Data.DataTable = database.RetornaTabela(sbTicket.ToString, 0)
+                database.PreparaSelectComando(sbTicket.ToString, 0)
+                database.Insere_Parametro("@estacao_id", dadosEstacao.ID, TiposCampos.Inteiro)
+                Using dtTickets As System.Data.DataTable = database.RetornaSelectComando()
                     dadosEstacao.UltimoTicketMovimentadoID = dtTickets.Rows(0)("id")
                     dadosEstacao.UltimoTicketMovimentadoData = dtTickets.Rows(0)("data")
                 End Using
