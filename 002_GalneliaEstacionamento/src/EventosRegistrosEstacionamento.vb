@@ -147,9 +147,8 @@ Public Class EventosRegistrosEstacionamento
         Dim dadosRegistro As New stuREGISTRO
 
         dadosRegistro.Descricao = descricao
-        ' Keeps only the date part. The text round trip expects the current culture to read
-        ' the day before the month.
-        dadosRegistro.Data = Date.Parse(data.ToString("dd/MM/yyyy"))
+        ' Keeps only the date part.
+        dadosRegistro.Data = data.Date
         dadosRegistro.Hora = Segundos(data.ToString("HH:mm:ss"))
         dadosRegistro.ProcessoID = 0
         dadosRegistro.PessoaID = 0
