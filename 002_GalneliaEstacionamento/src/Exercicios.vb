@@ -241,6 +241,7 @@ Public Class Exercicios
             End If
         Catch ex As Exception
             GravaErro(_sessao, ex)
+            Throw
         End Try
 
         'Incluir e Excluir Arquivos
@@ -285,6 +286,7 @@ Public Class Exercicios
             Next
         Catch ex As Exception
             GravaErro(_sessao, ex)
+            Throw
         End Try
 
         Return ResultadoGravacaoExercicio.OK
