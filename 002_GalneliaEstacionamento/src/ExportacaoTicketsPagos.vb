@@ -49,6 +49,7 @@ Public Class ExportacaoTicketsPagos
         Try
 
             Dim exportacaoTicket As New ExportacaoTicketsPagosLayout(m_sessao)
+            m_exportacaoLayout = exportacaoTicket
 
             Dim lista As IEnumerable(Of DadosTicket) = BuscarDadosTickets(filtros)
 
