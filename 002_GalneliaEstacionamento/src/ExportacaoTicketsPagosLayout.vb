@@ -5,6 +5,7 @@ Public Class ExportacaoTicketsPagosLayout
    Private m_bancoDados As DBA.IDBConnection
    Private m_itensLayout As Dictionary(Of ExportacaoTicketsPagosLayout.Secao, List(Of ExportacaoTicketsPagosLayout.TicketPagoLayoutItem))
    Private m_cancelar As Boolean
+   Private m_falhaCarregamento As Boolean
 
    Public Sub New(ByVal sessao As Comum.Sessao)
       m_sessao = sessao
@@ -38,6 +39,7 @@ Public Class ExportacaoTicketsPagosLayout
             Next
          End Using
       Catch ex As Exception
+         m_falhaCarregamento = True
          GravaErro(m_sessao, ex)
       End Try
    End Sub
@@ -117,10 +119,6 @@ Public Class ExportacaoTicketsPagosLayout
          linhas.Append(vbCrLf)
       Next
 
-      If m_itensLayout.Item(Secao.Detalhe).Count > 0 Then
-         contadorLinhas += 1
-      End If
-
       ' No line break is appended after the footer.
       For Each item As TicketPagoLayoutItem In m_itensLayout.Item(Secao.Rodape).OrderBy(Function(x) x.Ordem)
          If m_cancelar Then Return String.Empty
@@ -166,9 +164,11 @@ Public Class ExportacaoTicketsPagosLayout
 
    ''' <summary>
    ''' The table is cleared and refilled from the in-memory lists of all three sections on every
-   ''' change. Failures are only logged.
+   ''' change, unless loading the layout failed. Failures are only logged.
    ''' </summary>
    Public Sub SalvarItensLayout()
+      If m_falhaCarregamento Then Return
+
       Try
          m_bancoDados.Inicia_Delete("exp_tickets_pagos_layout")
          m_bancoDados.Atualiza()
@@ -239,7 +239,7 @@ Public Class ExportacaoTicketsPagosLayout
                linha.Texto = StrDup(tamanhoItem, " "c)
                linha.Cor = Drawing.Color.Black
             Case TipoCampo.GeralQuebraLinha
-               linha.Texto = StrDup(tamanhoItem, vbCrLf)
+               linha.Texto = String.Concat(Enumerable.Repeat(vbCrLf, tamanhoItem))
                linha.Cor = Drawing.Color.Black
             Case TipoCampo.GeralTotalLinhas
                linha.Texto = StrDup(tamanhoItem, "t"c)
@@ -385,8 +385,8 @@ Public Class ExportacaoTicketsPagosLayout
 
    ''' <summary>
    ''' Counts every configured line break in all sections, plus one line for each non-empty section.
-   ''' The detail section counts one line per ticket instead. For example, a header with one break,
-   ''' 3 tickets and a non-empty footer give 1 + 1 + 3 + 1 = 6.
+   ''' The detail section counts its breaks and its line once per ticket. For example, a header
+   ''' with one break, 3 tickets and a non-empty footer give 1 + 1 + 3 + 1 = 6.
    ''' </summary>
    Private Function BuscarTotalLinhas(ByVal dadosTickets As IEnumerable(Of ExportacaoTicketsPagos.DadosTicket)) As Integer
       Dim quantidadeLinhas As Integer = 0
@@ -395,7 +395,11 @@ Public Class ExportacaoTicketsPagosLayout
          'Conta as quebras de linhas configuradas no layout
          For Each itemLayout As TicketPagoLayoutItem In m_itensLayout(tipoSecao)
             If itemLayout.TipoCampo = TipoCampo.GeralQuebraLinha Then
-               quantidadeLinhas += Convert.ToInt32(itemLayout.Configuracao)
+               If tipoSecao = Secao.Detalhe Then
+                  quantidadeLinhas += Convert.ToInt32(itemLayout.Configuracao) * dadosTickets.Count()
+               Else
+                  quantidadeLinhas += Convert.ToInt32(itemLayout.Configuracao)
+               End If
             End If
          Next
 
