@@ -38,14 +38,15 @@ Partial Public Class ImportacaoBanco
         ' there is nothing to import.
         If tabela.Rows.Count = 0 Then Exit Sub
 
-        ' The layout is replaced, not merged: every existing row is deleted before the source
-        ' items are added. Cancelling leaves through Exit Sub, which skips SalvarItensLayout.
-        _conexao.Inicia_Delete("exp_tickets_pagos_layout")
-        _conexao.Atualiza()
+        ' The layout is replaced, not merged. AdicionarAlterarItem saves the whole layout on each
+        ' call, so the items are added only after every source row is read. Cancelling leaves
+        ' through Exit Sub before that, which keeps the current layout.
+        Dim itens As New List(Of ExportacaoTicketsPagosLayout.TicketPagoLayoutItem)
 
-        ' The loop starts at the index returned by RetornarIndicePrimeiraLinhaImportacao rather
-        ' than at zero.
-        For indiceTabela = RetornarIndicePrimeiraLinhaImportacao() To tabela.Rows.Count - 1
+        ' The loop always starts at zero, because the whole layout is saved at once. The call
+        ' still clears the resume row, so that it does not reach the next step.
+        RetornarIndicePrimeiraLinhaImportacao()
+        For indiceTabela = 0 To tabela.Rows.Count - 1
           ' Progress is raised before the cancel check, so the last index reported is a row that
           ' was not imported.
           RaiseEvent Progresso(_mensagemProgresso, indiceTabela, tabela.Rows.Count)
@@ -61,8 +62,15 @@ Partial Public Class ImportacaoBanco
           item.Ordem = rowItem.Item("ordem")
           item.Configuracao = rowItem.Item("configuracao").ToString
 
+          itens.Add(item)
+        Next
+
+        For Each item In itens
           layoutExport.AdicionarAlterarItem(item)
         Next
+
+        _conexao.Inicia_Delete("exp_tickets_pagos_layout")
+        _conexao.Atualiza()
 
         layoutExport.SalvarItensLayout()
       End Using
