@@ -325,7 +325,7 @@ Partial Public Class ImportacaoBanco
         dadosTicket.Cancelado = CBool(linhaTicket("cancelado"))
 
         If linhaTicket("cancelamento_usuario_id") IsNot DBNull.Value Then
-            dadosTicket.CancelamentoUsuarioId = CInt(linhaTicket("cancelamento_usuario_id"))
+            dadosTicket.CancelamentoUsuarioId = LocalizarUsuarioIdBancoBase(CInt(linhaTicket("cancelamento_usuario_id")))
         End If
 
         If linhaTicket("cancelamento_data_hora") IsNot DBNull.Value Then
