@@ -5,6 +5,7 @@ Imports System.ServiceModel
 
 Partial Public Class ImportacaoBanco
     'Dicionarios
+    Private ReadOnly _dicionarioNumerosHistoricosEstados As New Dictionary(Of Integer, Integer)
 
 #Region "Localizar Ids no Banco Base"
     Private Function LocalizarNumeroHistoricoIdBancoBase(ByVal linhaNumeroHistorico As DataRow, ByVal pessoaId As Integer) As Integer
@@ -43,10 +44,10 @@ Partial Public Class ImportacaoBanco
 
     Private Function LocalizarNumeroHistoricoEstadoIdBancoBase(ByVal linhaNumeroHistorico As DataRow, ByVal pessoaId As Integer) As Integer
         Dim retorno As Integer = Nothing
-        ' This shares its cache with the number-history lookup, so one external id maps to a
-        ' single local id across both tables.
-        If _dicionarioNumerosHistoricos.ContainsKey(CInt(linhaNumeroHistorico("id"))) Then
-            retorno = _dicionarioNumerosHistoricos(CInt(linhaNumeroHistorico("id")))
+        ' This keeps its own cache, apart from the number-history lookup, since the two tables
+        ' have independent ids.
+        If _dicionarioNumerosHistoricosEstados.ContainsKey(CInt(linhaNumeroHistorico("id"))) Then
+            retorno = _dicionarioNumerosHistoricosEstados(CInt(linhaNumeroHistorico("id")))
         Else
             Dim comando As New StringBuilder
             comando.Append("SELECT id FROM estado_historico WHERE pessoa_id = ")
