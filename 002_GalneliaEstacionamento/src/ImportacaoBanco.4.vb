@@ -116,7 +116,11 @@ Partial Public Class ImportacaoBanco
         tipoFotoIDInterno = LocalizarTipoFotoIdBancoBase(tipoFotoIDExterno)
 
         imagem = RetornarImagemBytes(bytes)
-        _pessoas.SalvaFoto(pessoaIDInterno, tipoFotoIDInterno, imagem)
+        Try
+            _pessoas.SalvaFoto(pessoaIDInterno, tipoFotoIDInterno, imagem)
+        Finally
+            If imagem IsNot Nothing Then imagem.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -129,7 +133,7 @@ Partial Public Class ImportacaoBanco
         Dim logoEmpresaIdExterno As Integer
         Dim logoEmpresaIdInterno As Integer
 
-        logoEmpresaIdExterno = CInt(chave.Substring(1, chave.IndexOf("."c)))
+        logoEmpresaIdExterno = CInt(chave.Substring(1, chave.IndexOf("."c) - 1))
         logoEmpresaIdInterno = LocalizarEmpresaIdBancoBase(logoEmpresaIdExterno)
 
         ' The current company record is loaded first so that AlterarEmpresa writes back every
