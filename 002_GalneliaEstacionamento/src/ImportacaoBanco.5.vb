@@ -262,7 +262,7 @@ Partial Public Class ImportacaoBanco
 
                     ' Any result other than the default value means the save failed.
                     If (resultado <> Nothing) Then
-                        Throw New ImportacaoBancoTabelaException(_passoImportacao, linha, "consumo_conta_corrente")
+                        Throw New ImportacaoBancoTabelaException(_passoImportacao, linha, "contas_correntes")
                     End If
 
                 Next
@@ -277,7 +277,7 @@ Partial Public Class ImportacaoBanco
             ' Other errors are logged and wrapped with the row index held by linha at the moment
             ' of failure.
             GravaErro(_sessao, ex)
-            Throw New ImportacaoBancoTabelaException(_passoImportacao, linha, "consumo_conta_corrente")
+            Throw New ImportacaoBancoTabelaException(_passoImportacao, linha, "contas_correntes")
         End Try
     End Sub
 
@@ -360,7 +360,7 @@ Partial Public Class ImportacaoBanco
             ' Other errors are logged and wrapped with the row index held by linha at the moment
             ' of failure.
             GravaErro(_sessao, ex)
-            Throw New ImportacaoBancoTabelaException(_passoImportacao, linha, "bancos")
+            Throw New ImportacaoBancoTabelaException(_passoImportacao, linha, "cheques")
         End Try
 
     End Sub
@@ -536,7 +536,7 @@ Partial Public Class ImportacaoBanco
                         ' The equipment links of the schedule are replaced, not merged, on every
                         ' import.
                         agenda_comunicacao.ApagaEquipamentoAgenda(agendaDados.ID)
-                        ImportarLigacoesAgendaEquipamentos(agenda_comunicacao, agendaDados.ID)
+                        ImportarLigacoesAgendaEquipamentos(agenda_comunicacao, CInt(dtTable.Rows(linha)("id")), agendaDados.ID)
                     End If
 
                 Next
@@ -557,13 +557,15 @@ Partial Public Class ImportacaoBanco
 
     ''' <summary>
     ''' Equipment is mapped to its current-database ID. A result of 0 means there is no counterpart,
-    ''' and that link is skipped. The same agendaComunicacaoId filters the source query and receives
-    ''' the links.
+    ''' and that link is skipped. The source schedule ID filters the source query, and
+    ''' agendaComunicacaoId receives the links.
     ''' </summary>
-    Private Sub ImportarLigacoesAgendaEquipamentos(ByRef agendaComunicacao As AgendaComunicacao, agendaComunicacaoId As Integer)
-        Dim comando = $"select e.id from equipamentos e, agenda_comunicacao_equips ace where ace.equipamento_id = e.id and ace.agenda_id = {agendaComunicacaoId}"
+    Private Sub ImportarLigacoesAgendaEquipamentos(ByRef agendaComunicacao As AgendaComunicacao, agendaIdExterno As Integer, agendaComunicacaoId As Integer)
+        Dim comando = "select e.id from equipamentos e, agenda_comunicacao_equips ace where ace.equipamento_id = e.id and ace.agenda_id = @agenda_id"
 
-        Using dtTable As DataTable = _conexaoExterna.RetornaTabela(comando)
+        _conexaoExterna.PreparaSelectComando(comando)
+        _conexaoExterna.Insere_Parametro("@agenda_id", agendaIdExterno, TiposCampos.Inteiro)
+        Using dtTable As DataTable = _conexaoExterna.RetornaSelectComando()
             For Each row As DataRow In dtTable.Rows
                 Dim equipamentoIdInterno As Integer = LocalizarEquipamentoIdBancoBase(CInt(row("id")))
                 If equipamentoIdInterno <> 0 Then
