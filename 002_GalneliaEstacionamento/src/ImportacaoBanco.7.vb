@@ -302,7 +302,7 @@ Partial Public Class ImportacaoBanco
 
                     ' Runs after the vehicle exists locally, because the links are written
                     ' against its local id.
-                    ImportarLigacoesPessoasVeiculos(veiculosNegocio, stuVeiculo.ID)
+                    ImportarLigacoesPessoasVeiculos(veiculosNegocio, CInt(linha("id")), stuVeiculo.ID)
                 Next
             End Using
         Catch ex As ImportacaoBancoTabelaException
@@ -313,13 +313,15 @@ Partial Public Class ImportacaoBanco
         End Try
     End Sub
 
-    Private Sub ImportarLigacoesPessoasVeiculos(ByRef veiculo As Veiculos, ByVal veiculoId As Integer)
-        Dim sql As String = "select p.id as pessoaid from pessoas p, pessoas_veiculos pv where pv.pessoa_id = p.id and pv.veiculo_id = " + veiculoId.ToString()
+    Private Sub ImportarLigacoesPessoasVeiculos(ByRef veiculo As Veiculos, ByVal veiculoIdExterno As Integer, ByVal veiculoId As Integer)
+        Dim sql As String = "select p.id as pessoaid from pessoas p, pessoas_veiculos pv where pv.pessoa_id = p.id and pv.veiculo_id = @veiculo_id"
 
-        Using dt As DataTable = _conexaoExterna.RetornaTabela(sql, 0)
+        _conexaoExterna.PreparaSelectComando(sql, 0)
+        _conexaoExterna.Insere_Parametro("@veiculo_id", veiculoIdExterno, TiposCampos.Inteiro)
+        Using dt As DataTable = _conexaoExterna.RetornaSelectComando()
 
             For Each linha As DataRow In dt.Rows
-                Dim pessoaIdLocal As Integer = CInt(linha("pessoaid"))
+                Dim pessoaIdLocal As Integer = LocalizarPessoaIdBancoBase(CInt(linha("pessoaid")))
 
                 If pessoaIdLocal <> 0 Then
                     ' Deleting before inserting keeps a single link per pair when the import
