@@ -337,7 +337,8 @@ Public Class ImportacaoPessoas
                 totalPassos += 1
             End While
 
-            arquivoReader.BaseStream.Seek(0, IO.SeekOrigin.Begin)
+            arquivoReader.Close()
+            arquivoReader = New IO.StreamReader(nomeArquivo, Text.Encoding.UTF8)
 
             passo = 0
             Dim layoutImportacao = ListarCamposLayout()
@@ -356,7 +357,15 @@ Public Class ImportacaoPessoas
                     Continue While
                 End If
 
-                Dim dados As Pessoas.stuPESSOA = CarregarDadosEstrutura(layoutImportacao, linha)
+                Dim dados As Pessoas.stuPESSOA
+
+                Try
+                    dados = CarregarDadosEstrutura(layoutImportacao, linha)
+                Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+                    tabelaLinhasRejeitadas.Rows.Add(passo, linha, ex.Message)
+                    Continue While
+                End Try
+
                 Dim resultadoGravacaoPessoa As Pessoas.ResultadoGravacaoPessoa
 
                 If dados.ID = 0 Then
@@ -373,7 +382,9 @@ Public Class ImportacaoPessoas
                     End If
 
                     If m_caminhoFotoPessoa <> String.Empty AndAlso IO.File.Exists(m_caminhoFotoPessoa) Then
-                        cadastroPessoas.SalvaFoto(dados.ID, 1, Image.FromFile(m_caminhoFotoPessoa))
+                        Using foto = Image.FromFile(m_caminhoFotoPessoa)
+                            cadastroPessoas.SalvaFoto(dados.ID, 1, foto)
+                        End Using
                     End If
                 Else
                     tabelaLinhasRejeitadas.Rows.Add(passo, linha, mensagemErroImportacao)
@@ -912,7 +923,9 @@ Public Class ImportacaoPessoas
         Dim dadosClassif As New Comum.Classificacoes.stuCLASSIF
 
         If classificacaoNome = String.Empty Then
-            Using tabela = m_bancoDeDados.RetornaTabela("select id from classificacoes where descricao = '(Desconhecida)'")
+            m_bancoDeDados.PreparaSelectComando("select id from classificacoes where descricao = @descricao")
+            m_bancoDeDados.Insere_Parametro("@descricao", "(" + m_sessao.TraduzPalavra("Desconhecida") + ")", DBA.TiposCampos.Texto)
+            Using tabela = m_bancoDeDados.RetornaSelectComando()
 
                 If tabela.Rows.Count > 0 Then
                     Return CInt(tabela.Rows(0).Item("id"))
