@@ -82,6 +82,7 @@ Public Class Impostos
 
         Catch ex As Exception
             GravaErro(_sessao, ex)
+            mensagem = ResultadoGravacaoImposto.RegistroNaoEncontrado
         End Try
 
         Return mensagem
@@ -114,6 +115,7 @@ Public Class Impostos
             End If
         Catch ex As Exception
             GravaErro(_sessao, ex)
+            mensagem = ResultadoGravacaoImposto.RegistroNaoEncontrado
         End Try
 
         Return mensagem
@@ -139,6 +141,7 @@ Public Class Impostos
 
         Catch ex As Exception
             GravaErro(_sessao, ex)
+            resultado = ResultadoExclusaoImposto.RegistroNaoEncontrado
         End Try
 
         Return resultado
@@ -249,6 +252,10 @@ Public Class Impostos
 
     Private Function ConsistirDados(dados As stuIMPOSTO) As ResultadoGravacaoImposto
         Try
+            If dados.Nome Is Nothing Then
+                Return ResultadoGravacaoImposto.NomeVazio
+            End If
+
             If dados.Base <= 0 Then
                 Return ResultadoGravacaoImposto.BaseInvalida
             End If
