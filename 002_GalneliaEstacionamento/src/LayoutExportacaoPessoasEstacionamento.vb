@@ -134,21 +134,21 @@ Public Class LayoutExportacaoPessoasEstacionamento
     Private Function RetornarDescricaoCampoRenomeavel(campo As CamposEstacionamentoNet) As String
         Select Case campo
             Case CamposEstacionamentoNet.NumeroIdentificador
-                Return _sessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
+                Return _sessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "N° Identificador")
             Case CamposEstacionamentoNet.NumeroFolha
-                Return _sessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório")
+                Return _sessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Folha")
             Case CamposEstacionamentoNet.NumeroProvisorio
                 Return _sessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório")
             Case CamposEstacionamentoNet.Filtro1
-                Return _sessao.RetornaNomeCampo("Nome_Filtro1", "Nº Provisório")
+                Return _sessao.RetornaNomeCampo("Nome_Filtro1", "Filtro 1")
             Case CamposEstacionamentoNet.Filtro2
-                Return _sessao.RetornaNomeCampo("Nome_Filtro2", "Nº Provisório")
+                Return _sessao.RetornaNomeCampo("Nome_Filtro2", "Filtro 2")
             Case CamposEstacionamentoNet.Filtro3
-                Return _sessao.RetornaNomeCampo("Nome_Filtro3", "Nº Provisório")
+                Return _sessao.RetornaNomeCampo("Nome_Filtro3", "Filtro 3")
             Case CamposEstacionamentoNet.Filtro4
-                Return _sessao.RetornaNomeCampo("Nome_Filtro4", "Nº Provisório")
+                Return _sessao.RetornaNomeCampo("Nome_Filtro4", "Filtro 4")
             Case CamposEstacionamentoNet.Filtro5
-                Return _sessao.RetornaNomeCampo("Nome_Filtro5", "Nº Provisório")
+                Return _sessao.RetornaNomeCampo("Nome_Filtro5", "Filtro 5")
             Case CamposEstacionamentoNet.ProvisorioValidadeInicio
                 ' Both validity labels reuse the provisional-number name, so renaming that
                 ' field renames them too, as "<name> - Validade Início".
