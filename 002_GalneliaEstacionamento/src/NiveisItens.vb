@@ -118,7 +118,9 @@ Public Class NiveisItens
 
                 xDB.Insere_Where("id", ItemNivelID, DBA.TiposCampos.ctInteiro, "=")
 
-                xDB.Atualiza()
+                If (xDB.Atualiza = 0) Then
+                    Return ResultadoGravacaoItensNivelDeAcesso.RegistroNaoEncontrado
+                End If
 
                 Return ResultadoGravacaoItensNivelDeAcesso.OK
             End If
