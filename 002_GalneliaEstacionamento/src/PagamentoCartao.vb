@@ -95,19 +95,20 @@ Public Class PagamentoCartao
         Dim textoEspecialOperador As String = String.Empty
 
         ' Response lines have the form "NNN-NNN = value". Substring(9) cuts right after the "=",
-        ' so values keep one leading space: "010-000 = REDE" is stored as " REDE".
+        ' so those values keep one leading space; the 010, 012 and 027 values use Substring(10)
+        ' so they are echoed exactly as received.
         Using leitorSts As New IO.StreamReader(Constantes.ARQUIVO_RESPOSTA_MAQUINA)
             Dim line = leitorSts.ReadLine()
 
             While line IsNot Nothing
                 If line.StartsWith("010-000 = ") Then
-                    dadosPagamento.RedeCartao = line.Substring(9)
+                    dadosPagamento.RedeCartao = line.Substring(10)
 
                 ElseIf line.StartsWith("012-000 = ") Then
-                    dadosPagamento.NumeroTransacao = line.Substring(9)
+                    dadosPagamento.NumeroTransacao = line.Substring(10)
 
                 ElseIf line.StartsWith("027-000 = ") Then
-                    dadosPagamento.CodigoFinalizacao = line.Substring(9)
+                    dadosPagamento.CodigoFinalizacao = line.Substring(10)
 
                 ElseIf line.StartsWith("029-") Then
                     ' Every 029 line is a receipt line with its double quotes removed. For
@@ -120,8 +121,8 @@ Public Class PagamentoCartao
                 ElseIf line.StartsWith("009-000 =") Then
                     aprovou = Int(line.Substring(9))
                 ElseIf line.StartsWith("030-000") Then
-                    ' Offset 10 also skips the space after "=", unlike the other fields, because
-                    ' this text is compared verbatim below.
+                    ' Offset 10 also skips the space after "=", because this text is compared
+                    ' verbatim below.
                     textoEspecialOperador = line.Substring(10)
                 End If
                 line = leitorSts.ReadLine()
@@ -156,10 +157,13 @@ Public Class PagamentoCartao
     Private Sub ImprimirComprovante(ByVal dadosPagamento As DadosPagamento)
         Dim impressora = New ImpressoraBematech(m_sessao)
         impressora.AbrirComunicacao()
-        impressora.IniciarImpressao()
-        impressora.Escrever(dadosPagamento.Comprovante.ToString())
-        impressora.FinalizarImpressao()
-        impressora.FecharComunicacao()
+        Try
+            impressora.IniciarImpressao()
+            impressora.Escrever(dadosPagamento.Comprovante.ToString())
+            impressora.FinalizarImpressao()
+        Finally
+            impressora.FecharComunicacao()
+        End Try
         dadosPagamento.TipoEnvio = TipoEnvio.ConfirmacaoDeImpresao
         EnviarMesagem(dadosPagamento, True)
     End Sub
@@ -181,9 +185,9 @@ Public Class PagamentoCartao
             conteudoDoArquivo.AppendLine(Constantes.NUMERO_SEQUENCIAL_UNICO & dadosPagamento.NumeroTransacao)
             conteudoDoArquivo.AppendLine(Constantes.NUMERO_FINALIZACAO_VENDA & dadosPagamento.CodigoFinalizacao)
         Else
-            ' The 800-001 value is the numeric TipoEnvio, so renumbering that enum changes this
+            ' The 800-001 value is the numeric TipoPagamento, so renumbering that enum changes this
             ' line.
-            conteudoDoArquivo.AppendLine(Constantes.TIPO_PAGAMENTO & String.Format("{0}", CInt(dadosPagamento.TipoEnvio)))
+            conteudoDoArquivo.AppendLine(Constantes.TIPO_PAGAMENTO & String.Format("{0}", CInt(dadosPagamento.Pagamento)))
             conteudoDoArquivo.AppendLine(Constantes.AVISTA)
             conteudoDoArquivo.AppendLine(Constantes.COBRANCA_JUROS_LOJA)
             conteudoDoArquivo.AppendLine(Constantes.QUANTIDADE_PARCELAS)
