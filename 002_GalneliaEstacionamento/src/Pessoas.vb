@@ -252,7 +252,7 @@ Public Class Pessoas
                     If Me.m_eventosEnvio.DeveCadastrarEventoPessoa Then
                         Me.m_eventosEnvio.Incluir(New Comum.EventosEnvio.DadosEnvio With {
                                                   .PessoaId = DadosPessoa.ID,
-                                                  .Numero = DadosPessoa.NIdentificador,
+                                                  .Numero = If(isNumIden, DadosPessoa.ID.ToString(), DadosPessoa.NIdentificador),
                                                   .NumeroProvisorio = DadosPessoa.NProvisorio,
                                                   .Situacao = Comum.EventosEnvio.TipoSituacao.NovaPessoa})
                     End If
@@ -414,7 +414,7 @@ Public Class Pessoas
                     If Me.m_eventosEnvio.DeveCadastrarEventoPessoa Then
                         Me.m_eventosEnvio.Incluir(New Comum.EventosEnvio.DadosEnvio With {
                                                   .PessoaId = DadosPessoa.ID,
-                                                  .Numero = DadosPessoa.NIdentificador,
+                                                  .Numero = If(isNumIden, DadosPessoa.ID.ToString(), DadosPessoa.NIdentificador),
                                                   .NumeroProvisorio = Me.RetornaNumeroProvisorio(DadosPessoa.ID),
                                                   .Situacao = Comum.EventosEnvio.TipoSituacao.NovaPessoa})
                     End If
@@ -750,7 +750,7 @@ Public Class Pessoas
                             Else
                                 Me.m_eventosEnvio.Incluir(New Comum.EventosEnvio.DadosEnvio With {
                                                           .PessoaId = PessoaID,
-                                                          .Numero = Me.RetornarNIdentificador(PessoaID),
+                                                          .Numero = DadosPessoa.NIdentificador,
                                                           .NumeroProvisorioAntigo = NumeroProvisorioAntigo,
                                                           .Situacao = Comum.EventosEnvio.TipoSituacao.AlteracaoDePessoa})
                             End If
@@ -790,6 +790,7 @@ Public Class Pessoas
             Dim xDTB As New DataTable
             Dim NumeroIdentificadorAntigo As String
             Dim ClassificacaoAntiga As Integer
+            Dim HorarioAntigo As Integer = 1
             Dim EstadoAnterior As Integer
 
             xDatabase = Comum.modPUBLICO.Cria_Database(minhaSESSAO)
@@ -841,7 +842,11 @@ Public Class Pessoas
 
             If Resposta = ResultadoGravacaoPessoa.OK Then
 
-                xDTB = xDatabase.RetornaTabela("select n_identificador, classificacao_id, estado from pessoas where id = " & PessoaID, 0)
+                xDTB = xDatabase.RetornaTabela("select n_identificador, classificacao_id, estado, horario_id from pessoas where id = " & PessoaID, 0)
+
+                If xDTB.Rows(0)("horario_id") IsNot DBNull.Value Then
+                    HorarioAntigo = CInt(xDTB.Rows(0)("horario_id"))
+                End If
 
                 If IsDBNull(xDTB.Rows(0)("n_identificador")) Then
                     NumeroIdentificadorAntigo = ""
@@ -867,7 +872,7 @@ Public Class Pessoas
                 xDatabase.Insere_Campo("nome", DadosPessoa.Nome, TiposCampos.Texto)
                 xDatabase.Insere_Campo("rg", DadosPessoa.RG, TiposCampos.Texto)
                 xDatabase.Insere_Campo("empresa_id", DadosPessoa.EmpresaID, TiposCampos.Inteiro)
-                xDatabase.Insere_Campo("horario_id", 1, TiposCampos.Inteiro)
+                xDatabase.Insere_Campo("horario_id", HorarioAntigo, TiposCampos.Inteiro)
 
                 xDatabase.Insere_Campo("estado", CByte(DadosPessoa.Estado), TiposCampos.Inteiro)
 
@@ -933,7 +938,7 @@ Public Class Pessoas
 
                             Me.m_eventosEnvio.Incluir(New Comum.EventosEnvio.DadosEnvio With {
                                                       .PessoaId = PessoaID,
-                                                      .Numero = Me.RetornarNIdentificador(PessoaID),
+                                                      .Numero = DadosPessoa.NIdentificador,
                                                       .NumeroProvisorioAntigo = Me.RetornaNumeroProvisorio(PessoaID),
                                                       .Situacao = Comum.EventosEnvio.TipoSituacao.AlteracaoDePessoa})
                         End If
@@ -1107,7 +1112,7 @@ Public Class Pessoas
 
         database.Inicia_Update("pessoas")
         database.Insere_Where("id", idPessoa, TiposCampos.Inteiro)
-        database.Insere_Campo("ult_ficha_treino_impressa", idFichaTreino, TiposCampos.Inteiro)
+        database.Insere_Campo("ult_ficha_treino_impressa", If(idFichaTreino = 0, DBNull.Value, CObj(idFichaTreino)), TiposCampos.Inteiro)
         database.Atualiza()
     End Sub
 
@@ -1117,6 +1122,8 @@ Public Class Pessoas
 
         database = Comum.modPUBLICO.Cria_Database(minhaSESSAO)
         tabelaFichas = database.RetornaTabela("SELECT id, ciclo FROM fichas_treino WHERE pessoa_id = " & idPessoa & " and vencida = " & database.BooleanSQL(False) & " order by ciclo", 0)
+
+        If tabelaFichas.Rows.Count = 0 Then Return 0
 
         If (Ciclo = "") Then
             Return CInt(tabelaFichas.Rows(0).Item("id"))
@@ -1411,7 +1418,7 @@ Public Class Pessoas
                 End If
             End If
 
-            If NovoNumero <> "" Then
+            If NovoNumero <> "" AndAlso Tipo <> Comum.TiposNumero.NFolha Then
                 If ExisteRegistro(xDatabase, "SELECT ID FROM pessoas WHERE ID <> " & PessoaID & " AND n_identificador = @valor", NovoNumero) Then
                     If Tipo = Comum.TiposNumero.NIdentificador Then
                         RETORNO = ResultadoGravacaoPessoa.NIdentificadorJaExistenteEmNIdentificador
@@ -1425,6 +1432,13 @@ Public Class Pessoas
                     Else
                         RETORNO = ResultadoGravacaoPessoa.NProvisorioJaExistenteEmNProvisorio
                     End If
+                End If
+            ElseIf NovoNumero <> "" Then
+                xDatabase.PreparaSelectComando("SELECT ID FROM pessoas WHERE ID <> @id AND n_folha = @valor")
+                xDatabase.Insere_Parametro("@id", PessoaID, TiposCampos.Inteiro)
+                xDatabase.Insere_Parametro("@valor", NovoNumero, TiposCampos.Texto)
+                If xDatabase.RetornaSelectComando.Rows.Count > 0 Then
+                    RETORNO = ResultadoGravacaoPessoa.NFolhaJaExistente
                 End If
             End If
 
@@ -1594,7 +1608,7 @@ Public Class Pessoas
         xDatabase.Insere_Campo("horario_id", HorarioID, TiposCampos.Inteiro)
         xDatabase.Insere_Campo("funcao_id", FuncaoID, TiposCampos.Inteiro)
 
-        If xDatabase.Atualiza = 0 Then
+        If xDatabase.Atualiza <> 0 Then
             IncluiHorarioFuncao = True
         Else
             IncluiHorarioFuncao = False
@@ -1610,7 +1624,7 @@ Public Class Pessoas
         xDatabase.Inicia_Delete("pessoas_hor_funcoes")
         xDatabase.Insere_Where("pessoa_id", PessoaID, TiposCampos.Inteiro)
 
-        If xDatabase.Atualiza = 0 Then
+        If xDatabase.Atualiza <> 0 Then
             ApagaHorarioFuncao = True
         Else
             ApagaHorarioFuncao = False
@@ -1627,7 +1641,7 @@ Public Class Pessoas
         xDatabase.Insere_Where("pessoa_id", PessoaID, TiposCampos.Inteiro)
         xDatabase.Insere_Where("funcao_id", FuncaoID, TiposCampos.Inteiro)
 
-        If xDatabase.Atualiza = 0 Then
+        If xDatabase.Atualiza <> 0 Then
             ApagaHorarioFuncao = True
         Else
             ApagaHorarioFuncao = False
