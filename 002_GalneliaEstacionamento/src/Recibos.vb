@@ -29,12 +29,15 @@ Public Class Recibos
         Dim impressora = ImpressoraTermica.CriarObjetoImpressao(_sessao)
 
         impressora.AbrirComunicacao()
-        impressora.IniciarImpressao()
+        Try
+            impressora.IniciarImpressao()
 
-        impressora.Escrever(textoRecibo)
+            impressora.Escrever(textoRecibo)
 
-        impressora.FinalizarImpressao()
-        impressora.FecharComunicacao()
+            impressora.FinalizarImpressao()
+        Finally
+            impressora.FecharComunicacao()
+        End Try
     End Sub
 
     ''' <summary>
