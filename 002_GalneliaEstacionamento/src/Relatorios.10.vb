@@ -595,7 +595,7 @@ Partial Public Class Relatorios
                         contadorTempo += 1
 
                         'Se for o primeiro registro
-                        If efetivoSegundos = 0 Then
+                        If contadorData = Nothing Then
                             efetivoSegundos = CInt(acs.Item("hora").ToString)
                             contadorData = CDate(acs.Item("data").ToString)
                             contadorAcesso = CType(CByte(acs.Item("tipo")), EventosRegistrosEstacionamento.TipoRegistro)
@@ -670,7 +670,7 @@ Partial Public Class Relatorios
                 Next
 
                 'Verifica se calcula o tempo de acessos após ultima batida impar efetuada no ultimo dia
-                If efetivoSegundos > 0 AndAlso filtrosRelatorio.CalcularBatidasImpares Then
+                If contadorData <> Nothing AndAlso filtrosRelatorio.CalcularBatidasImpares Then
                     'Acumula o tempo total medido em minutos
                     tempoTotalMinutos += Galnelia.Comum.modPUBLICO.Segundos("24:00") - efetivoSegundos
                 End If
@@ -742,12 +742,38 @@ Partial Public Class Relatorios
                 End If
             End If
 
+            If filtrosRelatorio.Filtro1Id > 0 Then
+                sql.Append(" and filtro1_id = @filtro1")
+            End If
+
+            If filtrosRelatorio.Filtro2Id > 0 Then
+                sql.Append(" and filtro2_id = @filtro2")
+            End If
+
+            If filtrosRelatorio.Filtro3Id > 0 Then
+                sql.Append(" and filtro3_id = @filtro3")
+            End If
+
+            If filtrosRelatorio.Filtro4Id > 0 Then
+                sql.Append(" and filtro4_id = @filtro4")
+            End If
+
+            If filtrosRelatorio.Filtro5Id > 0 Then
+                sql.Append(" and filtro5_id = @filtro5")
+            End If
+
             If condicao.Length > 0 Then
                 sql.Append(" and not id in ")
                 sql.Append(condicao.ToString)
             End If
 
-            Using tabelaExtra As DataTable = consultas.RetornaTabela(sql.ToString)
+            consultas.PreparaSelectComando(sql.ToString)
+            If filtrosRelatorio.Filtro1Id > 0 Then consultas.Insere_Parametro("@filtro1", filtrosRelatorio.Filtro1Id, Galnelia.DBA.TiposCampos.Inteiro)
+            If filtrosRelatorio.Filtro2Id > 0 Then consultas.Insere_Parametro("@filtro2", filtrosRelatorio.Filtro2Id, Galnelia.DBA.TiposCampos.Inteiro)
+            If filtrosRelatorio.Filtro3Id > 0 Then consultas.Insere_Parametro("@filtro3", filtrosRelatorio.Filtro3Id, Galnelia.DBA.TiposCampos.Inteiro)
+            If filtrosRelatorio.Filtro4Id > 0 Then consultas.Insere_Parametro("@filtro4", filtrosRelatorio.Filtro4Id, Galnelia.DBA.TiposCampos.Inteiro)
+            If filtrosRelatorio.Filtro5Id > 0 Then consultas.Insere_Parametro("@filtro5", filtrosRelatorio.Filtro5Id, Galnelia.DBA.TiposCampos.Inteiro)
+            Using tabelaExtra As DataTable = consultas.RetornaSelectComando()
                 For Each ext As DataRow In tabelaExtra.Rows
                     ' Only identifier, name and two empty phone fields are filled. Email,
                     ' n_acessos, tempo_total and n_folha stay DBNull for these rows.
