@@ -264,6 +264,7 @@ Partial Public Class Relatorios
         End If
 
         Dim StrFiltroPessoas As New StringBuilder
+        Dim AniversarioInicio, AniversarioFim As Integer
 
         If filtrosRelatorio.NIdentificador.Trim.Length <> 0 Then
             StrFiltroPessoas.Append(" AND pessoas.n_identificador LIKE '")
@@ -341,14 +342,10 @@ Partial Public Class Relatorios
         End If
 
         If filtrosRelatorio.AniversarioInicio <> "__/__" And filtrosRelatorio.AniversarioFim <> "__/__" Then
-            StrFiltroPessoas.Append(" AND DAY(pessoas.nascimento) >= ")
-            StrFiltroPessoas.Append(Integer.Parse(filtrosRelatorio.AniversarioInicio.Substring(0, 2), Globalization.CultureInfo.InvariantCulture))
-            StrFiltroPessoas.Append(" AND MONTH(pessoas.nascimento) >= ")
-            StrFiltroPessoas.Append(Integer.Parse(filtrosRelatorio.AniversarioInicio.Substring(3, 2), Globalization.CultureInfo.InvariantCulture))
-            StrFiltroPessoas.Append(" AND DAY(pessoas.nascimento) <= ")
-            StrFiltroPessoas.Append(Integer.Parse(filtrosRelatorio.AniversarioFim.Substring(0, 2), Globalization.CultureInfo.InvariantCulture))
-            StrFiltroPessoas.Append(" AND MONTH(pessoas.nascimento) <= ")
-            StrFiltroPessoas.Append(Integer.Parse(filtrosRelatorio.AniversarioFim.Substring(3, 2), Globalization.CultureInfo.InvariantCulture))
+            StrFiltroPessoas.Append(" AND (MONTH(pessoas.nascimento) * 100 + DAY(pessoas.nascimento)) >= @aniversarioinicio")
+            AniversarioInicio = Integer.Parse(filtrosRelatorio.AniversarioInicio.Substring(3, 2), Globalization.CultureInfo.InvariantCulture) * 100 + Integer.Parse(filtrosRelatorio.AniversarioInicio.Substring(0, 2), Globalization.CultureInfo.InvariantCulture)
+            StrFiltroPessoas.Append(" AND (MONTH(pessoas.nascimento) * 100 + DAY(pessoas.nascimento)) <= @aniversariofim")
+            AniversarioFim = Integer.Parse(filtrosRelatorio.AniversarioFim.Substring(3, 2), Globalization.CultureInfo.InvariantCulture) * 100 + Integer.Parse(filtrosRelatorio.AniversarioFim.Substring(0, 2), Globalization.CultureInfo.InvariantCulture)
         End If
 
         If filtrosRelatorio.InclusaoInicio <> "__/__/____" And filtrosRelatorio.InclusaoFim <> "__/__/____" Then
@@ -376,14 +373,14 @@ Partial Public Class Relatorios
         Dim minhaUSU As New Usuarios(minhaSESSAO)
 
         sRestricaoClassif = minhaUSU.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
-        If sRestricaoClassif.Length <> 0 And filtrosRelatorio.ListaClassificacoesIds.Count > 0 Then
+        If sRestricaoClassif.Length <> 0 Then
             StrFiltroPessoas.Append(" and pessoas.classificacao_id in ")
             StrFiltroPessoas.Append(sRestricaoClassif)
         End If
 
 
         sRestricaoEmp = minhaUSU.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
-        If sRestricaoEmp.Length <> 0 And filtrosRelatorio.ListaEmpresasIds.Count > 0 Then
+        If sRestricaoEmp.Length <> 0 Then
             StrFiltroPessoas.Append(" and pessoas.empresa_id in ")
             StrFiltroPessoas.Append(sRestricaoEmp)
         End If
@@ -445,7 +442,14 @@ Partial Public Class Relatorios
 
         Dim Empresa_id As Integer
 
-        Dados.DataTable = minhaCON.RetornaTabela(SQLString.ToString, 0, False)
+        minhaCON.PreparaSelectComando(SQLString.ToString, 0)
+        If filtrosRelatorio.AniversarioInicio <> "__/__" And filtrosRelatorio.AniversarioFim <> "__/__" Then
+            minhaCON.Insere_Parametro("@aniversarioinicio", AniversarioInicio, TiposCampos.Inteiro)
+            minhaCON.Insere_Parametro("@aniversariofim", AniversarioFim, TiposCampos.Inteiro)
+        End If
+        Dados.DataTable = minhaCON.RetornaSelectComando()
+        ' A person linked to several matching vehicles comes back once per link; the repeats are dropped.
+        If filtrosRelatorio.Placa.Trim.Length > 0 Then Dados.DataTable = Dados.DataTable.DefaultView.ToTable(True)
 
 
         If Tipo = 1 Then
