@@ -39,8 +39,8 @@ Partial Public Class Relatorios
         stSQL.Append("INNER JOIN horarios ON pessoas.horario_id = horarios.id ")
         stSQL.Append("INNER JOIN niveis ON pessoas.nivel_id = niveis.id ")
         ' Vehicle tables are joined only for a plate search. There is no DISTINCT, so a person
-        ' linked to several matching vehicles comes back once per link, and each of those rows
-        ' builds a full sheet.
+        ' linked to several matching vehicles comes back once per link, and the loop below
+        ' builds a sheet only for the first of those rows.
         If filtrosRelatorio.Placa.Trim.Length > 0 Then
             stSQL.Append("INNER JOIN pessoas_veiculos ON pessoas.id = pessoas_veiculos.pessoa_id ")
             stSQL.Append("INNER JOIN veiculos ON  pessoas_veiculos.veiculo_id = veiculos.id ")
@@ -87,7 +87,10 @@ Partial Public Class Relatorios
         NovaTabela.Columns.Add("pessoaid", GetType(Integer))
         NovaTabela.Columns.Add("linha", GetType(String))
 
+        Dim PessoasListadas As New System.Collections.Generic.HashSet(Of Integer)
+
         For Each DR As DataRow In Retorno.DataTable.Rows
+            If Not PessoasListadas.Add(CInt(DR("id"))) Then Continue For
             objPESSOA = New Pessoas.stuPESSOA
             ' A person that LocalizarPessoa cannot load is skipped silently and contributes no
             ' rows.
