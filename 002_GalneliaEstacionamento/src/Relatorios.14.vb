@@ -119,6 +119,7 @@ Partial Public Class Relatorios
         Dim retorno As New DadosRelatorioPessoas()
         Dim oUsuarios As New Usuarios(MinhaSESSAO)
         Dim restricoesUsuario As String
+        Dim aniversarioInicio, aniversarioFim As Integer
         Dim oEmpresa As New Empresas(minhaSESSAO, False, False)
 
         Dim oPessoa As New Pessoas(MinhaSESSAO)
@@ -228,17 +229,13 @@ Partial Public Class Relatorios
             strWhere.Append(oConsultas.DataSQL(Date.Parse(filtroTela.ValidadeFim)))
         End If
 
-        ' The mask is "dd/MM": characters 0–1 are the day and 3–4 the month. Day and month are
-        ' bounded separately, so 10/03 to 20/05 keeps a birthday on 15/04 but drops one on 05/04.
+        ' The mask is "dd/MM": characters 0–1 are the day and 3–4 the month. Month and day are
+        ' compared together as month * 100 + day, so 10/03 to 20/05 keeps both 15/04 and 05/04.
         If filtroTela.AniversarioInicio <> "__/__" And filtroTela.AniversarioFim <> "__/__" Then
-            strWhere.Append(" AND DAY(pessoas.nascimento) >= ")
-            strWhere.Append(Integer.Parse(filtroTela.AniversarioInicio.Substring(0, 2)))
-            strWhere.Append(" AND MONTH(pessoas.nascimento) >= ")
-            strWhere.Append(Integer.Parse(filtroTela.AniversarioInicio.Substring(3, 2)))
-            strWhere.Append(" AND DAY(pessoas.nascimento) <= ")
-            strWhere.Append(Integer.Parse(filtroTela.AniversarioFim.Substring(0, 2)))
-            strWhere.Append(" AND MONTH(pessoas.nascimento) <= ")
-            strWhere.Append(Integer.Parse(filtroTela.AniversarioFim.Substring(3, 2)))
+            strWhere.Append(" AND (MONTH(pessoas.nascimento) * 100 + DAY(pessoas.nascimento)) >= @aniversarioinicio")
+            aniversarioInicio = Integer.Parse(filtroTela.AniversarioInicio.Substring(3, 2)) * 100 + Integer.Parse(filtroTela.AniversarioInicio.Substring(0, 2))
+            strWhere.Append(" AND (MONTH(pessoas.nascimento) * 100 + DAY(pessoas.nascimento)) <= @aniversariofim")
+            aniversarioFim = Integer.Parse(filtroTela.AniversarioFim.Substring(3, 2)) * 100 + Integer.Parse(filtroTela.AniversarioFim.Substring(0, 2))
         End If
 
         If filtroTela.InclusaoInicio <> "__/__/____" And filtroTela.InclusaoFim <> "__/__/____" Then
@@ -268,10 +265,9 @@ Partial Public Class Relatorios
 
         restricoesUsuario = oUsuarios.RetornaRestricoesClassif(MinhaSESSAO.DadosUsuario.ID)
 
-        ' The user's classification restriction applies only when the screen also filters by
-        ' classification. The returned text is placed right after "in", so it must already be a
-        ' parenthesised list.
-        If restricoesUsuario.Length() <> 0 And filtroTela.ListaClassificacoesIds.Count > 0 Then
+        ' The user's classification restriction always applies when it is set. The returned text
+        ' is placed right after "in", so it must already be a parenthesised list.
+        If restricoesUsuario.Length() <> 0 Then
             strWhere.Append(" and pessoas.classificacao_id in ")
             strWhere.Append(restricoesUsuario)
         End If
@@ -279,7 +275,7 @@ Partial Public Class Relatorios
         restricoesUsuario = oUsuarios.RetornaRestricoesEmpresas(MinhaSESSAO.DadosUsuario.ID)
 
         ' Same rule as above, for companies.
-        If restricoesUsuario.Length() <> 0 And filtroTela.ListaEmpresasIds.Count > 0 Then
+        If restricoesUsuario.Length() <> 0 Then
             strWhere.Append(" and pessoas.empresa_id in ")
             strWhere.Append(restricoesUsuario)
         End If
@@ -314,9 +310,9 @@ Partial Public Class Relatorios
                 Exit Select
         End Select
 
-        ' servico is the secondary sort key, so one person's service rows sort together when the
-        ' primary key ties.
-        strWhere.Append(", servico")
+        ' pessoas.id and then servico follow the primary key, so one person's service rows sort
+        ' together when the primary key ties.
+        strWhere.Append(", pessoas.id, servico")
 
         '' Consulta SQL
         SQL.Clear()
@@ -369,7 +365,12 @@ Partial Public Class Relatorios
         SQL.Append(strWhere.ToString())
 
         '' Consulta o banco de dados
-        retorno.DataTable = oConsultas.RetornaTabela(SQL.ToString, 0)
+        oConsultas.PreparaSelectComando(SQL.ToString, 0)
+        If filtroTela.AniversarioInicio <> "__/__" And filtroTela.AniversarioFim <> "__/__" Then
+            oConsultas.Insere_Parametro("@aniversarioinicio", aniversarioInicio, Galnelia.DBA.TiposCampos.Inteiro)
+            oConsultas.Insere_Parametro("@aniversariofim", aniversarioFim, Galnelia.DBA.TiposCampos.Inteiro)
+        End If
+        retorno.DataTable = oConsultas.RetornaSelectComando()
 
         ' Query columns can come back read-only. The loop below overwrites their values, which
         ' needs them writable.
