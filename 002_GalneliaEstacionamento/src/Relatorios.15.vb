@@ -274,18 +274,18 @@ Partial Public Class Relatorios
         Dim UsuarioClass As New Galnelia.Comum.Usuarios(minhaSESSAO)
         Dim RestricoesClassif As String = UsuarioClass.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
 
-        ' The user's restriction is only applied when a list of classifications was also chosen.
+        ' The user's restriction is applied whether or not a list of classifications was chosen.
         ' It is appended right after "in", so it must already carry its own parentheses.
-        If (RestricoesClassif.Length <> 0) And (filtrosRelatorio.ListaClassificacoesIds.Count > 0) Then
+        If (RestricoesClassif.Length <> 0) Then
             Result.Append(" and pessoas.classificacao_id in ")
             Result.Append(RestricoesClassif)
         End If
 
         Dim RestricoesEmpresas As String = UsuarioClass.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
 
-        ' Like the classification restriction, this only applies together with a chosen company
-        ' list.
-        If (RestricoesEmpresas.Length <> 0) And (filtrosRelatorio.ListaEmpresasIds.Count > 0) Then
+        ' Like the classification restriction, this applies whether or not a company list was
+        ' chosen.
+        If (RestricoesEmpresas.Length <> 0) Then
             Result.Append(" and pessoas.empresa_id in ")
             Result.Append(RestricoesEmpresas)
         End If
