@@ -583,8 +583,9 @@ Partial Public Class Relatorios
 
         'ORDENAÇÃO
         texto.Append(" order by ")
-        ' Service description is the leading sort key unless the order is by service itself.
-        If Not Ordem = TipoOrdenacaoContasReceber.Servico Then
+        ' Service description is the leading sort key unless the order is by service itself (or by
+        ' product, which this report sorts by service description).
+        If Not Ordem = TipoOrdenacaoContasReceber.Servico And Not Ordem = TipoOrdenacaoContasReceber.Produto Then
             texto.Append("s.descricao, ")
         End If
 
@@ -597,7 +598,7 @@ Partial Public Class Relatorios
                 texto.Append("p.nome")
             Case TipoOrdenacaoContasReceber.Matricula
                 texto.Append("p.n_folha")
-            Case TipoOrdenacaoContasReceber.Servico
+            Case TipoOrdenacaoContasReceber.Servico, TipoOrdenacaoContasReceber.Produto
                 texto.Append("s.descricao")
             Case TipoOrdenacaoContasReceber.NConta
                 texto.Append("cr.id")
