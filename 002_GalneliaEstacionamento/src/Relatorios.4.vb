@@ -348,7 +348,7 @@ Partial Public Class Relatorios
         ' of the union, so anything added here filters both the expected and the received figures.
         sqlSTR.Append("from contas_receber cr ")
         ' Payments are joined row by row, not grouped. A receivable with several payments yields
-        ' one row per payment in both branches.
+        ' one row per payment, and the expected branch keeps one of them with distinct cr.id.
         sqlSTR.Append("left join contas_receber_pagtos crp on cr.id = crp.conta_receber_id ")
         sqlSTR.Append("left join contas_correntes cc on crp.conta_corrente_id = cc.id ")
         sqlSTR.Append("left join servicos s on cr.servico_id = s.id ")
@@ -588,7 +588,7 @@ Partial Public Class Relatorios
 
         Dim sqlPrevisto As New StringBuilder
 
-        sqlPrevisto.Append("select ")
+        sqlPrevisto.Append("select distinct cr.id, ")
         ' mes_ano is the year followed by a two-digit month, so March of year Y gives Y followed
         ' by "03". The padding keeps every key six digits, so grouping and the numeric sort below
         ' follow the calendar.
@@ -603,7 +603,7 @@ Partial Public Class Relatorios
 
         Dim sqlRealizado As New StringBuilder
 
-        sqlRealizado.Append("select ")
+        sqlRealizado.Append("select cr.id, ")
         sqlRealizado.Append("cast(year(crp.pagto_data) as nvarchar) + ")
         sqlRealizado.Append("case len(cast(month(crp.pagto_data) as nvarchar)) ")
         sqlRealizado.Append("when 1 then '0' + cast(month(crp.pagto_data) as nvarchar)")
