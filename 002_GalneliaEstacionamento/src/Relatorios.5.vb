@@ -269,7 +269,7 @@ Partial Public Class Relatorios
                 sql.Append("p.nome")
             Case TipoOrdenacaoContasReceber.Matricula
                 sql.Append("p.n_folha")
-            Case TipoOrdenacaoContasReceber.Produto
+            Case TipoOrdenacaoContasReceber.Produto, TipoOrdenacaoContasReceber.Servico
                 sql.Append("pr.descricao")
             Case TipoOrdenacaoContasReceber.NConta
                 sql.Append("cr.id")
@@ -366,6 +366,7 @@ Partial Public Class Relatorios
         End If
         sql.Append(" group by conta_receber_id) crp on crp.conta_receber_id = cr.id ")
         sql.Append("inner join pessoas p on cr.pessoa_id = p.id ")
+        sql.Append("inner join produtos pr on cr.produto_id = pr.id ")
 
         If TipoData = 0 Then
             sqlWhere.Append(" and cr.vencimento >= ")
