@@ -246,7 +246,7 @@ Partial Public Class Relatorios
                     pagamento = StrDup(11, " "c) & AcertarSeparador(CDbl(Dados.ServicoVectoValor(i).ValorPago))
                     valorTotalPagto += CDbl(Dados.ServicoVectoValor(i).ValorPago)
                 Else
-                    pagamento = StrDup(11, " "c) & Dados.ServicoVectoValor(i).ValorPago
+                    pagamento = StrDup(13, " "c) & Dados.ServicoVectoValor(i).ValorPago
                 End If
 
                 texto &= pagamento.Substring(pagamento.Length - 13)
