@@ -253,9 +253,31 @@ Partial Public Class Relatorios
       sql.Append(" and quitado = ")
       sql.Append(database.BooleanSQL(False))
       sql.Append(" and crp.conta_receber_id = cr.id ")
+
+      If stuFILTRO.Servico > 0 Then
+         sql.Append(" and cr.servico_id = @servico")
+      End If
+
+      If stuFILTRO.ProdutoID > 0 Then
+         sql.Append(" and cr.produto_id = @produto")
+      End If
+
+      If stuFILTRO.TipoServicoID > 0 Then
+         sql.Append(" and cr.servico_id in (select servicos.id from servicos where servicos.tipo_servico_id = @tiposervico) ")
+      End If
+
+      If stuFILTRO.TipoProdutoID > 0 Then
+         sql.Append(" and cr.produto_id in (select produtos.id from produtos where produtos.tipo_produto_id = @tipoproduto) ")
+      End If
+
       sql.Append(" group by cr.pessoa_id ")
 
-      Dim DTpagos As DataTable = consultas.RetornaTabela(sql.ToString(), 0, False)
+      consultas.PreparaSelectComando(sql.ToString(), 0)
+      If stuFILTRO.Servico > 0 Then consultas.Insere_Parametro("@servico", stuFILTRO.Servico, Galnelia.DBA.TiposCampos.Inteiro)
+      If stuFILTRO.ProdutoID > 0 Then consultas.Insere_Parametro("@produto", stuFILTRO.ProdutoID, Galnelia.DBA.TiposCampos.Inteiro)
+      If stuFILTRO.TipoServicoID > 0 Then consultas.Insere_Parametro("@tiposervico", stuFILTRO.TipoServicoID, Galnelia.DBA.TiposCampos.Inteiro)
+      If stuFILTRO.TipoProdutoID > 0 Then consultas.Insere_Parametro("@tipoproduto", stuFILTRO.TipoProdutoID, Galnelia.DBA.TiposCampos.Inteiro)
+      Dim DTpagos As DataTable = consultas.RetornaSelectComando()
 
       'vai abater do valor a ser pagoo valor j' pago
       For iLoop1 As Integer = 0 To DTvalores.Rows.Count - 1
@@ -731,7 +753,7 @@ Partial Public Class Relatorios
       sql.Append("where fluxo.data >= ")
       sql.Append(consultas.DataSQL(DataIni))
       sql.Append(" and fluxo.data <= ")
-      sql.Append(consultas.DataSQL(DataFim))
+      sql.Append(consultas.DataSQL(Date.Parse(DataFim & " 23:59:59")))
       sql.Append(" group by fluxo.data order by fluxo.data")
 
       DT = consultas.RetornaTabela(sql.ToString(), 0, False)
@@ -772,6 +794,12 @@ Partial Public Class Relatorios
 
          DT.Rows(i).Item("saldo") = Saldo
       Next
+
+      ' With no movements the loop does not run, so the opening balance is what UltimoSaldo
+      ' returns.
+      If DT.Rows.Count = 1 Then
+         Saldo = DT.Rows(0).Item("saldo")
+      End If
 
       '=== Monta o Cabeçalho do Relatório ===
       sHead.Append(minhaSESSAO.TraduzPalavra("Período", False, False))
