@@ -268,6 +268,9 @@ Partial Public Class Relatorios
             Next
             ' Adds one placeholder row for each matching active person with no records in the
             ' range. This only happens when the query covers many people or returned nothing.
+            For Each nomeColuna As String In New String() {"nome", "classificacao", "empresa", "rg", "telefone", "n_folha", "n_identificador"}
+                If Not dtTabelaAux.Columns.Contains(nomeColuna) Then dtTabelaAux.Columns.Add(nomeColuna)
+            Next
             If PessoaID = 0 Or dtTabelaAux.Rows.Count = 0 Then
                 Dim consultas2 As New Consultas(minhaSESSAO)
                 strSQL.Clear()
@@ -364,6 +367,10 @@ Partial Public Class Relatorios
 
                 End If
             Next
+            If somentePrimeiraEUltima Then
+                dtTabelaAux.DefaultView.Sort = "pessoa_id, data, hora"
+                dtTabelaAux = dtTabelaAux.DefaultView.ToTable()
+            End If
             DiasSelecionados.Dispose()
         End If
 
@@ -429,7 +436,7 @@ Partial Public Class Relatorios
         End If
 
         'Ocultar coluna Numero de Identificação
-        If (camposAdicionais = True) AndAlso (minhaSESSAO.LerConfig("UsarMascaraNIdentificador").Equals("True")) Then
+        If dtTabelaAux.Columns.Contains("n_identificador") AndAlso (minhaSESSAO.LerConfig("UsarMascaraNIdentificador").Equals("True")) Then
             OcultaColuna(dtTabelaAux, "n_identificador")
         End If
 
@@ -472,10 +479,11 @@ Partial Public Class Relatorios
         Optional ByVal listaAdicionalPessoasId() As Integer = Nothing) As stuRELATORIO
 
 
-        ' Builds the detail rows with the same arguments and then lays them out as the attendance
-        ' grid. With somentePrimeiraEUltima, each day is reduced to a single pair.
+        ' Builds the detail rows with the same arguments, always with the additional fields, and
+        ' then lays them out as the attendance grid. With somentePrimeiraEUltima, each day is
+        ' reduced to a single pair.
         Return DtAcessosPessoalRelPresenca(DtAcessosPessoal(dataInicio, dataFim, PessoaID, horaInicio, horaFim, filtroTipoRegistro,
-                                                        Equipamentos, camposAdicionais, somentePrimeiraEUltima, mostrarDiasEmBranco, EmpresaID,
+                                                        Equipamentos, True, somentePrimeiraEUltima, mostrarDiasEmBranco, EmpresaID,
                                                         ClassificacaoID, Filtro1ID, Filtro2ID, Filtro3ID, Filtro4ID, Filtro5ID,
                                                         listaAdicionalPessoasId))
 
