@@ -55,19 +55,23 @@ Partial Public Class Relatorios
             comandoSQL.Append(consultas.DataSQL(Now.Date))
             subTitulo.Append(minhaSESSAO.TraduzPalavra("Somente vencidos", False, False) & ". ")
         ElseIf filtrosRelatorio.DataInicio <> Nothing Or filtrosRelatorio.DataFim <> Nothing Then
+            Dim campoValidade As String
             If filtrosRelatorio.TipoValidade = Comum.TipoValidade.Inicial Then
-                comandoSQL.Append(" and provisorio_inicio between ")
+                campoValidade = "provisorio_inicio"
                 subTitulo.Append(minhaSESSAO.TraduzPalavra("Validade Inicial", False, False) & ": ")
             Else
-                comandoSQL.Append(" and provisorio_fim between ")
+                campoValidade = "provisorio_fim"
                 subTitulo.Append(minhaSESSAO.TraduzPalavra("Validade Final", False, False) & ": ")
             End If
-            comandoSQL.Append(consultas.DataSQL(filtrosRelatorio.DataInicio))
-            comandoSQL.Append(" and ")
-            comandoSQL.Append(consultas.DataSQL(filtrosRelatorio.DataFim))
-            subTitulo.Append(filtrosRelatorio.DataInicio.ToString("dd/MM/yyyy"))
+            If filtrosRelatorio.DataInicio <> Nothing Then
+                comandoSQL.Append(" and " & campoValidade & " >= @datainicio")
+                subTitulo.Append(filtrosRelatorio.DataInicio.ToString("dd/MM/yyyy"))
+            End If
             subTitulo.Append(" " & minhaSESSAO.TraduzPalavra("até", False, False) & " ")
-            subTitulo.Append(filtrosRelatorio.DataFim.ToString("dd/MM/yyyy"))
+            If filtrosRelatorio.DataFim <> Nothing Then
+                comandoSQL.Append(" and " & campoValidade & " <= @datafim")
+                subTitulo.Append(filtrosRelatorio.DataFim.ToString("dd/MM/yyyy"))
+            End If
             subTitulo.Append(". ")
         End If
 
@@ -96,7 +100,10 @@ Partial Public Class Relatorios
         subTitulo.Append(".")
 
         'Retorna a tabela com os registros
-        dt = consultas.RetornaTabela(comandoSQL.ToString, 0, False)
+        consultas.PreparaSelectComando(comandoSQL.ToString, 0)
+        If Not filtrosRelatorio.SomenteVencidos And filtrosRelatorio.DataInicio <> Nothing Then consultas.Insere_Parametro("@datainicio", filtrosRelatorio.DataInicio, Galnelia.DBA.TiposCampos.DataHora)
+        If Not filtrosRelatorio.SomenteVencidos And filtrosRelatorio.DataFim <> Nothing Then consultas.Insere_Parametro("@datafim", filtrosRelatorio.DataFim, Galnelia.DBA.TiposCampos.DataHora)
+        dt = consultas.RetornaSelectComando()
 
         'Concatena provisorio_inicio e provisorio_fim
         dt.Columns.Add("validade", GetType(String))
