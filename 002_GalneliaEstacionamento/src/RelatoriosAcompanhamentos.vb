@@ -117,6 +117,10 @@ Public Class RelatoriosAcompanhamentos
         sql.Append(where.ToString)
         sql.Append(" ORDER BY er.id DESC")
 
+        ' The highest id is read before the main query, so an event inserted while it runs stays
+        ' above the value stored after the loop below.
+        Dim ultimoRegistroLido As Integer = RetornarUltimoEventoRegistro()
+
         dadosAcompanhamentos = objConsultas.RetornaTabela(sql.ToString, filtro.quantidadeRegistros)
 
         ' Display columns are filled below. AllowDBNull lets rows keep nulls in the joined
@@ -153,9 +157,10 @@ Public Class RelatoriosAcompanhamentos
             End Select
         Next
 
-        ' Runs after the loop so the comparison uses the previous query's value. The new value is
-        ' the highest id in the whole table, not just the filtered rows.
-        AtualizarUltimoEventoRegistro()
+        ' Stored after the loop so the comparison uses the previous query's value. The new value is
+        ' the highest id in the whole table before the query, or a newer row the query returned.
+        _ultimoRegistroId = ultimoRegistroLido
+        If dadosAcompanhamentos.Rows.Count > 0 Then _ultimoRegistroId = Math.Max(_ultimoRegistroId, CInt(dadosAcompanhamentos.Rows(0)("id")))
 
         Return dadosAcompanhamentos
     End Function
@@ -186,7 +191,7 @@ Public Class RelatoriosAcompanhamentos
         End Using
     End Function
 
-    Private Sub AtualizarUltimoEventoRegistro()
+    Private Function RetornarUltimoEventoRegistro() As Integer
         Dim objConsultas As New Consultas(_sessao)
         Dim dados As New DataTable
 
@@ -194,10 +199,10 @@ Public Class RelatoriosAcompanhamentos
         dados = objConsultas.RetornaTabela("select id from eventos_registros order by id desc", 1)
 
         If dados.Rows.Count > 0 Then
-            _ultimoRegistroId = dados.Rows(0).Item("id")
+            Return dados.Rows(0).Item("id")
         Else
-            _ultimoRegistroId = 0
+            Return 0
         End If
-    End Sub
+    End Function
 
 End Class
