@@ -99,7 +99,9 @@ Public Class TabelaPrecosItens
             Call eDB.Insere_Campo("tarifa_faixa_id", DadosItemTabela.TarifaFaixaId, Numerico)
          End If
 
-         Call eDB.Atualiza()
+         If eDB.Atualiza() = 0 AndAlso DadosItemTabela.ID <> 0 Then
+            Return ResultadoGravacaoItensTabelaPrecos.RegistroNaoEncontrado
+         End If
 
          Return ResultadoGravacaoItensTabelaPrecos.OK
       Catch ex As Exception
@@ -215,7 +217,7 @@ Public Class TabelaPrecosItens
 #Region "Funções e Métodos Privados"
 
    ''' <summary>
-   ''' Reads only the first row. Nullable columns other than tarifa_faixa_id keep the caller's
+   ''' Reads only the first row. Nullable columns other than fracao, repetir_a_cada and tarifa_faixa_id keep the caller's
    ''' previous values when NULL.
    ''' </summary>
    Private Sub LoadData(ByRef xDT As DataTable, ByRef Data As stuTABELAITENS)
@@ -226,8 +228,8 @@ Public Class TabelaPrecosItens
          If Not IsDBNull(.Rows(0)("ate")) Then Data.Ate = .Rows(0)("ate")
          If Not IsDBNull(.Rows(0)("tipo_valor")) Then Data.TipoValor = .Rows(0)("tipo_valor")
          If Not IsDBNull(.Rows(0)("valor")) Then Data.Valor = .Rows(0)("valor")
-         If Not IsDBNull(.Rows(0)("fracao")) Then Data.Fracao = .Rows(0)("fracao")
-         If Not IsDBNull(.Rows(0)("repetir_a_cada")) Then Data.RepetirACada = .Rows(0)("repetir_a_cada")
+         If Not IsDBNull(.Rows(0)("fracao")) Then Data.Fracao = .Rows(0)("fracao") Else Data.Fracao = 0
+         If Not IsDBNull(.Rows(0)("repetir_a_cada")) Then Data.RepetirACada = .Rows(0)("repetir_a_cada") Else Data.RepetirACada = 0
          If Not IsDBNull(.Rows(0)("tarifa_faixa_id")) Then Data.TarifaFaixaId = .Rows(0)("tarifa_faixa_id") Else Data.TarifaFaixaId = 0
       End With
    End Sub
