@@ -107,14 +107,13 @@ Public Class Tickets
                 xDB.Atualiza()
 
                 ' The new ID is taken as the highest ID for the same entry equipment. With no
-                ' equipment it is the highest ID for the entry station. EntradaEstacaoID is not
-                ' assigned in this method, so that search uses station 0.
+                ' equipment it is the highest ID among tickets with no entry equipment, since
+                ' that column was written as NULL above.
                 If .EntradaEquipamentoID <> 0 Then
                     xDB.PreparaSelectComando("SELECT ID FROM tickets WHERE entrada_equip_id = @equip_id order by id desc", 1)
                     xDB.Insere_Parametro("@equip_id", .EntradaEquipamentoID, DBA.TiposCampos.Inteiro)
                 Else
-                    xDB.PreparaSelectComando("SELECT ID FROM tickets WHERE entrada_estacao_id = @estacao_id order by id desc", 1)
-                    xDB.Insere_Parametro("@estacao_id", .EntradaEstacaoID, DBA.TiposCampos.Inteiro)
+                    xDB.PreparaSelectComando("SELECT ID FROM tickets WHERE entrada_equip_id IS NULL order by id desc", 1)
                 End If
                 objDt = xDB.RetornaSelectComando()
                 ' If no row comes back, ID stays 0, and the generated number and the event are
@@ -671,14 +670,16 @@ Public Class Tickets
             End If
             xDB.Atualiza()
 
-            ' Same ID lookup as in CriarTicketEntrada: the newest ID for the entry equipment, or
-            ' else for the entry station.
+            ' The new ID is the newest ID for the entry equipment, or else for the entry station,
+            ' or else among tickets with neither.
             If DadosTicket.EntradaEquipamentoID <> 0 Then
                 xDB.PreparaSelectComando("SELECT ID FROM tickets WHERE entrada_equip_id = @equip_id order by id desc", 1)
                 xDB.Insere_Parametro("@equip_id", DadosTicket.EntradaEquipamentoID, DBA.TiposCampos.Inteiro)
-            Else
+            ElseIf DadosTicket.EntradaEstacaoID <> 0 Then
                 xDB.PreparaSelectComando("SELECT ID FROM tickets WHERE entrada_estacao_id = @estacao_id order by id desc", 1)
                 xDB.Insere_Parametro("@estacao_id", DadosTicket.EntradaEstacaoID, DBA.TiposCampos.Inteiro)
+            Else
+                xDB.PreparaSelectComando("SELECT ID FROM tickets WHERE entrada_equip_id IS NULL AND entrada_estacao_id IS NULL order by id desc", 1)
             End If
             objDt = xDB.RetornaSelectComando()
             If objDt.Rows.Count <> 0 Then
