@@ -318,14 +318,18 @@ Public Class TicketsLayouts
         If tipoCampo <> TipoCampo.GeralImagem Then
             ' For the barcode, tamanho is a bar width and must be 2 to 6. Any other value,
             ' such as 1 or 7, is rejected.
-            If tipoCampo = TipoCampo.TicketBarras AndAlso Not m_larguraCodigoBarrasPrintIdEpson.Contains(Convert.ToInt32(tamanho)) Then
+            If tipoCampo = TipoCampo.TicketBarras AndAlso (Not IsNumeric(tamanho) OrElse Not m_larguraCodigoBarrasPrintIdEpson.Contains(Convert.ToInt32(tamanho))) Then
                 Return ResultadoConsistenciaItemTicket.TamanhoInvalido
             End If
-            ' Limits on tamanho: 37 for Tecnibra IHM, 48 for Topdata Inner, 40 for every other
-            ' type.
+            ' Limits on tamanho: 37 for Tecnibra IHM, 38 for Henry Linha 8x, 48 for Topdata
+            ' Inner, 40 for every other type.
             Select Case tipoTicket
                 Case TipoTicket.EntradaViaTecnibraIhm
                     If Convert.ToInt32(tamanho) > TAMANHO_PADRAO_LINHA_TECNIBRA_IHM Then
+                        Return ResultadoConsistenciaItemTicket.TamanhoMaiorQuePermitido
+                    End If
+                Case TipoTicket.EntradaViaHenryLinha8x
+                    If Convert.ToInt32(tamanho) > TAMANHO_PADRAO_LINHA_HENRY_8X Then
                         Return ResultadoConsistenciaItemTicket.TamanhoMaiorQuePermitido
                     End If
                 Case TipoTicket.EntradaViaTopdataInner
