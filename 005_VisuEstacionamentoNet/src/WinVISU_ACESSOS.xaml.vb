@@ -285,11 +285,13 @@ Public Class AccessViewerWindow
                     Dim offline = New Galnelia.Estacionamento.ComunicacaoOffline(SessaoSistema)
                     servicoWCFOnline = offline.AbrirCanalComunicacaoOnline(0, timeout)
 
-
-                    Dim equipamentoId As Integer = CInt(SessaoSistema.LerConfig("Permitir_Acessos_Via_Visualizador"))
-                    Dim respostaOnline = servicoWCFOnline.ProcuraPessoaServidor(codigo, equipamentoId)
-                    LiberarAcesso(servicoWCFOnline, equipamentoId, respostaOnline)
-                    offline.FecharCanalComunicacaoOnline()
+                    Try
+                        Dim equipamentoId As Integer = CInt(SessaoSistema.LerConfig("Permitir_Acessos_Via_Visualizador"))
+                        Dim respostaOnline = servicoWCFOnline.ProcuraPessoaServidor(codigo, equipamentoId)
+                        LiberarAcesso(servicoWCFOnline, equipamentoId, respostaOnline)
+                    Finally
+                        offline.FecharCanalComunicacaoOnline()
+                    End Try
 
                 Catch ex As EndpointNotFoundException
                     MsgBox(SessaoSistema.TraduzPalavra("Não foi possível conectar com o servidor online", False, False), MsgBoxStyle.Exclamation)
@@ -436,7 +438,11 @@ Public Class AccessViewerWindow
     End Sub
 
     Private Sub TestaAcessos()
-        VerificaEventosRegistros()
+        Try
+            VerificaEventosRegistros()
+        Catch ex As Exception
+            ' A failed check is tried again on the next tick.
+        End Try
         tmrACESSOS.Start()
     End Sub
 
@@ -591,6 +597,7 @@ Public Class AccessViewerWindow
             ' The System.Drawing image is re-encoded as GIF into memory so a WPF BitmapImage can
             ' be built from it.
             foto.Save(ms, System.Drawing.Imaging.ImageFormat.Gif)
+            foto.Dispose()
             Dim bi As New BitmapImage
             bi.BeginInit()
             bi.StreamSource = ms
