@@ -479,8 +479,9 @@ Partial Public Class ControliD
             pessoasImagensLista.Add(_imagem)
 
             ' Each request body is kept under 2097152 characters (2 MiB) of serialized JSON. The
-            ' image that crosses the limit is put back and goes into the next batch.
-            If JsonConvert.SerializeObject(pessoasImagensLista).Length >= 2097152 Then
+            ' image that crosses the limit is put back and goes into the next batch, unless it is
+            ' alone in the batch, in which case it is sent on its own.
+            If pessoasImagensLista.Count > 1 AndAlso JsonConvert.SerializeObject(pessoasImagensLista).Length >= 2097152 Then
                 pessoasImagensLista.Remove(_imagem)
                 imagensPessoas.Push(_imagem)
 
