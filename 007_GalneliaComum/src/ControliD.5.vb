@@ -339,6 +339,10 @@ Partial Public Class ControliD
         Dim request = New With {.[object] = "templates", .fields = New String() {"id", "finger_type", "user_id"}}
         Dim resposta = Me.EnviarRequisicao(url, request)
 
+        If resposta.CodigoHttp <> HttpStatusCode.OK Then
+            Throw New Exception("Falha ao obter dados do equipamento")
+        End If
+
         Dim template = JsonConvert.DeserializeObject(Of Templates)(resposta.Conteudo)
 
         Return template.Template
@@ -355,6 +359,10 @@ Partial Public Class ControliD
                 .where = New With {.templates = New With {.user_id = New Dictionary(Of String, List(Of Long)) From {{"IN", item}}}}}
 
             Dim resposta = Me.EnviarRequisicao(url, listaTemplate)
+
+            If resposta.CodigoHttp <> HttpStatusCode.OK Then
+                Throw New Exception("Falha ao obter dados do equipamento")
+            End If
 
             Dim templates = JsonConvert.DeserializeObject(Of Templates)(resposta.Conteudo)
 
