@@ -169,7 +169,7 @@ Partial Public Class ControliD
         Dim imagem = BuscarImagemPessoa(Convert.ToInt64(m_respostaOnline.PessoaId))
         If imagem IsNot Nothing Then
             mensagem.Result.UserImage = True
-            mensagem.Result.UserImageHash = CalcularSHA1Hash(ObterBytesImagem(imagem).ToString())
+            mensagem.Result.UserImageHash = CalcularSHA1Hash(Convert.ToBase64String(ObterBytesImagem(imagem)))
         End If
 
         Return mensagem
@@ -242,12 +242,13 @@ Partial Public Class ControliD
     Public Sub InformarRespostaAcessoOnline(respostaOnline As stuRESPOSTA_ONLINE) Implements IEquipamentoComunicacaoUsb.InformarRespostaAcessoOnline
         Me.m_respostaOnline = respostaOnline
 
-        ' Mensagem must be non-null and at least 16 characters long, or Substring throws. When the
+        ' A null Mensagem or one shorter than 16 characters is kept as it is. When the
         ' first 16 characters contain the translated, upper-cased "Liberado" or "Negado", those 16
         ' characters are removed wherever they occur, and the rest is kept as the text shown on
         ' the device.
-        If respostaOnline.Mensagem.Substring(0, 16).Contains(m_sessao.TraduzPalavra("Liberado", False, False).ToUpper()) _
-        OrElse respostaOnline.Mensagem.Substring(0, 16).Contains(m_sessao.TraduzPalavra("Negado", False, False).ToUpper()) Then
+        If respostaOnline.Mensagem IsNot Nothing AndAlso respostaOnline.Mensagem.Length >= 16 _
+        AndAlso (respostaOnline.Mensagem.Substring(0, 16).Contains(m_sessao.TraduzPalavra("Liberado", False, False).ToUpper()) _
+        OrElse respostaOnline.Mensagem.Substring(0, 16).Contains(m_sessao.TraduzPalavra("Negado", False, False).ToUpper())) Then
 
             Dim palavraIgnorar As String = respostaOnline.Mensagem.Substring(0, 16)
             Me.m_respostaOnline.Mensagem = respostaOnline.Mensagem.Replace(palavraIgnorar, "")
