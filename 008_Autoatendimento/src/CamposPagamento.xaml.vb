@@ -57,7 +57,7 @@ Public Class PaymentFieldsView
     ''' than filtered down to the numeric characters.
     ''' </summary>
     Private Sub ValidacaoCtrlCSomenteNumeros(ByVal sender As Object, ByVal e As DataObjectPastingEventArgs)
-        Dim clipboard = e.DataObject.GetData(GetType(String)).ToString()
+        Dim clipboard = If(e.DataObject.GetData(GetType(String)), String.Empty).ToString()
 
         If (Not clipboard.All(Function(a) IsNumeric(a))) Then
             e.CancelCommand()
