@@ -33,7 +33,7 @@ Partial Public Class frmPRINCIPAL
     '----------------------- CARREGAR A JANELA -----------------------------
 
     Private Sub txtNumero_KeyDown(sender As Object, e As KeyEventArgs) Handles txtNumero.KeyDown
-        If e.Key = Key.Enter Then
+        If e.Key = Key.Enter AndAlso (_executarPagamento Is Nothing OrElse Not _executarPagamento.IsAlive) Then
             Me.tmrLIMPAR.Interval = TimeSpan.FromSeconds(5)
             Receber_dadosTicket()
             Me.tmrLIMPAR.Start()
@@ -461,7 +461,7 @@ Partial Public Class frmPRINCIPAL
             Return String.Empty
 
         Catch ex As Exception
-
+            GravaErro(ex)
             Return _sessao.TraduzPalavra("Houve o seguinte erro ao tentar imprimir o ticket") & ":" & vbCrLf & vbCrLf & ex.Message
 
         End Try
