@@ -156,10 +156,10 @@ Public Class frmACESSODIARIO
     End Sub
 
     Private Sub btnIMP_OK_Click(sender As Object, e As EventArgs) Handles btnIMP_OK.Click
-        btnOK.Enabled = False
+        btnIMP_OK.Enabled = False
         Cursor.Current = Cursors.WaitCursor
         ProcessarImpressao()
-        btnOK.Enabled = True
+        btnIMP_OK.Enabled = True
         Cursor.Current = Cursors.Default
     End Sub
 
