@@ -333,14 +333,17 @@ Partial Public Class frmACESSOPESSOAL
 
     End Sub
 
+    Private listaPessoasRestrita As Boolean
+
     Private Sub ListarPessoas()
 
         ' Index 0 is always the "all" row and unused filters sit at -1, so only a real choice
-        ' counts. When nothing narrows the list, dataTablePessoas keeps its previous rows.
+        ' counts. When nothing narrows the list and it was not narrowed before, dataTablePessoas
+        ' keeps its previous rows.
         If cboCLASSIF.SelectedIndex > 0 Or cboEMPRESA.SelectedIndex > 0 Or
          cboFILTRO1.SelectedIndex > 0 Or cboFILTRO2.SelectedIndex > 0 Or
          cboFILTRO3.SelectedIndex > 0 Or cboFILTRO4.SelectedIndex > 0 Or
-         cboFILTRO5.SelectedIndex > 0 Then
+         cboFILTRO5.SelectedIndex > 0 Or listaPessoasRestrita Then
             Dim Consulta As New Consultas(DLLSessao)
             Dim usu As New Usuarios(DLLSessao)
             Dim SQL As New Text.StringBuilder
@@ -413,6 +416,8 @@ Partial Public Class frmACESSOPESSOAL
                 SQL.Append(cboFILTRO5.SelectedValue)
             End If
 
+            listaPessoasRestrita = Not SQL.ToString.EndsWith(" and ")
+            If Not listaPessoasRestrita Then SQL.Append(" 1 = 1")
             SQL.Append(" order by nome")
 
             dataTablePessoas = Consulta.RetornaTabela(SQL.ToString, 0, False)
@@ -435,9 +440,10 @@ Partial Public Class frmACESSOPESSOAL
         Dim ctrlPessoas As New Galnelia.Estacionamento.Pessoas(DLLSessao)
 
         Try
-            ' Any error while loading the photo is ignored, and imgFOTO keeps its previous image.
+            ' Any error while loading the photo is ignored, and imgFOTO is left empty.
             imgFOTO.Image = ctrlPessoas.AbreFoto(cboNOME.SelectedValue, 1)
         Catch ex As Exception
+            imgFOTO.Image = Nothing
         End Try
 
 
