@@ -106,12 +106,15 @@ Partial Public Class frmACESSOPESSOAL
         filtros.ExportarAcessosNegados = chkNEGADOS.Checked
 
         ' The whole export is written as one string, followed by a line break.
-        saiArquivo.WriteLine(ctrlExportar.RetornarDadosAcessos(filtros))
-        saiArquivo.Close()
-        saiArquivo.Dispose()
+        Try
+            saiArquivo.WriteLine(ctrlExportar.RetornarDadosAcessos(filtros))
+        Finally
+            saiArquivo.Close()
+            saiArquivo.Dispose()
 
-        Cursor.Current = Cursors.Default
-        btnGERAR.Enabled = True
+            Cursor.Current = Cursors.Default
+            btnGERAR.Enabled = True
+        End Try
 
         MsgBox(DLLSessao.TraduzPalavra("Arquivo gerado com êxito"), MsgBoxStyle.Information)
     End Sub
