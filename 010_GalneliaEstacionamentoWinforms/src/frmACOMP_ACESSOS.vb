@@ -263,8 +263,8 @@ Public Class frmACOMP_ACESSOS
     End Sub
 
     Private Sub AplicarFiltroPesquisaRapida()
-        ' The box itself receives the corrected text, so the user sees what was searched.
-        txtPESQUISA_RAPIDA.Text = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The corrected text is kept apart, so the box keeps what the user typed.
+        Dim textoPesquisa As String = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             Dim novoFiltro As New StringBuilder
@@ -277,7 +277,7 @@ Public Class frmACOMP_ACESSOS
                     If novoFiltro.Length > 0 Then
                         novoFiltro.Append(" or ")
                     End If
-                    novoFiltro.Append(col.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    novoFiltro.Append(col.ColumnName & " like '%" & textoPesquisa & "%'")
                 End If
             Next
 
@@ -303,9 +303,9 @@ Public Class frmACOMP_ACESSOS
         ' Int32.MinValue means keep the current selection; SelecionarLinhaTabela ignores it.
         Dim selectedIndex As Integer = Int32.MinValue
 
-        ' When no rows are returned, the table already in the grid is kept, even on a manual
-        ' Aplicar.
-        If qtd > 0 Then
+        ' When an automatic refresh returns no rows, the table already in the grid is kept. A
+        ' manual Aplicar always replaces it.
+        If qtd > 0 OrElse Not atualizandoAutomaticamente Then
             ' An automatic refresh merges into the existing rows. Any other load replaces the
             ' table and selects the first row.
             If atualizandoAutomaticamente AndAlso _tabelaGrade.Rows.Count > 0 Then
@@ -326,11 +326,12 @@ Public Class frmACOMP_ACESSOS
 
         SelecionarLinhaTabela(selectedIndex)
         AjustarColunasGrade()
-        AjustarTotaisRegistros()
 
         If _atualizarPesquisaRapida Then
             AplicarFiltroPesquisaRapida()
         End If
+
+        AjustarTotaisRegistros()
 
         Cursor.Current = Cursors.Default
     End Sub
@@ -368,7 +369,7 @@ Public Class frmACOMP_ACESSOS
         dgv.Columns("hora_formatada").DisplayIndex = 2
         dgv.Columns("n_identificador").Visible = True
         dgv.Columns("n_identificador").MinimumWidth = 120
-        dgv.Columns("hora_formatada").DisplayIndex = 3
+        dgv.Columns("n_identificador").DisplayIndex = 3
         dgv.Columns("descricao").MinimumWidth = 250
         dgv.Columns("descricao").DisplayIndex = 5
 
@@ -377,7 +378,7 @@ Public Class frmACOMP_ACESSOS
         dgv.Columns("nome").DisplayIndex = 4
 
         dgv.Columns("equipamento").Width = 200
-        dgv.Columns("descricao").DisplayIndex = 6
+        dgv.Columns("equipamento").DisplayIndex = 6
 
         dgv.Columns("id").Visible = False
         dgv.Columns("hora").Visible = False
@@ -606,10 +607,10 @@ Public Class frmACOMP_ACESSOS
         ' Merge keeps the current rows and adds the fetched ones. Columns outside the grid table's
         ' schema are dropped.
         _tabelaGrade.Merge(tabela, True, MissingSchemaAction.Ignore)
-        Dim _dv As DataView = _tabelaGrade.DefaultView
+        Dim _dv As New DataView(_tabelaGrade)
         _dv.Sort = "id desc"
-        ' ToTable copies the view's rows in id-descending order, and only those passing its
-        ' current RowFilter. The result is a new table whose DefaultView has no filter.
+        ' ToTable copies all of the view's rows in id-descending order, since this view has no
+        ' RowFilter. The result is a new table whose DefaultView has no filter.
         _tabelaGrade = CType(_dv.ToTable, DataTable)
     End Sub
 
