@@ -264,7 +264,7 @@ Public Class frmALTERACOES_MASSA
     End Function
 
     Private Sub MarcarDesmarcarFiltro(checked As Boolean, controle As CheckedListBox)
-        controle.SetItemChecked(0, True)
+        If controle.Items.Count > 0 Then controle.SetItemChecked(0, True)
         For i = 0 To controle.Items.Count - 1
             controle.SetItemChecked(i, checked)
         Next
@@ -474,6 +474,8 @@ Public Class frmALTERACOES_MASSA
         Dim filtros = CarregarFiltros()
         Dim acao = DirectCast(cboACAO.SelectedValue, AlteracoesMassa.TAcoes)
         pnlPROCESSANDO.Visible = True
+        btnINICIAR.Enabled = False
+        btnCANCELAR.Enabled = False
         ' The filters and the action are read from the controls before the thread starts. The
         ' worker then never touches a control, since the controls belong to the UI thread.
         Dim thread_iniciar = New Threading.Thread(Sub() Iniciar(filtros, acao))
@@ -486,6 +488,8 @@ Public Class frmALTERACOES_MASSA
             Threading.Thread.Sleep(50)
         End While
         pnlPROCESSANDO.Visible = False
+        btnINICIAR.Enabled = True
+        btnCANCELAR.Enabled = True
         ' This message is shown once the worker thread is no longer alive.
         MsgBox(DLLSessao.TraduzPalavra("Processo concluído com êxito", False, False), MsgBoxStyle.Information)
     End Sub
