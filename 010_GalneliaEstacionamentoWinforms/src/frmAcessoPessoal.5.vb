@@ -122,7 +122,7 @@ Partial Public Class frmACESSOPESSOAL
         Dim relatorios As New Relatorios(DLLSessao)
         Dim dados As Relatorios.stuRELATORIO
         With filtros
-            dados = relatorios.DtAcessosPessoal(.DataInicio, .DataFim, pessoaId, .HoraInicio, .HoraFim, .TipoRegistro, .Equipamentos, False,
+            dados = relatorios.DtAcessosPessoal(.DataInicio, .DataFim, pessoaId, .HoraInicio, .HoraFim, .TipoRegistro, .Equipamentos, optREL_PRESENCA.Checked,
                                                 .SomentePrimeiraEUltima, .MostrarDiasEmBranco, .EmpresaId, .ClassificacaoId, .Filtro1Id, .Filtro2Id,
                                                 .Filtro3Id, .Filtro4Id, .Filtro5Id, .ListaAdicionalPessoasId)
         End With
@@ -591,13 +591,13 @@ Partial Public Class frmACESSOPESSOAL
 #End Region
 
     Private Sub mskDATA_INI_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mskDATA_INI.TextChanged
-        If Not IsDate(mskDATA_INI) Then
+        If Not IsDate(mskDATA_INI.Text) Then
             AtivarDados(False)
         End If
     End Sub
 
     Private Sub mskDATA_FIM_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mskDATA_FIM.TextChanged
-        If Not IsDate(mskDATA_FIM) Then
+        If Not IsDate(mskDATA_FIM.Text) Then
             AtivarDados(False)
         End If
     End Sub
