@@ -52,10 +52,23 @@ Public Class frmBACKUP_AUTOMATICO
         FecharForm()
     End Sub
 
+    Private Sub frmBACKUP_AUTOMATICO_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' Closing the window by any means ends the backup.
+        If Not IsNothing(m_backup) Then
+            m_backup.Cancelar(True)
+        End If
+    End Sub
+
     Private Sub backupAutomatico_Progresso(mensagem As String) Handles m_backup.Progresso
         ' Progresso can be raised from the worker thread, so the label change is marshalled to the
         ' UI thread. Invoke blocks the worker until the label is set.
-        Invoke(Sub() lblCOMUNICANDO.Text = mensagem)
+        Try
+            Invoke(Sub() lblCOMUNICANDO.Text = mensagem)
+        Catch ex As ObjectDisposedException
+            ' o formulário já foi fechado
+        Catch ex As InvalidOperationException
+            ' o formulário já foi fechado
+        End Try
     End Sub
 
 #End Region
@@ -95,7 +108,13 @@ Public Class frmBACKUP_AUTOMATICO
         End If
 
         ' Invoke is needed because this is also called from the worker thread.
-        Invoke(Sub() Me.Close())
+        Try
+            Invoke(Sub() Me.Close())
+        Catch ex As ObjectDisposedException
+            ' o formulário já foi fechado
+        Catch ex As InvalidOperationException
+            ' o formulário já foi fechado
+        End Try
     End Sub
 
     Private Sub AjustaTela()
