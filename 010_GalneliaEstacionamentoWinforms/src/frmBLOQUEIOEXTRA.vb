@@ -164,9 +164,9 @@ Public Class frmBLOQUEIOEXTRA
         ' Relies on the grid already being bound to the DataTable from Atualiza_Grade, which must
         ' run before any filtering.
         TabelaInterna = dgvGRADE.DataSource
-        ' The adjusted text is written back into the box, so the user sees exactly what was
-        ' filtered on.
-        txtPESQUISA_RAPIDA.Text = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The adjusted text is kept apart from the box, so the box still shows what the user
+        ' typed.
+        Dim TextoFiltro As String = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             AreaDoFiltro = New Text.StringBuilder
@@ -177,7 +177,7 @@ Public Class frmBLOQUEIOEXTRA
                 If Coluna.DataType Is GetType(String) Then
                     If AreaDoFiltro.Length > 0 Then AreaDoFiltro.Append(" or ")
 
-                    AreaDoFiltro.Append(Coluna.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    AreaDoFiltro.Append(Coluna.ColumnName & " like '%" & TextoFiltro & "%'")
                 End If
             Next
 
