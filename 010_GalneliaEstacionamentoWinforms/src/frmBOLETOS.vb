@@ -532,7 +532,10 @@ Public Class frmBOLETOS
             MsgBox(DLLSessao.TraduzPalavra("Boletos gerados com êxito"), MsgBoxStyle.Information)
             ' Reloads the same slips by id so their new status shows. False keeps the current list
             ' of slips not yet added.
-            AtualizarGrade(RetornarListaBoletosExportacao, False)
+            Dim listaBoletos = RetornarListaBoletosExportacao()
+            If listaBoletos.Count > 0 Then
+                AtualizarGrade(listaBoletos, False)
+            End If
         Else
             MsgBox(_retornoGravacao, MsgBoxStyle.Exclamation)
         End If
