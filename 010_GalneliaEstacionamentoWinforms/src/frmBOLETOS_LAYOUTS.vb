@@ -299,6 +299,13 @@ Public Class frmBOLETOS_LAYOUTS
 
     Private Sub btnADD_BOLETO_FECHAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnADD_BOLETO_FECHAR.Click
         pnlADICIONAR_LAYOUT.Visible = False
+        ' The panel reuses txtNOME and the flag, so they go back to the selected layout's values.
+        If lstLAYOUTS.SelectedItem IsNot Nothing Then
+            Dim drv As DataRowView
+            drv = lstLAYOUTS.SelectedItem
+            txtNOME.Text = drv.Item("nome").ToString
+            chkTEXTOS_MAIUSCULO.Checked = CBool(drv.Item("textos_maiusculo"))
+        End If
     End Sub
 
     Private Sub cboSECAO_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSECAO.SelectedIndexChanged
