@@ -44,7 +44,7 @@ Public Class frmCAMERAS_DADOS
         Dim xRestricao As New RestricoesCadastros(DLLSessao)
         With xRestricao
             If .VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, TiposTelasCadastro.CadastroCameras,
-                                          TiposAcao.Incluir) Then
+                                          TiposAcao.Alterar) Then
 
 
                 ' Only Concluir is disabled. The links still work, because EnviaDados returns True
@@ -155,10 +155,10 @@ Public Class frmCAMERAS_DADOS
         ok = EnviaDados()
 
         If ok Then
-            With New frmDVR_CAPTURAR()
-                .AbrirCamera(xID_CAMERA, False, False, False)
-                .ShowDialog()
-            End With
+            Using form As New frmDVR_CAPTURAR()
+                form.AbrirCamera(xID_CAMERA, False, False, False)
+                form.ShowDialog()
+            End Using
         End If
 
     End Sub
