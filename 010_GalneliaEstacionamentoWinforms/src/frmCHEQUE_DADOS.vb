@@ -186,10 +186,10 @@ Public Class frmCHEQUE_DADOS
     Private Sub txtVALOR_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVALOR.LostFocus
         txtVALOR.Text = AcertaSeparador(txtVALOR.Text)
 
-        ' Keeps the rightmost 10 characters to respect MaxLength 10. "12345678901" becomes
-        ' "2345678901".
+        ' Keeps the leftmost 10 characters to respect MaxLength 10. "12345678901" becomes
+        ' "1234567890".
         If txtVALOR.Text.Length > 10 Then
-            txtVALOR.Text = txtVALOR.Text.Substring(txtVALOR.Text.Length - 10, 10)
+            txtVALOR.Text = txtVALOR.Text.Substring(0, 10)
         End If
     End Sub
 
