@@ -30,9 +30,11 @@ Partial Public Class frmCONFIG_ESPECIAIS
             If (Not Comum.modPUBLICO.UsaMiniAcesso) Then .Rows.Add(9, DLLSessao.TraduzPalavra("Servidor SMS"))
             .Rows.Add(11, DLLSessao.TraduzPalavra("Renomear campos"))
             If tem_ihm Then
-                ' Any() on the setting string is true whenever EQUIP_INOVACESSO holds any text at
-                ' all, so even "False" shows "Inova"; only an empty value shows "Tecnibra".
-                Dim ihm As String = If(DLLSessao.LerConfig("EQUIP_INOVACESSO").Any(), "Inova", "Tecnibra")
+                ' EQUIP_INOVACESSO must parse as True to show "Inova"; an empty, False or
+                ' non-boolean value shows "Tecnibra".
+                Dim EquipInova As Boolean
+                Boolean.TryParse(DLLSessao.LerConfig("EQUIP_INOVACESSO"), EquipInova)
+                Dim ihm As String = If(EquipInova, "Inova", "Tecnibra")
                 .Rows.Add(12, ihm)
             End If
             If tem_trix Then
