@@ -291,9 +291,9 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
             End If
 
-            ' Only a negative fine is rejected, and only while expired-ticket revalidation is on.
-            ' Zero is accepted.
-            If chkREVALIDAR_TICKET_VENCIDO.Checked AndAlso (CDbl(txtMULTA.Text) < 0) Then
+            ' A fine that is not numeric or is negative is rejected, and only while expired-ticket
+            ' revalidation is on. Zero is accepted.
+            If chkREVALIDAR_TICKET_VENCIDO.Checked AndAlso (Not IsNumeric(txtMULTA.Text) OrElse CDbl(txtMULTA.Text) < 0) Then
                 Call MsgBox(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " " & DLLSessao.TraduzPalavra("Multa", False, False) & " " & DLLSessao.TraduzPalavra("corretamente", False, False), MsgBoxStyle.Exclamation)
                 txtMULTA.Focus()
                 Return False
