@@ -423,10 +423,10 @@ Public Class frmCONTAS_CORRENTES_DADOS
         With txtSALDO_INICIAL
             .Text = AcertaSeparador(.Text)
 
-            ' Keeps only the rightmost MaxLength characters. With MaxLength 10, "123456789,00" (12
-            ' characters) becomes "3456789,00".
+            ' Keeps only the leftmost MaxLength characters. With MaxLength 10, "123456789,00" (12
+            ' characters) becomes "123456789,".
             If .Text.Length > .MaxLength Then
-                .Text = .Text.Substring(.Text.Length - .MaxLength, .MaxLength)
+                .Text = .Text.Substring(0, .MaxLength)
             End If
         End With
     End Sub
