@@ -120,17 +120,20 @@ Partial Public Class frmCONTAS_PAGAR
 
                     Try
                         Dim objRelatorio As Galnelia.Estacionamento.Relatorios = New Galnelia.Estacionamento.Relatorios(DLLSessao)
-                        ' The steps run in order. Only ImpressaoException is caught. If any step
-                        ' throws, FecharComunicacao is skipped, and any other exception escapes
+                        ' The steps run in order. Only ImpressaoException is caught. Once the port
+                        ' is open, FecharComunicacao always runs, and any other exception escapes
                         ' the handler.
                         Dim BtMatricial As String = objRelatorio.PagamentoReciboMatricial(stuRecibo, True)
                         Dim objImpTermica As Galnelia.Comum.ImpressoraTermica
                         objImpTermica = ImpressoraTermica.CriarObjetoImpressaoRaw(DLLSessao)
                         objImpTermica.AbrirComunicacao()
-                        objImpTermica.IniciarImpressao()
-                        objImpTermica.Escrever(BtMatricial)
-                        objImpTermica.FinalizarImpressao()
-                        objImpTermica.FecharComunicacao()
+                        Try
+                            objImpTermica.IniciarImpressao()
+                            objImpTermica.Escrever(BtMatricial)
+                            objImpTermica.FinalizarImpressao()
+                        Finally
+                            objImpTermica.FecharComunicacao()
+                        End Try
                     Catch xe As Galnelia.Comum.ImpressoraTermica.ImpressaoException
                         GravaErro(xe)
                     End Try
