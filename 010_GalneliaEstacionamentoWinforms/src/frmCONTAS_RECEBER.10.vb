@@ -11,11 +11,11 @@ Partial Public Class frmCONTAS_RECEBER
     Private Sub txtPRODUTO_VALOR_UNITARIO_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPRODUTO_VALOR_UNITARIO.LostFocus
         txtPRODUTO_VALOR_UNITARIO.Text = AcertaSeparador(txtPRODUTO_VALOR_UNITARIO.Text)
 
-        ' Keeps only the rightmost 10 characters. Longer input loses its leading digits.
-        If (txtPRODUTO_VALOR_UNITARIO.Text.Length > 10) Then txtPRODUTO_VALOR_UNITARIO.Text = txtPRODUTO_VALOR_UNITARIO.Text.Substring(txtPRODUTO_VALOR_UNITARIO.Text.Length - 10, 10)
-        ' The multiplication relies on implicit String-to-Double conversion, so empty or
-        ' non-numeric text in either box throws here.
-        txtVALOR.Text = AcertaSeparador(txtPRODUTO_VALOR_UNITARIO.Text * txtPRODUTO_QUANTIDADE.Text)
+        ' Keeps only the leftmost 10 characters. Longer input loses its last decimals.
+        If (txtPRODUTO_VALOR_UNITARIO.Text.Length > 10) Then txtPRODUTO_VALOR_UNITARIO.Text = txtPRODUTO_VALOR_UNITARIO.Text.Substring(0, 10)
+        ' The multiplication relies on implicit String-to-Double conversion, so it only runs
+        ' when both boxes hold numeric text.
+        If IsNumeric(txtPRODUTO_VALOR_UNITARIO.Text) AndAlso IsNumeric(txtPRODUTO_QUANTIDADE.Text) Then txtVALOR.Text = AcertaSeparador(txtPRODUTO_VALOR_UNITARIO.Text * txtPRODUTO_QUANTIDADE.Text)
     End Sub
 
     Private Sub txtPRODUTO_VALOR_UNITARIO_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPRODUTO_VALOR_UNITARIO.TextChanged
@@ -26,8 +26,8 @@ Partial Public Class frmCONTAS_RECEBER
     Private Sub txtPRODUTO_QUANTIDADE_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPRODUTO_QUANTIDADE.LostFocus
         txtPRODUTO_QUANTIDADE.Text = AcertaSeparador(txtPRODUTO_QUANTIDADE.Text)
 
-        If (txtPRODUTO_QUANTIDADE.Text.Length > 10) Then txtPRODUTO_QUANTIDADE.Text = txtPRODUTO_QUANTIDADE.Text.Substring(txtPRODUTO_QUANTIDADE.Text.Length - 10, 10)
-        txtVALOR.Text = AcertaSeparador(txtPRODUTO_VALOR_UNITARIO.Text * txtPRODUTO_QUANTIDADE.Text)
+        If (txtPRODUTO_QUANTIDADE.Text.Length > 10) Then txtPRODUTO_QUANTIDADE.Text = txtPRODUTO_QUANTIDADE.Text.Substring(0, 10)
+        If IsNumeric(txtPRODUTO_VALOR_UNITARIO.Text) AndAlso IsNumeric(txtPRODUTO_QUANTIDADE.Text) Then txtVALOR.Text = AcertaSeparador(txtPRODUTO_VALOR_UNITARIO.Text * txtPRODUTO_QUANTIDADE.Text)
     End Sub
 
     Private Sub txtPRODUTO_QUANTIDADE_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPRODUTO_QUANTIDADE.TextChanged
@@ -152,8 +152,8 @@ Partial Public Class frmCONTAS_RECEBER
             .Text = AcertaSeparador(.Text)
 
             If (.Text.Length > .MaxLength) Then
-                ' Like the product fields, keeps the rightmost MaxLength characters.
-                .Text = .Text.Substring(.Text.Length - .MaxLength)
+                ' Like the product fields, keeps the leftmost MaxLength characters.
+                .Text = .Text.Substring(0, .MaxLength)
             End If
         End With
     End Sub
@@ -179,11 +179,14 @@ Partial Public Class frmCONTAS_RECEBER
                 ' stops the copies that remain.
                 For via As Integer = 1 To numeroVias Step 1
                     ImpRaw.AbrirComunicacao()
-                    ImpRaw.IniciarImpressao()
-                    ImpRaw.Escrever(impressao)
+                    Try
+                        ImpRaw.IniciarImpressao()
+                        ImpRaw.Escrever(impressao)
 
-                    ImpRaw.FinalizarImpressao()
-                    ImpRaw.FecharComunicacao()
+                        ImpRaw.FinalizarImpressao()
+                    Finally
+                        ImpRaw.FecharComunicacao()
+                    End Try
                 Next
             Catch ex As Comum.ImpressoraTermica.ImpressaoException
                 ' The error is only logged. Execution continues, so the choices below are still
