@@ -382,7 +382,7 @@ Partial Public Class frmCONTAS_RECEBER
 
         'Combo conta-corrente de geração
         With cboCONTA_GERACAO
-            .DataSource = dTabela
+            .DataSource = dTabela.Copy
             .DisplayMember = "descricao"
             .ValueMember = "id"
         End With
