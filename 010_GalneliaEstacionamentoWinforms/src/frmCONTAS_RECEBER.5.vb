@@ -136,7 +136,9 @@ Partial Public Class frmCONTAS_RECEBER
         Dim pessoaId As Integer
         pessoaId = CInt(cboNOME.SelectedValue)
         ' Any error loading the photo or identifier is swallowed, and the refresh below still
-        ' runs. A null n_identificador leaves the text box unchanged.
+        ' runs. Both are cleared first, so a null n_identificador or an error leaves them empty.
+        imgFOTO.Image = Nothing
+        txtN_IDENTIFICADOR.Text = ""
         Try
             imgFOTO.Image = pessoasEstacionamento.AbreFoto(cboNOME.SelectedValue, 1)
             'Carrega o N Identificador da pessoa
@@ -497,9 +499,9 @@ Partial Public Class frmCONTAS_RECEBER
     Private Sub txtVALOR_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVALOR.LostFocus
         txtVALOR.Text = AcertaSeparador(txtVALOR.Text)
 
-        ' Only the last 10 characters are kept. For example, "12345678901,00" becomes
-        ' "5678901,00".
-        If txtVALOR.Text.Length > 10 Then txtVALOR.Text = txtVALOR.Text.Substring(txtVALOR.Text.Length - 10, 10)
+        ' Only the first 10 characters are kept. For example, "123456789,00" becomes
+        ' "123456789,".
+        If txtVALOR.Text.Length > 10 Then txtVALOR.Text = txtVALOR.Text.Substring(0, 10)
 
         ' Fine and interest are recalculated from the charge data each time the value field loses
         ' focus.
