@@ -163,6 +163,11 @@ Partial Public Class frmCONTAS_RECEBER
                             End Using
                         End If
 
+                        If stuESTOQUE.ProdutoID > 0 Then
+                            Dim objESTOQUE_ORIGEM As New Estacionamento.Estoque(DLLSessao)
+                            objESTOQUE_ORIGEM.IncluirEstoque(stuESTOQUE)
+                        End If
+
                         ' The stock adjustment is written only after the receivable itself was
                         ' saved.
                         If bolALTEROU_QUANTIDADE Then
@@ -221,7 +226,7 @@ Partial Public Class frmCONTAS_RECEBER
 
                     ' Verifica se há cheque no item e o grava antes de relacionar com o pagamento
                     stuPAGAMENTO.ChequeID = 0
-                    If dtrLINHA.Item("cheque") IsNot Nothing Then
+                    If dtrLINHA.Item("cheque") IsNot Nothing AndAlso Not dtrLINHA.Item("cheque").Equals(New Comum.Cheques.stuCHEQUE) Then
                         stuChequePnlPagamento = dtrLINHA.Item("cheque")
 
                         If listaIdsCheques.Contains(stuChequePnlPagamento.id) Then
@@ -460,14 +465,15 @@ Partial Public Class frmCONTAS_RECEBER
             Dim objESTOQUE As New Estacionamento.Estoque(DLLSessao)
             Dim stuORIGEM As New Estacionamento.Estoque.stuESTOQUE
 
-            ' Each selected row is handled on its own: stock entry, optional justification, then
-            ' deletion.
+            ' Each selected row is handled on its own: optional justification, deletion, then
+            ' stock entry.
             For Each dgrLINHA As DataGridViewRow In dgvGRADE.SelectedRows
 
                 ' Combina com o estoque
                 ' Serviços = 0
                 ' Mensalidade = quantidade
-                If objCONTAS_RECEBER.LocalizarContaReceber(dgrLINHA.Cells("id").Value, stuREGISTRO) Then
+                Dim bolLOCALIZADO As Boolean = objCONTAS_RECEBER.LocalizarContaReceber(dgrLINHA.Cells("id").Value, stuREGISTRO)
+                If bolLOCALIZADO Then
 
                     With stuORIGEM
                         .Data = Now.Date
@@ -479,7 +485,6 @@ Partial Public Class frmCONTAS_RECEBER
                         .PessoaID = stuREGISTRO.PessoaID
                     End With
 
-                    objESTOQUE.IncluirEstoque(stuORIGEM)
                 End If
 
                 Dim frmMOTIVOS = New frmJUSTIFICATIVA_EXCLUSAO(stuREGISTRO)
@@ -506,6 +511,7 @@ Partial Public Class frmCONTAS_RECEBER
                 ' The justification is recorded only when the receivable was actually deleted.
                 Select Case objCONTAS_RECEBER.ExcluirContaReceber(dgrLINHA.Cells("id").Value)
                     Case Comum.ContasReceber.ResultadoExclusaoContaReceber.Excluido
+                        If bolLOCALIZADO Then objESTOQUE.IncluirEstoque(stuORIGEM)
                         If (bolRetorno) Then
                             objJUSTIFICATIVAS.IncluirJustificativa(stuREGISTRO, stuMOTIVOS)
                         End If
@@ -546,11 +552,11 @@ Partial Public Class frmCONTAS_RECEBER
     End Sub
 
     Private Sub mskDATA_INI_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskDATA_INI.TextChanged
-        If Not IsDate(mskDATA_INI) Then AtivarDados(False)
+        If Not IsDate(mskDATA_INI.Text) Then AtivarDados(False)
     End Sub
 
     Private Sub mskDATA_FIM_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskDATA_FIM.TextChanged
-        If Not IsDate(mskDATA_FIM) Then AtivarDados(False)
+        If Not IsDate(mskDATA_FIM.Text) Then AtivarDados(False)
     End Sub
 
     Private Sub lnkINC_PARCELA_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkINC_PARCELA.LinkClicked
