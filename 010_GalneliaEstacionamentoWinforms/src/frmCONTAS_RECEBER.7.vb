@@ -71,9 +71,9 @@ Partial Public Class frmCONTAS_RECEBER
 
                     If res <> ContasReceberPagamento.ResultadoGravacaoContaReceberPagamento.Sucesso Then
                         MsgBox(DLLSessao.TraduzPalavra("Houve um erro ao gerar o pagamento para esta conta"), MsgBoxStyle.OkOnly)
-                        ' A failed payment stops the loop. Instalments already inserted stay
-                        ' saved, and the rest are never created.
-                        Exit For
+                        ' A failed payment does not stop the loop. The remaining instalments are
+                        ' still created, so the re-split value is not lost.
+                        Continue For
                     End If
 
 
