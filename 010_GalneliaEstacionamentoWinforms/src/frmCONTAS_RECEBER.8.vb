@@ -147,9 +147,9 @@ Partial Public Class frmCONTAS_RECEBER
 
     Private Sub txtVALOR_PAGO_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVALOR_PAGO.LostFocus
         txtVALOR_PAGO.Text = AcertaSeparador(txtVALOR_PAGO.Text)
-        ' Only the rightmost 10 characters are kept: a 14-character value loses its first 4
+        ' Only the leftmost 10 characters are kept: a 12-character value loses its last 2
         ' characters.
-        If txtVALOR_PAGO.Text.Length > 10 Then txtVALOR_PAGO.Text = txtVALOR_PAGO.Text.Substring(txtVALOR_PAGO.Text.Length - 10, 10)
+        If txtVALOR_PAGO.Text.Length > 10 Then txtVALOR_PAGO.Text = txtVALOR_PAGO.Text.Substring(0, 10)
     End Sub
 
     Private Sub btnIMPRIMIR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIMPRIMIR.Click
@@ -310,10 +310,10 @@ Partial Public Class frmCONTAS_RECEBER
                     Servico(cont).Vencimento = CDate(.Rows(x - 1).Cells("vencimento").Value).ToString("dd/MM/yyyy")
                     Servico(cont).DataPagamento = CDate(.Rows(x - 1).Cells("data_pago").Value).ToString("dd/MM/yyyy")
                     If Not String.IsNullOrEmpty(dgvGRADE.Rows(x - 1).Cells("observacao").Value.ToString()) Then
-                        recibo.Observacoes += dgvGRADE.Rows(x - 1).Cells("observacao").Value.ToString()
-                        If dgvGRADE.SelectedRows.Count >= 2 AndAlso Not x = dgvGRADE.SelectedRows.Count Then
+                        If Not String.IsNullOrEmpty(recibo.Observacoes) Then
                             recibo.Observacoes += ", "
                         End If
+                        recibo.Observacoes += dgvGRADE.Rows(x - 1).Cells("observacao").Value.ToString()
                     End If
                     Select Case tipo_pagto
                         Case ContasReceberPagamento.TipoPagto.CREDITO
@@ -412,10 +412,13 @@ Partial Public Class frmCONTAS_RECEBER
                 'imprimindo tantas vias quanto forem necessárias
                 For i = 1 To recibo.NroVias
                     caixa.AbrirComunicacao()
-                    caixa.IniciarImpressao()
-                    caixa.Escrever(relRecibo)
-                    caixa.FinalizarImpressao()
-                    caixa.FecharComunicacao()
+                    Try
+                        caixa.IniciarImpressao()
+                        caixa.Escrever(relRecibo)
+                        caixa.FinalizarImpressao()
+                    Finally
+                        caixa.FecharComunicacao()
+                    End Try
                 Next
             Catch ex As ImpressoraTermica.ImpressaoException
                 GravaErro(ex)
