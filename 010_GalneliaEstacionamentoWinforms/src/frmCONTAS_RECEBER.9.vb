@@ -238,6 +238,7 @@ Partial Public Class frmCONTAS_RECEBER
                 mskDATA.ReadOnly = True
                 btnDATA.Enabled = False
                 txtVALOR.ReadOnly = True
+                cboPRODUTO.Enabled = False
                 txtOBS.ReadOnly = True
                 txtPRODUTO_VALOR_UNITARIO.ReadOnly = True
                 txtPRODUTO_QUANTIDADE.ReadOnly = True
@@ -305,10 +306,10 @@ Partial Public Class frmCONTAS_RECEBER
         Dim txt As secTEXT
         txt = txtJUROS_TAXA
         txt.Text = AcertaSeparador(txt.Text)
-        ' Only the rightmost MaxLength characters are kept. With MaxLength 5, "123,45" becomes
-        ' "23,45".
+        ' Only the leftmost MaxLength characters are kept. With MaxLength 5, "123,45" becomes
+        ' "123,4".
         If txt.Text.Length > txt.MaxLength Then
-            txt.Text = txt.Text.Substring(txt.Text.Length - txt.MaxLength)
+            txt.Text = txt.Text.Substring(0, txt.MaxLength)
         End If
     End Sub
 
@@ -435,6 +436,7 @@ Partial Public Class frmCONTAS_RECEBER
     End Sub
 
     Private Sub cboTIPO_CONTA_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTIPO_CONTA.SelectedIndexChanged
+        alterou_produto = True
         txtPRODUTO_VALOR_UNITARIO.Text = ""
         txtPRODUTO_VALOR_UNITARIO.Enabled = cboTIPO_CONTA.SelectedIndex = 1
         lblPRODUTO_VALOR_UNITARIO.Enabled = cboTIPO_CONTA.SelectedIndex = 1
@@ -465,14 +467,15 @@ Partial Public Class frmCONTAS_RECEBER
         alterou_conta = True
 
         If cboPRODUTO.SelectedIndex <> -1 Then
+            ' On an existing bill this lets btnREG_OK return a replaced product to stock, as
+            ' a change of the account type does.
+            alterou_produto = True
             If CInt(pnlCONTA.Tag) = 0 Then
                 ' A new product bill starts at quantity 1 with the total equal to the unit sale
                 ' price.
                 txtPRODUTO_VALOR_UNITARIO.Text = AcertaSeparador(CType(cboPRODUTO.SelectedItem, DataRowView).Item("valor_venda"))
                 txtPRODUTO_QUANTIDADE.Text = AcertaSeparador("1")
                 txtVALOR.Text = txtPRODUTO_VALOR_UNITARIO.Text()
-
-                alterou_produto = True
             Else
                 ' On an existing bill with empty product fields, quantity 1 and the current total
                 ' are used, so the stored amount is kept.
