@@ -101,9 +101,9 @@ Public Class frmCONTROLE_ESTOQUE
 
     Private Sub txtQUANTIDADE_LostFocus(sender As Object, e As EventArgs) Handles txtQUANTIDADE.LostFocus
         txtQUANTIDADE.Text = AcertaSeparador(txtQUANTIDADE.Text)
-        ' Keeps only the rightmost 10 characters to respect MaxLength 10. For example,
-        ' "12345678,90" (11 characters) becomes "2345678,90".
-        If txtQUANTIDADE.TextLength > 10 Then txtQUANTIDADE.Text = txtQUANTIDADE.Text.Substring(txtQUANTIDADE.TextLength - 10)
+        ' Keeps only the leftmost 10 characters to respect MaxLength 10. For example,
+        ' "12345678,90" (11 characters) becomes "12345678,9".
+        If txtQUANTIDADE.TextLength > 10 Then txtQUANTIDADE.Text = txtQUANTIDADE.Text.Substring(0, 10)
     End Sub
 
     Private Sub btnINCLUIR_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnINCLUIR_OK.Click
