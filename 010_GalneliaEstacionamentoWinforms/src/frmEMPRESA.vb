@@ -182,8 +182,9 @@ Public Class frmEMPRESA
     End Sub
 
     Private Sub btnREGISTRO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnREGISTRO.Click
-        Dim frm As New frmREGISTRO
-        frm.ShowDialog()
+        Using frm As New frmREGISTRO
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnFECHAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFECHAR.Click
@@ -205,8 +206,8 @@ Public Class frmEMPRESA
     Private Sub AplicaFiltro()
         ' This needs the grid bound to a DataTable, which Atualiza_Grade does.
         Dim tabela As DataTable = DirectCast(dgvGRADE.DataSource, DataTable)
-        ' The corrected text is written back to the box and then used inside the LIKE patterns.
-        txtPESQUISA_RAPIDA.Text = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The corrected text is kept apart from the box and used inside the LIKE patterns.
+        Dim textoFiltro As String = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             Dim query As New Text.StringBuilder()
@@ -219,7 +220,7 @@ Public Class frmEMPRESA
                     If query.Length > 0 Then
                         query.Append(" or ")
                     End If
-                    query.Append(coluna.ColumnName + " like '%" + txtPESQUISA_RAPIDA.Text + "%'")
+                    query.Append(coluna.ColumnName + " like '%" + textoFiltro + "%'")
                 End If
             Next
 
