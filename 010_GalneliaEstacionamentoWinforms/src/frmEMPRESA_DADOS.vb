@@ -65,7 +65,7 @@ Public Class frmEMPRESA_DADOS
             txtNOME.Focus()
 
             Dim DLLRestricoesCadastros As New Galnelia.Comum.RestricoesCadastros(DLLSessao)
-            btnCONCLUIR.Enabled = Not DLLRestricoesCadastros.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.telaCadastroEmpresas, RestricoesCadastros.TiposAcao.Excluir)
+            btnCONCLUIR.Enabled = Not DLLRestricoesCadastros.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.telaCadastroEmpresas, RestricoesCadastros.TiposAcao.Alterar)
 
         End If
 
