@@ -424,6 +424,8 @@ Public Class frmENVIAR_RECEBER
                     End If
                 End If
             Catch tae As ThreadAbortException
+                m_comunicacaoOffline.Dispose()
+                m_comunicacaoOffline = Nothing
             Catch ex As Exception
 
                 GravaErro(ex)
@@ -503,6 +505,11 @@ Public Class frmENVIAR_RECEBER
             Catch ex As Exception
                 MensagemComu(DLLSessao.TraduzPalavra("Houve um erro na comunicação"), Color.Red)
                 GravaErro(ex)
+            Finally
+                If m_comunicacaoOffline IsNot Nothing Then
+                    m_comunicacaoOffline.Dispose()
+                    m_comunicacaoOffline = Nothing
+                End If
             End Try
         End If
     End Sub
@@ -598,6 +605,7 @@ Public Class frmENVIAR_RECEBER
 
     Private Function PreparaOpcoes() As Boolean
         chkDATAHORA.Enabled = False
+        chkDATAHORA.Visible = True
         chkPESSOAS.Enabled = False
         chkBATIDAS.Enabled = False
         chkPESSOAS.Text = DLLSessao.TraduzPalavra("Enviar lista de pessoas")
@@ -687,7 +695,11 @@ Public Class frmENVIAR_RECEBER
         If ehTodoOffline Then
             chkPESSOAS.Text = DLLSessao.TraduzPalavra("Enviar dados")
             chkDATAHORA.Visible = False
+            chkDATAHORA.Checked = False
         End If
+        If Not chkDATAHORA.Enabled Then chkDATAHORA.Checked = False
+        If Not chkPESSOAS.Enabled Then chkPESSOAS.Checked = False
+        If Not chkBATIDAS.Enabled Then chkBATIDAS.Checked = False
 
         dtLISTA.Dispose()
 
