@@ -214,7 +214,7 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
         Return False
       Case 12 ' velocidade vazia
         MsgBox(DLLSessao.TraduzPalavra("Preencha a velocidade corretamente"), MsgBoxStyle.Exclamation)
-        txtPORTA.Focus()
+        cboVELOCIDADE.Focus()
         Return False
       Case 13 'Porta LPT1 nao suportada
         MsgBox(DLLSessao.TraduzPalavra("Preencha a porta LPT corretamente"), MsgBoxStyle.Exclamation)
