@@ -172,12 +172,13 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
 
         For Each dr In tabdad.Rows
             If CInt(dr.Item(0)) = id Then
-                ' Only the Else branch resets both flags. For 29, 34 and 40, _opcaoCatracaFixa
-                ' keeps the value left by the previously selected model.
+                ' Both flags are set on every model change. For 29, 34 and 40 only the online
+                ' option is fixed.
                 If id = 23 Then
                     _opcaoCatracaFixa = True
                     _opcaoComunicacaoOnlineFixa = True
                 ElseIf {29, 34, 40}.Contains(id) Then
+                    _opcaoCatracaFixa = False
                     _opcaoComunicacaoOnlineFixa = True
                 Else
                     _opcaoCatracaFixa = False
@@ -265,11 +266,14 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
                     chkONLINE.Visible = True
                 End If
 
-                ' Assigned only when both columns are true. chkCATRACA_CheckedChanged reads this
-                ' flag to keep chkGIRO disabled.
+                ' Set only when both columns are true, otherwise cleared. chkCATRACA_CheckedChanged
+                ' reads this flag to keep chkGIRO disabled.
                 If CBool(dr.Item("GravarSomenteAoGirarDesativado")) AndAlso CBool(dr.Item("PossivelCatraca")) Then
                     m_gravarSomenteAoGirarDesativado = CBool(dr.Item("GravarSomenteAoGirarDesativado"))
                     chkGIRO.Enabled = False
+                Else
+                    m_gravarSomenteAoGirarDesativado = False
+                    chkCATRACA_CheckedChanged(Nothing, Nothing)
                 End If
 
                 ' Only the first row whose id matches is applied.
