@@ -308,6 +308,7 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
             End Select
 
         Catch ex As Exception
+            Me.lnkCONFIG.Enabled = True
             MsgBox(DLLSessao.TraduzPalavra("Houve um erro durante a configuração", False, False) + ": " + vbCrLf + ex.Message, MsgBoxStyle.Critical)
             GravaErro(ex)
         End Try
@@ -536,7 +537,7 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
         End Using
 
         'EXECUTA SISTEMA DE ACESSO AO TERMINAL...
-        Dim xPROCESSO = New Process
+        Using xPROCESSO = New Process
         ' Blocks until the external program exits, polling every 50 ms. DoEvents keeps the form
         ' painting, but it also lets other handlers on this form run meanwhile, including another
         ' click on the same link.
@@ -546,6 +547,7 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
             Thread.Sleep(50)
             Application.DoEvents()
         End While
+        End Using
     End Sub
 
     Private Sub btnHELP_Click(sender As Object, e As EventArgs) Handles btnHELP.Click
