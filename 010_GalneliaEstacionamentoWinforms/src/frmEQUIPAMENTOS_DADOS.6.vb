@@ -12,9 +12,10 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
 
     Private Sub AbreFormConfigPrisma()
         Try
-            Dim frmConfig As New frmCONFIG_HENRY_PRISMA
-            frmConfig.EquipamentoId = xID_EQUIPAMENTOS
-            frmConfig.ShowDialog()
+            Using frmConfig As New frmCONFIG_HENRY_PRISMA
+                frmConfig.EquipamentoId = xID_EQUIPAMENTOS
+                frmConfig.ShowDialog()
+            End Using
         Catch ex As Exception
 
         End Try
