@@ -74,7 +74,11 @@ Public Class frmESTACOES_DADOS
                                 AND equipamentos.desativado = {1} 
                                 AND equipamentos.on_line = {2}", xID, oConsultas.BooleanSQL(False), oConsultas.BooleanSQL(True)), 0, False)
 
-            If oDt.Rows.Count() <> 0 Then
+            ' Any stored liberation turns the option on, also one of a device left out above, so
+            ' that saving keeps it.
+            oConsultas.PreparaSelectComando("SELECT equipamento_id FROM estacoes_liberacao_equipamento WHERE estacao_id = @id", 1)
+            oConsultas.Insere_Parametro("@id", xID, DBA.TiposCampos.Inteiro)
+            If oConsultas.RetornaSelectComando().Rows.Count() <> 0 Then
                 ' Checking this raises its CheckedChanged handler, which enables the equipment
                 ' link.
                 chkLiberarAcessoPagamento.Checked = True
@@ -426,8 +430,18 @@ Public Class frmESTACOES_DADOS
                 ' before the liberations are written.
                 If stuESTACAO.ID = 0 Then stuESTACAO.ID = oEstacao.RetornaID(stuESTACAO.Nome)
 
-                ' Liberations are cleared and then rebuilt from the current checks. With the box
+                ' Liberations are cleared and then rebuilt from the current checks, keeping the
+                ' stored ones of devices that are not in the list. With the box
                 ' unchecked, the station ends up with none.
+                Dim idsVisiveis = New HashSet(Of Integer)(lstEQUIPAMENTOS.Items.Cast(Of DataRowView)().Select(Function(linhaGrid) CInt(linhaGrid("id"))))
+                Dim oDtLiberacoesSalvas As DataTable = Nothing
+                If chkLiberarAcessoPagamento.Checked Then
+                    Dim oConsultas = New Consultas(DLLSessao)
+                    oConsultas.PreparaSelectComando("SELECT equipamento_id, perifericos FROM estacoes_liberacao_equipamento WHERE estacao_id = @id")
+                    oConsultas.Insere_Parametro("@id", stuESTACAO.ID, DBA.TiposCampos.Inteiro)
+                    oDtLiberacoesSalvas = oConsultas.RetornaSelectComando()
+                End If
+
                 oEstacao.ApagarLiberacaoEstacao(stuESTACAO.ID)
 
                 If chkLiberarAcessoPagamento.Checked Then
@@ -445,6 +459,15 @@ Public Class frmESTACOES_DADOS
                         Dim perifericos = equipamento.Value.Perifericos
                         oEstacao.IncluirLiberacaoEstacao(stuESTACAO.ID, equipamentoId, perifericos)
                     Next
+
+                    If oDtLiberacoesSalvas IsNot Nothing Then
+                        For Each linhaSalva As DataRow In oDtLiberacoesSalvas.Rows
+                            Dim idSalvo = CInt(linhaSalva("equipamento_id"))
+                            If Not idsVisiveis.Contains(idSalvo) Then
+                                oEstacao.IncluirLiberacaoEstacao(stuESTACAO.ID, idSalvo, linhaSalva("perifericos").ToString())
+                            End If
+                        Next
+                    End If
                 End If
 
                 ' Refreshes the station list only if that form's handle exists.
