@@ -152,7 +152,7 @@ Public Class frmESTADOCIVIL
         Dim dt As DataTable = CType(dgvGRADE.DataSource, DataTable)
 
         ' Se há dados para a pesquisa rápida executa
-        txtPESQUISA_RAPIDA.Text = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        Dim textoFiltro As String = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             Dim Filter As Text.StringBuilder = New Text.StringBuilder()
@@ -163,7 +163,7 @@ Public Class frmESTADOCIVIL
                 If col.DataType Is GetType(String) Then
                     If Filter.Length > 0 Then Filter.Append(" or ")
 
-                    Filter.Append(col.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    Filter.Append(col.ColumnName & " like '%" & textoFiltro & "%'")
                 End If
             Next
 
