@@ -85,10 +85,10 @@ Public Class frmEXPORTACAO_TICKETS_PAGOS
             Return False
         End If
 
-        ' The end hour is known to be filled here because of the check above. Only the times are
-        ' compared, not the dates, so a start hour later than the end hour is rejected even across
-        ' different days.
-        If Me.mskHORA_INICIAL.Text <> "__:__:__" AndAlso CDate(Me.mskHORA_INICIAL.Text) > CDate(Me.mskHORA_FINAL.Text) Then
+        ' The end hour is known to be filled here because of the check above. The times are
+        ' compared only when both dates are the same day, because across different days the
+        ' start date and hour already come before the end date and hour.
+        If Me.mskHORA_INICIAL.Text <> "__:__:__" AndAlso CDate(Me.mskDATA_INICIAL.Text) = CDate(Me.mskDATA_FINAL.Text) AndAlso CDate(Me.mskHORA_INICIAL.Text) > CDate(Me.mskHORA_FINAL.Text) Then
             MsgBox(DLLSessao.TraduzPalavra("A hora inicial deve ser menor do que a hora final"), MsgBoxStyle.Exclamation)
             Me.mskHORA_INICIAL.Focus()
             Return False
