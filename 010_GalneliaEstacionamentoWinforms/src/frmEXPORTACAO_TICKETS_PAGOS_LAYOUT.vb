@@ -176,8 +176,7 @@ Public Class frmEXPORTACAO_TICKETS_PAGOS_LAYOUT
         ' Only 0 and 1 are handled; any other result leaves the grid and the example as they were.
         Select Case resultado
             Case 0
-                dgvGRADE.DataSource = m_layoutTicketsPagos.MontarDataTableSecao(tickets.Secao)
-                dgvGRADE.Rows(dgvGRADE.Rows.Count - 1).Selected = True
+                CarregarGrade(m_layoutTicketsPagos.MontarDataTableSecao(tickets.Secao))
                 CarregarExemplo()
                 txtCONFIG.Focus()
             Case 1
