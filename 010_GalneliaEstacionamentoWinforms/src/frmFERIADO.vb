@@ -182,10 +182,10 @@ Public Class frmFERIADO
 
         Dim dtbFeriados As DataTable = CType(dgvGRADE.DataSource, DataTable)
 
-        ' The box keeps the corrected text, so the user sees exactly what was filtered.
-        txtPESQUISA_RAPIDA.Text = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The box keeps the typed text; only the filter uses the corrected copy.
+        Dim strPesquisa As String = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
-        If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
+        If Not String.IsNullOrEmpty(strPesquisa) Then
             Dim strFiltro As New System.Text.StringBuilder
 
             For Each col As DataColumn In dtbFeriados.Columns
@@ -193,7 +193,7 @@ Public Class frmFERIADO
                 ' searched. With a descricao column, "natal" gives "descricao like '%natal%'".
                 If col.DataType Is GetType(String) Then
                     If strFiltro.Length > 0 Then strFiltro.Append(" or ")
-                    strFiltro.Append(col.ColumnName + " like '%" + txtPESQUISA_RAPIDA.Text + "%'")
+                    strFiltro.Append(col.ColumnName + " like '%" + strPesquisa + "%'")
                 End If
             Next
 
