@@ -29,12 +29,12 @@ Public Class frmFILTRO1
 
         lblTITULO.Text = modPRINCIPAL.DLLSessao.LerConfig("Nome_Filtro1_Plural")
 
-        lblSUBTITULO.Left = lblTITULO.Left + lblTITULO.Width + 8
-
         ' The window title takes the name before " |" is appended.
         Me.Text &= " " & lblTITULO.Text
 
         lblTITULO.Text &= " |"
+
+        lblSUBTITULO.Left = lblTITULO.Left + lblTITULO.Width + 8
 
         txtPESQUISA_RAPIDA.TextoPadrao = modPRINCIPAL.DLLSessao.TraduzPalavra("Pesquisa Rápida")
 
@@ -194,9 +194,8 @@ Public Class frmFILTRO1
 
         Dim grade As DataTable = CType(dgvGRADE.DataSource, DataTable)
 
-        ' The corrected text replaces what the user typed, so the box shows the value that goes
-        ' into RowFilter.
-        txtPESQUISA_RAPIDA.Text = modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The corrected text is kept apart from what the user typed and goes into RowFilter.
+        Dim textoFiltro As String = modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
 
@@ -209,7 +208,7 @@ Public Class frmFILTRO1
                     If filtro.Length > 0 Then
                         filtro.Append(" or ")
                     End If
-                    filtro.Append(coluna.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    filtro.Append(coluna.ColumnName & " like '%" & textoFiltro & "%'")
                 End If
             Next
 
