@@ -42,6 +42,7 @@ Public Class frmFOTO
     End Sub
 
     Private Sub frmFOTO_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If cmdACAO.Text = DLLSessao.TraduzPalavra("Pausar", False, False) Then webcam.closeCam()
         webcam = Nothing
     End Sub
 
@@ -56,13 +57,13 @@ Public Class frmFOTO
         Dim an_RES As String = ""
         Dim al_RES As String = ""
         Try
-            Dim r As RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\GalneliaAcessoNet")
+            Using r As RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\GalneliaAcessoNet")
             ' A missing key or value throws here, so the remaining values are skipped and the
             ' current text box values stay.
             in_RES = r.GetValue("WebCamDeviceID").ToString
             an_RES = r.GetValue("WebCamAltura").ToString
             al_RES = r.GetValue("WebCamLargura").ToString
-            r = Nothing
+            End Using
             If in_RES.Length <> 0 Then
                 txtN_DISPOSITIVO.Text = in_RES
             End If
@@ -150,6 +151,7 @@ Public Class frmFOTO
             ' previous stored values replace the typed ones.
             webcam = New clsWEBCAM() With {.CameraLargura = CInt(txtLARGURA.Text), .CameraAltura = CInt(txtALTURA.Text)}
             RecebeConfigs()
+            cmdACAO.Text = DLLSessao.TraduzPalavra("Pausar", False, False)
             IniciarWebCam()
             pnlCONFIG.Visible = False
         End If
