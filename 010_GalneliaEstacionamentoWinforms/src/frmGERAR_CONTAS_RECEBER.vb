@@ -18,6 +18,11 @@ Public Class frmGERAR_CONTAS_RECEBER
 
         btnFECHAR.Enabled = False
 
+        ' Reset for every run so an earlier cancel does not report the next run as cancelled.
+        cancelou = False
+
+        objCONTAS_RECEBER = New ContasReceber(DLLSessao)
+
         Dim processThread As New System.Threading.Thread(AddressOf GerarMensalidades)
         processThread.Start()
 
@@ -40,11 +45,6 @@ Public Class frmGERAR_CONTAS_RECEBER
     End Sub
 
     Private Sub GerarMensalidades()
-
-        ' Reset for every run so an earlier cancel does not report the next run as cancelled.
-        cancelou = False
-
-        objCONTAS_RECEBER = New ContasReceber(DLLSessao)
 
         Dim deu_certo As Boolean = objCONTAS_RECEBER.GerarContas
 
@@ -87,8 +87,8 @@ Public Class frmGERAR_CONTAS_RECEBER
     Private Sub frmGERAR_CONTAS_RECEBER_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Closing is refused while a generation is running, which is whenever btnFECHAR is
-        ' disabled.
-        e.Cancel = (btnFECHAR.Enabled = False)
+        ' disabled or the processing panel is still shown.
+        e.Cancel = (btnFECHAR.Enabled = False) OrElse pnlPROCESSANDO.Visible
 
     End Sub
 
