@@ -166,11 +166,11 @@ Public Class frmHORARIO
 
         dtGrid = dgvGRADE.DataSource
 
-        ' The corrected text is written back into the box before it is embedded in the filter
+        ' The corrected text is kept apart from the box and embedded in the filter
         ' expression.
-        txtPESQUISA_RAPIDA.Text = modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        Dim TextoFiltro As String = modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
-        If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
+        If Not String.IsNullOrEmpty(TextoFiltro) Then
 
             SqlCampos = New StringBuilder
 
@@ -179,7 +179,7 @@ Public Class frmHORARIO
                 ' filter becomes "nome like '%ab%'".
                 If dColumn.DataType Is GetType(String) Then
                     If SqlCampos.Length > 0 Then SqlCampos.Append(" or ")
-                    SqlCampos.Append(dColumn.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    SqlCampos.Append(dColumn.ColumnName & " like '%" & TextoFiltro & "%'")
                 End If
             Next
 
