@@ -438,9 +438,11 @@ Public Class frmHORARIO_DADOS
 
                 Case HorariosItens.ResultadoGravacaoItensHorario.OK
 
-                    ' Takes the highest ID in horarios_itens as the item just inserted, and uses
-                    ' it to attach that item's devices.
-                    Dim idItem As Integer = clsConsulta.RetornaTabela("select id from horarios_itens order by id desc", 1).Rows(0)("id")
+                    ' Takes the highest ID among this schedule's items as the item just inserted,
+                    ' and uses it to attach that item's devices.
+                    clsConsulta.PreparaSelectComando("select id from horarios_itens where horario_id = @horario_id order by id desc", 1)
+                    clsConsulta.Insere_Parametro("@horario_id", Me.xID_HORARIO, DBA.TiposCampos.Inteiro)
+                    Dim idItem As Integer = clsConsulta.RetornaSelectComando().Rows(0)("id")
 
                     Dim itensEqps() As String = Nothing
                     If Not dtITENS.Rows(pos)("itens_equipamentos") Is DBNull.Value Then _
@@ -593,7 +595,8 @@ Public Class frmHORARIO_DADOS
 
             Dim Linha = dtITENS.NewRow
 
-            Linha("index") = dtITENS.Rows.Count + 1
+            Dim maxIndex As Object = dtITENS.Compute("MAX([index])", "")
+            Linha("index") = If(IsDBNull(maxIndex), 0, CInt(maxIndex)) + 1
             Linha("inicio") = STU_HORARIOITENS.Inicio
             Linha("fim") = STU_HORARIOITENS.Fim
             Linha("dias") = String_Dias.ToString
@@ -734,13 +737,14 @@ Public Class frmHORARIO_DADOS
     End Sub
 
     ''' <summary>
-    ''' Selects only the row whose column 0 (the index value) equals id, and deselects all the
-    ''' others.
+    ''' Selects only the row whose column 0 (the index value) equals id, makes it the current row,
+    ''' and deselects all the others.
     ''' </summary>
     Private Sub PosicionaGrid(ByRef xGrid As DataGridView, ByVal id As Integer)
 
         For i As Integer = 0 To xGrid.Rows.Count - 1
             If CInt(xGrid.Item(0, i).Value) = id Then
+                xGrid.CurrentCell = xGrid.Item(1, i)
                 xGrid.Rows(i).Selected = True
             Else
                 xGrid.Rows(i).Selected = False
@@ -885,7 +889,7 @@ Public Class frmHORARIO_DADOS
 
         Try
 
-            PosicionaGrid(dgvGRADE, Linha)
+            PosicionaGrid(dgvGRADE, CInt(dtITENS.Rows(Linha)("index")))
             btnALTERAR_Click(Nothing, Nothing)
             c.Focus()
             btnCONCLUIR.Enabled = True
