@@ -41,6 +41,7 @@ Public Class frmIMPORTAR_PESSOAS
         SalvarDados()
 
         btnCANCELAR.Tag = False
+        Me.btnIMPORTAR.Enabled = False
 
         Me.m_threadImportacao = New Threading.Thread(AddressOf Importar)
         Me.m_threadImportacao.Start()
@@ -96,6 +97,13 @@ Public Class frmIMPORTAR_PESSOAS
 
     Private Sub btnFECHAR_Click(sender As Object, e As EventArgs) Handles btnFECHAR.Click
         Me.Close()
+    End Sub
+
+    Private Sub frmIMPORTAR_PESSOAS_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' The worker calls Invoke on this form, so the form must stay alive until the import ends.
+        If m_threadImportacao IsNot Nothing AndAlso m_threadImportacao.IsAlive Then
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub btnHELP_Click(sender As Object, e As EventArgs) Handles btnHELP.Click
