@@ -115,11 +115,13 @@ Public Class frmIMPORTAR_PESSOAS_CONFIG
             Return False
         End If
 
-        If (txtINI.Text.Trim() = String.Empty Or Not IsNumeric(txtINI.Text)) Then
+        Dim valor As Integer
+
+        If (txtINI.Text.Trim() = String.Empty Or Not Integer.TryParse(txtINI.Text, valor)) Then
             Return False
         End If
 
-        If (txtTAM.Text.Trim() = String.Empty Or Not IsNumeric(txtTAM.Text)) Then
+        If (txtTAM.Text.Trim() = String.Empty Or Not Integer.TryParse(txtTAM.Text, valor)) Then
             Return False
         End If
 
