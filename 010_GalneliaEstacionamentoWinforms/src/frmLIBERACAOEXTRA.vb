@@ -142,9 +142,9 @@ Public Class frmLIBERACAOEXTRA
         Dim _DATATABLE As DataTable = CType(dgvGRADE.DataSource, DataTable)
         Dim _CAMPOS As DataColumn
 
-        ' The escaped text is written back into the search box, so the user sees it and it is what
+        ' The escaped text is kept apart from the search box, and it is what
         ' goes into the LIKE expression below.
-        txtPESQUISA_RAPIDA.Text = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        Dim _TEXTO As String = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) = False Then
             Dim _FILTRO As New System.Text.StringBuilder
@@ -157,7 +157,7 @@ Public Class frmLIBERACAOEXTRA
                         _FILTRO.Append(" or ")
                     End If
 
-                    _FILTRO.Append(_CAMPOS.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    _FILTRO.Append(_CAMPOS.ColumnName & " like '%" & _TEXTO & "%'")
                 End If
             Next
 
