@@ -95,6 +95,7 @@ Public Class frmLIBERA_CATRACA
         Dim erros As Integer = 0
         Dim totalDeEquipamentos As Integer
         Dim contadorErroLiberacaoContinua As Integer = 0
+        Dim bloqueio As New Object
         ' The direction is taken from SelectedIndex, not SelectedValue, so the row order filled in
         ' EncheCombos (0 both sides, 1 entry, 2 exit) must match the SentidoLiberacao values.
         Dim sentidoLiberacao As LiberacoesManuais.SentidoLiberacao = CType(CByte(cboSENTIDO_LIBERACAO_CATRACAS.SelectedIndex), LiberacoesManuais.SentidoLiberacao)
@@ -158,6 +159,8 @@ Public Class frmLIBERA_CATRACA
                                   .Descricoes = From equipamento In x
                                                 Select equipamento.Descricao})
 
+        Dim quantidadeMarcada As Integer = equipamentosAgrupados.Sum(Function(x) x.Value.Descricoes.Count())
+
         For Each equipamentoAgrupado In equipamentosAgrupados
 
             Dim dlg As New dlgLiberarAcesso(AddressOf LiberarAcesso)
@@ -169,6 +172,7 @@ Public Class frmLIBERA_CATRACA
                                                                                                                   Dim lambdaResultado As Boolean = dlg.EndInvoke(asyncResult)
                                                                                                                   Dim lambdaHtml As IEnumerable(Of String) = CType(asyncResult.AsyncState, IEnumerable(Of String))
 
+                                                                                                                  SyncLock bloqueio
                                                                                                                   If lambdaResultado = False Then
                                                                                                                       For Each lambdahtmlstring In lambdaHtml
                                                                                                                           erros += 1
@@ -180,12 +184,12 @@ Public Class frmLIBERA_CATRACA
                                                                                                                   End If
 
                                                                                                                   ' Counts descriptions, one per checked entry, so the
-                                                                                                                  ' sum over all groups equals CheckedItems.Count.
+                                                                                                                  ' sum over all groups equals quantidadeMarcada.
                                                                                                                   totalDeEquipamentos += lambdaHtml.Count()
+                                                                                                                  End SyncLock
 
                                                                                                               End Sub, equipamentoAgrupado.Value.Descricoes)
 
-            m_pessoaId = 0
         Next
 
         m_pessoaId = pessoaId
@@ -193,7 +197,7 @@ Public Class frmLIBERA_CATRACA
         ' Each callback adds one per description in its group, so the total reaches the checked
         ' count only after every dispatched call has reported back. DoEvents keeps the form
         ' painting while it waits.
-        While Not totalDeEquipamentos = lstEQUIPAMENTOS.CheckedItems.Count
+        While Not totalDeEquipamentos = quantidadeMarcada
             Application.DoEvents()
             Threading.Thread.Sleep(100)
 
@@ -211,7 +215,7 @@ Public Class frmLIBERA_CATRACA
         ' If no checked device supports continuous release, the warning above already covered them
         ' all, so no summary is shown. In single-access mode the counter stays 0, so the summary
         ' always appears.
-        If Not contadorErroLiberacaoContinua = lstEQUIPAMENTOS.CheckedItems.Count Then
+        If Not contadorErroLiberacaoContinua = quantidadeMarcada Then
 
             If rbtLIBERA_UM_ACESSO.Checked Then
                 If mensagem = "" Then
@@ -265,6 +269,7 @@ Public Class frmLIBERA_CATRACA
         Try
             Dim comunicaEquipamentos As New Estacionamento.ComunicacaoOffline(DLLSessao)
             Dim wcfServicoOnline = comunicaEquipamentos.AbrirCanalComunicacaoOnline(0, TimeSpan.FromSeconds(30))
+            Try
 
             If rbtLIBERA_UM_ACESSO.Checked Then
 
@@ -320,7 +325,9 @@ Public Class frmLIBERA_CATRACA
                 End If
             End If
 
-            comunicaEquipamentos.FecharCanalComunicacaoOnline()
+            Finally
+                comunicaEquipamentos.FecharCanalComunicacaoOnline()
+            End Try
 
         Catch ex As Exception
 
