@@ -208,7 +208,7 @@ Public Class frmMENSAGENS_ESPECIFICAS
         cboEQUIPAMENTO.ValueMember = "id"
 
         'Desabilita a opção de enviar mensagens se não tiver nenhum equipamento
-        If cboEQUIPAMENTO.Items.Count = 0 Then
+        If cboEQUIPAMENTO.Items.Count < 2 Then
             btnENVIAR.Visible = False
         End If
 
@@ -240,10 +240,10 @@ Public Class frmMENSAGENS_ESPECIFICAS
 
         Dim tb As DataTable = dgvGRADE.DataSource
 
-        ' The corrected text is written back to the box before it is put into the filter.
-        txtPESQUISA_RAPIDA.Text = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The corrected text is kept in a local variable before it is put into the filter.
+        Dim textoPesquisa As String = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
-        If String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) = False Then
+        If String.IsNullOrEmpty(textoPesquisa) = False Then
 
             Dim filtro As New StringBuilder
 
@@ -256,7 +256,7 @@ Public Class frmMENSAGENS_ESPECIFICAS
                         filtro.Append(" or ")
                     End If
 
-                    filtro.Append(col.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    filtro.Append(col.ColumnName & " like '%" & textoPesquisa & "%'")
                 End If
             Next
 
