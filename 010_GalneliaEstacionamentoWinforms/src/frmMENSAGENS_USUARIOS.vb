@@ -207,7 +207,7 @@ Public Class frmMENSAGENS_USUARIOS
 
         ' Only unread messages are written back, so reopening a read message makes no call to
         ' MarcarLido.
-        If Not CBool(oRowPrincipal.Cells("lido").Value) Then
+        If optRECEBIDAS.Checked AndAlso Not CBool(oRowPrincipal.Cells("lido").Value) Then
             Dim oMensagens As New Comum.UsuariosMensagens(DLLSessao)
             oMensagens.MarcarLido(nID)
 
@@ -239,7 +239,7 @@ Public Class frmMENSAGENS_USUARIOS
         dt = CType(dgvGRADE.DataSource, DataTable)
         '-----------------------------------------------------------------
 
-        txtPESQUISA_RAPIDA.Text = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        sTEXTO = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             ofiltro = New System.Text.StringBuilder
@@ -251,7 +251,7 @@ Public Class frmMENSAGENS_USUARIOS
                 If c.DataType Is GetType(String) Then
                     If ofiltro.Length > 0 Then ofiltro.Append(" or ")
 
-                    ofiltro.Append(c.ColumnName + " like '%" + txtPESQUISA_RAPIDA.Text + "%'")
+                    ofiltro.Append(c.ColumnName + " like '%" + sTEXTO + "%'")
                 End If
             Next
 
