@@ -2,9 +2,11 @@ Public Class frmMINI_HOR
 
     Private Sub Ajusta_tela()
 
-        dgvGRADE.Columns.Add("inicio", "Início")
-        dgvGRADE.Columns.Add("fim", "Fim")
-        dgvGRADE.Columns.Add("dias", "Dias")
+        If dgvGRADE.Columns.Count = 0 Then
+            dgvGRADE.Columns.Add("inicio", "Início")
+            dgvGRADE.Columns.Add("fim", "Fim")
+            dgvGRADE.Columns.Add("dias", "Dias")
+        End If
 
         dgvGRADE.Columns(0).Width = 50
         dgvGRADE.Columns(1).Width = 50
