@@ -130,9 +130,8 @@ Public Class frmNIVEL
     Private Sub AplicaFiltro()
         Dim DTS As DataTable = DirectCast(dgvGRADE.DataSource, DataTable)
 
-        ' The escaped text is written back into the box, so the box shows what is actually
-        ' filtered.
-        txtPESQUISA_RAPIDA.Text = Comum.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The escaped text is kept apart from the box, so the box keeps what the user typed.
+        Dim textoFiltro As String = Comum.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             Dim filtroSql = New StringBuilder
@@ -142,7 +141,7 @@ Public Class frmNIVEL
                     If filtroSql.Length > 0 Then filtroSql.Append(" or ")
                     ' Only string columns are searched, joined with "or". For example, "ab" with
                     ' only descricao gives "descricao like '%ab%'".
-                    filtroSql.Append(coluna.ColumnName + " like '%" + txtPESQUISA_RAPIDA.Text + "%'")
+                    filtroSql.Append(coluna.ColumnName + " like '%" + textoFiltro + "%'")
                 End If
             Next
 
