@@ -28,7 +28,7 @@ Public Class frmNUMEROSESPECIAIS_DADOS
 
             Me.lblSTATUS.Text = DLLSessao.TraduzPalavra("Editar", False, False)
 
-            Me.txtNUMERO.Focus()
+            Me.txtOBS.Focus()
 
             Me.pnlUSUARIOS.Visible = True
             Me.txtINCLUIDO.Text = DLLUsuario.RetornaNome(nNUMESPECIAL.ControleReg.CriacaoIDUsuario) & " - " & nNUMESPECIAL.ControleReg.CriacaoData.ToString("dd/MM/yyyy HH:mm:ss")
