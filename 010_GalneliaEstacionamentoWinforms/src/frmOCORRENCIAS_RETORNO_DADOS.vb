@@ -123,6 +123,10 @@ Public Class frmOCORRENCIAS_RETORNO_DADOS
         For Each row In dgvGRADE.SelectedRows
             _bindingSource.RemoveAt(row.Index)
         Next
+        If _alteracao Then
+            LimparCamposItem()
+            _alteracao = False
+        End If
     End Sub
 
     Private Sub CarregarItem()
