@@ -125,14 +125,12 @@ Public Class frmPESSOA
         With Me.dgvGRADE
             Dim DT As DataTable = Consultas.RetornaTabela(SQL.ToString, 0, False)
 
-            ' Exact, case-sensitive comparison with the string True.
-            If DLLSessao.LerConfig("UsarMascaraNIdentificador").Equals("True") Then
-                With DT.Columns(1)
-                    OcultaColuna(DT, .ColumnName)
-                End With
-            End If
-
             .DataSource = DT
+            ' Exact, case-sensitive comparison with the string True. The column is hidden in the
+            ' grid, not in the table, so the column positions below stay the same.
+            If DLLSessao.LerConfig("UsarMascaraNIdentificador").Equals("True") Then
+                .Columns(1).Visible = False
+            End If
             ' Column indexes follow the SELECT order (0 ID, 1 N_IDENTIFICADOR, 2 name, 3
             ' classification, 4 company, 5 ESTADO). PintaGrade, the delete code and the
             ' double-click handler read cells by these positions, so reordering the SELECT breaks
@@ -297,7 +295,7 @@ Public Class frmPESSOA
             Case Pessoas.ResultadoExclusaoPessoa.RegistrosEmVariosNumeros
                 msg += (DLLSessao.TraduzPalavra("vários números identificadores", False, False)).ToLower & " " & msg2
             Case Pessoas.ResultadoExclusaoPessoa.RegistrosEmLiberacoesManuais
-                msg += (DLLSessao.TraduzPalavra("liberações manuais", False, False)).ToLower
+                msg += (DLLSessao.TraduzPalavra("liberações manuais", False, False)).ToLower & " " & msg2
         End Select
 
         ' Returns an empty string only for RegistroExcluido. Any result not listed above returns
@@ -389,9 +387,8 @@ Public Class frmPESSOA
     ''' </summary>
     Private Sub AplicaFiltro()
         Dim dt As DataTable = CType(dgvGRADE.DataSource, DataTable)
-        ' The cleaned text is written back into the search box, so what the user sees is what was
-        ' filtered on.
-        txtPESQUISA_RAPIDA.Text = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The cleaned text is kept apart from the search box, so the box keeps what the user typed.
+        Dim textoFiltro As String = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             Dim sql As New System.Text.StringBuilder
             For Each column As DataColumn In dt.Columns
@@ -399,7 +396,7 @@ Public Class frmPESSOA
                     If sql.Length > 0 Then
                         sql.Append(" or ")
                     End If
-                    sql.Append(column.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    sql.Append(column.ColumnName & " like '%" & textoFiltro & "%'")
                 End If
             Next
             dt.DefaultView.RowFilter = sql.ToString
