@@ -6,6 +6,7 @@ Public Class frmPESSOAS_EXPORTACAO
 
     Private WithEvents _exportacao As PessoasExportacaoEstacionamento
     Private _caminho As String
+    Private _tarefa As Thread
 
     Private Sub btnCONFIGURAR_Click(sender As Object, e As EventArgs) Handles btnCONFIGURAR.Click
         Abre_Form(frmPESSOAS_EXPORTACAO_LAYOUT)
@@ -38,6 +39,13 @@ Public Class frmPESSOAS_EXPORTACAO
         Me.Close()
     End Sub
 
+    Private Sub frmPESSOAS_EXPORTACAO_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' The worker calls Me.Invoke, so the form must stay alive until the export ends.
+        If _tarefa IsNot Nothing AndAlso _tarefa.IsAlive Then
+            e.Cancel = True
+        End If
+    End Sub
+
     ''' <summary>
     ''' Raised on the worker thread, so control updates go through Invoke.
     ''' </summary>
@@ -65,21 +73,27 @@ Public Class frmPESSOAS_EXPORTACAO
         Me.lblCONTADOR.Text = ""
     End Sub
     Private Sub GerarArquivoExportacao()
-        Dim caixaCaminho = New SaveFileDialog()
-        caixaCaminho.CheckPathExists = True
-        caixaCaminho.CheckFileExists = False
-        caixaCaminho.Filter = DLLSessao.TraduzPalavra("Arquivos textos") & " (*.txt)|*.txt"
-
-        Dim resultado = caixaCaminho.ShowDialog()
-        If resultado = Windows.Forms.DialogResult.OK Then
-            ' Stored in a field because the worker thread reads it, and it is set before that
-            ' thread starts.
-            _caminho = caixaCaminho.FileName
-        Else
+        If _tarefa IsNot Nothing AndAlso _tarefa.IsAlive Then
             Exit Sub
         End If
 
+        Using caixaCaminho = New SaveFileDialog()
+            caixaCaminho.CheckPathExists = True
+            caixaCaminho.CheckFileExists = False
+            caixaCaminho.Filter = DLLSessao.TraduzPalavra("Arquivos textos") & " (*.txt)|*.txt"
+
+            Dim resultado = caixaCaminho.ShowDialog()
+            If resultado = Windows.Forms.DialogResult.OK Then
+                ' Stored in a field because the worker thread reads it, and it is set before that
+                ' thread starts.
+                _caminho = caixaCaminho.FileName
+            Else
+                Exit Sub
+            End If
+        End Using
+
         Dim tarefa = New Thread(AddressOf GerarArquivo)
+        _tarefa = tarefa
         tarefa.Start()
 
         ' The worker calls Me.Invoke, so this thread must keep pumping messages; blocking here
@@ -93,13 +107,13 @@ Public Class frmPESSOAS_EXPORTACAO
     Private Sub GerarArquivo()
         Try
 
+            ' Assigning a WithEvents field moves the Progresso handler to this new instance, and
+            ' Cancelar now targets it.
+            _exportacao = New Estacionamento.PessoasExportacaoEstacionamento(DLLSessao)
             Me.Invoke(
                 Sub()
                     Me.btnCANCELAR_PROCESSO.Enabled = True
                 End Sub)
-            ' Assigning a WithEvents field moves the Progresso handler to this new instance, and
-            ' Cancelar now targets it.
-            _exportacao = New Estacionamento.PessoasExportacaoEstacionamento(DLLSessao)
             _exportacao.GerarArquivoExportacao(_caminho)
 
             MsgBox(DLLSessao.TraduzPalavra("Processo concluído"), MsgBoxStyle.Information)
