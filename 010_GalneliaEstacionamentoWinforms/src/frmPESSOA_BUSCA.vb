@@ -32,7 +32,7 @@ Public Class frmPESSOA_BUSCA
 
         'coloca os nomes escolhidos para os campos
         Me.lblN_IDENTIFICADOR.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
-        Me.lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório")
+        Me.lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", Me.lblN_FOLHA.Text)
         Me.lblPROVISORIO.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório")
 
         If UsarMascaraNIdentificador Then
@@ -140,6 +140,7 @@ Public Class frmPESSOA_BUSCA
         ' The button stays disabled until the grid is bound, so a second click cannot start
         ' another query.
         Me.btnOK.Enabled = False
+        Try
 
         '********************
         'faz a pesquisa
@@ -207,12 +208,11 @@ Public Class frmPESSOA_BUSCA
         Dim dt As DataTable = objCONSULTAS.RetornaTabela(sCOMANDO.ToString)
 
         'quando id 1 está como hidden nada acontece, só fica oculta
-        'então retiro a coluna
-        If UsarMascaraNIdentificador Then
-            Galnelia.Comum.modPUBLICO.OcultaColuna(dt, dt.Columns(1).ColumnName)
-        End If
-
+        'então oculto a coluna na grade
         objDATAGRID.DataSource = dt
+        If UsarMascaraNIdentificador Then
+            objDATAGRID.Columns(1).Visible = False
+        End If
         With objDATAGRID
             ' Columns are addressed by position in the select list: 0 id, 1 n_identificador, 2
             ' nome, 3 descricao, 4 ramal. Reordering the select breaks these lines and the id read
@@ -238,13 +238,15 @@ Public Class frmPESSOA_BUSCA
             .Focus()
         End With
 
-        'muda o formato do cursor para indicar que é possivel clicar
-        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-
         'traduz o grid
         DLLSessao.TraduzGrid(dgvGRADE)
 
+        Finally
+        'muda o formato do cursor para indicar que é possivel clicar
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+
         Me.btnOK.Enabled = True
+        End Try
 
     End Sub
 
