@@ -39,7 +39,7 @@ Partial Public Class frmPESSOA_DADOS
 
         ' These labels use the configured field name when one is set, otherwise the given default.
         lblN_IDENTIFICADOR.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
-        lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório")
+        lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", lblN_FOLHA.Text)
         lnkUSAR_SUGESTAO.Text = DLLSessao.TraduzPalavra("Novo", False, False) & " " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
 
         'Provisorio
