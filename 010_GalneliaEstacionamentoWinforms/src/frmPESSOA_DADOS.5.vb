@@ -153,9 +153,9 @@ Partial Public Class frmPESSOA_DADOS
         Dim trans As New Consultas(DLLSessao)
 
         ' Marital status is looked up in the database, not in the combo items. Quotes are doubled
-        ' so a description with an apostrophe is matched as a literal. There is no empty-text
-        ' guard here, unlike the filters below.
-        If trans.TemRegistros("select id from estado_civil where descricao = '" & cboESTADO_CIVIL.Text.Replace("'", "''") & "'") Then OK = True
+        ' so a description with an apostrophe is matched as a literal. An empty field is accepted,
+        ' like the filters below.
+        If cboESTADO_CIVIL.Text.Length = 0 OrElse trans.TemRegistros("select id from estado_civil where descricao = '" & cboESTADO_CIVIL.Text.Replace("'", "''") & "'") Then OK = True
 
         If OK = False Then
             If Not restricoes.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.EstadoCivil, RestricoesCadastros.TiposAcao.incluir) Then
