@@ -116,6 +116,27 @@ Partial Public Class ControliDTests
         Assert.Empty(Carregar("users"))
     End Sub
 
+    ''' <summary>A photo whose JSON alone passes the 2 MiB batch limit is sent in a batch of its own.</summary>
+    <Fact>
+    Public Sub EnviarPessoas_ComFotoMaiorQueOLote_TerminaSemErro()
+        Dim id = modPUBLICO.Cria_Database(m_sessao).RetornaTabela("select id from pessoas where n_identificador = '123'").Rows(0)(0)
+        Dim pasta = IO.Path.Combine(m_sessao.CaminhoApp.TrimEnd("\"c), "fotos")
+        IO.Directory.CreateDirectory(pasta)
+        Dim pontos(2000 * 2000 * 3 - 1) As Byte
+        Call New Random(1).NextBytes(pontos)
+        Using foto As New Drawing.Bitmap(2000, 2000, Drawing.Imaging.PixelFormat.Format24bppRgb)
+            Dim dados = foto.LockBits(New Drawing.Rectangle(0, 0, 2000, 2000), Drawing.Imaging.ImageLockMode.WriteOnly, foto.PixelFormat)
+            Runtime.InteropServices.Marshal.Copy(pontos, 0, dados.Scan0, pontos.Length)
+            foto.UnlockBits(dados)
+            foto.Save(IO.Path.Combine(pasta, id & "-1.jpg"), Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+
+        Dim envio = Threading.Tasks.Task.Run(Function() New ControliD(m_sessao).EnviarPessoas(m_equipamento, False, False, False))
+
+        Assert.True(envio.Wait(TimeSpan.FromSeconds(60)), "EnviarPessoas did not finish")
+        Assert.False(envio.Result.ErroComunicacao, envio.Result.MensagemErro)
+    End Sub
+
     ''' <summary>The device's own API, as a second client of the stand-in would use it.</summary>
     Private Function Chamar(endpoint As String, corpo As JObject) As JObject
         Using cliente As New WebClient()
