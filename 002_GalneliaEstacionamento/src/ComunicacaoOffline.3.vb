@@ -433,7 +433,6 @@ Partial Public Class ComunicacaoOffline
                     _servicoOnline = AbrirCanalComunicacaoOnline(0, Nothing)
                     ' The server's answer replaces the local result.
                     stRetorno = _servicoOnline.EnviarDataHora(IDEquipamento)
-                    FecharCanalComunicacaoOnline()
                 Catch en As EndpointNotFoundException
                     .ErroComunicacao = True
                     .MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor")
@@ -441,11 +440,14 @@ Partial Public Class ComunicacaoOffline
                     Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                     .ErroComunicacao = True
                     .MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
+                Finally
+                    FecharCanalComunicacaoOnline()
                 End Try
             Else
                 _comunicandoServidor = (ComunicarPeloServidor(stEQUIP))
                 ' Brand names are compared in upper case, so every case label must be upper case
                 ' too. A brand with no matching case returns an empty result with no error set.
+                Try
                 Select Case objListaEquip.RetornaMarca(stEQUIP.Tipo).ToUpper
                     Case "HENRY"
 
@@ -671,6 +673,16 @@ Partial Public Class ComunicacaoOffline
                         stRetorno.ErroComunicacao = True
                         stRetorno.MensagemErro = minhaSESSAO.TraduzPalavra("Função não suportada pelo equipamento")
                 End Select
+                Catch
+                    If Not ComunicandoServidor Then
+                        If stEQUIP.Online Then
+                            Me.EnviaComandoConectar(stEQUIP.ID, True)
+                        End If
+                        objEQUIP.MarcaComunicando(IDEquipamento, False)
+                    End If
+
+                    Throw
+                End Try
             End If
 
             If stEQUIP.Desativado Then
