@@ -132,7 +132,6 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline(0, Nothing)
                 retorno = _servicoOnline.EnviaComandoEquipamento(IdEquipamento, comando)
-                FecharCanalComunicacaoOnline()
             Catch ex As EndpointNotFoundException
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -140,6 +139,8 @@ Partial Public Class ComunicacaoOffline
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
                 Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
 
@@ -204,7 +205,6 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline(0, Nothing)
                 retorno = _servicoOnline.AtualizarFirmware(IdEquipamento, caminho)
-                FecharCanalComunicacaoOnline()
             Catch ex As EndpointNotFoundException
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -212,6 +212,8 @@ Partial Public Class ComunicacaoOffline
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
                 Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
 
@@ -268,7 +270,6 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline(0, Nothing)
                 retorno = _servicoOnline.SolicitarBackupDeAcessos(IdEquipamento, dataInicial, dataFim, datatableRejeitados)
-                FecharCanalComunicacaoOnline()
             Catch ex As EndpointNotFoundException
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -276,6 +277,8 @@ Partial Public Class ComunicacaoOffline
                 Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             _comunicandoServidor = ComunicarPeloServidor(EQUIPAMENTO_INFOS)
@@ -333,7 +336,6 @@ Partial Public Class ComunicacaoOffline
             Try
                 _servicoOnline = AbrirCanalComunicacaoOnline(0, Nothing)
                 retorno = _servicoOnline.EnviarListaFeriados(IdEquipamento)
-                FecharCanalComunicacaoOnline()
 
             Catch ex As EndpointNotFoundException
                 retorno.ErroComunicacao = True
@@ -342,6 +344,8 @@ Partial Public Class ComunicacaoOffline
                 Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
             _comunicandoServidor = ComunicarPeloServidor(EQUIPAMENTO_INFOS)
@@ -403,7 +407,6 @@ Partial Public Class ComunicacaoOffline
                     retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o equipamento", False, False)
                 End If
 
-                FecharCanalComunicacaoOnline()
             Catch ex As EndpointNotFoundException
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -411,6 +414,8 @@ Partial Public Class ComunicacaoOffline
                 Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
 
@@ -544,7 +549,6 @@ Partial Public Class ComunicacaoOffline
                     retorno.ErroComunicacao = True
                     retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o equipamento", False, False)
                 End If
-                FecharCanalComunicacaoOnline()
             Catch ex As EndpointNotFoundException
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -552,6 +556,8 @@ Partial Public Class ComunicacaoOffline
                 Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 retorno.ErroComunicacao = True
                 retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
+            Finally
+                FecharCanalComunicacaoOnline()
             End Try
         Else
 
