@@ -40,8 +40,9 @@ Public Class frmSTATUS_COMUNICACAO
     End Sub
 
     Private Function ConsultaStatus(ByRef dt As DataTable) As Boolean
+        Dim objComunicacaoOffline As ComunicacaoOffline = Nothing
         Try
-            Dim objComunicacaoOffline As New ComunicacaoOffline(DLLSessao)
+            objComunicacaoOffline = New ComunicacaoOffline(DLLSessao)
             Dim objComunicacaoOnline As IWCFServicoOnline = objComunicacaoOffline.AbrirCanalComunicacaoOnline(0, Nothing)
 
             For Each dr As DataRow In dt.Rows
@@ -54,8 +55,6 @@ Public Class frmSTATUS_COMUNICACAO
                 End If
             Next
 
-            objComunicacaoOffline.FecharCanalComunicacaoOnline()
-
             Return True
         Catch ex As EndpointNotFoundException
             MsgBox(DLLSessao.TraduzPalavra("Não foi possível conectar com o servidor para verificar o status da comunicação. Verifique se o Serviço Online está em execução no servidor.", False, False), MsgBoxStyle.Exclamation)
@@ -65,6 +64,8 @@ Public Class frmSTATUS_COMUNICACAO
             Return True
         Catch ex As Exception
             MsgBox(DLLSessao.TraduzPalavra("Houve um erro ao tentar conectar ao servidor para verificar o status da comunicação. Verifique se o Serviço Online está em execução no servidor.", False, False), MsgBoxStyle.Exclamation)
+        Finally
+            If objComunicacaoOffline IsNot Nothing Then objComunicacaoOffline.FecharCanalComunicacaoOnline()
         End Try
 
         ' On failure every status is blanked so stale values are not shown, and returning False
