@@ -215,6 +215,23 @@ Public Class ComunicacaoOnlineTests
                      digitais.Rows.Cast(Of DataRow).Select(Function(r) r("pessoa_id").ToString & ":" & r("template_codigo").ToString & ":" & r("tipo_biometria").ToString))
     End Sub
 
+    ''' <summary>
+    ''' "Apagar todas as digitais" on a ControliD that can't be reached: the failure is reported and
+    ''' the send dates of the fingerprints for that equipment are kept.
+    ''' </summary>
+    <Fact>
+    Public Sub ControliD_ApagarTodasDigitaisSemTerminalMantemAsDatasDeEnvio()
+        Dim db = modPUBLICO.Cria_Database(m_sessao)
+        Dim equipamento = IncluiControliD("08", False, "127.0.0.8")
+        db.RetornaTabela("insert into pessoas_digitais (template_codigo) values ('3001 - 1')")
+        Call New PessoasDigitais(m_sessao).AtualizaDataEnvio(CInt(db.RetornaTabela("select max(id) from pessoas_digitais").Rows(0)(0)), equipamento, Date.Now)
+
+        Dim resposta = New ComunicacaoOffline(m_sessao).ApagarDigitaisTodas(equipamento)
+
+        Assert.True(resposta.ErroComunicacao)
+        Assert.Equal(1, CInt(db.RetornaTabela("select count(*) from pessoas_digitais_envios where equipamento_id = " & equipamento).Rows(0)(0)))
+    End Sub
+
     ''' <summary>Two schedules, all day and one minute twelve hours from now, and a classification.</summary>
     Private Function IncluiHorarios(ByRef classificacao As Integer) As List(Of Integer)
         Dim db = modPUBLICO.Cria_Database(m_sessao)
