@@ -281,7 +281,7 @@ Partial Public Class ComunicacaoOnline
         If resp.TempoMensagem = 0 Then
             resp.TempoMensagem = 3
         End If
-        mensagem = String.Format(minhaSESSAO.TraduzPalavra("Equipamento") & " ID:" & DadosRecebidos.Equipamento_codigo & " " & resp.Mensagem & " " & resp.TempoMensagem)
+        mensagem = String.Format("{0} ID:{1} {2} {3}", minhaSESSAO.TraduzPalavra("Equipamento"), DadosRecebidos.Equipamento_codigo, resp.Mensagem, resp.TempoMensagem)
 
         log_comu.SalvarLinha(TipoPacoteRegistro.LIBERACAO, mensagem)
     End Sub
