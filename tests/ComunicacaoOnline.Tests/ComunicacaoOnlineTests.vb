@@ -185,6 +185,40 @@ Public Class ComunicacaoOnlineTests
     End Sub
 
     ''' <summary>
+    ''' Automatic side: a person whose last access was an entry goes out, though the device reports
+    ''' an entry and a Henry 7x password is pending for another equipment.
+    ''' </summary>
+    <Fact>
+    Public Sub ProcessaAcessoOnline_LadoAutomaticoComSenhaPendenteDeOutroEquipamentoDaASaida()
+        Dim db = modPUBLICO.Cria_Database(m_sessao)
+        Dim classificacao As Integer
+        Dim horarios = IncluiHorarios(classificacao)
+        Assert.Equal(Pessoas.ResultadoGravacaoPessoa.OK, New Pessoas(m_sessao).IncluirPessoa(New Pessoas.stuPESSOA With {
+            .Nome = "Pessoa 901", .NIdentificador = "901", .NProvisorio = "", .NFolha = "", .EmpresaID = 1, .HorarioID = horarios(0),
+            .NivelID = 1, .ClassificacaoID = classificacao, .EstadoCivilID = Integer.MinValue, .ValidadeDataIni = Nothing, .ValidadeDataFim = Nothing}))
+        db.RetornaTabela("update pessoas set ultimo_acesso_entrada = true where n_identificador = '901'")
+        Dim equipamento = IncluiControliD("08", False, "127.0.0.8")
+        db.RetornaTabela("update equipamentos set lado_automatico = true where id = " & equipamento)
+
+        Dim servico As New Global.Galnelia.Estacionamento.ComunicacaoOnline(m_sessao)
+        Dim tipo = GetType(Global.Galnelia.Estacionamento.ComunicacaoOnline)
+        Dim resposta As stuRESPOSTA_ONLINE
+        Assert.True(servico.Iniciar())
+        Try
+            Dim senhas = CType(tipo.GetField("lstSENHAS", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(servico), IList)
+            Dim senha = Activator.CreateInstance(senhas.GetType().GetGenericArguments()(0))
+            senha.GetType().GetField("IDEquipamento").SetValue(senha, equipamento + 1)
+            senhas.Add(senha)
+            resposta = CType(tipo.GetMethod("ProcessaAcessoOnline", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                Invoke(servico, {"901", equipamento, False, CByte(255), False, Nothing, TiposPerifericos.Padrao, False, "", 0, False}), stuRESPOSTA_ONLINE)
+        Finally
+            servico.Finalizar()
+        End Try
+
+        Assert.Equal(TiposRespostaOnline.LiberadoCatraca, resposta.Liberacao)
+    End Sub
+
+    ''' <summary>
     ''' The Biometria screen's "Receber biometrias desta pessoa do equipamento" for a ControliD:
     ''' the terminal user is the person's number (with the Wiegand mask, her pessoa_id), and its
     ''' templates are stored for that person.
