@@ -73,4 +73,16 @@ Public Class EstacionamentoTests
         Assert.Equal(10, lido.MatricualTamanho)
     End Sub
 
+    ''' <summary>Liberação por estação: regravar os periféricos de um par não muda os das outras estações.</summary>
+    <Fact>
+    Public Sub LiberacaoEstacaoRegravadaSoMudaOProprioPar()
+        Dim estacoes As New Estacoes(_banco.Sessao)
+        estacoes.IncluirLiberacaoEstacao(71, 5, "1")
+        estacoes.IncluirLiberacaoEstacao(72, 5, "2")
+        estacoes.IncluirLiberacaoEstacao(71, 5, "1|3")
+        Using linhas = _banco.Banco().RetornaTabela("select perifericos from estacoes_liberacao_equipamento where estacao_id in (71, 72) order by estacao_id")
+            Assert.Equal({"1|3", "2"}, linhas.Rows.Cast(Of DataRow).Select(Function(l) l("perifericos").ToString))
+        End Using
+    End Sub
+
 End Class
