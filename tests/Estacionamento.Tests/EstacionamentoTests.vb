@@ -85,4 +85,26 @@ Public Class EstacionamentoTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Importação de pessoas de um arquivo UTF-8 com BOM (como o Bloco de Notas grava): a primeira linha
+    ''' é lida nas suas posições e uma data inválida recusa só a sua linha.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportacaoPessoasArquivoComBomEDataInvalida()
+        Dim importacao As New ImportacaoPessoas(_banco.Sessao)
+        importacao.IncluirCampo(New ImportacaoPessoas.DadosLayout With {.Campo = ImportacaoPessoas.TipoCampo.NFolha, .Posicao = 1, .Tamanho = 4})
+        importacao.IncluirCampo(New ImportacaoPessoas.DadosLayout With {.Campo = ImportacaoPessoas.TipoCampo.Nome, .Posicao = 5, .Tamanho = 10})
+        importacao.IncluirCampo(New ImportacaoPessoas.DadosLayout With {.Campo = ImportacaoPessoas.TipoCampo.Nascimento, .Posicao = 15, .Tamanho = 10})
+        Dim arquivo = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(arquivo, "7101Ana       01/02/1990" & vbCrLf & "7102Bia       99/99/1990" & vbCrLf & "7103Caio      03/04/1991" & vbCrLf, New Text.UTF8Encoding(True))
+
+        Dim resultado = importacao.ImportarArquivo(arquivo)
+        IO.File.Delete(arquivo)
+        Assert.Equal(ImportacaoPessoas.TipoRespostaImportacao.OK, resultado.Resultado)
+        Assert.Equal({"2"}, resultado.Rejeitados.Rows.Cast(Of DataRow).Select(Function(l) l("nro_linha").ToString))
+        Using linhas = _banco.Banco().RetornaTabela("select n_folha, nome from pessoas where n_folha like '71%' order by n_folha")
+            Assert.Equal({"7101 Ana", "7103 Caio"}, linhas.Rows.Cast(Of DataRow).Select(Function(l) l("n_folha").ToString & " " & l("nome").ToString))
+        End Using
+    End Sub
+
 End Class
