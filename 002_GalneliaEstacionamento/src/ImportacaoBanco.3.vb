@@ -729,7 +729,9 @@ Partial Public Class ImportacaoBanco
                 ' Files whose external type has no matching type in the system's database give 0
                 ' and are skipped without error.
                 If tipoIdInterno > 0 Then
-                    _pessoas.SalvaFoto(pessoaIdInterno, tipoIdInterno, AbrirImagem(arq))
+                    Using foto = AbrirImagem(arq)
+                        _pessoas.SalvaFoto(pessoaIdInterno, tipoIdInterno, foto)
+                    End Using
                 End If
             Next
 
