@@ -20,10 +20,13 @@ Public Class ImpressaoTicket
 
             Dim impressora = ImpressoraTermica.CriarObjetoImpressao(m_sessao)
             impressora.AbrirComunicacao()
-            impressora.IniciarImpressao()
-            impressora.Escrever(texto)
-            impressora.FinalizarImpressao()
-            impressora.FecharComunicacao()
+            Try
+                impressora.IniciarImpressao()
+                impressora.Escrever(texto)
+                impressora.FinalizarImpressao()
+            Finally
+                impressora.FecharComunicacao()
+            End Try
             Return ""
         Catch ex As Exception
             Galnelia.Comum.modPUBLICO.GravaErro(m_sessao, ex)
