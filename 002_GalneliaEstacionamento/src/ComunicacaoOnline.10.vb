@@ -83,10 +83,13 @@ Partial Public Class ComunicacaoOnline
             Dim conectouImpressora = imp.AbrirComunicacaoImpressora(configuracoes.ImpressoraIp,
                                                                     configuracoes.ImpressoraPorta)
             If conectouImpressora Then
-                Dim dadosTicket = CriaNovoTicketOnline(equipamentoId,
-                                                            TicketsLayouts.TipoTicket.EntradaViaTopdataInner)
-                imp.ImprimirTicketAcesso(dadosTicket.LinhasImpressora, dadosTicket.DadosTicket.NIdentificador)
-                imp.FecharComunicacao()
+                Try
+                    Dim dadosTicket = CriaNovoTicketOnline(equipamentoId,
+                                                                TicketsLayouts.TipoTicket.EntradaViaTopdataInner)
+                    imp.ImprimirTicketAcesso(dadosTicket.LinhasImpressora, dadosTicket.DadosTicket.NIdentificador)
+                Finally
+                    imp.FecharComunicacao()
+                End Try
                 imprimiu = True
             Else
                 Comum.modPUBLICO.GravaErro(minhaSESSAO, New Exception(minhaSESSAO.TraduzPalavra("Ocorreu um erro ao conectar com a impressora")))
