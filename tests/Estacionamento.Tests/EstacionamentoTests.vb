@@ -53,6 +53,17 @@ Public Class EstacionamentoTests
         End Using
     End Sub
 
+    ''' <summary>Entrada sem equipamento: o ticket novo recebe o seu ID e o número fica gravado nele.</summary>
+    <Fact>
+    Public Sub EntradaSemEquipamentoGravaONumeroNoTicketNovo()
+        Dim ticket = New Tickets(_banco.Sessao, False).CriarTicketEntrada(0, "", 0)
+
+        Assert.True(ticket.ID > 0)
+        Using linha = _banco.Banco().RetornaTabela("select n_identificador from tickets where id = " & ticket.ID)
+            Assert.Equal(ticket.NIdentificador, linha.Rows(0)("n_identificador").ToString)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Modelos genéricos de arquivo: os ids começam acima de 100 (como ListaEquipamentosDisponiveis
     ''' os separa dos modelos próprios) e um modelo usado por um equipamento não é excluído.
