@@ -127,6 +127,25 @@ Public Class WpfPartsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 008 with Debito chosen: the sale request (800-001) carries the debit type. No TEF client
+    ''' answers here, so the request waits in Req until the acknowledgement times out.
+    ''' </summary>
+    <Fact>
+    Public Sub PagamentoNoDebitoEnviaOTipoDebito()
+        Dim requisicao = PagamentoCartao.Constantes.ARQUIVO_REQUISICOES_MAQUINA
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(requisicao))
+        Dim envio = Threading.Tasks.Task.Run(Function() New PagamentoCartao(_banco.CriarSessao()).EfetuarComunicacao(
+            New PagamentoCartao.DadosPagamento With {.Valor = "1250", .Identificacao = 1002, .Pagamento = PagamentoCartao.TipoPagamento.Debito}))
+        Dim linhas As String() = {}
+        While linhas.Length = 0 AndAlso Not envio.IsCompleted
+            If IO.File.Exists(requisicao) Then linhas = IO.File.ReadAllLines(requisicao)
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.Contains("800-001 = " & CInt(PagamentoCartao.TipoPagamento.Debito), linhas)
+        Assert.Equal(PagamentoCartao.ResultadoDoPagamento.Erro, envio.Result)
+    End Sub
+
     ''' <summary>Inserts one row (column, value pairs) and returns its id.</summary>
     Private Shared Function Incluir(ByVal db As IDBConnection, ByVal tabela As String, ByVal campos As Object()) As Integer
         db.Inicia_Insert(tabela)
