@@ -118,4 +118,20 @@ Public Class EstacionamentoTests
         End Using
     End Sub
 
+    ''' <summary>Relatório de presenças com os argumentos padrão (sem campos adicionais): o par de entrada e saída do dia.</summary>
+    <Fact>
+    Public Sub PresencaComArgumentosPadraoMontaOParDoDia()
+        Dim equipamentoId = IncluirEquipamento("903", TipoEquipamento.Tecnibra)
+        Dim db = _banco.Banco()
+        db.RetornaTabela("insert into classificacoes (descricao) values ('Presença')")
+        db.RetornaTabela("insert into pessoas (nome, estado, empresa_id, classificacao_id) select 'Rita Presença', 0, 1, max(id) from classificacoes")
+        Dim pessoaId = CInt(db.RetornaTabela("select id from pessoas where nome = 'Rita Presença'").Rows(0)(0))
+        db.RetornaTabela("insert into eventos_registros (data, hora, tipo, equipamento_id, pessoa_id) values ('2024-03-01', 28800, 2, " & equipamentoId & ", " & pessoaId & "), ('2024-03-01', 43200, 3, " & equipamentoId & ", " & pessoaId & ")")
+
+        Dim linhas = New Relatorios(_banco.Sessao).DtAcessosPessoalRelPresenca(New Date(2024, 3, 1), New Date(2024, 3, 1), pessoaId).DataTable.Rows
+        Assert.Equal(1, linhas.Count)
+        Assert.Equal("Rita Presença", linhas(0)("Nome").ToString)
+        Assert.Equal("04:00:00", linhas(0)("Total").ToString)
+    End Sub
+
 End Class
