@@ -103,4 +103,23 @@ Public Class ContasReceberTests
         Assert.Equal(ContasReceber.ResultadoExclusaoContaReceber.RegistroNaoLocalizado, contas.ExcluirContaReceber(contaID))
     End Sub
 
+    ''' <summary>Contas em atraso filtradas por serviço: o pagamento parcial da conta em aberto de outro serviço não abate o valor devido.</summary>
+    <Fact>
+    Public Sub ContasEmAtrasoPorServicoNaoAbatemPagamentoDeOutroServico()
+        Dim servicoA As Integer = NovoServico("Vaga Coberta", New Servicos.stuSERVICO With {.Valor = 100, .Geracao = Servicos.TipoGeracao.Manual})
+        Dim servicoB As Integer = NovoServico("Lavagem", New Servicos.stuSERVICO With {.Valor = 100, .Geracao = Servicos.TipoGeracao.Manual})
+        Dim pessoaID As Integer = _banco.NovaPessoa("Diego")
+        _banco.Valor("insert into classificacoes (descricao) values ('Atraso')")
+        _banco.Valor("update pessoas set estado = 0, classificacao_id = (select max(id) from classificacoes) where id = " & pessoaID)
+        Dim contas As New ContasReceber(_banco.Sessao)
+        For Each servicoID In {servicoA, servicoB}
+            Assert.Equal(ContasReceber.ResultadoGravacaoContaReceber.Gravado, contas.IncluirContaReceber(New ContasReceber.stuCONTA_RECEBER With {.PessoaID = pessoaID, .ServicoID = servicoID, .Vencimento = Now.Date.AddDays(-10), .Valor = 100}, True))
+        Next
+        Call New ContasReceberPagamento(_banco.Sessao).IncluirContaReceberPagamento(New ContasReceberPagamento.stuCONTA_RECEBER_PAGAMENTO With {
+            .ContaReceberID = CInt(_banco.Valor("select id from contas_receber where servico_id = " & servicoA)), .PagtoData = Now, .PagtoValor = 40, .PagtoTipo = ContasReceberPagamento.TipoPagto.Dinheiro})
+
+        Dim linhas = New Galnelia.Estacionamento.Relatorios(_banco.Sessao).DtContasReceberEmAtraso(New Galnelia.Estacionamento.Relatorios.stuFILTRO_CONTA_RECEBER_ATRASO With {.Pessoa = pessoaID, .Servico = servicoB})
+        Assert.Equal(100.0, CDbl(linhas.Rows(0)("valor")))
+    End Sub
+
 End Class
