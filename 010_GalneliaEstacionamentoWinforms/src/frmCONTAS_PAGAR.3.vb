@@ -12,9 +12,9 @@ Partial Public Class frmCONTAS_PAGAR
             ' The text is normalised before the length check, so the cut applies to the normalised
             ' text.
             .Text = modPUBLICO.AcertaSeparador(.Text)
-            ' Only the last MaxLength characters are kept. For example, with MaxLength 6,
-            ' "1234,56" becomes "234,56".
-            If .Text.Length > .MaxLength Then .Text = .Text.Substring(.Text.Length - .MaxLength, .MaxLength)
+            ' Only the first MaxLength characters are kept. For example, with MaxLength 6,
+            ' "1234,00" becomes "1234,0".
+            If .Text.Length > .MaxLength Then .Text = .Text.Substring(0, .MaxLength)
         End With
     End Sub
 
@@ -57,28 +57,28 @@ Partial Public Class frmCONTAS_PAGAR
     Private Sub txtVALOR_PAGO_LostFocus(sender As Object, e As System.EventArgs) Handles txtVALOR_PAGO.LostFocus
         With txtVALOR_PAGO
             .Text = modPUBLICO.AcertaSeparador(.Text)
-            If .Text.Length > .MaxLength Then .Text = .Text.Substring(.Text.Length - .MaxLength, .MaxLength)
+            If .Text.Length > .MaxLength Then .Text = .Text.Substring(0, .MaxLength)
         End With
     End Sub
 
     Private Sub txtMULTA_LostFocus(sender As Object, e As EventArgs) Handles txtMULTA.LostFocus
         With txtMULTA
             .Text = modPUBLICO.AcertaSeparador(.Text)
-            If .Text.Length > .MaxLength Then .Text = .Text.Substring(.Text.Length - .MaxLength, .MaxLength)
+            If .Text.Length > .MaxLength Then .Text = .Text.Substring(0, .MaxLength)
         End With
     End Sub
 
     Private Sub txtJUROS_LostFocus(sender As Object, e As EventArgs) Handles txtJUROS.LostFocus
         With txtJUROS
             .Text = modPUBLICO.AcertaSeparador(.Text)
-            If .Text.Length > .MaxLength Then .Text = .Text.Substring(.Text.Length - .MaxLength, .MaxLength)
+            If .Text.Length > .MaxLength Then .Text = .Text.Substring(0, .MaxLength)
         End With
     End Sub
 
     Private Sub txtDESCONTO_LostFocus(sender As Object, e As EventArgs) Handles txtDESCONTO.LostFocus
         With txtDESCONTO
             .Text = modPUBLICO.AcertaSeparador(.Text)
-            If .Text.Length > .MaxLength Then .Text = .Text.Substring(.Text.Length - .MaxLength, .MaxLength)
+            If .Text.Length > .MaxLength Then .Text = .Text.Substring(0, .MaxLength)
         End With
     End Sub
 
