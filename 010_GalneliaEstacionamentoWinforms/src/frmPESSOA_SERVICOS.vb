@@ -480,10 +480,10 @@ Public Class frmPESSOA_SERVICOS
     Private Sub txtVALOR_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtVALOR.LostFocus
         Me.txtVALOR.Text = AcertaSeparador(Me.txtVALOR.Text)
 
-        ' The last 10 characters are kept to fit MaxLength 10. For example, "1234567,890" (11
-        ' characters) becomes "234567,890".
+        ' The first 10 characters are kept to fit MaxLength 10. For example, "123456789,00" (12
+        ' characters) becomes "123456789,".
         If Me.txtVALOR.Text.Length > 10 Then
-            Me.txtVALOR.Text = Me.txtVALOR.Text.Substring(Me.txtVALOR.Text.Length - 10, 10)
+            Me.txtVALOR.Text = Me.txtVALOR.Text.Substring(0, 10)
         End If
     End Sub
 
@@ -491,7 +491,7 @@ Public Class frmPESSOA_SERVICOS
         Me.txtDESCONTO.Text = AcertaSeparador(Me.txtDESCONTO.Text)
 
         If Me.txtDESCONTO.Text.Length > 10 Then
-            Me.txtDESCONTO.Text = Me.txtDESCONTO.Text.Substring(Me.txtDESCONTO.Text.Length - 10, 10)
+            Me.txtDESCONTO.Text = Me.txtDESCONTO.Text.Substring(0, 10)
         End If
     End Sub
 
