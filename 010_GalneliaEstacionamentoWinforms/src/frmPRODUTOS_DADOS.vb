@@ -97,15 +97,15 @@ Public Class frmPRODUTOS_DADOS
 
     Private Sub txtVALOR_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVALOR.LostFocus
         txtVALOR.Text = AcertaSeparador(txtVALOR.Text)
-        ' Only the last 8 characters are kept, matching MaxLength; for example, "123456789"
-        ' becomes "23456789".
-        If txtVALOR.TextLength > 8 Then txtVALOR.Text = txtVALOR.Text.Substring(txtVALOR.TextLength - 8)
+        ' Only the first 8 characters are kept, matching MaxLength; for example, "1234567,00"
+        ' becomes "1234567,".
+        If txtVALOR.TextLength > 8 Then txtVALOR.Text = txtVALOR.Text.Substring(0, 8)
     End Sub
 
     Private Sub txtESTOQUE_MINIMO_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtESTOQUE_MINIMO.LostFocus
         txtESTOQUE_MINIMO.Text = AcertaSeparador(txtESTOQUE_MINIMO.Text)
-        ' Only the last 10 characters are kept; for example, "12345678901" becomes "2345678901".
-        If txtESTOQUE_MINIMO.TextLength > 10 Then txtESTOQUE_MINIMO.Text = txtESTOQUE_MINIMO.Text.Substring(txtESTOQUE_MINIMO.TextLength - 10)
+        ' Only the first 10 characters are kept; for example, "123456789,00" becomes "123456789,".
+        If txtESTOQUE_MINIMO.TextLength > 10 Then txtESTOQUE_MINIMO.Text = txtESTOQUE_MINIMO.Text.Substring(0, 10)
     End Sub
 
 #Region "Grava"
