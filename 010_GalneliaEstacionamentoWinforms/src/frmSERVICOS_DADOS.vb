@@ -324,10 +324,10 @@ Public Class frmSERVICOS_DADOS
 
         txtVALOR.Text = Comum.modPUBLICO.AcertaSeparador(txtVALOR.Text)
 
-        ' Keeps only the rightmost 10 characters, matching MaxLength. For example, a 14-character
-        ' result loses its first 4.
+        ' Keeps only the leftmost 10 characters, matching MaxLength. For example, a 12-character
+        ' result loses its last 2.
         If txtVALOR.Text.Length > 10 Then
-            txtVALOR.Text = txtVALOR.Text.Substring(txtVALOR.Text.Length - 10, 10)
+            txtVALOR.Text = txtVALOR.Text.Substring(0, 10)
         End If
 
     End Sub
@@ -336,7 +336,7 @@ Public Class frmSERVICOS_DADOS
         txtDESCONTO.Text = Comum.modPUBLICO.AcertaSeparador(txtDESCONTO.Text)
 
         If txtDESCONTO.Text.Length > 10 Then
-            txtDESCONTO.Text = txtDESCONTO.Text.Substring(txtDESCONTO.Text.Length - 10, 10)
+            txtDESCONTO.Text = txtDESCONTO.Text.Substring(0, 10)
         End If
 
     End Sub
