@@ -55,9 +55,11 @@ Partial Public Class frmPESSOA_DIGITAIS
         End If
 
         If Array.IndexOf(Me.tipos_scanner, ScannersDigitais.TiposBiometrias.Inova) > -1 Then
-            ' Any() is true for a non-empty config value, so any value at all selects the "Inova"
-            ' label.
-            Dim nome_tiposcanner As String = If(DLLSessao.LerConfig("EQUIP_INOVACESSO").Any(), "Inova", "Tecnibra")
+            ' EQUIP_INOVACESSO must parse as True to select the "Inova" label; an empty, False or
+            ' non-boolean value gives "Tecnibra".
+            Dim EquipInova As Boolean
+            Boolean.TryParse(DLLSessao.LerConfig("EQUIP_INOVACESSO"), EquipInova)
+            Dim nome_tiposcanner As String = If(EquipInova, "Inova", "Tecnibra")
 
             tabela_tipos_biometria.Rows.Add(ScannersDigitais.TiposBiometrias.Inova, nome_tiposcanner)
             tabela_tipos_scanners.Rows.Add(ScannersDigitais.TiposBiometrias.Inova, nome_tiposcanner)
