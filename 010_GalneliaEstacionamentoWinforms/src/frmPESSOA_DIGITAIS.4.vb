@@ -72,7 +72,11 @@ Partial Public Class frmPESSOA_DIGITAIS
                     Case ScannersDigitais.TiposBiometrias.Sagem
                         .Rows(i)("biometria_nome") = "Digicon - Sagem"
                     Case ScannersDigitais.TiposBiometrias.Tecnibra
-                        If DLLSessao.LerConfig("EQUIP_INOVACESSO") <> String.Empty Then
+                        ' EQUIP_INOVACESSO must parse as True; an empty, False or non-boolean value
+                        ' gives "Tecnibra".
+                        Dim EquipInova As Boolean
+                        Boolean.TryParse(DLLSessao.LerConfig("EQUIP_INOVACESSO"), EquipInova)
+                        If EquipInova Then
                             .Rows(i)("biometria_nome") = "Inovacesso"
                         Else
                             .Rows(i)("biometria_nome") = "Tecnibra"
