@@ -33,6 +33,30 @@ Public Class ConsultasPostgreSQLTests
         End Using
     End Sub
 
+    ''' <summary>Changing the product of a stored account gives the first product back to stock and takes the new one out.</summary>
+    <Fact>
+    Public Sub ContasReceber_TrocarProdutoDevolveOAnteriorAoEstoque()
+        EntraComoAdmin()
+        Dim pessoa = Valor("insert into pessoas (nome, estado, empresa_id) values ('Pessoa CR21', 0, 1) returning id")
+        Dim produtos = {"A", "B"}.Select(Function(p) Valor("insert into produtos (descricao, qt_disponivel, qt_minimo, tipo_produto_id, valor_venda) values ('Produto CR21 " &
+                                                          p & "', 8, 0, 1, 10) returning id")).ToArray
+        Valor("insert into contas_receber (pessoa_id, produto_id, quantidade, valor_unitario, vencimento, valor, quitado) values (" &
+              pessoa & ", " & produtos(0) & ", 2, 10, '2024-05-10', 20, false) returning id")
+        Using frm As New frmCONTAS_RECEBER
+            frm.Show()
+            frm.mskDATA_INI.Text = "01/05/2024"
+            frm.mskDATA_FIM.Text = "31/05/2024"
+            Responde(Sub() frm.cboNOME.SelectedValue = pessoa)
+            Responde(Sub() GetType(frmCONTAS_RECEBER).GetMethod("lnkALTERAR_LinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, Nothing}))
+            Assert.True(frm.pnlCONTA.Visible)
+            frm.cboPRODUTO.SelectedValue = produtos(1)
+            Dim r = Responde(Sub() frm.btnREG_OK.PerformClick())
+            Assert.False(frm.pnlCONTA.Visible, r.Mensagem)
+        End Using
+        Assert.Equal(10, Valor("select qt_disponivel from produtos where id = " & produtos(0)))
+        Assert.Equal(6, Valor("select qt_disponivel from produtos where id = " & produtos(1)))
+    End Sub
+
     ''' <summary>Acesso Diário lists the day's access of a person.</summary>
     <Fact>
     Public Sub AcessoDiario_ListaOAcessoDoDia()
