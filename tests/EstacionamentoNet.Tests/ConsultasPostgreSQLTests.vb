@@ -57,6 +57,17 @@ Public Class ConsultasPostgreSQLTests
         Assert.Equal(6, Valor("select qt_disponivel from produtos where id = " & produtos(1)))
     End Sub
 
+    ''' <summary>A cheque amount of nine digits keeps its leading digits when the field is left.</summary>
+    <Fact>
+    Public Sub Cheque_ValorLongoMantemOsPrimeirosDigitos()
+        Using frm As New frmCHEQUE_DADOS With {.dadosCheque = New Cheques.stuCHEQUE With {.id = -1}}
+            frm.Show()
+            frm.txtVALOR.Text = "123456789"
+            GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.txtVALOR, {EventArgs.Empty})
+            Assert.Equal(123456789D, CDec(frm.txtVALOR.Text))
+        End Using
+    End Sub
+
     ''' <summary>Acesso Diário lists the day's access of a person.</summary>
     <Fact>
     Public Sub AcessoDiario_ListaOAcessoDoDia()
