@@ -243,9 +243,8 @@ Public Class frmAMBIENTE
         ' This relies on Atualiza_Grade having bound a DataTable. Reloading keeps the search box
         ' text, so the filter is applied again to the fresh data.
         Tabela = dgvGRADE.DataSource
-        ' The corrected text is written back into the box, so the user sees exactly what was
-        ' filtered on.
-        txtPESQUISA_RAPIDA.Text = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The corrected text is kept apart from the box, so the box keeps what the user typed.
+        Dim textoFiltro As String = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
 
@@ -264,7 +263,7 @@ Public Class frmAMBIENTE
 
                     End If
 
-                    Filtro.Append(Campo.ColumnName + " like '%" + txtPESQUISA_RAPIDA.Text + "%'")
+                    Filtro.Append(Campo.ColumnName + " like '%" + textoFiltro + "%'")
 
                 End If
 
