@@ -259,7 +259,7 @@ Public Class frmESTACOES
     Private Sub AplicaFiltro()
 
         Dim dt As DataTable = CType(dgvGRADE.DataSource, DataTable)
-        txtPESQUISA_RAPIDA.Text = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        Dim textoFiltro As String = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
 
@@ -273,7 +273,7 @@ Public Class frmESTACOES
                     If textSearchQuery.Length > 0 Then
                         textSearchQuery.Append(" or ")
                     End If
-                    textSearchQuery.Append(coluna.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    textSearchQuery.Append(coluna.ColumnName & " like '%" & textoFiltro & "%'")
                 End If
 
             Next
