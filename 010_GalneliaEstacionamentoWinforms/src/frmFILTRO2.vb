@@ -23,10 +23,10 @@ Public Class frmFILTRO2
         DLLSessao.TraduzTela(Me, ToolTipFiltro2)
 
         lblTITULO.Text = DLLSessao.LerConfig("Nome_Filtro2_Plural")
-        lblSUBTITULO.Left = lblTITULO.Left + lblTITULO.Width + 8
         ' The caption takes the plural name before " |" is added to the title.
         Me.Text &= " " & lblTITULO.Text
         lblTITULO.Text &= " |"
+        lblSUBTITULO.Left = lblTITULO.Left + lblTITULO.Width + 8
 
         txtPESQUISA_RAPIDA.TextoPadrao = DLLSessao.TraduzPalavra("Pesquisa Rápida")
 
@@ -153,8 +153,8 @@ Public Class frmFILTRO2
 
     Private Sub AplicaFiltro()
         Dim fonteDados As DataTable = CType(dgvGRADE.DataSource, DataTable)
-        ' The cleaned text is written back into the box before it goes into the RowFilter.
-        txtPESQUISA_RAPIDA.Text = modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The cleaned text is kept apart from the box and goes into the RowFilter.
+        Dim textoFiltro As String = modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             Dim filtro As New StringBuilder()
@@ -165,7 +165,7 @@ Public Class frmFILTRO2
                 If coluna.DataType Is GetType(String) Then
                     If filtro.Length > 0 Then filtro.Append(" or ")
 
-                    filtro.Append(coluna.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    filtro.Append(coluna.ColumnName & " like '%" & textoFiltro & "%'")
                 End If
             Next
 
