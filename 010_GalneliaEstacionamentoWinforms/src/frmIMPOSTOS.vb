@@ -81,7 +81,7 @@ Public Class frmIMPOSTOS
         dtbFiltro = dgvGRADE.DataSource
 
         'Tratamento de pesquisas com os caracteres [] () * - que causam erros no RowFilter
-        txtPESQUISA_RAPIDA.Text = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        Dim textoFiltro As String = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
 
@@ -96,7 +96,7 @@ Public Class frmIMPOSTOS
                     If StrFiltro.Length > 0 Then
                         StrFiltro.Append(" or ")
                     End If
-                    StrFiltro.Append(colun.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    StrFiltro.Append(colun.ColumnName & " like '%" & textoFiltro & "%'")
                 End If
             Loop
             dtbFiltro.DefaultView.RowFilter = StrFiltro.ToString
