@@ -127,7 +127,7 @@ Public Class frmNUMEROSESPECIAIS
 
     Private Sub AplicaFiltro()
         Dim dt As DataTable = Me.dgvGRADE.DataSource
-        Me.txtPESQUISA_RAPIDA.Text = CorrigeCharsRowFilter(Me.txtPESQUISA_RAPIDA.Text)
+        Dim textoFiltro As String = CorrigeCharsRowFilter(Me.txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(Me.txtPESQUISA_RAPIDA.Text) Then
             Dim sql As New System.Text.StringBuilder
@@ -136,7 +136,7 @@ Public Class frmNUMEROSESPECIAIS
                 ' empty and all rows show.
                 If dc.DataType Is GetType(String) Then
                     If sql.Length > 0 Then sql.Append(" or ")
-                    sql.Append(dc.ColumnName + " like '%" + Me.txtPESQUISA_RAPIDA.Text + "%'")
+                    sql.Append(dc.ColumnName + " like '%" + textoFiltro + "%'")
                 End If
             Next
             dt.DefaultView.RowFilter = sql.ToString
