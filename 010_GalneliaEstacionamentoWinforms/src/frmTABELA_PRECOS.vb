@@ -169,8 +169,8 @@ Public Class frmTABELA_PRECOS
 
         Dim DT As DataTable = DirectCast(dgvGRADE.DataSource, DataTable)
 
-        ' The corrected text is written back into the box, so the filter uses what the user sees.
-        txtPESQUISA_RAPIDA.Text = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The corrected text is kept apart from the box and used only in the filter.
+        Dim textoFiltro As String = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
         If txtPESQUISA_RAPIDA.Text <> "" Then
             Dim s As New StringBuilder
             ' Every string column is OR-ed into the filter, e.g. abc with descricao as the only
@@ -178,7 +178,7 @@ Public Class frmTABELA_PRECOS
             For Each Col As DataColumn In DT.Columns
                 If Col.DataType Is GetType(String) Then
                     If s.Length > 0 Then s.Append(" or ")
-                    s.Append(Col.ColumnName + " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    s.Append(Col.ColumnName + " like '%" & textoFiltro & "%'")
                 End If
             Next
             DT.DefaultView.RowFilter = s.ToString
