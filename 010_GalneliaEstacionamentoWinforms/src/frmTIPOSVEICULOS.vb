@@ -59,9 +59,8 @@ Public Class frmTIPOSVEICULOS
         ' Assumes DataSource is the DataTable bound by AtualizarGrade. AtualizarGrade must run
         ' before this does.
         Dim dt As DataTable = dgvGRADE.DataSource
-        ' The corrected text is written back into the box, so the search shown and the filter used
-        ' stay the same.
-        txtPESQUISA_RAPIDA.Text = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        ' The corrected text is kept apart from the box and used only in the filter.
+        Dim textoFiltro As String = Comum.modPUBLICO.CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             Dim filtro As New StringBuilder
@@ -71,7 +70,7 @@ Public Class frmTIPOSVEICULOS
             For Each colunm As DataColumn In dt.Columns
                 If colunm.DataType Is GetType(String) Then
                     If filtro.Length > 0 Then filtro.Append(" or ")
-                    filtro.Append(colunm.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    filtro.Append(colunm.ColumnName & " like '%" & textoFiltro & "%'")
                 End If
             Next
 
