@@ -212,7 +212,7 @@ Public Class frmUSUARIOS
     Private Sub AplicaFiltro()
         Dim Dt As DataTable = CType(dgvGRADE.DataSource, DataTable)
 
-        txtPESQUISA_RAPIDA.Text = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
+        Dim textoFiltro As String = CorrigeCharsRowFilter(txtPESQUISA_RAPIDA.Text)
 
         If Not String.IsNullOrEmpty(txtPESQUISA_RAPIDA.Text) Then
             Dim RowFilter As New System.Text.StringBuilder
@@ -223,7 +223,7 @@ Public Class frmUSUARIOS
                     If RowFilter.Length > 0 Then
                         RowFilter.Append(" or ")
                     End If
-                    RowFilter.Append(coluna.ColumnName & " like '%" & txtPESQUISA_RAPIDA.Text & "%'")
+                    RowFilter.Append(coluna.ColumnName & " like '%" & textoFiltro & "%'")
                 End If
             Next
             Dt.DefaultView.RowFilter = RowFilter.ToString
