@@ -257,4 +257,22 @@ Public Class CadastrosFormsTests
         fotos.Close()
     End Sub
 
+    ''' <summary>Saving a station keeps its liberation of a device its list leaves out, here an offline one.</summary>
+    <Fact>
+    Public Sub EstacaoDados_GuardaLiberacaoDeEquipamentoForaDaLista()
+        Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("insert into equipamentos (descricao, tipo, on_line) values ('Cancela Offline', 1, false)")
+        Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("insert into estacoes (nome, permite_entrada) values ('Guarita Norte', true)")
+        Dim estacao = CInt(Valor("select id from estacoes where nome = 'Guarita Norte'"))
+        Dim equipamento = CInt(Valor("select id from equipamentos where descricao = 'Cancela Offline'"))
+        Call New Galnelia.Estacionamento.Estacoes(modPRINCIPAL.DLLSessao).IncluirLiberacaoEstacao(estacao, equipamento, "")
+
+        Dim frm As New frmESTACOES_DADOS
+        frm.Show()
+        ' The list of devices is empty, which the form says in a message box.
+        Responde(Sub() frm.Carrega_dados(estacao))
+        Dim respostas = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, respostas.Mensagem)
+        Assert.Equal(equipamento, CInt(Valor("select equipamento_id from estacoes_liberacao_equipamento where estacao_id = " & estacao)))
+    End Sub
+
 End Class
