@@ -275,4 +275,26 @@ Public Class CadastrosFormsTests
         Assert.Equal(equipamento, CInt(Valor("select equipamento_id from estacoes_liberacao_equipamento where estacao_id = " & estacao)))
     End Sub
 
+    ''' <summary>With the identifier masked, the person list and the person search still show their columns.</summary>
+    <Fact>
+    Public Sub PessoaListaEBusca_ComMascaraDoIdentificador()
+        NovaPessoa("Gil Mascara")
+        modPRINCIPAL.DLLSessao.SalvarConfig("UsarMascaraNIdentificador", "True")
+        Try
+            Using lista As New frmPESSOA
+                lista.Show()
+                Assert.False(lista.dgvGRADE.Columns(1).Visible)
+                Assert.Equal("Nome", lista.dgvGRADE.Columns(2).HeaderText)
+            End Using
+            Using busca As New frmPESSOA_BUSCA
+                busca.Show()
+                busca.btnOK.PerformClick()
+                Assert.False(busca.dgvGRADE.Columns(1).Visible)
+                Assert.Equal("Ramal", busca.dgvGRADE.Columns(4).HeaderText)
+            End Using
+        Finally
+            modPRINCIPAL.DLLSessao.SalvarConfig("UsarMascaraNIdentificador", "False")
+        End Try
+    End Sub
+
 End Class
