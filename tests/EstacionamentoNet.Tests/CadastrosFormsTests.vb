@@ -297,4 +297,26 @@ Public Class CadastrosFormsTests
         End Try
     End Sub
 
+    ''' <summary>A range added after another was deleted is the one Alterar then opens.</summary>
+    <Fact>
+    Public Sub HorarioDados_AlteraAFaixaIncluidaAposExcluirOutra()
+        Using frm As New frmHORARIO_DADOS
+            frm.Show()
+            For Each inicio In {"0800", "1000", "1400"}
+                frm.btnADICIONAR.PerformClick()
+                frm.mskINICIO.Text = inicio
+                frm.mskFIM.Text = "1800"
+                frm.btnOK.PerformClick()
+                If inicio = "1000" Then
+                    frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows(0).Cells(1)
+                    frm.btnEXCLUIR.PerformClick()
+                End If
+            Next
+
+            frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows(1).Cells(1)
+            frm.btnALTERAR.PerformClick()
+            Assert.Equal("14:00", frm.mskINICIO.Text)
+        End Using
+    End Sub
+
 End Class
