@@ -666,12 +666,14 @@ Partial Public Class frmPESSOA_DADOS
                 End If
 
                 ' A new Bitmap is built from the first photo and passed to SalvarBioWeb.
-                Dim image As New Bitmap(arrFOTOS(0))
+                Using image As New Bitmap(arrFOTOS(0))
 
                 If Not SalvarBioWeb(image) Then
                     InformarErroImagemParaBioWeb()
                     Return False
                 End If
+
+                End Using
 
             End If
 
@@ -682,7 +684,7 @@ Partial Public Class frmPESSOA_DADOS
             ' three must stay in the same order. A changed slot with no image passes Nothing to
             ' SalvaFoto.
             For intCont = 0 To dtbDados.Rows.Count - 1
-                If arrFOTOS(intCont) Is Nothing Then
+                If arrFOTOS(intCont) Is Nothing OrElse Not mudouFoto(intCont) Then
                     objImage = Nothing
 
                 Else
@@ -693,6 +695,8 @@ Partial Public Class frmPESSOA_DADOS
                 If mudouFoto(intCont) Then
                     objDados.SalvaFoto(xID_PESSOA, dtbDados.Rows(intCont)("id"), objImage)
                 End If
+
+                If objImage IsNot Nothing Then objImage.Dispose()
             Next
 
             ' salva veículos da pessoa
