@@ -25,12 +25,13 @@ Partial Public Class frmPESSOA_DADOS
 
         ' A blank id means no face was enrolled for this person yet, so a new 32-character hex id
         ' is created (GUID format "N", no hyphens). Otherwise the same id is reused and its
-        ' earlier faces are removed first.
+        ' earlier faces are removed once the service call communicates.
+        Dim removerAnteriores As Boolean = False
         If String.IsNullOrEmpty(m_idExternoBioWeb) Then
             m_idExternoBioWeb = Guid.NewGuid.ToString("N")
         Else
             ' remover possíveis faces gravadas antes, para não duplicar
-            oPessoasDigitais.ExcluirDigital(m_idExternoBioWeb)
+            removerAnteriores = True
         End If
 
         ' CadastrarFacial runs on a worker thread so the wait below can keep pumping messages.
@@ -49,6 +50,8 @@ Partial Public Class frmPESSOA_DADOS
         If resultado.ErroComunicacao Then
             Return False
         End If
+
+        If removerAnteriores Then oPessoasDigitais.ExcluirDigital(m_idExternoBioWeb)
 
         ' The stored template is the base64 image decoded back to bytes, keyed by the same
         ' external id sent to the service.
@@ -242,8 +245,8 @@ Partial Public Class frmPESSOA_DADOS
 
         mc.Left = 393
         mc.Top = 142
-        If IsDate(mskPROVISORIO_INICIO.Text) Then
-            dt = CType(mskPROVISORIO_INICIO.Text, DateTime)
+        If IsDate(mskPROVISORIO_FIM.Text) Then
+            dt = CType(mskPROVISORIO_FIM.Text, DateTime)
             mc.SetDate(dt)
         End If
         mc.Visible = True
