@@ -161,9 +161,9 @@ Partial Public Class frmPESSOA_DADOS
         End If
 
         For Each dr As DataGridViewRow In dgvVARIOS_NUMEROS.Rows
-            ' The duplicate check runs only when adding, while Tag is Nothing. It compares the
+            ' The duplicate check skips only the row being edited, whose number matches Tag. It compares the
             ' trimmed text with the values already stored in the grid.
-            If dr.Cells("numero").Value.ToString = txtNUMERO.Text.Trim AndAlso pnlVARIOS_NUMEROS.Tag Is Nothing Then
+            If dr.Cells("numero").Value.ToString = txtNUMERO.Text.Trim AndAlso (pnlVARIOS_NUMEROS.Tag Is Nothing OrElse dr.Cells("numero").Value.ToString <> pnlVARIOS_NUMEROS.Tag.ToString) Then
                 MsgBox($"{DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este")} {DLLSessao.TraduzPalavra("número")} {DLLSessao.TraduzPalavra("em")} {DLLSessao.TraduzPalavra("Vários Números Identificadores")}", MsgBoxStyle.Exclamation)
                 txtNUMERO.Focus()
                 Return False
