@@ -168,7 +168,17 @@ Partial Public Class frmPESSOA_DIGITAIS
         Dim tmp As Label
         Dim pct As PictureBox
 
-        pnlDIG_CAPS.Controls.Clear()
+        Do While pnlDIG_CAPS.Controls.Count > 0
+
+            Dim ctl As Control = pnlDIG_CAPS.Controls(0)
+            ' Only a font set on the control itself belongs to it; an inherited one is the panel's.
+            Dim fnt As Font = If(ctl.Font IsNot pnlDIG_CAPS.Font AndAlso ctl.Font.Bold, ctl.Font, Nothing)
+
+            pnlDIG_CAPS.Controls.RemoveAt(0)
+            ctl.Dispose()
+            If fnt IsNot Nothing Then fnt.Dispose()
+
+        Loop
 
         For count = 0 To lstTEMPLATES.Count - 1
 
