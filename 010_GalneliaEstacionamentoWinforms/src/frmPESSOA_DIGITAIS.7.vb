@@ -201,7 +201,7 @@ Partial Public Class frmPESSOA_DIGITAIS
         Dim tratlocal As ScannersDigitais.TemplateScanner = Nothing
         Dim usuario_comum As New Galnelia.Comum.Usuarios(DLLSessao)
 
-        If IsNothing(Me.dgvGRADE.SelectedRows) Then
+        If Me.dgvGRADE.SelectedRows.Count = 0 Then
             Exit Sub
         End If
         ' An edit panel is already open, so loading another record would overwrite its fields.
@@ -352,6 +352,7 @@ Partial Public Class frmPESSOA_DIGITAIS
     End Sub
 
     Private Sub dgvGRADE_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvGRADE.CellDoubleClick
+        If Testa_Senha(Usuarios.TipoSenha.Operador) = False Then Exit Sub
         CarregaDados()
     End Sub
 
@@ -402,9 +403,9 @@ Partial Public Class frmPESSOA_DIGITAIS
             minhaBiometria = ScannersDigitais.TiposBiometrias.NaoInformado
 
             For cont = 0 To .Rows.Count - 1
-                ' minhaBiometria is set once before the loop and only changes when a row has a
-                ' type. A row with an empty tipo_biometria therefore carries the type of the last
-                ' row that had one.
+                ' minhaBiometria is reset for each row and only changes when the row has a
+                ' type. A row with an empty tipo_biometria is therefore treated as not informed.
+                minhaBiometria = ScannersDigitais.TiposBiometrias.NaoInformado
                 If Not String.IsNullOrEmpty(.Rows(cont).Cells("tipo_biometria").Value.ToString()) Then
                     minhaBiometria = CType(CShort(.Rows(cont).Cells("tipo_biometria").Value.ToString()), ScannersDigitais.TiposBiometrias)
                 End If
@@ -438,6 +439,8 @@ Partial Public Class frmPESSOA_DIGITAIS
         stuRESP.MensagemErro = ""
 
         Dim objEq As New Galnelia.Comum.Equipamentos(DLLSessao)
+        Dim houveFalha As Boolean = False
+        Dim msgFalha As String = ""
 
         For cont = 0 To idsEQUIPs.Length - 1
             ' A new communication object is created and disposed for each equipment.
@@ -486,15 +489,19 @@ Partial Public Class frmPESSOA_DIGITAIS
                     stuRESP = ObjComu.CadastrarBiometria(idsEQUIPs(cont), Me.PessoaNIdentificador)
                 End If
             End Using
+            If stuRESP.ErroComunicacao = True Then
+                houveFalha = True
+                msgFalha = stuRESP.MensagemErro
+            End If
         Next
 
         Cursor.Current = Cursors.Default
 
-        ' Only the response from the last equipment in the loop is checked, because stuRESP is
-        ' reassigned on each pass. On the Anviz exclusion path stuRESP is not assigned, so it
+        ' A failure from any equipment in the loop is reported, with the message of the last
+        ' one that failed. On the Anviz exclusion path stuRESP is not assigned, so it
         ' keeps the previous equipment's result.
-        If stuRESP.ErroComunicacao = True Then
-            MsgBox(stuRESP.MensagemErro, MsgBoxStyle.Critical)
+        If houveFalha OrElse stuRESP.ErroComunicacao = True Then
+            MsgBox(If(houveFalha, msgFalha, stuRESP.MensagemErro), MsgBoxStyle.Critical)
         Else
             Me.Invoke(
                 Sub()
