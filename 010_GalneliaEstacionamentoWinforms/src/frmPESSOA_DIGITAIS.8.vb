@@ -165,9 +165,9 @@ Partial Public Class frmPESSOA_DIGITAIS
         End If
 
         If optCOM_CADASTRAR.Checked OrElse optCOM_RECEBER.Checked Then
-            ' Registering and receiving act on one device, so more than one selected device is
-            ' refused.
-            If equipSelecionados.Count > 1 Then
+            ' Registering and receiving act on one device, so anything other than exactly one
+            ' selected device is refused.
+            If equipSelecionados.Count <> 1 Then
                 MsgBox(DLLSessao.TraduzPalavra("Selecione um equipamento em específico", False, False), MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
