@@ -170,11 +170,12 @@ Partial Public Class frmPESSOA_DIGITAIS
           SalvarBioWeb(arquivoImagem)
         End If
       Else
-        Dim frm As New frmFOTO(True)
+        Using frm As New frmFOTO(True)
 
-        If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-          SalvarBioWeb(frm.picFOTO.Image)
-        End If
+          If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            SalvarBioWeb(frm.picFOTO.Image)
+          End If
+        End Using
       End If
     End If
 
