@@ -578,7 +578,7 @@ Public Class frmPLANTA_BAIXA
         For equip = 0 To equip_dispara_aviso.Count - 1
             Dim t As New Threading.Thread(AddressOf GeraAvisoEquipamento)
 
-            t.Start(equip_dispara_aviso.Item(equip))
+            t.Start(liEQUIPS(equip_dispara_aviso.Item(equip)))
         Next
 
         tmrPOOL.Enabled = True
@@ -586,51 +586,61 @@ Public Class frmPLANTA_BAIXA
 
     Private Sub GeraAvisoEquipamento(ByVal IndiceEquipamento As Object)
         Dim count_wait As Double
-        Dim index As Integer = CInt(IndiceEquipamento)
+        ' The thread receives its own copy of the icon's entry, so a plan reload that clears
+        ' liEQUIPS does not affect it.
+        Dim equip As sPL_EQUIP = CType(IndiceEquipamento, sPL_EQUIP)
         Dim imagem_negado, imagem_normal As Image
 
-        If liEQUIPS(index).ultimo_acesso_negado Then
-            If liEQUIPS(index).catraca Then
+        If equip.ultimo_acesso_negado Then
+            If equip.catraca Then
                 imagem_negado = My.Resources.iCATRACA_NEGADO
             Else
                 imagem_negado = My.Resources.iEQUIPS_NEGADO
             End If
         Else
-            If liEQUIPS(index).catraca Then
+            If equip.catraca Then
                 imagem_negado = My.Resources.iCATRACA_ACESSO
             Else
                 imagem_negado = My.Resources.iEQUIPS_ACESSO
             End If
         End If
 
-        If liEQUIPS(index).config.AvisoAcesso.Length <> 0 Then
+        If equip.config.AvisoAcesso.Length <> 0 Then
             ' Controls belong to the UI thread, so the notice is shown through Invoke, which
             ' blocks this thread until ExibeAviso returns.
-            CType(Me, Control).Invoke(New dlgEXIBE_AVISO(AddressOf ExibeAviso), New Object() {liEQUIPS(index)})
+            CType(Me, Control).Invoke(New dlgEXIBE_AVISO(AddressOf ExibeAviso), New Object() {equip})
         End If
 
-        'Pisca ícone
-        While count_wait <= 2
-            ' Set by FormClosing; the thread leaves without touching the controls again, and the
-            ' icon is not restored.
+        Try
+            'Pisca ícone
+            While count_wait <= 2
+                ' Set by FormClosing; the thread leaves without touching the controls again, and the
+                ' icon is not restored.
+                If fechar_tela Then
+                    Exit Sub
+                End If
+
+                CType(Me, Control).Invoke(New dlgTROCA_IMAGEM(AddressOf TrocaImagem), New Object() {equip.controle, imagem_negado})
+
+                Threading.Thread.Sleep(500)
+
+                count_wait += 0.5
+            End While
+
+            If equip.catraca Then
+                imagem_normal = My.Resources.iCATRACA
+            Else
+                imagem_normal = My.Resources.iEQUIPS
+            End If
+
             If fechar_tela Then
                 Exit Sub
             End If
 
-            CType(Me, Control).Invoke(New dlgTROCA_IMAGEM(AddressOf TrocaImagem), New Object() {liEQUIPS(index).controle, imagem_negado})
-
-            Threading.Thread.Sleep(500)
-
-            count_wait += 0.5
-        End While
-
-        If liEQUIPS(index).catraca Then
-            imagem_normal = My.Resources.iCATRACA
-        Else
-            imagem_normal = My.Resources.iEQUIPS
-        End If
-
-        CType(Me, Control).Invoke(New dlgTROCA_IMAGEM(AddressOf TrocaImagem), New Object() {liEQUIPS(index).controle, imagem_normal})
+            CType(Me, Control).Invoke(New dlgTROCA_IMAGEM(AddressOf TrocaImagem), New Object() {equip.controle, imagem_normal})
+        Catch ex As ObjectDisposedException When fechar_tela
+        Catch ex As InvalidOperationException When fechar_tela
+        End Try
     End Sub
 
     ''' <summary>
