@@ -15,6 +15,11 @@ Partial Public Class frmPRINCIPAL
     ''' </summary>
     Private gg As Estacionamento.ComunicacaoOnline
 
+    ''' <summary>
+    ''' Serializes the threads started in Button1_Click so only one reads and assigns gg at a time.
+    ''' </summary>
+    Private ReadOnly ggTrava As New Object
+
 #End Region
 
 #Region "MENU DA AJUDA"
@@ -131,19 +136,26 @@ Partial Public Class frmPRINCIPAL
         ' responsive while Iniciar or Finalizar runs. The thread decides what to do from gg as it
         ' finds it when it runs, not from its state at click time.
         Dim thread1 As Thread = New Thread(Sub()
-                                               If gg Is Nothing Then
-                                                   ' The session object is handed to the communication
-                                                   ' so it works with the same session as the rest of
-                                                   ' the application.
-                                                   gg = New ComunicacaoOnline(DLLSessao)
-                                                   gg.Iniciar()
-                                               Else
-                                                   ' Finalizar is called before the field is cleared,
-                                                   ' so gg reads as Nothing only after the stop has
-                                                   ' been requested.
-                                                   gg.Finalizar()
-                                                   gg = Nothing
-                                               End If
+                                               SyncLock ggTrava
+                                                   Try
+                                                       If gg Is Nothing Then
+                                                           ' The session object is handed to the communication
+                                                           ' so it works with the same session as the rest of
+                                                           ' the application.
+                                                           Dim nova As New ComunicacaoOnline(DLLSessao)
+                                                           nova.Iniciar()
+                                                           gg = nova
+                                                       Else
+                                                           ' Finalizar is called before the field is cleared,
+                                                           ' so gg reads as Nothing only after the stop has
+                                                           ' been requested.
+                                                           gg.Finalizar()
+                                                           gg = Nothing
+                                                       End If
+                                                   Catch ex As Exception
+                                                       MsgBox(ex.Message, MsgBoxStyle.Critical)
+                                                   End Try
+                                               End SyncLock
 
                                            End Sub)
         thread1.Start()
