@@ -160,7 +160,7 @@ Public Class frmPRODUTOS
     End Sub
 
     Private Sub dgvGRADE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvGRADE.KeyDown
-        If e.KeyCode = Keys.Delete Then
+        If e.KeyCode = Keys.Delete AndAlso btnEXCLUIR.Enabled Then
             ' The Delete key goes through the same empty-selection, password and confirmation
             ' steps as the button.
             btnEXCLUIR_Click(Nothing, Nothing)
