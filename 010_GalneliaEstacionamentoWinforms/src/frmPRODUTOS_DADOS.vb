@@ -40,9 +40,9 @@ Public Class frmPRODUTOS_DADOS
             txtCODIGO.Focus()
         End If
 
-        ' This runs whether or not the product was found, so a new entry is also governed by the
-        ' Alterar rule.
-        btnCONCLUIR.Enabled = Not m_restricaoCadastro.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.Cadastros_Produtos, RestricoesCadastros.TiposAcao.Alterar)
+        ' This runs whether or not the product was found; a new entry is governed by the Incluir
+        ' rule and an existing one by the Alterar rule.
+        btnCONCLUIR.Enabled = Not m_restricaoCadastro.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.Cadastros_Produtos, If(xID_PRODUTO = 0, RestricoesCadastros.TiposAcao.Incluir, RestricoesCadastros.TiposAcao.Alterar))
 
         Cursor.Current = Cursors.Default
     End Sub
