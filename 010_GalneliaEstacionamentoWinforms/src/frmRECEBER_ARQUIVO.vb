@@ -85,8 +85,8 @@ Public Class frmRECEBER_ARQUIVO
 #Region " Métodos de Importação "
 
     Private Sub btnIMPORTAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIMPORTAR.Click
-        ' Cleared on every click, including the cancel branch, which sets it back to True only
-        ' after CancelarImportacao returns.
+        ' Cleared on every click, including the cancel branch, which sets it back to True before
+        ' CancelarImportacao is called.
         _cancelar = False
 
         If btnIMPORTAR.Tag Is Nothing Then
@@ -99,8 +99,14 @@ Public Class frmRECEBER_ARQUIVO
             t.Start()
         Else
             Try
-                objARQ.CancelarImportacao()
                 _cancelar = True
+                objARQ.CancelarImportacao()
+                ' Waits for the worker to end, pumping messages because it calls Me.Invoke.
+                btnIMPORTAR.Enabled = False
+                While t.IsAlive
+                    Application.DoEvents()
+                End While
+                btnIMPORTAR.Enabled = True
                 CONTROLE_Ativar(btnCONFIG, True)
                 GC.Collect()
 
@@ -118,7 +124,9 @@ Public Class frmRECEBER_ARQUIVO
             CONTROLE_Ativar(btnCONFIG, False)
             Cursor.Current = Cursors.WaitCursor
 
-            Dim estruturaRespostaImportacao As ArquivoImportacao.stuRESPOSTA_IMPORTACAO = objARQ.ImportarArquivo(txtARQUIVO.Text, chkRENOMEAR_ARQ.Checked)
+            Dim arquivo As String = CStr(Me.Invoke(Function() txtARQUIVO.Text))
+            Dim renomear As Boolean = CBool(Me.Invoke(Function() chkRENOMEAR_ARQ.Checked))
+            Dim estruturaRespostaImportacao As ArquivoImportacao.stuRESPOSTA_IMPORTACAO = objARQ.ImportarArquivo(arquivo, renomear)
 
             If Not _cancelar Then
                 TratarMensagemImportacao(estruturaRespostaImportacao)
