@@ -83,11 +83,10 @@ Public Class frmRECEBER_ARQUIVO_CONFIG
 
         If pnlDICA.Visible Then
 
-            ' SelectionStart is zero-based, so one is added to make the start one-based like the
-            ' ruler and the saved layout. Selecting offsets 9 to 16 gives start 10 and length 8.
-            ' The offset counts from the start of the whole preview, with each CR LF included, so
-            ' it equals the column only on the first line.
-            Dim ini As Integer = txtARQUIVO.SelectionStart + 1
+            ' SelectionStart is zero-based and counts from the start of the whole preview, so the
+            ' offset of the last line feed before it is subtracted, giving a one-based column like
+            ' the ruler and the saved layout. Selecting columns 10 to 17 gives start 10 and length 8.
+            Dim ini As Integer = txtARQUIVO.SelectionStart - txtARQUIVO.Text.Substring(0, txtARQUIVO.SelectionStart).LastIndexOf(ControlChars.Lf)
             Dim tam As Integer = txtARQUIVO.SelectionLength
 
             ' Tag is set by the select buttons whenever they show the panel. A tag with no case
@@ -202,8 +201,7 @@ Public Class frmRECEBER_ARQUIVO_CONFIG
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        ' Stops at the first non-numeric field and gives it focus. IsNumeric also accepts values
-        ' such as "1.5", which Integer.TryParse below rejects, leaving 0.
+        ' Stops at the first field that is not a whole number and gives it focus.
         If Not ConsisteCampo(txtMAT_INI) Then Exit Sub
         If Not ConsisteCampo(txtMAT_TAM) Then Exit Sub
 
@@ -252,7 +250,8 @@ Public Class frmRECEBER_ARQUIVO_CONFIG
 
     Private Function ConsisteCampo(ByVal ctrl As Control) As Boolean
 
-        If Not IsNumeric(ctrl.Text) Then
+        Dim valor As Integer
+        If Not Integer.TryParse(ctrl.Text, valor) Then
             MsgBox(DLLSessao.TraduzPalavra("Preencha o campo corretamente", False, False), MsgBoxStyle.Information)
             ctrl.Focus()
             Return False
