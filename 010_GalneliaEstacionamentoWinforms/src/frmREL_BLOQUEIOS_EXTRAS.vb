@@ -76,9 +76,9 @@ Public Class frmREL_BLOQUEIOS_EXTRAS
         With cboCLASSIFICACAO
 
             Dim Nome As String = .Text
-            .DataSource = Consl.RetornaTabela("SELECT id, descricao, id AS ordem FROM classificacoes" & Restricoes & " ORDER BY descricao")
-            ' The ordem column repeats the id, so sorting on it puts this id-0 "Todas" row ahead
-            ' of classifications with positive ids, overriding the query's order by descricao.
+            .DataSource = Consl.RetornaTabela("SELECT id, descricao, 1 AS ordem FROM classificacoes" & Restricoes & " ORDER BY descricao")
+            ' The ordem column is 1 for every classification, so sorting on it puts this "Todas" row
+            ' (ordem 0) first while keeping the query's order by descricao for the rest.
             CType(.DataSource, DataTable).Rows.Add(0, DLLSessao.TraduzPalavra("Todas"), 0)
             CType(.DataSource, DataTable).DefaultView.Sort = "ordem"
             .DisplayMember = "descricao"
