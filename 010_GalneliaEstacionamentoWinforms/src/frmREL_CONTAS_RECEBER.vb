@@ -465,8 +465,8 @@ Public Class frmREL_CONTAS_RECEBER
                 Case 4
                     dtRel = oRel.DtRelContasReceberProdutoCompleto(CDate(mskDATA_INI.Text), CDate(mskDATA_FIM.Text), _
                                                                    txtNOME.Tag, txtNOME.Text, produtos, nomeProduto, _
-                                                                   classificacoes, nomeClassificação, cboTIPO_SERVICO.SelectedValue, _
-                                                                   cboTIPO_SERVICO.Text, cboTIPO_PAGAMENTO.SelectedIndex, cboTIPO_PAGAMENTO.Text, _
+                                                                   classificacoes, nomeClassificação, cboTIPO_PRODUTO.SelectedValue, _
+                                                                   cboTIPO_PRODUTO.Text, cboTIPO_PAGAMENTO.SelectedIndex, cboTIPO_PAGAMENTO.Text, _
                                                                    cboSTATUS.SelectedIndex, _
                                                                    cboTIPO_DATA.SelectedIndex, _
                                                                    cboUSUARIO.SelectedValue, _
@@ -480,8 +480,8 @@ Public Class frmREL_CONTAS_RECEBER
                 Case 5
                     dtRel = oRel.DtRelContasReceberProdutoResumido(CDate(mskDATA_INI.Text), CDate(mskDATA_FIM.Text), _
                                                                    txtNOME.Tag, txtNOME.Text, produtos, nomeProduto, _
-                                                                   classificacoes, nomeClassificação, cboTIPO_SERVICO.SelectedValue, _
-                                                                   cboTIPO_SERVICO.Text, cboTIPO_PAGAMENTO.SelectedIndex, cboTIPO_PAGAMENTO.Text, _
+                                                                   classificacoes, nomeClassificação, cboTIPO_PRODUTO.SelectedValue, _
+                                                                   cboTIPO_PRODUTO.Text, cboTIPO_PAGAMENTO.SelectedIndex, cboTIPO_PAGAMENTO.Text, _
                                                                    cboSTATUS.SelectedIndex, _
                                                                    cboTIPO_DATA.SelectedIndex, _
                                                                    cboUSUARIO.SelectedValue, _
