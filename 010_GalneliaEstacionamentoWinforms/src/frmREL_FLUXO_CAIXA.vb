@@ -135,6 +135,13 @@ Public Class frmREL_FLUXO_CAIXA
             Return False
         End If
 
+        If optVALOR_FIXO_SALDO.Checked AndAlso Not IsNumeric(txtSALDO_INICIAL.Text) Then
+            MsgBox(DLLSessao.TraduzPalavra("Preencha o campo", False, False) & " '" & DLLSessao.TraduzPalavra("Saldo Inicial", False, False) & "' " & DLLSessao.TraduzPalavra("corretamente", False, False).ToLower, MsgBoxStyle.Exclamation)
+            pnlSALDO.Visible = True
+            txtSALDO_INICIAL.Focus()
+            Return False
+        End If
+
         Return True
     End Function
 
