@@ -65,14 +65,14 @@ Public Class frmREL_LIBERACOES_EXTRAS
 
         With Me.cboCLASSIFICACAO
             strSelected = .Text
-            .DataSource = objcon.RetornaTabela("SELECT id, descricao, id AS ordem FROM classificacoes" & sRestricoes & " ORDER BY descricao", 0, False)
+            .DataSource = objcon.RetornaTabela("SELECT id, descricao, 1 AS ordem FROM classificacoes" & sRestricoes & " ORDER BY descricao", 0, False)
             ' Row id 0 stands for "all classifications". btnOK_Click passes 0 as the filter and
             ' leaves it out of the subtitle.
             DirectCast(.DataSource, DataTable).Rows.Add(New Object() {0, DLLSessao.TraduzPalavra("Todas", False, False), 0})
             dtView = DirectCast(.DataSource, DataTable).DefaultView
-            ' Binding to the table uses its DefaultView, so this sort by ordem (equal to id)
-            ' replaces the ORDER BY descricao and puts id 0 first when real ids are positive.
-            dtView.Sort = "ordem"
+            ' Binding to the table uses its DefaultView, so this sort puts the added row
+            ' (ordem 0) first and keeps the others in descricao order.
+            dtView.Sort = "ordem, descricao"
             .DisplayMember = "descricao"
             .ValueMember = "id"
             ' Keeps the earlier choice by its text if the list is reloaded. On first load the text
