@@ -105,7 +105,7 @@ Public Class frmREL_NUMEROS_PROVISORIOS
 
         report.Dictionary.Variables("SubTitulo").Value = dadosRel.Subtitulo
         report.Dictionary.Variables("tituloRel").Value = DLLSessao.TraduzPalavra("Relatório de", False, False) & " " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Números Provisórios")
-        report.Dictionary.Variables("NomeNIdentificador").Value = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório").ToUpper
+        report.Dictionary.Variables("NomeNIdentificador").Value = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador").ToUpper
         report.Dictionary.Variables("NomeNProvisorio").Value = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório").ToUpper
         ' Synchronize is called after the data and variables are set, so the dictionary matches
         ' them.
