@@ -12,16 +12,17 @@ Public Class frmREL_PERSONALIZADOS_DADOS
     Public Sub InformarDados(ByVal id As Integer)
         ' When Localizar finds nothing, _dadosRelatorio stays the blank object built at
         ' construction and the subtitle keeps its designer text.
-        If _relatorios.Localizar(id, _dadosRelatorio) Then
+        Dim encontrado As Boolean = _relatorios.Localizar(id, _dadosRelatorio)
+        If encontrado Then
             txtNOME.Text = _dadosRelatorio.Nome
             lblSUBTITULO.Text = DLLSessao.TraduzPalavra("Editar")
         End If
 
 
         Dim rest As New Comum.RestricoesCadastros(DLLSessao)
-        ' Save is disabled when the user has the Incluir restriction for custom reports, and this
-        ' check runs whether or not Localizar found a report.
-        btnCONCLUIR.Enabled = Not rest.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, Comum.RestricoesCadastros.TiposTelasCadastro.ReportsPersonalizados, Comum.RestricoesCadastros.TiposAcao.Incluir)
+        ' Save is disabled when the user has the Alterar restriction (existing report) or the
+        ' Incluir restriction (new report) for custom reports.
+        btnCONCLUIR.Enabled = Not rest.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, Comum.RestricoesCadastros.TiposTelasCadastro.ReportsPersonalizados, If(encontrado, Comum.RestricoesCadastros.TiposAcao.Alterar, Comum.RestricoesCadastros.TiposAcao.Incluir))
     End Sub
 
     Private Sub frmREL_PERSONALIZADOS_DADOS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
