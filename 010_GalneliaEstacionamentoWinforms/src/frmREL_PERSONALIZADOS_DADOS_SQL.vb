@@ -9,11 +9,18 @@ Public Class frmREL_PERSONALIZADOS_DADOS_SQL
     Private _dadosRelatorio As New DadosRelatorioPersonalizado() With {
                 .DadosSql = New DadosSql(DLLSessao)
     }
+    Private _dadosOriginais As DadosRelatorioPersonalizado
 
     Public Sub InformarDados(dados As DadosRelatorioPersonalizado)
-        _dadosRelatorio = dados
+        _dadosOriginais = dados
+        _dadosRelatorio = New DadosRelatorioPersonalizado() With {
+                .DadosSql = New DadosSql(DLLSessao)
+        }
+        If Not String.IsNullOrEmpty(dados.DadosSql.ComandoSql) Then
+            _dadosRelatorio.DadosSql.InformarComandoSql(dados.DadosSql.ComandoSql)
+        End If
 
-        For Each p In _dadosRelatorio.DadosSql.Parametros
+        For Each p In dados.DadosSql.Parametros
             Dim nome = p.Nome
             Dim parametro = _dadosRelatorio.DadosSql.Parametros.FirstOrDefault(Function(x) x.Nome = nome)
             If parametro IsNot Nothing Then
@@ -47,7 +54,7 @@ Public Class frmREL_PERSONALIZADOS_DADOS_SQL
             Exit Sub
         End If
 
-        _dadosRelatorio.DadosSql = _dadosRelatorio.DadosSql
+        If _dadosOriginais IsNot Nothing Then _dadosOriginais.DadosSql = _dadosRelatorio.DadosSql
         Me.Close()
     End Sub
 
