@@ -164,9 +164,9 @@ Public Class frmREL_PERSONALIZADOS_IMPRIMIR
 
                         Dim valorConvertido As New Boolean
 
-                        ' Boolean.TryParse accepts only "True" or "False" in any case, not the
-                        ' translated Sim/Não labels.
-                        If Not Boolean.TryParse(valor.ToString(), valorConvertido) Then
+                        ' Accepts the translated Sim/Não labels shown in the grid, or "True" or
+                        ' "False" in any case.
+                        If Not TentaConverterLogico(valor.ToString(), valorConvertido) Then
                             msgErro = $"{DLLSessao.TraduzPalavra("Preencha o campo")} {nomeParam} {DLLSessao.TraduzPalavra("corretamente")}"
                         End If
 
@@ -214,6 +214,24 @@ Public Class frmREL_PERSONALIZADOS_IMPRIMIR
 
     End Function
 
+    Private Function TentaConverterLogico(texto As String, ByRef resultado As Boolean) As Boolean
+
+        Dim textoLimpo As String = texto.Trim()
+
+        If String.Equals(textoLimpo, DLLSessao.TraduzPalavra("Sim"), StringComparison.CurrentCultureIgnoreCase) Then
+            resultado = True
+            Return True
+        End If
+
+        If String.Equals(textoLimpo, DLLSessao.TraduzPalavra("Não"), StringComparison.CurrentCultureIgnoreCase) Then
+            resultado = False
+            Return True
+        End If
+
+        Return Boolean.TryParse(textoLimpo, resultado)
+
+    End Function
+
     ''' <summary>
     ''' Runs only after ConsistirDados passed, so the conversions below use text that already parsed
     ''' with the same culture.
@@ -235,7 +253,9 @@ Public Class frmREL_PERSONALIZADOS_IMPRIMIR
                     valor = CInt(valor)
 
                 Case TiposCampos.Logico
-                    valor = CBool(valor)
+                    Dim valorLogico As Boolean
+                    TentaConverterLogico(valor.ToString(), valorLogico)
+                    valor = valorLogico
 
                 Case TiposCampos.Decimal
                     valor = CDec(valor)
