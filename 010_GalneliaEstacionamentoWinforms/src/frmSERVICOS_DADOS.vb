@@ -202,6 +202,7 @@ Public Class frmSERVICOS_DADOS
         xTabela.Rows.Add(New Object() {CByte(Comum.Servicos.TipoGeracao.AoIncluir), DLLSessao.TraduzPalavra("Ao Incluir Na Pessoa", False, False)})
 
         xValor = cboGERACAO.Text
+        Dim xIntervalo As String = txtINTERVALO.Text
 
         ' The members are set before DataSource because binding raises SelectedIndexChanged. Its
         ' handler runs CByte(SelectedValue), which needs the Byte id and cannot use a DataRowView.
@@ -213,6 +214,10 @@ Public Class frmSERVICOS_DADOS
         ' The table always has three rows, so index 0 always exists.
         If cboGERACAO.SelectedIndex = -1 Then
             cboGERACAO.SelectedIndex = 0
+        Else
+            ' The previous selection was found again, so the interval the handler overwrote
+            ' during binding is put back.
+            txtINTERVALO.Text = xIntervalo
         End If
 
         ' The days are added only once, so a later call keeps the user's ticks.
