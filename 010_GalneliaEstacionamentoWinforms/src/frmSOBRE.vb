@@ -8,8 +8,10 @@ Public Class frmSOBRE
 
         Dim CaminhoSOBnaAplicacao As String = DLLSessao.CaminhoApp + "jcm.sob"
         If File.Exists(CaminhoSOBnaAplicacao) Then
-            ' The image file stays locked while the form shows it.
-            Me.BackgroundImage = System.Drawing.Image.FromFile(CaminhoSOBnaAplicacao)
+            ' The form shows an in-memory copy, so the image file is released right after loading.
+            Using imagemArquivo As System.Drawing.Image = System.Drawing.Image.FromFile(CaminhoSOBnaAplicacao)
+                Me.BackgroundImage = New System.Drawing.Bitmap(imagemArquivo)
+            End Using
 
             lblSEU_CANAL.Visible = False
             lblSUPORTE_NOME.Visible = False
