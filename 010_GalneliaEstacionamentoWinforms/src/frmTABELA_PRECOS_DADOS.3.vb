@@ -108,16 +108,6 @@ Partial Public Class frmTABELA_PRECOS_DADOS
                     stuTABELAITENS.TabelaPrecosID = xID_TABELA
                     retornoTABELAITENS = dllTABELAITENS.SalvarItemTabela(stuTABELAITENS)
 
-                    ' A row with ID 0 is new. Its ID is read as the last band ID, so this call
-                    ' must come straight after SalvarItemTabela.
-                    If stuTABELAITENS.ID = 0 Then
-                        stuTABELAITENS.ID = dllTABELAITENS.RetornarUltimoIDFaixas()
-                    End If
-
-                    ' Written back so the row keeps the ID just assigned. A second save of the
-                    ' same row then sends a non-zero ID instead of a new band.
-                    dtITENS.Rows(linha)("estrutura") = stuTABELAITENS
-
                     Select Case retornoTABELAITENS
                         Case ResultadoGravacaoItensTabelaPrecos.AteCaracsInvalidos
                             MessageBox.Show(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Até", False, False) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & vbCr & modPRINCIPAL.MsgCaracteresInvalidos, DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -139,12 +129,24 @@ Partial Public Class frmTABELA_PRECOS_DADOS
 
                         Case ResultadoGravacaoItensTabelaPrecos.RegistroNaoEncontrado
                             MessageBox.Show(DLLSessao.TraduzPalavra("Registro não Encontrado", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            btnCONCLUIR.Enabled = True
                             Exit Sub
 
                         Case ResultadoGravacaoItensTabelaPrecos.UsuarioNaoEncontrado
                             MessageBox.Show(DLLSessao.TraduzPalavra("Usuário não Encontrado", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            btnCONCLUIR.Enabled = True
                             Exit Sub
                     End Select
+
+                    ' A row with ID 0 is new. Its ID is read as the last band ID, so this call
+                    ' must come straight after a successful SalvarItemTabela.
+                    If stuTABELAITENS.ID = 0 Then
+                        stuTABELAITENS.ID = dllTABELAITENS.RetornarUltimoIDFaixas()
+                    End If
+
+                    ' Written back so the row keeps the ID just assigned. A second save of the
+                    ' same row then sends a non-zero ID instead of a new band.
+                    dtITENS.Rows(linha)("estrutura") = stuTABELAITENS
                 Next
 
                 ' Removed bands are deleted only after the remaining bands are saved.
@@ -157,11 +159,12 @@ Partial Public Class frmTABELA_PRECOS_DADOS
                         ' Exit Select leaves the whole Case Else. The remaining deletions, the
                         ' repetition link, the vehicle types and the close are skipped, but bands
                         ' already saved stay saved.
+                        btnCONCLUIR.Enabled = True
                         Exit Select
                     End If
                 Next
 
-                ' The last row's "repetir" holds the ID of the band it repeats from, with 0
+                ' The last row's "repetir" holds the order of the band it repeats from, with 0
                 ' meaning no repetition. This needs at least one band: with none, the index is -1
                 ' and throws.
                 Dim ultimaLinha = CInt(dtITENS.Rows(dtITENS.Rows.Count - 1)("repetir"))
@@ -171,10 +174,10 @@ Partial Public Class frmTABELA_PRECOS_DADOS
                     ' the repetition on the last band.
                     dllTABELAITENS.AlterarRepeticaoFaixa(stuTABELAITENS.ID, 0)
                 ElseIf dtITENS.Rows.Count >= 2 Then
-                    ' Finds the earlier band whose ID matches. If none matches, no link is
+                    ' Finds the earlier band whose order matches. If none matches, no link is
                     ' written.
                     Dim primeiraLinha = dtITENS.Rows.Cast(Of DataRow)().
-                        FirstOrDefault(Function(dr) DirectCast(dr("estrutura"), stuTABELAITENS).ID = ultimaLinha)
+                        FirstOrDefault(Function(dr) CInt(dr("ordem")) = ultimaLinha)
                     If primeiraLinha IsNot Nothing Then
                         stuTABELAITENS = CType(dtITENS.Rows(dtITENS.Rows.Count - 1)("estrutura"), stuTABELAITENS)
                         Dim primeiraEstrutura As stuTABELAITENS = CType(primeiraLinha("estrutura"), stuTABELAITENS)
