@@ -73,15 +73,18 @@ Partial Public Class frmTABELA_PRECOS_DADOS
         ' rows in the same order.
         Dim ordem As Integer = dgvGRADE.CurrentRow.Index
 
-        'verifica se próxima faixa de preço utiliza faixa a ser excluída
-        Dim repetir As Integer = CInt(dtITENS.Rows(dtITENS.Rows.Count - 1)("repetir"))
-        If (repetir <> 0) Then
-            Dim ordemRepetir As Integer = CInt(dtITENS.Rows(ordem)("ordem"))
-            If (repetir = ordemRepetir) Then
-                MessageBox.Show(DLLSessao.TraduzPalavra("Não é possivel excluir a faixa pois ela já está sendo utilizada.", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Exit Sub
+        'verifica se alguma outra faixa de preço utiliza faixa a ser excluída
+        For i As Integer = 0 To dtITENS.Rows.Count - 1
+            If (i = ordem) Then Continue For
+            Dim repetir As Integer = CInt(dtITENS.Rows(i)("repetir"))
+            If (repetir <> 0) Then
+                Dim ordemRepetir As Integer = CInt(dtITENS.Rows(ordem)("ordem"))
+                If (repetir = ordemRepetir) Then
+                    MessageBox.Show(DLLSessao.TraduzPalavra("Não é possivel excluir a faixa pois ela já está sendo utilizada.", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
             End If
-        End If
+        Next
 
         Dim stuA As TabelaPrecosItens.stuTABELAITENS = CType(Me.dtITENS.Rows(ordem)("estrutura"), TabelaPrecosItens.stuTABELAITENS)
 
