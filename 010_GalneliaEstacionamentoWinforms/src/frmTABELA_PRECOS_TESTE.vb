@@ -72,6 +72,7 @@ Public Class frmTABELA_PRECOS_TESTE
         mc.Visible = True
         mc.BringToFront()
         mc.Tag = "entrada"
+        mc.Focus()
     End Sub
 
     Private Sub btnSAIDA_DATA_Click(sender As System.Object, e As System.EventArgs) Handles btnSAIDA_DATA.Click
