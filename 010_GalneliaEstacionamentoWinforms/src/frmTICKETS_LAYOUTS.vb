@@ -151,9 +151,9 @@ Public Class frmTICKETS_LAYOUTS
         Dim ordemRegistro As Integer = dgvITENS.SelectedRows(0).Index
         Dim tipoCampoSelecionado = BuscarTipoCampoItemSelecionado()
 
-        ' An image or quantity field may only be saved from grid row 0, meaning the line has no
-        ' other items. Any higher index means other items already sit on the line.
-        If (ordemRegistro > 0 AndAlso BuscarTipoTicketUnico(tipoCampoSelecionado)) Then
+        ' An image or quantity field may only be saved when the line has no other items.
+        Dim ordemItemSelecionado As Integer = Convert.ToInt32(dgvITENS.CurrentRow.Cells("ordem").Value)
+        If (BuscarTipoTicketUnico(tipoCampoSelecionado) AndAlso BuscarItensLinhaSelecionada().Exists(Function(x) x.Ordem <> ordemItemSelecionado)) Then
             MsgBox(DLLSessao.TraduzPalavra("Este item somente pode ser incluído em uma linha em branco", False, False), MsgBoxStyle.Exclamation)
             Exit Sub
         End If
@@ -416,11 +416,10 @@ Public Class frmTICKETS_LAYOUTS
                 lblCliqueImagem.Visible = True
 
             Else
-                Using ms As New System.IO.MemoryStream(item.Dados)
-                    picIMAGEM_TICKET.Image = Image.FromStream(ms)
-                    lblCliqueImagem.Visible = False
-                    dr("dados") = item.Dados
-                End Using
+                Dim ms As New System.IO.MemoryStream(item.Dados)
+                picIMAGEM_TICKET.Image = Image.FromStream(ms)
+                lblCliqueImagem.Visible = False
+                dr("dados") = item.Dados
             End If
 
             ' A size of 0 is left as DBNull so the grid shows an empty cell instead of 0.
@@ -916,7 +915,9 @@ Public Class frmTICKETS_LAYOUTS
         End If
 
         lblCliqueImagem.Visible = False
-        picIMAGEM_TICKET.Image = Image.FromFile(dialogImagem.FileName)
+        Dim imagemAnterior As Image = picIMAGEM_TICKET.Image
+        picIMAGEM_TICKET.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(dialogImagem.FileName)))
+        If (imagemAnterior IsNot Nothing) Then imagemAnterior.Dispose()
 
         ' The width is read before either check runs, because the first rejection below clears the
         ' image.
@@ -938,7 +939,9 @@ Public Class frmTICKETS_LAYOUTS
     End Sub
 
     Private Sub LimpaPictureBox(pictureBox As PictureBox, aviso As String)
+        Dim imagemAtual As Image = pictureBox.Image
         pictureBox.Image = Nothing
+        If (imagemAtual IsNot Nothing) Then imagemAtual.Dispose()
         pictureBox.BackColor = Drawing.Color.White
         pictureBox.Invalidate()
         lblCliqueImagem.Visible = True
