@@ -10,7 +10,7 @@ Public Class frmTIPOSVEICULOS
         Dim consulta As New Comum.Consultas(DLLSessao)
         Dim SQL As New StringBuilder
 
-        SQL.Append("SELECT id, descricao ")
+        SQL.Append("SELECT id, descricao, ordem ")
         SQL.Append("FROM tipos_veiculos ")
         SQL.Append("ORDER BY ordem")
 
@@ -19,6 +19,7 @@ Public Class frmTIPOSVEICULOS
             .Columns.Item(0).Visible = False
             .Columns.Item(1).HeaderText = "Descrição"
             .Columns.Item(1).Width = 580
+            .Columns.Item(2).Visible = False
         End With
 
         ' Reapplied because each reload binds a new DataTable, which has no RowFilter set.
@@ -83,9 +84,9 @@ Public Class frmTIPOSVEICULOS
     End Sub
 
     ''' <summary>
-    ''' Order values follow grid positions: the row at index i holds ordem i + 1. A move rewrites
-    ''' the two affected rows so that they swap. For example, moving up from index 3 sets that row
-    ''' to 3 and the row at index 2 to 4. This relies on the grid listing rows sorted by ordem, as
+    ''' A move swaps the stored ordem values of the current row and its neighbour in the grid.
+    ''' For example, moving up a row with ordem 7 whose upper neighbour has ordem 4 sets that row
+    ''' to 4 and the neighbour to 7. This relies on the grid listing rows sorted by ordem, as
     ''' AtualizarGrade loads them.
     ''' </summary>
     Private Sub AlterarOrdem(ByVal paraCima As Boolean)
@@ -98,19 +99,20 @@ Public Class frmTIPOSVEICULOS
             If .CurrentRow Is Nothing Then Exit Sub
 
             If paraCima = True Then
-                ' Moving up sets the current row to its previous position (index, 1-based) and the
-                ' row above it to the current position (index + 1).
+                ' Moving up gives the current row the ordem of the row above it, and that row the
+                ' ordem of the current row.
                 If .CurrentRow.Index > 0 Then
                     Index = .CurrentRow.Index - 1
-                    Obj.ConfigurarOrdem(.CurrentRow.Cells.Item(0).Value, .CurrentRow.Index)
-                    Obj.ConfigurarOrdem(.Item(0, .CurrentRow.Index - 1).Value, .CurrentRow.Index + 1)
+                    Obj.ConfigurarOrdem(.CurrentRow.Cells.Item(0).Value, .Item(2, .CurrentRow.Index - 1).Value)
+                    Obj.ConfigurarOrdem(.Item(0, .CurrentRow.Index - 1).Value, .CurrentRow.Cells.Item(2).Value)
                 End If
             Else
-                ' Moving down sets the current row to index + 2 and the row below it to index + 1.
+                ' Moving down gives the current row the ordem of the row below it, and that row the
+                ' ordem of the current row.
                 If .CurrentRow.Index < .Rows.Count - 1 Then
                     Index = .CurrentRow.Index + 1
-                    Obj.ConfigurarOrdem(.CurrentRow.Cells.Item(0).Value, .CurrentRow.Index + 2)
-                    Obj.ConfigurarOrdem(.Item(0, .CurrentRow.Index + 1).Value, .CurrentRow.Index + 1)
+                    Obj.ConfigurarOrdem(.CurrentRow.Cells.Item(0).Value, .Item(2, .CurrentRow.Index + 1).Value)
+                    Obj.ConfigurarOrdem(.Item(0, .CurrentRow.Index + 1).Value, .CurrentRow.Cells.Item(2).Value)
                 End If
             End If
         End With
@@ -254,9 +256,9 @@ Public Class frmTIPOSVEICULOS
 
         Dim Obj As New TiposVeiculos(DLLSessao)
         If MsgBox(DLLSessao.TraduzPalavra("Deseja cadastrar automaticamente os tipos de veículos padrões?", False, False), (MsgBoxStyle.YesNo Or MsgBoxStyle.Question)) = MsgBoxResult.Yes Then
-            ' The defaults are numbered after the rows currently shown. For example, 5 rows make
-            ' the first default ordem 6.
-            Obj.IncluirPadroes(dgvGRADE.Rows.Count + 1)
+            ' The defaults are numbered after all loaded rows, filtered or not. For example, 5 rows
+            ' make the first default ordem 6.
+            Obj.IncluirPadroes(CType(dgvGRADE.DataSource, DataTable).Rows.Count + 1)
             AtualizarGrade()
         End If
 
