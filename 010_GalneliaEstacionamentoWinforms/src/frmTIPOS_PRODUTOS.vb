@@ -139,8 +139,8 @@ Public Class frmTIPOS_PRODUTOS
     End Sub
 
     Private Sub dgvGRADE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvGRADE.KeyDown
-        ' The Delete key goes through the same password and confirmation as the button.
-        If e.KeyCode = Keys.Delete Then btnEXCLUIR_Click(Nothing, Nothing)
+        ' The Delete key goes through the same rights, password and confirmation as the button.
+        If e.KeyCode = Keys.Delete AndAlso btnEXCLUIR.Enabled Then btnEXCLUIR_Click(Nothing, Nothing)
     End Sub
 
 #End Region
