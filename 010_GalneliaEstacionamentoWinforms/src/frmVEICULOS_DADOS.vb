@@ -189,6 +189,8 @@ Public Class frmVEICULOS_DADOS
                 ' new id.
                 EncheComboTipoVeiculo()
             End If
+        Else
+            cboTIPO.SelectedIndex = cboTIPO.FindStringExact(cboTIPO.Text)
         End If
 
         Cursor.Current = Cursors.WaitCursor
