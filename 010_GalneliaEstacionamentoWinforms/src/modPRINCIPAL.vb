@@ -335,9 +335,10 @@ Module modPRINCIPAL
     End Sub
 
     Public Function EhPersonalizado() As Boolean
-        ' This compares against the same translated short name that Inicia_APP assigns as the
-        ' default title.
-        Return DLLSessao.TituloAplicacao <> DLLSessao.TraduzPalavra(modPRINCIPAL.NomeCurtoPrograma, False, False)
+        ' This compares against the same translated titles that Inicia_APP assigns by default: the
+        ' short name, or the ticket office name when that mode is on.
+        Return DLLSessao.TituloAplicacao <> DLLSessao.TraduzPalavra(modPRINCIPAL.NomeCurtoPrograma, False, False) AndAlso _
+            (Not ESPECIAL_MODO_BILHETERIA OrElse DLLSessao.TituloAplicacao <> DLLSessao.TraduzPalavra("Controle de Bilheteria", False, False))
     End Function
 
     ''' <summary>
@@ -358,7 +359,7 @@ Module modPRINCIPAL
         Try
             ' A stale photo is deleted first so an old capture is never returned.
             If File.Exists(DLLSessao.CaminhoApp & "foto.bmp") Then File.Delete(DLLSessao.CaminhoApp & "foto.bmp")
-            Dim pr As New Process
+            Using pr As New Process
             ' Example arguments: admin and bioweb give "admin inclusaobioweb"; a non-admin with
             ' bioweb gives " inclusaobioweb".
             pr.StartInfo = New ProcessStartInfo(DLLSessao.CaminhoApp & "CapturaFoto.exe", (If(DLLSessao.DadosUsuario.Administrador, "admin", String.Empty) & If(ehBioWeb, " inclusaobioweb", String.Empty)))
@@ -368,6 +369,7 @@ Module modPRINCIPAL
                 Application.DoEvents()
                 Thread.Sleep(50)
             Loop
+            End Using
 
             If File.Exists(DLLSessao.CaminhoApp & "foto.bmp") Then
                 ' The bytes are copied into memory so the image does not hold the file open and it
@@ -381,6 +383,8 @@ Module modPRINCIPAL
                 File.Delete(DLLSessao.CaminhoApp & "foto.bmp")
             End If
         Catch ex As Exception
+            GravaErro(ex)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
         Return foto
 
