@@ -835,7 +835,7 @@ Public Class frmCONFIG
 
                 For j As Integer = 0 To feitoPorTratar.Count - 1
 
-                    Dim vet As Byte() = System.Text.Encoding.ASCII.GetBytes(System.Text.Encoding.ASCII.GetString(CType(trab(feitoPorTratar(j) & "_"), Byte())))
+                    Dim vet As Byte() = CType(trab(feitoPorTratar(j) & "_"), Byte())
 
                     retorno = "0x"
 
@@ -844,7 +844,7 @@ Public Class frmCONFIG
                     For e As Integer = 0 To vet.Length - 1
 
                         If e < 100 Then
-                            retorno = retorno & Hex(vet(e))
+                            retorno = retorno & vet(e).ToString("X2")
                         Else
                             Exit For
                         End If
