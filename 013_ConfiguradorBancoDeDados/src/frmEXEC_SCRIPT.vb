@@ -20,8 +20,8 @@ Public Class frmEXEC_SCRIPT
     Private mSessao As Galnelia.Comum.Sessao
     Private primeira_acao_silenciosa As Boolean = False
     ''' <summary>
-    ''' Only ever set to True in this form. It decides whether creation is followed by the update
-    ''' script.
+    ''' Set to True when a script reports an error and reset at the start of each run. It decides
+    ''' whether creation is followed by the update script.
     ''' </summary>
     Private ocorreu_erro As Boolean = False
     ''' <summary>
@@ -138,6 +138,7 @@ Public Class frmEXEC_SCRIPT
     Public Sub FazExecucao()
 
         ocorreu_erro_criacao = False  '18/02/2014 
+        ocorreu_erro = False
         Dim par(1) As String
         Dim script_funcao As String = ""
 
@@ -242,8 +243,8 @@ Public Class frmEXEC_SCRIPT
             End If
         End If
 
-        ' No message in silent mode, in automatic mode or in the inner chained call.
-        If Not primeira_acao_silenciosa And Not silencioso And Not IniciarExecucaoAutomatica Then
+        ' No message in silent mode, in automatic mode, in the inner chained call or when errors occurred.
+        If Not primeira_acao_silenciosa And Not silencioso And Not IniciarExecucaoAutomatica And Not ocorreu_erro Then
             'Informa os resultados
             MsgBox(mSessao.TraduzPalavra("Processo concluído com êxito", False, False), MsgBoxStyle.Information)
         Else
