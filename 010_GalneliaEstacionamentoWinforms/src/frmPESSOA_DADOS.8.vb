@@ -333,6 +333,7 @@ Partial Public Class frmPESSOA_DADOS
                         arrFOTOS(cboFOTOS.SelectedIndex) = imgFOTO.Image
                         mudouFoto(cboFOTOS.SelectedIndex) = True
                     End If
+                    frmFOTO_F.Dispose()
                 End If
             End If
         Else
