@@ -284,8 +284,8 @@ Partial Public Class frmPESSOA_DIGITAIS
 
             id = Me.dgvGRADE.Rows(Me.dgvGRADE.Rows.Count - 1).Cells("id").Value
 
-            ' A row with an empty tipo_biometria cell keeps the previously held type. In the loop
-            ' that is the type of the row before, or the capture selection for the first row.
+            ' A row with an empty tipo_biometria cell keeps the previously held type. The loop below
+            ' treats such a row as not informed instead.
             If Not String.IsNullOrEmpty(Me.dgvGRADE.Rows(Me.dgvGRADE.Rows.Count - 1).Cells("tipo_biometria").Value.ToString) Then
                 Me.tipo_biometria_selecionada = CShort(Me.dgvGRADE.Rows(Me.dgvGRADE.Rows.Count - 1).Cells("tipo_biometria").Value.ToString)
             End If
@@ -312,6 +312,7 @@ Partial Public Class frmPESSOA_DIGITAIS
 
                 id = Me.dgvGRADE.Rows(lCONT).Cells("id").Value
 
+                Me.tipo_biometria_selecionada = Comum.ScannersDigitais.TiposBiometrias.NaoInformado
                 If Not String.IsNullOrEmpty(Me.dgvGRADE.Rows(lCONT).Cells("tipo_biometria").Value.ToString) Then
                     Me.tipo_biometria_selecionada = CShort(Me.dgvGRADE.Rows(lCONT).Cells("tipo_biometria").Value.ToString)
                 End If
