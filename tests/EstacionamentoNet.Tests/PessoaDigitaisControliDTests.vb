@@ -124,6 +124,40 @@ Public Class PessoaDigitaisControliDTests
         End Using
     End Sub
 
+    ''' <summary>With the operator password set, a double-click on a fingerprint asks for it as Alterar does; cancelled, nothing opens.</summary>
+    <Fact>
+    Public Sub DuploCliqueNaDigital_PedeASenhaDeOperador()
+        Call New PessoasDigitais(modPRINCIPAL.DLLSessao).IncluirDigital(New PessoasDigitais.stuDIGITAL With {
+            .PessoaID = m_pessoaID, .Dedo = 0, .TipoBiometria = ScannersDigitais.TiposBiometrias.ControliD,
+            .Template = {7, 8}, .TemplateCodigo = "7301 - 3", .MatriculaDigital = "7301"})
+        Dim usuario = modPRINCIPAL.DLLSessao.DadosUsuario
+        usuario.SenhaCadastro = "op46"
+        modPRINCIPAL.DLLSessao.DadosUsuario = usuario
+        Dim pediu As Boolean
+        Using frm As New frmPESSOA_DIGITAIS
+            frm.InformaPessoa(m_pessoaID)
+            frm.Show()
+            frm.dgvGRADE.Rows(0).Selected = True
+            Using relogio As New Timer With {.Interval = 50}
+                AddHandler relogio.Tick, Sub()
+                                             For Each senha In Application.OpenForms.OfType(Of frmSENHA_USUARIO).ToList
+                                                 pediu = True
+                                                 senha.btnCANCELAR.PerformClick()
+                                             Next
+                                         End Sub
+                relogio.Start()
+                DuploClique(frm, 0)
+            End Using
+            Assert.True(pediu)
+            Assert.False(frm.pnlDIGITAL.Visible)
+        End Using
+    End Sub
+
+    ''' <summary>A double-click on a cell of the grid, row -1 the header (Mono's DataGridView cannot raise it there).</summary>
+    Private Shared Sub DuploClique(ByVal frm As frmPESSOA_DIGITAIS, ByVal linha As Integer)
+        GetType(frmPESSOA_DIGITAIS).GetMethod("dgvGRADE_CellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.dgvGRADE, New DataGridViewCellEventArgs(1, linha)})
+    End Sub
+
     Private Function Chamar(ByVal objeto As String) As JArray
         Using cliente As New Net.WebClient
             cliente.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
