@@ -153,6 +153,18 @@ Public Class PessoaDigitaisControliDTests
         End Using
     End Sub
 
+    ''' <summary>A double-click on the grid's header with no fingerprint listed opens nothing and the screen stays.</summary>
+    <Fact>
+    Public Sub DuploCliqueNoCabecalho_SemDigitais_NadaAbre()
+        Using frm As New frmPESSOA_DIGITAIS
+            frm.InformaPessoa(m_pessoaID)
+            frm.Show()
+            Assert.Equal(0, frm.dgvGRADE.Rows.Count)
+            DuploClique(frm, -1)
+            Assert.False(frm.pnlDIGITAL.Visible)
+        End Using
+    End Sub
+
     ''' <summary>A double-click on a cell of the grid, row -1 the header (Mono's DataGridView cannot raise it there).</summary>
     Private Shared Sub DuploClique(ByVal frm As frmPESSOA_DIGITAIS, ByVal linha As Integer)
         GetType(frmPESSOA_DIGITAIS).GetMethod("dgvGRADE_CellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.dgvGRADE, New DataGridViewCellEventArgs(1, linha)})
