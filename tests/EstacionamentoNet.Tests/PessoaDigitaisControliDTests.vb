@@ -165,6 +165,20 @@ Public Class PessoaDigitaisControliDTests
         End Using
     End Sub
 
+    ''' <summary>Receber on "Todos que permitem acesso" when the person's level lists no equipment asks for one equipment.</summary>
+    <Fact>
+    Public Sub ReceberTodosQuePermitemAcesso_PessoaSemEquipamento_PedeUmEquipamento()
+        Using frm As New frmPESSOA_DIGITAIS
+            frm.InformaPessoa(m_pessoaID)
+            frm.Show()
+            frm.btnCOM_ABRIR.PerformClick()
+            frm.cmbEQUIPAMENTO.SelectedIndex = 1
+            frm.optCOM_RECEBER.Checked = True
+            Dim respostas = Responde(Sub() frm.btnCOM_OK.PerformClick())
+            Assert.Contains("Selecione um equipamento em específico", respostas.Mensagem)
+        End Using
+    End Sub
+
     ''' <summary>A double-click on a cell of the grid, row -1 the header (Mono's DataGridView cannot raise it there).</summary>
     Private Shared Sub DuploClique(ByVal frm As frmPESSOA_DIGITAIS, ByVal linha As Integer)
         GetType(frmPESSOA_DIGITAIS).GetMethod("dgvGRADE_CellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.dgvGRADE, New DataGridViewCellEventArgs(1, linha)})
