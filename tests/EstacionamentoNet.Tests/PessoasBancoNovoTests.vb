@@ -119,4 +119,61 @@ Public Class PessoasBancoNovoTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Faces enrolled on BioWeb when a new person is saved: the face enrolled when the Veículos link
+    ''' saves the person stays when Concluir then finds no BioWeb server.
+    ''' </summary>
+    <Fact>
+    Public Sub PessoaDados_FaceBioWebFicaQuandoOServidorFalha()
+        Dim sessao = modPRINCIPAL.DLLSessao
+        Dim servidor As New ServidorFace(21046, "galnelia", "segredo")
+        servidor.Iniciar()
+        Dim frm As New frmPESSOA_DADOS
+        Try
+            sessao.SalvarConfig("CadastrarFacesAutomaticamenteBioWeb", "True")
+            sessao.SalvarConfig("BioWebUrlServidor", "http://127.0.0.1:21046/")
+            sessao.SalvarConfig("BioWebUsuario", "galnelia")
+            sessao.SalvarConfig("BioWebSenha", "segredo")
+            frm.Show()
+            frm.Carrega_Dados_Padroes()
+            frm.txtMATRICULA.Text = "4601"
+            frm.txtNOME.Text = "Ivo Face"
+            frm.cboCLASSIF.Text = "Visitante"
+            frm.cboESTADO.SelectedIndex = 2
+            frm.btnALTERAR.PerformClick()
+            frm.optFOTO_WEBCAM.Checked = True
+            Dim aberta As Boolean
+            Using relogio As New Timer With {.Interval = 100}
+                ' The camera window is closed with Concluir once it has been open for a tick; the vehicles window is closed.
+                AddHandler relogio.Tick, Sub()
+                                             For Each camera In Application.OpenForms.OfType(Of frmFOTO).ToList
+                                                 If aberta Then camera.cmdCONCLUIR.PerformClick()
+                                                 aberta = True
+                                             Next
+                                             For Each janela In Application.OpenForms.OfType(Of frmPESSOA_VEICULOS).ToList
+                                                 janela.Close()
+                                             Next
+                                         End Sub
+                relogio.Start()
+                frm.cmdFOTO_OK.PerformClick()
+                Dim respostas = Responde(Sub() GetType(frmPESSOA_DADOS).GetMethod("lnkVEICULOS_LinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                                             Invoke(frm, {frm.lnkVEICULOS, New LinkLabelLinkClickedEventArgs(frm.lnkVEICULOS.Links(0))}))
+                Assert.True(respostas.Mensagens.Count = 0, respostas.Mensagem)
+            End Using
+            Dim faces = "select count(*) from pessoas_digitais d inner join pessoas p on p.id = d.pessoa_id where p.nome = 'Ivo Face' and d.tipo_biometria = " & CInt(ScannersDigitais.TiposBiometrias.BiometriaWeb)
+            Assert.Equal(1, CInt(Valor(faces)))
+
+            sessao.SalvarConfig("BioWebUrlServidor", "")
+            Responde(Sub() frm.btnCONCLUIR.PerformClick())
+            Assert.False(frm.IsDisposed)
+            Assert.Equal(1, CInt(Valor(faces)))
+        Finally
+            frm.Dispose()
+            servidor.Parar()
+            sessao.SalvarConfig("CadastrarFacesAutomaticamenteBioWeb", "False")
+            Dim id = Valor("select id from pessoas where nome = 'Ivo Face'")
+            If id IsNot Nothing Then IO.File.Delete(ArquivoFoto(CInt(id)))
+        End Try
+    End Sub
+
 End Class
