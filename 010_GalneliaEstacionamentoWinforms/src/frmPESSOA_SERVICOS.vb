@@ -554,7 +554,7 @@ Public Class frmPESSOA_SERVICOS
 
         'insere todos os servicos do usuario
         For Each x In ListaEnvio
-            If classeServico.LocalizarServico(CInt(cboTIPO_SERVICO.SelectedValue), stuServico) Then
+            If classeServico.LocalizarServico(x.ServicoID, stuServico) Then
                 ResultadoEnvio = ClassePessoaServico.IncluirPessoaServico(x)
                 Select Case ResultadoEnvio
                     Case Galnelia.Comum.PessoasServicos.ResultadoGravacaoPessoasServicos.DataInicioPreenchaCorretamente
