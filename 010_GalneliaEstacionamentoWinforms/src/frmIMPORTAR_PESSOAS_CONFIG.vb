@@ -286,11 +286,11 @@ Public Class frmIMPORTAR_PESSOAS_CONFIG
         ' This fills the fields only after btnSEL has shown the hint panel, and hiding the panel
         ' means each click of btnSEL takes one selection.
         If (pnlDICA.Visible) Then
-            ' SelectionStart is zero-based but field positions are one-based. For example, a
-            ' selection starting at the fifth character gives SelectionStart 4 and Início 5. The
-            ' count runs across line breaks, so the position matches the ruler only when the
-            ' selection is on the first preview line.
-            Dim ini As Integer = (txtARQUIVO.SelectionStart + 1)
+            ' SelectionStart is zero-based and counts from the start of the whole preview, so the
+            ' offset of the last line feed before it is subtracted, giving a one-based column like
+            ' the ruler. For example, a selection starting at the fifth character of any line gives
+            ' Início 5.
+            Dim ini As Integer = txtARQUIVO.SelectionStart - txtARQUIVO.Text.Substring(0, txtARQUIVO.SelectionStart).LastIndexOf(ControlChars.Lf)
             Dim tam As Integer = txtARQUIVO.SelectionLength
 
             txtINI.Text = ini.ToString
