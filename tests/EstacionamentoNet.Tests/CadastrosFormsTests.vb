@@ -319,4 +319,22 @@ Public Class CadastrosFormsTests
         End Using
     End Sub
 
+    ''' <summary>A user barred from deleting product types presses Delete on a type's row: the type stays.</summary>
+    <Fact>
+    Public Sub TiposProdutos_TeclaDeleteSemDireitoDeExcluirNaoExclui()
+        Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("insert into produtos_tipos (descricao) values ('Bebidas Delete')")
+        Dim usuario = modPRINCIPAL.DLLSessao.DadosUsuario.ID
+        Call New RestricoesCadastros(modPRINCIPAL.DLLSessao).IncluirRestricao(usuario, RestricoesCadastros.TiposTelasCadastro.TIPOS_PRODUTOS, RestricoesCadastros.TiposAcao.Excluir)
+        Try
+            Using frm As New frmTIPOS_PRODUTOS
+                frm.Show()
+                frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("descricao").Value) = "Bebidas Delete").Cells("descricao")
+                Responde(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.dgvGRADE, {New KeyEventArgs(Keys.Delete)}), DialogResult.Yes)
+            End Using
+            Assert.Equal(1, CInt(Valor("select count(*) from produtos_tipos where descricao = 'Bebidas Delete'")))
+        Finally
+            Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("delete from restricoes_cadastros where usuario_id = " & usuario & " and tela = " & CInt(RestricoesCadastros.TiposTelasCadastro.TIPOS_PRODUTOS))
+        End Try
+    End Sub
+
 End Class
