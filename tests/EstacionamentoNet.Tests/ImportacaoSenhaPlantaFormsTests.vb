@@ -136,4 +136,23 @@ Public Class ImportacaoSenhaPlantaFormsTests
         frm.Close()
     End Sub
 
+    ''' <summary>A selection on the second line of the import preview gives its column in that line.</summary>
+    <Fact>
+    Public Sub ReceberArquivoConfig_CampoNaSegundaLinhaGuardaAColunaDaLinha()
+        Dim arquivo = Path.GetTempFileName()
+        File.WriteAllText(arquivo, "7000 09/12/2025 07:00" & vbLf & "7001 10/12/2025 08:15" & vbLf)
+        modPRINCIPAL.DLLSessao.SalvarConfig("ImpRegArquivo", arquivo)
+        Dim frm As New frmRECEBER_ARQUIVO_CONFIG
+        frm.Show()
+        frm.btnSEL_DATA.PerformClick()
+        frm.txtARQUIVO.Select(frm.txtARQUIVO.Text.IndexOf("10/12/2025"), 10)
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtARQUIVO, {New MouseEventArgs(MouseButtons.Left, 1, 3, 3, 0)})
+        frm.btnOK.PerformClick()
+
+        Dim layout = New ArquivoImportacao(modPRINCIPAL.DLLSessao).RetornaLayout()
+        Assert.Equal(6, layout.DataInicio)
+        Assert.Equal(10, layout.DataTamanho)
+        File.Delete(arquivo)
+    End Sub
+
 End Class
