@@ -337,4 +337,31 @@ Public Class CadastrosFormsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Concluir keeps the person's services when the service picked in the box was deleted meanwhile
+    ''' (at another station): each link is saved again.
+    ''' </summary>
+    <Fact>
+    Public Sub PessoaServicos_ConcluirGuardaOsServicosComAEscolhaDaCaixaExcluida()
+        Dim pessoa = NovaPessoa("Ivo Servicos")
+        Dim tipos As New TiposServicos(modPRINCIPAL.DLLSessao)
+        tipos.IncluirTipoServico(New TiposServicos.stuTIPO_SERVICO With {.Descricao = "Aulas Servicos"})
+        Dim servicos As New Servicos(modPRINCIPAL.DLLSessao)
+        For Each descricao In {"Natação Servicos", "Judô Servicos"}
+            servicos.IncluirServico(New Servicos.stuSERVICO With {.Descricao = descricao, .TipoServicoID = tipos.RetornaID("Aulas Servicos"), .Valor = 90, .Geracao = Servicos.TipoGeracao.Periodica, .DiaVencimento = 10, .Intervalo = 1})
+        Next
+        Call New PessoasServicos(modPRINCIPAL.DLLSessao).IncluirPessoaServico(New PessoasServicos.stuPESSOAS_SERVICOS With {
+            .PessoaID = pessoa, .ServicoID = servicos.RetornaID("Natação Servicos"), .DataInicio = Now.Date, .DiaVencimento = 10, .Valor = 90})
+
+        Dim frm As New frmPESSOA_SERVICOS
+        frm.InformaPessoa(pessoa)
+        frm.Show()
+        frm.cboTIPO_SERVICO.SelectedValue = servicos.RetornaID("Judô Servicos")
+        ' Another station deletes the service picked in the box.
+        Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("delete from servicos where descricao = 'Judô Servicos'")
+        Dim respostas = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, respostas.Mensagem)
+        Assert.Equal(1, CInt(Valor("select count(*) from pessoas_servicos where pessoa_id = " & pessoa)))
+    End Sub
+
 End Class
