@@ -155,4 +155,22 @@ Public Class ImportacaoSenhaPlantaFormsTests
         File.Delete(arquivo)
     End Sub
 
+    ''' <summary>A selection on the second line of the people import preview gives its column in that line.</summary>
+    <Fact>
+    Public Sub ImportacaoPessoasConfig_CampoNaSegundaLinhaDaAColunaDaLinha()
+        Dim arquivo = Path.GetTempFileName()
+        File.WriteAllText(arquivo, "0001 Ana" & vbLf & "0002 Bruno Lima" & vbLf)
+        modPRINCIPAL.DLLSessao.SalvarConfig("ImpPesArquivo", arquivo)
+        Using frm As New frmIMPORTAR_PESSOAS_CONFIG
+            frm.Show()
+            ClicaCelula(frm.dgvGRADE, frm.dgvGRADE.Rows.Count - 1)
+            frm.btnSEL.PerformClick()
+            frm.txtARQUIVO.Select(frm.txtARQUIVO.Text.IndexOf("Bruno"), 10)
+            GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtARQUIVO, {New MouseEventArgs(MouseButtons.Left, 1, 3, 3, 0)})
+            Assert.Equal("6", frm.txtINI.Text)
+            Assert.Equal("10", frm.txtTAM.Text)
+        End Using
+        File.Delete(arquivo)
+    End Sub
+
 End Class
