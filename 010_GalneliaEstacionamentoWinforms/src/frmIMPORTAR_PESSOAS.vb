@@ -121,7 +121,7 @@ Public Class frmIMPORTAR_PESSOAS
 
             Cursor.Current = Cursors.WaitCursor
 
-            Resposta = m_importacaoPessoas.ImportarArquivo(Me.txtARQUIVO.Text)
+            Resposta = m_importacaoPessoas.ImportarArquivo(CStr(Me.Invoke(Function() Me.txtARQUIVO.Text)))
 
             Select Case Resposta.Resultado
                 Case ImportacaoPessoas.TipoRespostaImportacao.ArquivoNaoEncontrado
