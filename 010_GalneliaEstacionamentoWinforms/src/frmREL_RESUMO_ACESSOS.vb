@@ -138,9 +138,9 @@ Public Class frmREL_RESUMO_ACESSOS
         With cboCLASSIFICACAO
             selecionado = .Text
 
-            ' Here ordem is the id, so the list follows id order, not name order. The added
-            ' "Todas" row has ordem 0.
-            .DataSource = Consultas.RetornaTabela("SELECT id, descricao, id AS ordem FROM classificacoes ORDER BY descricao")
+            ' Every classification gets ordem 1 and the added "Todas" row gets 0, so "Todas"
+            ' sorts first and the rest keep the query's name order.
+            .DataSource = Consultas.RetornaTabela("SELECT id, descricao, 1 AS ordem FROM classificacoes ORDER BY descricao")
             DirectCast(.DataSource, DataTable).Rows.Add(0, DLLSessao.TraduzPalavra("Todas"), 0)
             DirectCast(.DataSource, DataTable).DefaultView.Sort = "ordem"
 
