@@ -109,4 +109,20 @@ Public Class RelatoriosFormsTests
         frm.Close()
     End Sub
 
+    ''' <summary>A fixed opening balance left empty is refused with a message; a number opens the cash flow.</summary>
+    <Fact>
+    Public Sub FluxoCaixa_SaldoFixoVazioRecusado()
+        Call New Consultas(modPRINCIPAL.DLLSessao).RetornaTabela("insert into contas_correntes (descricao) values ('Conta 46')")
+        Dim frm As New frmREL_FLUXO_CAIXA
+        frm.Show()
+        frm.mskDATA_INI.Text = "01/01/2024"
+        frm.mskDATA_FIM.Text = "31/12/2024"
+        frm.optVALOR_FIXO_SALDO.Checked = True
+        frm.txtSALDO_INICIAL.Text = ""
+        Assert.Contains("Saldo Inicial", Responde(Sub() frm.btnOK.PerformClick()).Mensagem)
+        frm.txtSALDO_INICIAL.Text = "100"
+        Assert.NotNull(Responde(Sub() frm.btnOK.PerformClick()).Relatorio)
+        frm.Close()
+    End Sub
+
 End Class
