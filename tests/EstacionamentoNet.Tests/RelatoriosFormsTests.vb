@@ -125,4 +125,19 @@ Public Class RelatoriosFormsTests
         frm.Close()
     End Sub
 
+    ''' <summary>A user barred from altering custom reports (but not from adding them) cannot save an existing one.</summary>
+    <Fact>
+    Public Sub RelatorioPersonalizado_SemAlterarNaoGravaExistente()
+        Dim dados As New RelatoriosPersonalizados.DadosRelatorioPersonalizado With {.Nome = "Restrito 46", .ArquivoMrt = {1}, .DadosSql = New RelatoriosPersonalizados.DadosSql(modPRINCIPAL.DLLSessao)}
+        dados.DadosSql.InformarComandoSql("select nome from pessoas")
+        Assert.Equal(RelatoriosPersonalizados.ResultadoGravacaoRelatorioPersonalizado.Sucesso, New RelatoriosPersonalizados(modPRINCIPAL.DLLSessao).Salvar(dados))
+        Call New RestricoesCadastros(modPRINCIPAL.DLLSessao).IncluirRestricao(9046, RestricoesCadastros.TiposTelasCadastro.ReportsPersonalizados, RestricoesCadastros.TiposAcao.Alterar)
+        modPRINCIPAL.DLLSessao.DadosUsuario = New Usuarios.stuUSUARIOS With {.ID = 9046}
+        Using frm As New frmREL_PERSONALIZADOS_DADOS
+            frm.Show()
+            frm.InformarDados(dados.Id)
+            Assert.False(frm.btnCONCLUIR.Enabled)
+        End Using
+    End Sub
+
 End Class
