@@ -140,4 +140,19 @@ Public Class RelatoriosFormsTests
         End Using
     End Sub
 
+    ''' <summary>Cancel in the SQL editor leaves the report's command as it was.</summary>
+    <Fact>
+    Public Sub RelatorioPersonalizado_CancelarSqlMantemComando()
+        Dim dados As New RelatoriosPersonalizados.DadosRelatorioPersonalizado With {.DadosSql = New RelatoriosPersonalizados.DadosSql(modPRINCIPAL.DLLSessao)}
+        dados.DadosSql.InformarComandoSql("select nome from pessoas")
+        Using frm As New frmREL_PERSONALIZADOS_DADOS_SQL
+            frm.Show()
+            frm.InformarDados(dados)
+            frm.txtSQL.Text = "select nome from empresas"
+            GetType(frmREL_PERSONALIZADOS_DADOS_SQL).GetMethod("txtSQL_LostFocus", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, Nothing})
+            frm.btnCANCELAR.PerformClick()
+        End Using
+        Assert.Equal("select nome from pessoas", dados.DadosSql.ComandoSql)
+    End Sub
+
 End Class
