@@ -164,6 +164,7 @@ Public Class frmTABELA_PRECOS
 
     Private Sub txtPESQUISA_RAPIDA_Pesquisa(sender As Object, e As System.EventArgs) Handles txtPESQUISA_RAPIDA.Pesquisa
         AplicaFiltro()
+        PintaGrade()
     End Sub
     Private Sub AplicaFiltro()
 
