@@ -53,6 +53,31 @@ Public Class TelasQueEncerravamTests
     End Sub
 
     ''' <summary>
+    ''' A new band the back end refuses ("Acima de" from 100:00) takes no other band's ID, so once
+    ''' the other band is corrected both bands are saved.
+    ''' </summary>
+    <Fact>
+    Public Sub Tarifa_FaixaRecusadaNaoGravaPorCimaDeOutra()
+        Dim frm As New frmTABELA_PRECOS_DADOS
+        frm.Show()
+        frm.txtDESCRICAO.Text = "Faixa recusada"
+        frm.btnADICIONAR.PerformClick()
+        frm.mskATE.Text = "99:59"
+        frm.txtVALOR.Text = "5"
+        frm.cmdFAIXA_PRECO_OK.PerformClick()
+        Dim r = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.False(frm.IsDisposed, r.Mensagem)
+
+        frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows(0).Cells(0)
+        frm.btnALTERAR.PerformClick()
+        frm.mskATE.Text = "12:00"
+        frm.cmdFAIXA_PRECO_OK.PerformClick()
+        r = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, r.Mensagem)
+        Assert.Equal(2, CInt(Valor("select count(*) from tabela_precos_itens i join tabela_precos t on t.id = i.tabela_precos_id where t.descricao = 'Faixa recusada'")))
+    End Sub
+
+    ''' <summary>
     ''' With a Topdata equipment the special settings save with the Topdata panel never opened, and a
     ''' reader model chosen there is saved and shown again.
     ''' </summary>
