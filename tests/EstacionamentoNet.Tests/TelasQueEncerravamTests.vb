@@ -77,6 +77,22 @@ Public Class TelasQueEncerravamTests
         Assert.Equal(2, CInt(Valor("select count(*) from tabela_precos_itens i join tabela_precos t on t.id = i.tabela_precos_id where t.descricao = 'Faixa recusada'")))
     End Sub
 
+    ''' <summary>An image chosen for the first item of a line that holds other items is refused and not saved.</summary>
+    <Fact>
+    Public Sub LayoutTickets_ImagemNaoEntraEmLinhaComOutrosItens()
+        Using frm As New frmTICKETS_LAYOUTS
+            frm.Show()
+            ' Line 3 of the default entry ticket: city, " - " and state.
+            frm.lstLINHAS.SelectedValue = 3
+            frm.dgvITENS.CurrentCell = frm.dgvITENS.Rows(0).Cells("tipo_campo_descricao")
+            frm.cboTIPO_CAMPO.SelectedValue = TicketsLayouts.TipoCampo.GeralImagem
+            frm.picIMAGEM_TICKET.Image = New Drawing.Bitmap(100, 10)
+            Dim r = Responde(Sub() frm.btnSALVAR_ITEM.PerformClick())
+            Assert.Contains("linha em branco", r.Mensagem)
+            Assert.Equal(0, CInt(Valor("select count(*) from tickets_layouts_itens where tipo_campo = " & CInt(TicketsLayouts.TipoCampo.GeralImagem))))
+        End Using
+    End Sub
+
     ''' <summary>
     ''' With a Topdata equipment the special settings save with the Topdata panel never opened, and a
     ''' reader model chosen there is saved and shown again.
