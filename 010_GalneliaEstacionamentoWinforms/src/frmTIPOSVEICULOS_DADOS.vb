@@ -83,9 +83,9 @@ Public Class frmTIPOSVEICULOS_DADOS
         ' An id of 0 means a new record. It stays 0 when CarregarDados was never called or did not
         ' find the record, so Concluir then inserts instead of updating.
         If Me._tipoVeiculoId = 0 Then
-            ' A new type goes to the end of the list: with 5 rows in the parent grid, Ordem
-            ' becomes 6.
-            udtTipoVeiculo.Ordem = frmTIPOSVEICULOS.dgvGRADE.Rows.Count + 1
+            ' A new type goes to the end of the list: with 5 rows loaded in the parent grid,
+            ' filtered or not, Ordem becomes 6.
+            udtTipoVeiculo.Ordem = CType(frmTIPOSVEICULOS.dgvGRADE.DataSource, DataTable).Rows.Count + 1
             resultadoGravacao = objTiposVeiculos.IncluirTipoVeiculo(udtTipoVeiculo)
         Else
             ' txtORDEM is disabled, so its text is only what CarregarDados loaded for the record
