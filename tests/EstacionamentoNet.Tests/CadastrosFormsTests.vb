@@ -364,4 +364,17 @@ Public Class CadastrosFormsTests
         Assert.Equal(1, CInt(Valor("select count(*) from pessoas_servicos where pessoa_id = " & pessoa)))
     End Sub
 
+    ''' <summary>With gaps in the stored order, moving a type up swaps it with the one above and leaves the others where they were.</summary>
+    <Fact>
+    Public Sub TiposVeiculos_SubirComLacunasNaOrdemTrocaSoOsDois()
+        Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("insert into tipos_veiculos (descricao, ordem) values ('Van', 1001), ('Ônibus', 1005), ('Trator', 1007)")
+        Using frm As New frmTIPOSVEICULOS
+            frm.Show()
+            frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(1).Value.ToString = "Trator").Cells(1)
+            frm.btnCIMA.PerformClick()
+        End Using
+        Dim tipos = Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("select descricao from tipos_veiculos where descricao in ('Van', 'Ônibus', 'Trator') order by ordem")
+        Assert.Equal({"Van", "Trator", "Ônibus"}, tipos.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+    End Sub
+
 End Class
