@@ -377,4 +377,19 @@ Public Class CadastrosFormsTests
         Assert.Equal({"Van", "Trator", "Ônibus"}, tipos.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Sub
 
+    ''' <summary>The default types added while the quick search hides rows are numbered after all the types.</summary>
+    <Fact>
+    Public Sub TiposVeiculos_PadroesComFiltroVemDepoisDeTodos()
+        Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("insert into tipos_veiculos (descricao, ordem) values ('Carreta', 1), ('Reboque', 2)")
+        Dim total = CInt(Valor("select count(*) from tipos_veiculos"))
+        Using frm As New frmTIPOSVEICULOS
+            frm.Show()
+            frm.txtPESQUISA_RAPIDA.Text = "Carreta"
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.txtPESQUISA_RAPIDA, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(1, frm.dgvGRADE.Rows.Count)
+            Responde(Sub() frm.btnPADROES.PerformClick(), DialogResult.Yes)
+        End Using
+        Assert.Equal(total + 1, CInt(Valor("select ordem from tipos_veiculos where descricao = 'Carro'")))
+    End Sub
+
 End Class
