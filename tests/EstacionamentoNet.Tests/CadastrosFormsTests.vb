@@ -392,4 +392,21 @@ Public Class CadastrosFormsTests
         Assert.Equal(total + 1, CInt(Valor("select ordem from tipos_veiculos where descricao = 'Carro'")))
     End Sub
 
+    ''' <summary>A periodic service saved with a new type typed in keeps the interval the user gave.</summary>
+    <Fact>
+    Public Sub ServicosDados_NovoTipoDigitadoGuardaOIntervalo()
+        Dim frm As New frmSERVICOS_DADOS
+        frm.Show()
+        frm.txtDESCRICAO.Text = "Aula de natação"
+        ' Typing a name that is not in the list leaves no type selected, as it does for the user.
+        frm.cboTIPO_SERVICO.SelectedIndex = -1
+        frm.cboTIPO_SERVICO.Text = "Esportes"
+        frm.cboGERACAO.SelectedIndex = frm.cboGERACAO.FindStringExact("Periódica")
+        frm.txtDIA_VENCIMENTO.Text = "10"
+        frm.txtINTERVALO.Text = "3"
+        Dim respostas = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, respostas.Mensagem)
+        Assert.Equal(3, CInt(Valor("select intervalo from servicos where descricao = 'Aula de natação'")))
+    End Sub
+
 End Class
