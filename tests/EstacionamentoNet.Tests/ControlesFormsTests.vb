@@ -84,4 +84,18 @@ Public Class ControlesFormsTests
         End Using
     End Sub
 
+    ''' <summary>A vehicle type typed in full, not picked from the list, is saved as that type.</summary>
+    <Fact>
+    Public Sub VeiculosDados_TipoDigitadoGravaOTipo()
+        Cria_Database(modPRINCIPAL.DLLSessao).RetornaTabela("insert into tipos_veiculos (descricao, ordem) values ('Furgao', 50)")
+        Using frm As New frmVEICULOS_DADOS
+            Mostrar(frm, frm.txtPLACA)
+            Digitar("FUR1234")
+            frm.cboTIPO.Focus()
+            Digitar("Furgao")
+            frm.btnCONCLUIR.PerformClick()
+        End Using
+        Assert.Equal(Valor("select id from tipos_veiculos where descricao = 'Furgao'"), Valor("select tipo_veiculo_id from veiculos where placa = 'FUR1234'"))
+    End Sub
+
 End Class
