@@ -63,6 +63,25 @@ Public Class ConfiguradorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CriarBanco_DepoisDeUmaFalha_RodaAAtualizacao()
+        Dim dados = BancoConfiguradorFixture.DadosConexao()
+        Dim admin = Cria_Database(BancoConfiguradorFixture.Sessao(BancoConfiguradorFixture.DadosConexao("postgres"), False))
+        Using frm As New frmEXEC_SCRIPT
+            frm.InformaAcao(BancoConfiguradorFixture.Sessao(dados, True), frmEXEC_SCRIPT.TAcao.CriarBanco, dados)
+            GetType(frmEXEC_SCRIPT).GetField("CaminhoAPP", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, BancoConfiguradorFixture.PastaPrograma)
+            ' The tables exist, so this creation fails; the database is then dropped and the user starts again.
+            frm.cmdEXECUTA(Nothing, Nothing, True)
+            Assert.False(frm.CriouBancoComSucesso)
+            admin.LimparPoolDeConexoes()
+            admin.RetornaTabela("DROP DATABASE IF EXISTS " & BancoConfiguradorFixture.NomeBanco & " WITH (FORCE)")
+            frm.cmdEXECUTA(Nothing, Nothing, True)
+            Assert.True(frm.CriouBancoComSucesso)
+        End Using
+        ' The stored procedures come from the update script.
+        Assert.True(Cria_Database(BancoConfiguradorFixture.Sessao(dados, False)).TemRegistros("select proname from pg_proc where proname = 'spo_ticket_entrada'"), "spo_ticket_entrada")
+    End Sub
+
     Private Shared Sub Preenche(ByVal frm As frmCONFIG, ByVal senha As String)
         Dim dados = BancoConfiguradorFixture.DadosConexao()
         CaminhoApp = BancoConfiguradorFixture.PastaPrograma
