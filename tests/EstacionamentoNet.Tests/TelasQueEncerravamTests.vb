@@ -77,6 +77,32 @@ Public Class TelasQueEncerravamTests
         Assert.Equal(2, CInt(Valor("select count(*) from tabela_precos_itens i join tabela_precos t on t.id = i.tabela_precos_id where t.descricao = 'Faixa recusada'")))
     End Sub
 
+    ''' <summary>A table whose last band repeats from the first keeps that link when Alterar saves it again.</summary>
+    <Fact>
+    Public Sub Tarifa_AlterarMantemARepeticaoDaUltimaFaixa()
+        Dim tabelas As New TabelaPrecos(modPRINCIPAL.DLLSessao)
+        Dim itens As New TabelaPrecosItens(modPRINCIPAL.DLLSessao)
+        Dim id As Integer
+        ' The first table's band takes an ID, so the next table's band IDs differ from their order.
+        For Each descricao In {"Repeticao antes", "Repeticao"}
+            tabelas.IncluirTabelaDePreco(New TabelaPrecos.stuTABELA_PRECOS With {.Descricao = descricao, .Fim = 1439,
+                                         .Segunda = True, .Terca = True, .Quarta = True, .Quinta = True, .Sexta = True, .Sabado = True, .Domingo = True, .Feriado = True})
+            id = tabelas.RetornaID(descricao)
+            itens.SalvarItemTabela(New TabelaPrecosItens.stuTABELAITENS With {.TabelaPrecosID = id, .De = "00:00", .Ate = "01:00", .TipoValor = TabelaPrecosItens.TipoValorFaixa.Exato, .Valor = 5})
+        Next
+        Dim primeira = itens.RetornarUltimoIDFaixas()
+        itens.SalvarItemTabela(New TabelaPrecosItens.stuTABELAITENS With {.TabelaPrecosID = id, .De = "01:00", .Ate = "", .TipoValor = TabelaPrecosItens.TipoValorFaixa.Exato, .Valor = 2})
+        Dim ultima = itens.RetornarUltimoIDFaixas()
+        itens.AlterarRepeticaoFaixa(ultima, primeira)
+
+        Dim frm As New frmTABELA_PRECOS_DADOS
+        frm.Show()
+        frm.Carrega_dados(id)
+        Dim r = Responde(Sub() frm.btnCONCLUIR.PerformClick())
+        Assert.True(frm.IsDisposed, r.Mensagem)
+        Assert.Equal(primeira, CInt(Valor("select tarifa_faixa_id from tabela_precos_itens where id = " & ultima)))
+    End Sub
+
     ''' <summary>An image chosen for the first item of a line that holds other items is refused and not saved.</summary>
     <Fact>
     Public Sub LayoutTickets_ImagemNaoEntraEmLinhaComOutrosItens()
