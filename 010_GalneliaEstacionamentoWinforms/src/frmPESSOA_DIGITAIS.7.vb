@@ -500,8 +500,8 @@ Partial Public Class frmPESSOA_DIGITAIS
         ' A failure from any equipment in the loop is reported, with the message of the last
         ' one that failed. On the Anviz exclusion path stuRESP is not assigned, so it
         ' keeps the previous equipment's result.
-        If houveFalha OrElse stuRESP.ErroComunicacao = True Then
-            MsgBox(If(houveFalha, msgFalha, stuRESP.MensagemErro), MsgBoxStyle.Critical)
+        If houveFalha Then
+            MsgBox(msgFalha, MsgBoxStyle.Critical)
         Else
             Me.Invoke(
                 Sub()

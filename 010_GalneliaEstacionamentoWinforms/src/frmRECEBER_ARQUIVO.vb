@@ -103,7 +103,7 @@ Public Class frmRECEBER_ARQUIVO
                 objARQ.CancelarImportacao()
                 ' Waits for the worker to end, pumping messages because it calls Me.Invoke.
                 btnIMPORTAR.Enabled = False
-                While t.IsAlive
+                While Not t.Join(50)
                     Application.DoEvents()
                 End While
                 btnIMPORTAR.Enabled = True

@@ -74,15 +74,12 @@ Partial Public Class frmTABELA_PRECOS_DADOS
         Dim ordem As Integer = dgvGRADE.CurrentRow.Index
 
         'verifica se alguma outra faixa de preço utiliza faixa a ser excluída
+        ' A band's "ordem" starts at 1, so a "repetir" of 0 (no link) never matches it.
+        Dim ordemRepetir As Integer = CInt(dtITENS.Rows(ordem)("ordem"))
         For i As Integer = 0 To dtITENS.Rows.Count - 1
-            If (i = ordem) Then Continue For
-            Dim repetir As Integer = CInt(dtITENS.Rows(i)("repetir"))
-            If (repetir <> 0) Then
-                Dim ordemRepetir As Integer = CInt(dtITENS.Rows(ordem)("ordem"))
-                If (repetir = ordemRepetir) Then
-                    MessageBox.Show(DLLSessao.TraduzPalavra("Não é possivel excluir a faixa pois ela já está sendo utilizada.", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Exit Sub
-                End If
+            If (i <> ordem AndAlso CInt(dtITENS.Rows(i)("repetir")) = ordemRepetir) Then
+                MessageBox.Show(DLLSessao.TraduzPalavra("Não é possivel excluir a faixa pois ela já está sendo utilizada.", False, False), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
             End If
         Next
 
