@@ -547,9 +547,7 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
             ' The channel gets a 10-second TimeSpan. Any failure returns False instead of raising.
             Dim tempoRestante As New TimeSpan(0, 0, 10)
             _servicoOnline = AbrirCanalComunicacaoOnline(0, tempoRestante)
-            Dim r = _servicoOnline.PararEquipamentoServidor(IDEquipamento)
-
-            Return r
+            Return _servicoOnline.PararEquipamentoServidor(IDEquipamento)
         Catch ex As Exception
             Return False
         Finally
@@ -596,9 +594,7 @@ Partial Public Class ComunicacaoOffline : Implements IDisposable
         Try
             Dim tempoRestante As New TimeSpan(0, 0, 10)
             _servicoOnline = AbrirCanalComunicacaoOnline(0, tempoRestante)
-            Dim r = _servicoOnline.ConectarOnlineEquipamentoServidor(IDEquipamento)
-
-            Return r
+            Return _servicoOnline.ConectarOnlineEquipamentoServidor(IDEquipamento)
         Catch ex As Exception
             Return False
         Finally
