@@ -409,9 +409,7 @@ Partial Public Class ComunicacaoOnline
     Public Function EnviaComandoEquipamento(ByVal IDEquipamento As Integer, ByVal comando As Comum.DigiconMcaNet.TipoComando) As Comum.stuRESPOSTA_OFFLINE Implements Comum.IWCFServicoOnline.EnviaComandoEquipamento
         Dim co As New ComunicacaoOffline(minhaSESSAO)
         co.objMCANET_ONLINE = Me.objMCANET
-        Dim retorno As Comum.stuRESPOSTA_OFFLINE = co.EnviaComandoEquipamento(IDEquipamento, comando, True)
-
-        Return retorno
+        Return co.EnviaComandoEquipamento(IDEquipamento, comando, True)
 
     End Function
 
@@ -419,34 +417,26 @@ Partial Public Class ComunicacaoOnline
 
         Dim co As New ComunicacaoOffline(minhaSESSAO)
         co.objMCANET_ONLINE = Me.objMCANET
-        Dim retorno As Comum.stuRESPOSTA_OFFLINE = co.AtualizarFirmware(IDEquipamento, caminho, True)
-
-        Return retorno
+        Return co.AtualizarFirmware(IDEquipamento, caminho, True)
     End Function
 
     Public Function SolicitarBackupDeAcessos(ByVal IdEquipamento As Integer, ByVal dataInicial As Date, ByVal dataFim As Date, ByVal datatableRejeitados As Comum.DataTableRejeitados) As Comum.stuRESPOSTA_OFFLINE Implements Comum.IWCFServicoOnline.SolicitarBackupDeAcessos
 
         Dim co As New ComunicacaoOffline(minhaSESSAO)
         co.objMCANET_ONLINE = Me.objMCANET
-        Dim retorno As Comum.stuRESPOSTA_OFFLINE = co.SolicitarBackupAcessos(IdEquipamento, dataInicial, dataFim, datatableRejeitados, True)
-
-        Return retorno
+        Return co.SolicitarBackupAcessos(IdEquipamento, dataInicial, dataFim, datatableRejeitados, True)
     End Function
 
     Public Function EnviarListaFeriados(ByVal IdEquipamento As Integer) As Comum.stuRESPOSTA_OFFLINE Implements Comum.IWCFServicoOnline.EnviarListaFeriados
         Dim co As New ComunicacaoOffline(minhaSESSAO)
         co.objMCANET_ONLINE = Me.objMCANET
-        Dim retorno As Comum.stuRESPOSTA_OFFLINE = co.EnviarListaFeriados(IdEquipamento, True)
-
-        Return retorno
+        Return co.EnviarListaFeriados(IdEquipamento, True)
     End Function
 
     Public Function EnviarMapaCartao(ByVal IdEquipamento As Integer, ByVal tipo As Comum.DigiconMcaNet.TipoMapa) As Comum.stuRESPOSTA_OFFLINE Implements Comum.IWCFServicoOnline.EnviarMapaCartao
         Dim co As New ComunicacaoOffline(minhaSESSAO)
         co.objMCANET_ONLINE = Me.objMCANET
-        Dim retorno As Comum.stuRESPOSTA_OFFLINE = co.EnviarMapaCartao(IdEquipamento, tipo, True)
-
-        Return retorno
+        Return co.EnviarMapaCartao(IdEquipamento, tipo, True)
 
     End Function
 
@@ -484,9 +474,7 @@ Partial Public Class ComunicacaoOnline
     Public Function ApagarLista(ByVal IdEquipamento As Integer, ByVal tipo As Comum.DigiconMcaNet.TipoLista) As Comum.stuRESPOSTA_OFFLINE Implements Comum.IWCFServicoOnline.ApagarLista
         Dim co As New ComunicacaoOffline(minhaSESSAO)
         co.objMCANET_ONLINE = Me.objMCANET
-        Dim retorno As Comum.stuRESPOSTA_OFFLINE = co.ApagarLista(IdEquipamento, tipo, True)
-
-        Return retorno
+        Return co.ApagarLista(IdEquipamento, tipo, True)
     End Function
 
     ''' <summary>
