@@ -609,7 +609,7 @@ ExibirBatida:
                             PularLocRestr = True
                         End If
 
-                        Dim REtorno1 As stuRESPOSTA_ONLINE = RETORNO
+                        Dim retornoAntesHorarios As stuRESPOSTA_ONLINE = RETORNO
 
                         For INFparaLoop As Integer = 0 To LSTnivel.Count - 1
                             QUERY.Remove(0, QUERY.Length)
@@ -631,7 +631,7 @@ ExibirBatida:
                                 Exit For
                             Else
                                 If INFparaLoop < LSTnivel.Count - 1 Then
-                                    RETORNO = REtorno1
+                                    RETORNO = retornoAntesHorarios
                                 End If
                             End If
                         Next
