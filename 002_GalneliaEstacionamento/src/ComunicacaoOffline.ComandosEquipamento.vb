@@ -152,7 +152,7 @@ Partial Public Class ComunicacaoOffline
                 Case "DIGICON"
                     ' Only Digicon types 22 and 24 are handled here. Any other brand or type
                     ' leaves retorno as it was created.
-                    If EQUIPAMENTO_INFOS.Tipo = 22 Or EQUIPAMENTO_INFOS.Tipo = 24 Then
+                    If EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.IDClass Or EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.MCAEX Then
                         ' Reuses the instance already held for the online link when there is one,
                         ' so no second instance is created for this device.
                         If objMCANET_ONLINE IsNot Nothing Then
@@ -221,7 +221,7 @@ Partial Public Class ComunicacaoOffline
             Select Case objListaEquiDisponiveis.RetornaMarca(EQUIPAMENTO_INFOS.Tipo, False, True).ToUpper
 
                 Case "DIGICON"
-                    If EQUIPAMENTO_INFOS.Tipo = 22 Or EQUIPAMENTO_INFOS.Tipo = 24 Then
+                    If EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.IDClass Or EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.MCAEX Then
                         If objMCANET_ONLINE IsNot Nothing Then
                             objMCANET = objMCANET_ONLINE
                         Else
@@ -284,7 +284,7 @@ Partial Public Class ComunicacaoOffline
             _comunicandoServidor = ComunicarPeloServidor(EQUIPAMENTO_INFOS)
             Select Case objListaEquiDisponiveis.RetornaMarca(EQUIPAMENTO_INFOS.Tipo, False, True).ToUpper
                 Case "DIGICON"
-                    If EQUIPAMENTO_INFOS.Tipo = 22 Or EQUIPAMENTO_INFOS.Tipo = 24 Then
+                    If EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.IDClass Or EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.MCAEX Then
                         If objMCANET_ONLINE IsNot Nothing Then
                             objMCANET = objMCANET_ONLINE
                         Else
@@ -352,7 +352,7 @@ Partial Public Class ComunicacaoOffline
 
             Select Case objListaEquiDisponiveis.RetornaMarca(EQUIPAMENTO_INFOS.Tipo, False, True).ToUpper
                 Case "DIGICON"
-                    If EQUIPAMENTO_INFOS.Tipo = 22 Or EQUIPAMENTO_INFOS.Tipo = 24 Then
+                    If EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.IDClass Or EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.MCAEX Then
                         If objMCANET_ONLINE IsNot Nothing Then
                             objMCANET = objMCANET_ONLINE
                         Else
@@ -423,7 +423,7 @@ Partial Public Class ComunicacaoOffline
             Select Case objListaEquiDisponiveis.RetornaMarca(EQUIPAMENTO_INFOS.Tipo, False, True).ToUpper
 
                 Case "DIGICON"
-                    If EQUIPAMENTO_INFOS.Tipo = 22 Or EQUIPAMENTO_INFOS.Tipo = 24 Then
+                    If EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.IDClass Or EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.MCAEX Then
                         If objMCANET_ONLINE IsNot Nothing Then
                             objMCANET = objMCANET_ONLINE
                         Else
@@ -467,7 +467,7 @@ Partial Public Class ComunicacaoOffline
                 Case "MADIS"
                     ' Among Madis devices only type 35 is queried. Other types leave lista and
                     ' retorno untouched.
-                    If EQUIPAMENTO_INFOS.Tipo = 35 Then
+                    If EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.DimepMadisBioIP Then
 
                         CriarInstanciaDimepMadisBioIp()
                         objDimepMadisBioIp.InformarFabricante(DimepMadisBioIp.ModeloFabricante.Madis)
@@ -495,7 +495,7 @@ Partial Public Class ComunicacaoOffline
                     ' Types 45 and 48 go through the ZK push manager, which is created and
                     ' discarded on every call and fills retorno through its parameter. Other ZK
                     ' types use the InBio driver, whose result replaces retorno.
-                    If EQUIPAMENTO_INFOS.Tipo = 45 OrElse EQUIPAMENTO_INFOS.Tipo = 48 Then
+                    If EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.ZKTechnologyIface700 OrElse EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.ZKTechnologyProFace_X Then
                         CriarInstanciaGerenciadorZKPush()
                         lista = objGERENCIADOR_ZKPUSH.ReceberStatus(EQUIPAMENTO_INFOS, retorno)
                         DescartarInstanciaGerenciadorZKPush()
@@ -565,7 +565,7 @@ Partial Public Class ComunicacaoOffline
             Select Case objListaEquiDisponiveis.RetornaMarca(EQUIPAMENTO_INFOS.Tipo, False, True).ToUpper
 
                 Case "DIGICON"
-                    If EQUIPAMENTO_INFOS.Tipo = 22 Or EQUIPAMENTO_INFOS.Tipo = 24 Then
+                    If EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.IDClass Or EQUIPAMENTO_INFOS.Tipo = TipoEquipamento.MCAEX Then
                         If objMCANET_ONLINE IsNot Nothing Then
                             objMCANET = objMCANET_ONLINE
                         Else

@@ -451,13 +451,13 @@ Partial Public Class ComunicacaoOffline
                 Select Case objListaEquip.RetornaMarca(stEQUIP.Tipo).ToUpper
                     Case "HENRY"
 
-                        If stEQUIP.Tipo = 13 Then
+                        If stEQUIP.Tipo = TipoEquipamento.Henry_FR_Prox_SW Then
 
                             Me.objSF = New HenrySF(minhaSESSAO)
                             stRetorno = Me.objSF.EnviaDataHora(stEQUIP)
                             Me.objSF = Nothing
 
-                        ElseIf stEQUIP.Tipo = 17 Then
+                        ElseIf stEQUIP.Tipo = TipoEquipamento.Primme Then
 
                             CriarInstanciaHenryPrimme()
                             stRetorno = objPRIMME.EnviaDataHora(stEQUIP)
@@ -485,11 +485,11 @@ Partial Public Class ComunicacaoOffline
                         stRetorno = objGERENCIADOR_INNERS.EnviarDataHora(stEQUIP)
                         DescartarInstanciaGerenciadorInners()
                     Case "DIGICON"
-                        If stEQUIP.Tipo = 8 Then
+                        If stEQUIP.Tipo = TipoEquipamento.SecMCANet Then
                             Me.objSECMCANET = New SecMCANet(minhaSESSAO)
                             stRetorno = Me.objSECMCANET.EnviaDataHora(stEQUIP)
                             Me.objSECMCANET = Nothing
-                        ElseIf stEQUIP.Tipo = 22 OrElse stEQUIP.Tipo = 24 Then
+                        ElseIf stEQUIP.Tipo = TipoEquipamento.IDClass OrElse stEQUIP.Tipo = TipoEquipamento.MCAEX Then
 
                             ' Uses the shared online instance when there is one. The field is
                             ' cleared afterwards, but the online instance is not touched.
@@ -516,19 +516,19 @@ Partial Public Class ComunicacaoOffline
                         Me.objIHM.Desconectar()
 
                     Case "TRIX"
-                        If stEQUIP.Tipo = 11 Then
+                        If stEQUIP.Tipo = TipoEquipamento.Trix Then
 
                             Me.objTRIX = New TrixXTM(minhaSESSAO)
                             Me.objTRIX.AdicionaEquipamento(stEQUIP)
                             stRetorno = Me.objTRIX.EnviaDataHora(stEQUIP)
                             Me.objTRIX = Nothing
 
-                        ElseIf stEQUIP.Tipo = 21 Then 'Trix ZK
+                        ElseIf stEQUIP.Tipo = TipoEquipamento.TrixIpClass Then 'Trix ZK
 
                             Me.objTRIXZK = New TrixZK(minhaSESSAO)
                             stRetorno = Me.objTRIXZK.EnviaDataHora(stEQUIP)
 
-                        ElseIf stEQUIP.Tipo = 34 Then 'Digital Persona FingerVein - Neokoros Sdk
+                        ElseIf stEQUIP.Tipo = TipoEquipamento.Neokoros Then 'Digital Persona FingerVein - Neokoros Sdk
 
                             CriarInstanciaNeokoros()
 
@@ -538,10 +538,10 @@ Partial Public Class ComunicacaoOffline
 
                     Case "CONTROL ID"
 
-                        If stEQUIP.Tipo = 26 Then
+                        If stEQUIP.Tipo = TipoEquipamento.ControliDElitec Then
                             Me.objCONTROLID = New TrixZK(minhaSESSAO)
                             stRetorno = Me.objCONTROLID.EnviaDataHora(stEQUIP)
-                        ElseIf stEQUIP.Tipo = 30 OrElse stEQUIP.Tipo = 39 OrElse stEQUIP.Tipo = 42 Then
+                        ElseIf stEQUIP.Tipo = TipoEquipamento.GerenciadorControliD OrElse stEQUIP.Tipo = TipoEquipamento.ControliDiDFlex OrElse stEQUIP.Tipo = TipoEquipamento.ControliDiDBlock Then
                             CriarInstanciaGerenciadorControliD()
                             stRetorno = objGERENCIADOR_CONTROL_ID.EnviarDataHora(stEQUIP)
                         End If
@@ -603,10 +603,10 @@ Partial Public Class ComunicacaoOffline
                         stRetorno = Me.objVETRONIC.EnviarDataHora(stEQUIP)
 
                     Case "MADIS"
-                        If stEQUIP.Tipo = 28 Then
+                        If stEQUIP.Tipo = TipoEquipamento.Madis2701 Then
                             Me.objMADIS = New Madis2701(minhaSESSAO)
                             stRetorno = Me.objMADIS.EnviarDataHora(stEQUIP)
-                        ElseIf stEQUIP.Tipo = 35 Then
+                        ElseIf stEQUIP.Tipo = TipoEquipamento.DimepMadisBioIP Then
                             Me.CriarInstanciaDimepMadisBioIp()
                             stRetorno = Me.objDimepMadisBioIp.EnviarDataHora(stEQUIP)
 
@@ -634,7 +634,7 @@ Partial Public Class ComunicacaoOffline
                         stRetorno = Me.objIDDATA.EnviarDataHora(stEQUIP)
 
                     Case "ZK"
-                        If stEQUIP.Tipo = 45 OrElse stEQUIP.Tipo = 48 Then 'Ultra Vefy
+                        If stEQUIP.Tipo = TipoEquipamento.ZKTechnologyIface700 OrElse stEQUIP.Tipo = TipoEquipamento.ZKTechnologyProFace_X Then 'Ultra Vefy
                             CriarInstanciaGerenciadorZKPush()
                             stRetorno = objGERENCIADOR_ZKPUSH.EnviarDataHora(stEQUIP)
                             DescartarInstanciaGerenciadorZKPush()

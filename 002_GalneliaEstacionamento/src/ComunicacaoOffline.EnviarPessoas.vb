@@ -88,7 +88,7 @@ Partial Public Class ComunicacaoOffline
             Try
             Select Case tabelaEquipamentos.RetornaMarca(equip.Tipo, False, True).ToUpper
                 Case "HENRY"
-                    If equip.Tipo = 17 Then 'PRIMME PROX3P/4P/5P
+                    If equip.Tipo = TipoEquipamento.Primme Then 'PRIMME PROX3P/4P/5P
                         CriarInstanciaHenryPrimme()
                         resposta = objPRIMME.EnviarPessoasHorarios(equip, SomenteSemDigital, IgnorarBloqueados, enviarInadimplentesBloqueado, SomenteMasters)
                         ' After the offline send, the online session is resumed only when an
@@ -127,23 +127,23 @@ Partial Public Class ComunicacaoOffline
                     resposta = EnviaDadosModelo(equip, SomenteSemDigital, IgnorarBloqueados, If(ViaAgendamento, "/lista", ""))
 
                 Case "TRIX"
-                    If equip.Tipo = 11 Then
+                    If equip.Tipo = TipoEquipamento.Trix Then
                         objTRIX = New TrixXTM(minhaSESSAO)
                         resposta = objTRIX.EnviarPessoasHorarios(equip, SomenteSemDigital, IgnorarBloqueados, enviarInadimplentesBloqueado)
-                    ElseIf equip.Tipo = 21 Then
+                    ElseIf equip.Tipo = TipoEquipamento.TrixIpClass Then
                         objTRIXZK = New TrixZK(minhaSESSAO)
                         resposta = objTRIXZK.EnviarPessoas(equip, SomenteSemDigital, IgnorarBloqueados, enviarInadimplentesBloqueado)
-                    ElseIf equip.Tipo = 34 Then
+                    ElseIf equip.Tipo = TipoEquipamento.Neokoros Then
                         ' Type 34 is refused for this kind of send and returns an error instead.
                         resposta.ErroComunicacao = True
                         resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Equipamento não suporta este tipo de comunicação", False, False)
                     End If
 
                 Case "CONTROL ID"
-                    If equip.Tipo = 26 Then
+                    If equip.Tipo = TipoEquipamento.ControliDElitec Then
                         objCONTROLID = New TrixZK(minhaSESSAO)
                         resposta = objCONTROLID.EnviarPessoas(equip, SomenteSemDigital, IgnorarBloqueados, enviarInadimplentesBloqueado)
-                    ElseIf equip.Tipo = 30 OrElse equip.Tipo = 39 OrElse equip.Tipo = 42 Then
+                    ElseIf equip.Tipo = TipoEquipamento.GerenciadorControliD OrElse equip.Tipo = TipoEquipamento.ControliDiDFlex OrElse equip.Tipo = TipoEquipamento.ControliDiDBlock Then
                         CriarInstanciaGerenciadorControliD()
                         ' This path always passes False as the last flag, instead of the caller's
                         ' enviarInadimplentesBloqueado.
@@ -156,11 +156,11 @@ Partial Public Class ComunicacaoOffline
                     objMAXTEL = Nothing
 
                 Case "DIGICON"
-                    If equip.Tipo = 8 Then
+                    If equip.Tipo = TipoEquipamento.SecMCANet Then
                         objSECMCANET = New SecMCANet(minhaSESSAO)
                         resposta = objSECMCANET.EnviarPessoasHorarios(equip, SomenteSemDigital, IgnorarBloqueados, enviarInadimplentesBloqueado)
                         objSECMCANET = Nothing
-                    ElseIf equip.Tipo = 22 OrElse equip.Tipo = 24 Then
+                    ElseIf equip.Tipo = TipoEquipamento.IDClass OrElse equip.Tipo = TipoEquipamento.MCAEX Then
                         ' The online MCANet instance is reused when present. The field is cleared
                         ' afterwards in both cases, so it never keeps hold of the instance.
                         If objMCANET_ONLINE IsNot Nothing Then
@@ -220,10 +220,10 @@ Partial Public Class ComunicacaoOffline
                     resposta = objVETRONIC.EnviarPessoasHorarios(equip, enviarInadimplentesBloqueado)
 
                 Case "MADIS"
-                    If equip.Tipo = 28 Then
+                    If equip.Tipo = TipoEquipamento.Madis2701 Then
                         objMADIS = New Madis2701(minhaSESSAO)
                         resposta = objMADIS.EnviarPessoas(equip, enviarInadimplentesBloqueado)
-                    ElseIf equip.Tipo = 35 Then
+                    ElseIf equip.Tipo = TipoEquipamento.DimepMadisBioIP Then
                         CriarInstanciaDimepMadisBioIp()
                         resposta = objDimepMadisBioIp.EnviarListaCrachas(equip, SomenteSemDigital, IgnorarBloqueados, enviarInadimplentesBloqueado)
                         If objDimepMadisBioIp_ONLINE IsNot Nothing Then
@@ -247,7 +247,7 @@ Partial Public Class ComunicacaoOffline
                     resposta = objIDDATA.EnviarPessoasHorarios(equip, SomenteSemDigital, IgnorarBloqueados, enviarInadimplentesBloqueado)
 
                 Case "ZK"
-                    If equip.Tipo = 45 OrElse equip.Tipo = 48 Then
+                    If equip.Tipo = TipoEquipamento.ZKTechnologyIface700 OrElse equip.Tipo = TipoEquipamento.ZKTechnologyProFace_X Then
                         CriarInstanciaGerenciadorZKPush()
                         resposta = objGERENCIADOR_ZKPUSH.EnviarPessoasHorarios(equip, SomenteSemDigital, IgnorarBloqueados, False)
                         DescartarInstanciaGerenciadorZKPush()

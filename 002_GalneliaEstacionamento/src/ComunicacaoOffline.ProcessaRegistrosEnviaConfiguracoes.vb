@@ -299,7 +299,7 @@ Partial Public Class ComunicacaoOffline
                 Case "HENRY"
                     ' Type 17 uses the Primme class and VersaoEpron 6 uses Henry6x. Both are
                     ' released after use. Henry7x is created once and kept for later calls.
-                    If stuEquipamento.Tipo = 17 Then
+                    If stuEquipamento.Tipo = TipoEquipamento.Primme Then
                         objPRIMME = New HenryPrimmeAcesso(minhaSESSAO)
                         resposta = objPRIMME.EnviaConfiguracoes(stuEquipamento)
                         objPRIMME = Nothing
@@ -320,12 +320,12 @@ Partial Public Class ComunicacaoOffline
                     Call DescartarInstanciaGerenciadorInners()
 
                 Case "DIGICON"
-                    If stuEquipamento.Tipo = 8 Then
+                    If stuEquipamento.Tipo = TipoEquipamento.SecMCANet Then
                         objSECMCANET = New Galnelia.Comum.SecMCANet(minhaSESSAO)
                         resposta = objSECMCANET.EnviaConfiguracoes(stuEquipamento)
                         objSECMCANET = Nothing
 
-                    ElseIf stuEquipamento.Tipo = 22 OrElse stuEquipamento.Tipo = 24 Then
+                    ElseIf stuEquipamento.Tipo = TipoEquipamento.IDClass OrElse stuEquipamento.Tipo = TipoEquipamento.MCAEX Then
                         ' An existing online McaNet instance is reused when one is set. Only
                         ' the local reference is cleared afterwards.
                         If objMCANET_ONLINE IsNot Nothing Then
@@ -339,7 +339,7 @@ Partial Public Class ComunicacaoOffline
                     End If
 
                 Case "TRIX"
-                    If stuEquipamento.Tipo = 34 Then
+                    If stuEquipamento.Tipo = TipoEquipamento.Neokoros Then
                         Call CriarInstanciaNeokoros()
                         resposta = objNEOKOROS.EnviarConfiguracoes(stuEquipamento)
                     End If
@@ -356,7 +356,7 @@ Partial Public Class ComunicacaoOffline
                 Case "ZK"
                     ' Types 45 and 48 go through the ZK push manager. Other ZK types use the
                     ' SDK class.
-                    If stuEquipamento.Tipo = 45 OrElse stuEquipamento.Tipo = 48 Then
+                    If stuEquipamento.Tipo = TipoEquipamento.ZKTechnologyIface700 OrElse stuEquipamento.Tipo = TipoEquipamento.ZKTechnologyProFace_X Then
                         Call CriarInstanciaGerenciadorZKPush()
                         resposta = objGERENCIADOR_ZKPUSH.EnviarConfiguracoes(stuEquipamento)
                         Call DescartarInstanciaGerenciadorZKPush()
@@ -376,7 +376,7 @@ Partial Public Class ComunicacaoOffline
                     If objBioliteNet_ONLINE IsNot Nothing Then objBIONETLITE.ContinuarComunicacaoOnline()
 
                 Case "MADIS"
-                    If stuEquipamento.Tipo = 35 Then 'Verifica caso seja modelo Madis BioIP
+                    If stuEquipamento.Tipo = TipoEquipamento.DimepMadisBioIP Then 'Verifica caso seja modelo Madis BioIP
                         CriarInstanciaDimepMadisBioIp()
                         objDimepMadisBioIp.InformarFabricante(DimepMadisBioIp.ModeloFabricante.Madis)
                         objDimepMadisBioIp.InformarConfiguracoesEquip(stuEquipamento)
@@ -458,7 +458,7 @@ Partial Public Class ComunicacaoOffline
                 Case "GALNELIA"
                     ' Only type 40 is handled for this brand. Other types return the empty
                     ' resposta.
-                    If stuEquipamento.Tipo = 40 Then
+                    If stuEquipamento.Tipo = TipoEquipamento.GalneliaCheckIn Then
                         CriarInstanciaCheckIn()
                         resposta = objCHECK_IN.EnviaConfiguracoes(stuEquipamento)
                         objCHECK_IN = Nothing

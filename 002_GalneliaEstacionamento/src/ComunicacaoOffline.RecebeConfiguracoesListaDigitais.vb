@@ -54,7 +54,7 @@ Partial Public Class ComunicacaoOffline
             _comunicandoServidor = ComunicarPeloServidor(DadosEquip)
             Select Case minhaLISTA.RetornaMarca(DadosEquip.Tipo).ToUpper
                 Case "HENRY"
-                    If DadosEquip.Tipo = 17 Then
+                    If DadosEquip.Tipo = TipoEquipamento.Primme Then
                         objPRIMME = New HenryPrimmeAcesso(minhaSESSAO)
                         minhaRESPOSTA = objPRIMME.RecebeConfiguracoes(DadosEquip)
                         objPRIMME = Nothing
@@ -79,7 +79,7 @@ Partial Public Class ComunicacaoOffline
                     minhaRESPOSTA = objSECMCANET.RecebeConfiguracoes(DadosEquip)
                     objSECMCANET = Nothing
                 Case "TRIX"
-                    If DadosEquip.Tipo = 34 Then
+                    If DadosEquip.Tipo = TipoEquipamento.Neokoros Then
                         CriarInstanciaNeokoros()
                         minhaRESPOSTA = objNEOKOROS.ReceberConfiguracoes(DadosEquip)
                     End If
@@ -95,7 +95,7 @@ Partial Public Class ComunicacaoOffline
                 Case "ZK"
 
                     ' Types 45 and 48 go through the push manager. Every other ZK type uses InBio.
-                    If DadosEquip.Tipo = 45 OrElse DadosEquip.Tipo = 48 Then
+                    If DadosEquip.Tipo = TipoEquipamento.ZKTechnologyIface700 OrElse DadosEquip.Tipo = TipoEquipamento.ZKTechnologyProFace_X Then
                         CriarInstanciaGerenciadorZKPush()
                         minhaRESPOSTA = objGERENCIADOR_ZKPUSH.ReceberConfiguracoes(DadosEquip)
                         DescartarInstanciaGerenciadorZKPush()
@@ -119,7 +119,7 @@ Partial Public Class ComunicacaoOffline
                     CriarInstanciaGerenciadorControliD()
                     minhaRESPOSTA = objGERENCIADOR_CONTROL_ID.ReceberConfiguracoes(DadosEquip)
                 Case "GALNELIA"
-                    If DadosEquip.Tipo = 40 Then
+                    If DadosEquip.Tipo = TipoEquipamento.GalneliaCheckIn Then
                         CriarInstanciaCheckIn()
                         minhaRESPOSTA = objCHECK_IN.RecebeConfiguracoes(DadosEquip)
                         objCHECK_IN = Nothing
@@ -202,7 +202,7 @@ Partial Public Class ComunicacaoOffline
             Try
             Select Case minhaLISTA.RetornaMarca(DadosEquip.Tipo, False, True).ToUpper
                 Case "HENRY"
-                    If DadosEquip.Tipo = 17 Then
+                    If DadosEquip.Tipo = TipoEquipamento.Primme Then
                         CriarInstanciaHenryPrimme()
                         minhaRESPOSTA = objPRIMME.RecebeListaDigitais(DadosEquip, Lista)
 
@@ -231,11 +231,11 @@ Partial Public Class ComunicacaoOffline
                     objIR.Dispose()
                     objIR = Nothing
                 Case "DIGICON"
-                    If DadosEquip.Tipo = 8 Then
+                    If DadosEquip.Tipo = TipoEquipamento.SecMCANet Then
                         objSECMCANET = New SecMCANet(minhaSESSAO)
                         minhaRESPOSTA = objSECMCANET.RecebeListaDigitais(DadosEquip, Lista)
                         objSECMCANET = Nothing
-                    ElseIf DadosEquip.Tipo = 22 OrElse DadosEquip.Tipo = 24 Then
+                    ElseIf DadosEquip.Tipo = TipoEquipamento.IDClass OrElse DadosEquip.Tipo = TipoEquipamento.MCAEX Then
                         If objMCANET_ONLINE IsNot Nothing Then
                             objMCANET = objMCANET_ONLINE
                         Else
@@ -264,19 +264,19 @@ Partial Public Class ComunicacaoOffline
                     objIHM.Desconectar()
                     objIHM = Nothing
                 Case "TRIX"
-                    If DadosEquip.Tipo = 11 Then
+                    If DadosEquip.Tipo = TipoEquipamento.Trix Then
                         objTRIX = New TrixXTM(minhaSESSAO)
                         minhaRESPOSTA = objTRIX.RecebeListaDigitais(DadosEquip, Lista)
                         objTRIX = Nothing
-                    ElseIf DadosEquip.Tipo = 21 Then
+                    ElseIf DadosEquip.Tipo = TipoEquipamento.TrixIpClass Then
                         If objTRIXZK Is Nothing Then objTRIXZK = New TrixZK(minhaSESSAO)
                         minhaRESPOSTA = objTRIXZK.RecebeListaDigitais(DadosEquip, Lista)
                     End If
                 Case "CONTROL ID"
-                    If DadosEquip.Tipo = 26 Then
+                    If DadosEquip.Tipo = TipoEquipamento.ControliDElitec Then
                         If objCONTROLID Is Nothing Then objCONTROLID = New TrixZK(minhaSESSAO)
                         minhaRESPOSTA = objCONTROLID.RecebeListaDigitais(DadosEquip, Lista)
-                    ElseIf DadosEquip.Tipo = 30 OrElse DadosEquip.Tipo = 39 OrElse DadosEquip.Tipo = 42 Then
+                    ElseIf DadosEquip.Tipo = TipoEquipamento.GerenciadorControliD OrElse DadosEquip.Tipo = TipoEquipamento.ControliDiDFlex OrElse DadosEquip.Tipo = TipoEquipamento.ControliDiDBlock Then
                         CriarInstanciaGerenciadorControliD()
                         minhaRESPOSTA = objGERENCIADOR_CONTROL_ID.ReceberListaDigitais(DadosEquip, Lista)
                     End If
@@ -301,7 +301,7 @@ Partial Public Class ComunicacaoOffline
 
                     ' Madis types other than 35 match no branch, so the response keeps its
                     ' defaults.
-                    If DadosEquip.Tipo = 35 Then
+                    If DadosEquip.Tipo = TipoEquipamento.DimepMadisBioIP Then
 
                         CriarInstanciaDimepMadisBioIp()
                         objDimepMadisBioIp.InformarFabricante(DimepMadisBioIp.ModeloFabricante.Madis)
@@ -315,7 +315,7 @@ Partial Public Class ComunicacaoOffline
                     End If
 
                 Case "ZK"
-                    If DadosEquip.Tipo = 45 OrElse DadosEquip.Tipo = 48 Then
+                    If DadosEquip.Tipo = TipoEquipamento.ZKTechnologyIface700 OrElse DadosEquip.Tipo = TipoEquipamento.ZKTechnologyProFace_X Then
                         CriarInstanciaGerenciadorZKPush()
                         minhaRESPOSTA = objGERENCIADOR_ZKPUSH.ReceberListaDigitais(DadosEquip, Lista)
                         DescartarInstanciaGerenciadorZKPush()

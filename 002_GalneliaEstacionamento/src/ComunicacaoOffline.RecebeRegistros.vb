@@ -99,7 +99,7 @@ Partial Public Class ComunicacaoOffline
             Try
             Select Case odbMarcasDisponiveis.RetornaMarca(stuEQUIPAMENTO.Tipo).ToUpper
                 Case "HENRY"
-                    If stuEQUIPAMENTO.Tipo = 13 Then
+                    If stuEQUIPAMENTO.Tipo = TipoEquipamento.Henry_FR_Prox_SW Then
 
                         objSF = New HenrySF(minhaSESSAO)
 
@@ -114,7 +114,7 @@ Partial Public Class ComunicacaoOffline
                         End If
 
                         objSF = Nothing
-                    ElseIf stuEQUIPAMENTO.Tipo = 17 Then 'Henry Primme Acesso
+                    ElseIf stuEQUIPAMENTO.Tipo = TipoEquipamento.Primme Then 'Henry Primme Acesso
                         'Vamos coletar os registros offline apenas do Henry Primme Acesso
                         Me.CriarInstanciaHenryPrimme()
 
@@ -220,7 +220,7 @@ Partial Public Class ComunicacaoOffline
                 Case "TRIX"
                     ' A TRIX device whose Tipo is not 11, 21 or 34 falls through with the empty
                     ' default response.
-                    If stuEQUIPAMENTO.Tipo = 11 Then
+                    If stuEQUIPAMENTO.Tipo = TipoEquipamento.Trix Then
                         objTRIX = New TrixXTM(minhaSESSAO)
 
                         RESPOSTA = objTRIX.RecebeRegistrosOffline(stuEQUIPAMENTO)
@@ -229,7 +229,7 @@ Partial Public Class ComunicacaoOffline
                             ProcessaRegistrosOffline(objTRIX.RetornaListaDadosOffline, dtREJEITADOS)
                             objTRIX.ApagaListaDadosOffline()
                         End If
-                    ElseIf stuEQUIPAMENTO.Tipo = 21 Then
+                    ElseIf stuEQUIPAMENTO.Tipo = TipoEquipamento.TrixIpClass Then
                         objTRIXZK = New TrixZK(minhaSESSAO)
 
                         RESPOSTA = objTRIXZK.RecebeRegistrosOffline(stuEQUIPAMENTO)
@@ -239,13 +239,13 @@ Partial Public Class ComunicacaoOffline
                             ProcessaRegistrosOffline(objTRIXZK.RetornaListaDadosOffline, dtREJEITADOS)
                             objTRIXZK.ApagaListaDadosOffline()
                         End If
-                    ElseIf stuEQUIPAMENTO.Tipo = 34 Then
+                    ElseIf stuEQUIPAMENTO.Tipo = TipoEquipamento.Neokoros Then
                         ' Tipo 34 is refused with an error instead of being collected.
                         RESPOSTA.ErroComunicacao = True
                         RESPOSTA.MensagemErro = minhaSESSAO.TraduzPalavra("Equipamento não suporta este tipo de comunicação")
                     End If
                 Case "CONTROL ID"
-                    If stuEQUIPAMENTO.Tipo = 26 Then
+                    If stuEQUIPAMENTO.Tipo = TipoEquipamento.ControliDElitec Then
                         objCONTROLID = New TrixZK(minhaSESSAO)
 
                         RESPOSTA = objCONTROLID.RecebeRegistrosOffline(stuEQUIPAMENTO)
@@ -256,7 +256,7 @@ Partial Public Class ComunicacaoOffline
                             objCONTROLID.ApagaListaDadosOffline()
                         End If
 
-                    ElseIf stuEQUIPAMENTO.Tipo = 30 OrElse stuEQUIPAMENTO.Tipo = 39 OrElse stuEQUIPAMENTO.Tipo = 42 Then
+                    ElseIf stuEQUIPAMENTO.Tipo = TipoEquipamento.GerenciadorControliD OrElse stuEQUIPAMENTO.Tipo = TipoEquipamento.ControliDiDFlex OrElse stuEQUIPAMENTO.Tipo = TipoEquipamento.ControliDiDBlock Then
 
                         Me.CriarInstanciaGerenciadorControliD()
 
@@ -298,7 +298,7 @@ Partial Public Class ComunicacaoOffline
 
                     objMAXTEL = Nothing
                 Case "DIGICON"
-                    If stuEQUIPAMENTO.Tipo = 8 Then
+                    If stuEQUIPAMENTO.Tipo = TipoEquipamento.SecMCANet Then
                         objSECMCANET = New SecMCANet(minhaSESSAO)
 
                         RESPOSTA = objSECMCANET.RecebeRegistrosOffline(stuEQUIPAMENTO)
@@ -307,7 +307,7 @@ Partial Public Class ComunicacaoOffline
                         objSECMCANET.ApagaListaDadosOffline()
 
                         objSECMCANET = Nothing
-                    ElseIf stuEQUIPAMENTO.Tipo = 22 OrElse stuEQUIPAMENTO.Tipo = 24 Then 'MCANet Top e Control
+                    ElseIf stuEQUIPAMENTO.Tipo = TipoEquipamento.IDClass OrElse stuEQUIPAMENTO.Tipo = TipoEquipamento.MCAEX Then 'MCANet Top e Control
                         ' The live MCANet instance is reused when one exists; otherwise a new one
                         ' is created for this call.
                         If objMCANET_ONLINE IsNot Nothing Then
@@ -397,7 +397,7 @@ Partial Public Class ComunicacaoOffline
                     End If
 
                 Case "MADIS"
-                    If (stuEQUIPAMENTO.Tipo = 28) Then
+                    If (stuEQUIPAMENTO.Tipo = TipoEquipamento.Madis2701) Then
                         objMADIS = New Madis2701(minhaSESSAO)
 
                         RESPOSTA = objMADIS.ReceberRegistrosOffline(stuEQUIPAMENTO)
@@ -408,7 +408,7 @@ Partial Public Class ComunicacaoOffline
                             objMADIS.ApagarListaDadosOffline()
                         End If
 
-                    ElseIf stuEQUIPAMENTO.Tipo = 35 Then
+                    ElseIf stuEQUIPAMENTO.Tipo = TipoEquipamento.DimepMadisBioIP Then
                         Me.CriarInstanciaDimepMadisBioIp()
 
                         ' This driver takes no device argument, unlike the others.
@@ -452,7 +452,7 @@ Partial Public Class ComunicacaoOffline
                 Case "ZK"
                     ' Tipo 45 and 48 use the push manager, which is discarded after the
                     ' collection. Other ZK types use the InBio instance.
-                    If stuEQUIPAMENTO.Tipo = 45 OrElse stuEQUIPAMENTO.Tipo = 48 Then
+                    If stuEQUIPAMENTO.Tipo = TipoEquipamento.ZKTechnologyIface700 OrElse stuEQUIPAMENTO.Tipo = TipoEquipamento.ZKTechnologyProFace_X Then
                         Me.CriarInstanciaGerenciadorZKPush()
 
                         RESPOSTA = objGERENCIADOR_ZKPUSH.ReceberRegistrosOffline(stuEQUIPAMENTO)
