@@ -510,7 +510,7 @@ Partial Public Class ComunicacaoOnline
                     ' start a second collection for the same device.
                     Me.arrCONFIGS(i).ColetarRegsOffline = False
 
-                    If Me.lstEQUIPAMENTOS(i).Tipo = 17 Then
+                    If Me.lstEQUIPAMENTOS(i).Tipo = TipoEquipamento.Primme Then
                         Dim indice As Integer = i
                         ' Copies i into a local, because the lambda would otherwise read the
                         ' loop variable after it has moved on.

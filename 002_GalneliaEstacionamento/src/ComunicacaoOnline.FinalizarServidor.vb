@@ -102,7 +102,7 @@ Partial Public Class ComunicacaoOnline
                     ' it and its flags are kept.
                     If Marca = "Henry" And dadosEquipam.Tipo <> 10 Then
 
-                        If dadosEquipam.Tipo = 17 Then
+                        If dadosEquipam.Tipo = Comum.TipoEquipamento.Primme Then
                             For K = 0 To objPRIMME.Count - 1
                                 If objPRIMME(K).DadosEquipamentoOnline.ID = dadosEquipam.ID Then
                                     objPRIMME(K).FinalizaOnline()
@@ -175,7 +175,7 @@ Partial Public Class ComunicacaoOnline
 
                     ElseIf Marca.ToUpper = "DIGICON" Then
 
-                        If dadosEquipam.Tipo = 8 Then
+                        If dadosEquipam.Tipo = Comum.TipoEquipamento.SecMCANet Then
                             For K = 0 To objSECMCANET.Count - 1
                                 If objSECMCANET(K).EquipamentoID = dadosEquipam.ID Then
                                     objSECMCANET(K).FinalizaOnline()
@@ -190,7 +190,7 @@ Partial Public Class ComunicacaoOnline
 
                         ' objMCANET is shared by Tipo 22 and 24, so it is only stopped on a full
                         ' stop, and their flags are not cleared here.
-                        If (dadosEquipam.Tipo = 22 OrElse dadosEquipam.Tipo = 24) AndAlso IDEquipamento = 0 Then
+                        If (dadosEquipam.Tipo = Comum.TipoEquipamento.IDClass OrElse dadosEquipam.Tipo = Comum.TipoEquipamento.MCAEX) AndAlso IDEquipamento = 0 Then
                             objMCANET.FinalizarOnline()
                         End If
 
@@ -207,13 +207,13 @@ Partial Public Class ComunicacaoOnline
                         arrCONFIGS(i).Conectado = False
                         arrCONFIGS(i).TentouConectar = False
 
-                        If dadosEquipam.Tipo = 11 Then
+                        If dadosEquipam.Tipo = Comum.TipoEquipamento.Trix Then
                             If IDEquipamento = 0 Then
                                 objTRIX.FinalizarOnline()
                             Else
                                 objTRIX.FinalizarOnline(IDEquipamento)
                             End If
-                        ElseIf dadosEquipam.Tipo = 21 OrElse dadosEquipam.Tipo = 26 Then
+                        ElseIf dadosEquipam.Tipo = Comum.TipoEquipamento.TrixIpClass OrElse dadosEquipam.Tipo = Comum.TipoEquipamento.ControliDElitec Then
                             For K = 0 To objTRIXZK.Count - 1
                                 If objTRIXZK(K).EquipamentoId = lstEQUIPAMENTOS(i).ID Then
                                     ' For Tipo 21 and 26 only event reception is removed. The
@@ -222,18 +222,18 @@ Partial Public Class ComunicacaoOnline
                                     Exit For
                                 End If
                             Next
-                        ElseIf dadosEquipam.Tipo = 30 OrElse
-                                dadosEquipam.Tipo = 39 OrElse
-                                dadosEquipam.Tipo = 42 Then
+                        ElseIf dadosEquipam.Tipo = Comum.TipoEquipamento.GerenciadorControliD OrElse
+                                dadosEquipam.Tipo = Comum.TipoEquipamento.ControliDiDFlex OrElse
+                                dadosEquipam.Tipo = Comum.TipoEquipamento.ControliDiDBlock Then
                             ' m_gerenciadorControliD is shared, and it is stopped even when only
                             ' one device of these types is requested.
                             m_gerenciadorControliD.Parar()
-                        ElseIf dadosEquipam.Tipo = 34 Then
+                        ElseIf dadosEquipam.Tipo = Comum.TipoEquipamento.Neokoros Then
                             objNEOKOROS.FinalizarOnline()
                         End If
 
                     ElseIf Marca.ToUpper = "ZK" Then
-                        If dadosEquipam.Tipo = 45 OrElse dadosEquipam.Tipo = 48 Then
+                        If dadosEquipam.Tipo = Comum.TipoEquipamento.ZKTechnologyIface700 OrElse dadosEquipam.Tipo = Comum.TipoEquipamento.ZKTechnologyProFace_X Then
 
                             ' Same rule as the Topdata manager: the push manager stops for every
                             ' ZK push device.
@@ -287,9 +287,9 @@ Partial Public Class ComunicacaoOnline
                             objPROVEU.FinalizaOnline(IDEquipamento)
                         End If
                     ElseIf Marca.ToUpper = "GALNELIA" Then
-                        If dadosEquipam.Tipo = 40 Then
+                        If dadosEquipam.Tipo = Comum.TipoEquipamento.GalneliaCheckIn Then
                             objCHECK_IN.PararOnline()
-                        ElseIf dadosEquipam.Tipo = 43 Then
+                        ElseIf dadosEquipam.Tipo = Comum.TipoEquipamento.ParkingCam Then
                             For K = 0 To objCamerasBioWeb.Count - 1
                                 If objCamerasBioWeb(K).EquipamentoId = dadosEquipam.ID Then
                                     objCamerasBioWeb(K).PararOnline()

@@ -121,7 +121,7 @@ Partial Public Class ComunicacaoOnline
                     Dim nome_marca = objLISTA.RetornaMarca(lstEQUIPAMENTOS(cont).Tipo, False, False)
                     If nome_marca = "Henry" And Not lstEQUIPAMENTOS(cont).Tipo = 10 Then
 
-                        If lstEQUIPAMENTOS(cont).Tipo = 17 Then
+                        If lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.Primme Then
                             If objPRIMME Is Nothing Then
                                 objPRIMME = New List(Of HenryPrimmeAcesso)
                             End If
@@ -272,7 +272,7 @@ Partial Public Class ComunicacaoOnline
 
                     ElseIf nome_marca.ToUpper = "DIGICON" Then
 
-                        If lstEQUIPAMENTOS(cont).Tipo = 8 Then
+                        If lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.SecMCANet Then
 
                             If objSECMCANET Is Nothing Then
                                 objSECMCANET = New List(Of SecMCANet)
@@ -290,7 +290,7 @@ Partial Public Class ComunicacaoOnline
                             AddHandler objSECMCANET(objSECMCANET.Count - 1).LogComunicacao, AddressOf objSECMCANET_LogComunicacao
                             AddHandler objSECMCANET(objSECMCANET.Count - 1).ReceberRegistrosOff, AddressOf objSECMCANET_ReceberRegistrosOff
 
-                        ElseIf lstEQUIPAMENTOS(cont).Tipo = 22 OrElse lstEQUIPAMENTOS(cont).Tipo = 24 Then
+                        ElseIf lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.IDClass OrElse lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.MCAEX Then
 
                             If objMCANET Is Nothing Then
                                 objMCANET = New DigiconMcaNet(minhaSESSAO)
@@ -304,12 +304,12 @@ Partial Public Class ComunicacaoOnline
 
                     ElseIf nome_marca.ToUpper = "TRIX" OrElse nome_marca.ToUpper = "CONTROL ID" Then
 
-                        If lstEQUIPAMENTOS(cont).Tipo = 11 Then
+                        If lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.Trix Then
                             If objTRIX Is Nothing Then
                                 objTRIX = New TrixXTM(minhaSESSAO)
                             End If
                             objTRIX.AdicionaEquipamento(lstEQUIPAMENTOS(cont))
-                        ElseIf lstEQUIPAMENTOS(cont).Tipo = 21 OrElse lstEQUIPAMENTOS(cont).Tipo = 26 Then
+                        ElseIf lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.TrixIpClass OrElse lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.ControliDElitec Then
                             If objTRIXZK Is Nothing Then
                                 objTRIXZK = New List(Of TrixZK)
                             End If
@@ -322,7 +322,7 @@ Partial Public Class ComunicacaoOnline
 
                             arrCONFIGS(cont).TentouConectar = True
                             objTRIXZK(objTRIXZK.Count - 1).EquipamentoId = lstEQUIPAMENTOS(cont).ID
-                        ElseIf lstEQUIPAMENTOS(cont).Tipo = 30 OrElse lstEQUIPAMENTOS(cont).Tipo = 39 OrElse lstEQUIPAMENTOS(cont).Tipo = 42 Then
+                        ElseIf lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.GerenciadorControliD OrElse lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.ControliDiDFlex OrElse lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.ControliDiDBlock Then
                             'Controli-D - iD, iDFlex, iNext e iDClass
                             If m_gerenciadorControliD Is Nothing Then
                                 m_gerenciadorControliD = New GerenciadorControliD(minhaSESSAO)
@@ -330,7 +330,7 @@ Partial Public Class ComunicacaoOnline
                             End If
 
                             m_gerenciadorControliD.AdicionarEquipamentoOnline(lstEQUIPAMENTOS(cont))
-                        ElseIf lstEQUIPAMENTOS(cont).Tipo = 34 Then
+                        ElseIf lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.Neokoros Then
                             If objNEOKOROS Is Nothing Then
                                 objNEOKOROS = New NeokorosSdk(minhaSESSAO)
                             End If
@@ -344,7 +344,7 @@ Partial Public Class ComunicacaoOnline
 
                     ElseIf nome_marca.ToUpper = "ZK" Then
 
-                        If lstEQUIPAMENTOS(cont).Tipo = 45 OrElse lstEQUIPAMENTOS(cont).Tipo = 48 Then
+                        If lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.ZKTechnologyIface700 OrElse lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.ZKTechnologyProFace_X Then
                             If m_gerenciadorZKPush Is Nothing Then
                                 m_gerenciadorZKPush = New GerenciadorZKPush(minhaSESSAO)
                                 m_gerenciadorZKPush.Iniciar()
@@ -448,7 +448,7 @@ Partial Public Class ComunicacaoOnline
 
                     ElseIf nome_marca.ToUpper = "GALNELIA" Then
 
-                        If lstEQUIPAMENTOS(cont).Tipo = 40 Then
+                        If lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.GalneliaCheckIn Then
 
                             If objCHECK_IN Is Nothing Then
                                 objCHECK_IN = New CheckIn(minhaSESSAO)
@@ -458,7 +458,7 @@ Partial Public Class ComunicacaoOnline
                                 objCHECK_IN.AdicionarEquipamentoOnline(lstEQUIPAMENTOS(cont))
                             End If
 
-                        ElseIf lstEQUIPAMENTOS(cont).Tipo = 43 Then
+                        ElseIf lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.ParkingCam Then
 
                             If objCamerasBioWeb Is Nothing Then
                                 objCamerasBioWeb = New List(Of CameraBioWeb)
@@ -534,12 +534,12 @@ Partial Public Class ComunicacaoOnline
 
                     ElseIf nome_marca.ToUpper = "MADIS" Then
 
-                        If lstEQUIPAMENTOS(cont).Tipo = 28 Then
+                        If lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.Madis2701 Then
 
                             AdicionarEquipamentoOnline(lstEQUIPAMENTOS(cont), New Madis2701(minhaSESSAO))
                             arrCONFIGS(cont).H7xIndice = -1
                             arrCONFIGS(cont).TentouConectar = True
-                        ElseIf lstEQUIPAMENTOS(cont).Tipo = 35 Then
+                        ElseIf lstEQUIPAMENTOS(cont).Tipo = TipoEquipamento.DimepMadisBioIP Then
 
                             If objDimepMadisBioIp Is Nothing Then
                                 objDimepMadisBioIp = New List(Of DimepMadisBioIp)
