@@ -566,8 +566,8 @@ Partial Public Class ImportacaoBanco
 
                     ' Types 22 and 24 take their configuration from config_ext; all other types
                     ' use config.
-                    If equipamento.Tipo = 22 Or
-                       equipamento.Tipo = 24 Then
+                    If equipamento.Tipo = TipoEquipamento.IDClass Or
+                       equipamento.Tipo = TipoEquipamento.MCAEX Then
                         If dr.Item("config_ext") IsNot DBNull.Value Then
                             equipamento.Config = dr.Item("config_ext").ToString()
                         End If
