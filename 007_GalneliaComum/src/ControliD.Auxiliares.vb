@@ -262,8 +262,8 @@ Partial Public Class ControliD
             If pessoa.Estado = TipoEstadoPessoa.Bloqueado Then
                 pessoa.HorarioId = ACCESS_RULE_BLOQUEADO_ID
             ElseIf pessoa.Estado = TipoEstadoPessoa.Liberado Then
-                pessoa.HorarioId = 1
-            ElseIf pessoa.HorarioId = 1 AndAlso pessoa.Id <> 0 Then
+                pessoa.HorarioId = HORARIO_LIVRE
+            ElseIf pessoa.HorarioId = HORARIO_LIVRE AndAlso pessoa.Id <> 0 Then
                 Dim nivelId = RetornaNivelIDPorPessoaEquipamento(pessoa.Id, m_dadosEquipamento.ID, m_sessao)
                 If horariosNiveis.ContainsKey(nivelId) Then
                     pessoa.HorarioId = horariosNiveis(nivelId)

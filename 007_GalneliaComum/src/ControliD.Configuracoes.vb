@@ -720,7 +720,7 @@ Partial Public Class ControliD
                     pessoa.Estado = TipoEstadoPessoa.Livre
                     pessoa.Nome = String.Empty
                     pessoa.Senha = String.Empty
-                    pessoa.HorarioId = 1
+                    pessoa.HorarioId = HORARIO_LIVRE
 
                     ' Taken from the Long, so it has no leading zeros.
                     pessoa.Cartao = matricula.ToString()

@@ -21,8 +21,8 @@ Partial Public Class ControliD
         ''' without checking the count.
         ''' </summary>
         Public Sub New()
-            Online.Acionamentos = New List(Of Acionamento)(4)
-            For i As Integer = 1 To 4
+            Online.Acionamentos = New List(Of Acionamento)(NUMERO_ACIONAMETOS_LEITORA)
+            For i As Integer = 1 To NUMERO_ACIONAMETOS_LEITORA
                 Online.Acionamentos.Add(New Acionamento())
             Next
         End Sub
@@ -147,9 +147,9 @@ Partial Public Class ControliD
 
         For Each horarioId In horarios
             If Not accessRulesAtuais.Contains(horarioId) Then
-                ' Id 32767 is created with Type 0 and all others with Type 1. Below, the 32767
+                ' Id ACCESS_RULE_BLOQUEADO_ID is created with Type 0 and all others with Type 1. Below, that
                 ' rule goes to blocked people rather than matching on HorarioId.
-                accessRules.Add(New AccessRules With {.Id = horarioId, .Name = m_sessao.TraduzPalavra("Regra acesso horario", False, False) & " " & horarioId, .Priority = 0, .Type = If(horarioId = 32767, 0, 1)})
+                accessRules.Add(New AccessRules With {.Id = horarioId, .Name = m_sessao.TraduzPalavra("Regra acesso horario", False, False) & " " & horarioId, .Priority = 0, .Type = If(horarioId = ACCESS_RULE_BLOQUEADO_ID, 0, 1)})
                 ' Portal 1 is always linked. Portal 2 is linked on iDAccess, iDBox and iDBlock,
                 ' and portals 3 and 4 only on iDBox.
                 portaAccessRulesRelacao.Add(New PortalAccessRules With {.AccessRuleId = horarioId, .PortalId = 1})
@@ -169,7 +169,7 @@ Partial Public Class ControliD
             End If
 
             Dim pessoasComHorario As IEnumerable(Of Pessoa)
-            If horarioId = 32767 Then
+            If horarioId = ACCESS_RULE_BLOQUEADO_ID Then
                 pessoasComHorario = pessoas.Where(Function(x) x.Estado = TipoEstadoPessoa.Bloqueado)
             Else
                 pessoasComHorario = pessoas.Where(Function(x) x.HorarioId = horarioId)
