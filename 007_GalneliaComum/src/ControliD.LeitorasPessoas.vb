@@ -21,8 +21,8 @@ Partial Public Class ControliD
         ''' without checking the count.
         ''' </summary>
         Public Sub New()
-            Online.Acionamentos = New List(Of Acionamento)(NUMERO_ACIONAMETOS_LEITORA)
-            For i As Integer = 1 To NUMERO_ACIONAMETOS_LEITORA
+            Online.Acionamentos = New List(Of Acionamento)(NUMERO_ACIONAMENTOS_LEITORA)
+            For i As Integer = 1 To NUMERO_ACIONAMENTOS_LEITORA
                 Online.Acionamentos.Add(New Acionamento())
             Next
         End Sub

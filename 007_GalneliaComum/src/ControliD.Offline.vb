@@ -535,7 +535,7 @@ Partial Public Class ControliD
 
     Public Function CapturarBiometriaHamster(dadosEquipamento As stuEQUIPAMENTO) As ScannersDigitais.TemplateScanner Implements IEquipamentoBiometria.CapturarBiometriaHamster
 
-        Dim daNet As New Futronic
+        Dim scannerFutronic As New Futronic
         Dim idbioNet As New Idbio(m_sessao)
 
         Dim retornoScanner As New ScannersDigitais.TemplateScanner
@@ -552,7 +552,7 @@ Partial Public Class ControliD
 
             ' A failed capture returns Falha instead of throwing. A request failure below
             ' throws to the caller, because this method has no Try.
-            If Not daNet.CapturarDigital(imagemDigital) Then
+            If Not scannerFutronic.CapturarDigital(imagemDigital) Then
                 retornoScanner.Falha = True
                 retornoScanner.MensagemFalha = m_sessao.TraduzPalavra("Não foi possível capturar digital.", False, False)
 

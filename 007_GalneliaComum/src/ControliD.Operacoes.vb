@@ -17,7 +17,7 @@ Partial Public Class ControliD
     ''' </summary>
     Private Sub ReceberRegistros()
         ' Stays 0 unless at least one log passes the filter, and is only used in that case.
-        Dim pin As Long = Nothing
+        Dim ultimoIdRecebido As Long = Nothing
 
         Dim url As String = CriarUrlRequisicao("load_objects.fcgi")
 
@@ -50,7 +50,7 @@ Partial Public Class ControliD
         For Each registro As AccessLogs In registrosAPI
             ' Holds the Id of the last filtered log in response order, not necessarily the largest
             ' Id.
-            pin = registro.Id
+            ultimoIdRecebido = registro.Id
 
             ' Card-only logs still move the cursor and count in the message, but are not turned
             ' into offline records.
@@ -62,7 +62,7 @@ Partial Public Class ControliD
 
         If registrosAPI.Count > 0 Then
             ' The cursor is saved to the equipment config before the punch file is written.
-            m_configuracao.UltimoRegistroOffline = pin
+            m_configuracao.UltimoRegistroOffline = ultimoIdRecebido
             m_dadosEquipamento.Config = ConverterConfiguracao(m_configuracao)
             Dim _equipamento As New Equipamentos(m_sessao)
             _equipamento.SalvaConfig(m_dadosEquipamento.ID, m_dadosEquipamento.Config)
@@ -485,11 +485,11 @@ Partial Public Class ControliD
                 pessoasImagensLista.Remove(_imagem)
                 imagensPessoas.Push(_imagem)
 
-                Dim resposta1 As RespostaRequisicao = EnviarRequisicao(url, New With {
+                Dim respostaLote As RespostaRequisicao = EnviarRequisicao(url, New With {
                 .user_images = pessoasImagensLista
             })
 
-                If resposta1.CodigoHttp <> HttpStatusCode.OK Then
+                If respostaLote.CodigoHttp <> HttpStatusCode.OK Then
                     Throw New Exception("Falha ao definir imagens")
                 End If
 

@@ -27,7 +27,7 @@ Partial Public Class ControliD
     Private Const SAIDA_LIBERADA As String = "exit_open"
     Private Const MODO_MIFARE_LSB As String = "LSB"
     Private Const MODO_MIFARE_WIEGAND26 As String = "W_26"
-    Private Const NUMERO_ACIONAMETOS_LEITORA As Integer = 4
+    Private Const NUMERO_ACIONAMENTOS_LEITORA As Integer = 4
 
     Private Const TAMANHO_LISTA_ENVIO As Integer = 100
     Private Const ACCESS_RULE_BLOQUEADO_ID As Int16 = Int16.MaxValue
