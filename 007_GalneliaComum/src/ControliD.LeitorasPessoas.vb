@@ -289,9 +289,7 @@ Partial Public Class ControliD
         End If
 
         ' The response holds the records as an array under the "users" key.
-        Dim users As List(Of User) = CType(JsonConvert.DeserializeObject(resposta.Conteudo), JObject).GetValue(objeto).ToObject(Of List(Of User))()
-
-        Return users
+        Return CType(JsonConvert.DeserializeObject(resposta.Conteudo), JObject).GetValue(objeto).ToObject(Of List(Of User))()
     End Function
 
     Private Function ReceberBiometria(userId As Long) As List(Of DadosTemplate)
