@@ -5,7 +5,7 @@ Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports Galnelia.DBA
 
-' ControliD's private helpers, written from the operations that call them: the release actions,
+' ControliD's private helpers that its operations call: the release actions,
 ' the online-server registration loop, the conversion of access logs, the system's schedules,
 ' people, photos and templates as the device objects take them (time_zones, time_spans, users,
 ' templates, access_logs), and the date/time, master password and Mifare settings.
