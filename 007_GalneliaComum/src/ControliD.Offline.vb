@@ -433,9 +433,9 @@ Partial Public Class ControliD
             Dim usuarios = CarregarObjeto(Of User)("users")
             ' All returns True on an empty user list, so the person is sent when the terminal
             ' has no users.
-            Dim naoExsitePessoa = usuarios.All(Function(u) u.Id <> matriculaRegistro)
+            Dim naoExistePessoa = usuarios.All(Function(u) u.Id <> matriculaRegistro)
 
-            If naoExsitePessoa Then
+            If naoExistePessoa Then
                 IncluirPessoas(pessoas)
                 DefinirImagemUsuarios(pessoas)
                 EnviarHorarios(pessoas)
