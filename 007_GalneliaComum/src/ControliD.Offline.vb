@@ -288,7 +288,7 @@ Partial Public Class ControliD
 
                 Dim url = CriarUrlRequisicao("create_objects.fcgi")
                 ' The where clause limits the operation to the user ids of this batch.
-                Dim retornoResquisicao = EnviarRequisicao(url,
+                Dim retornoRequisicao = EnviarRequisicao(url,
                     New With {
                         .[object] = "templates",
                         .values = lista,
@@ -301,7 +301,7 @@ Partial Public Class ControliD
                 )
 
                 ' A failed batch stops the rest. Batches already sent stay on the terminal.
-                If retornoResquisicao.CodigoHttp <> HttpStatusCode.OK Then
+                If retornoRequisicao.CodigoHttp <> HttpStatusCode.OK Then
                     Throw New Exception()
                 End If
             Next
@@ -453,7 +453,7 @@ Partial Public Class ControliD
             Dim url = CriarUrlRequisicao("remote_enroll.fcgi")
             ' save is True, so the terminal stores the new template itself. It is read back
             ' afterwards.
-            Dim retornoResquisicao = EnviarRequisicao(url,
+            Dim retornoRequisicao = EnviarRequisicao(url,
                                                       New With {
                                                           .type = "biometry",
                                                           .save = True,
@@ -461,7 +461,7 @@ Partial Public Class ControliD
                                                           .panic_finger = 0
                                                       })
 
-            If retornoResquisicao.CodigoHttp <> HttpStatusCode.OK Then
+            If retornoRequisicao.CodigoHttp <> HttpStatusCode.OK Then
                 Throw New Exception()
             End If
 
