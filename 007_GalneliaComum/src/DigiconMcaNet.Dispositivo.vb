@@ -1,5 +1,5 @@
 ' Stands in for the Digicon MCA-Net turnstile driver (the device members of DigiconMcaNet; its
-' enumerations are in staging/equipamentos/DigiconMcaNet.vb). The class lives in Galnelia.Comum
+' enumerations are in DigiconMcaNet.vb). The class lives in Galnelia.Comum
 ' because the online service contract names its enumerations. No turnstile is attached here: it
 ' answers as present and idle (commands succeed, nothing is kept on the device, no record is
 ' pending, status and device lists are empty); the online events never fire.
