@@ -8,7 +8,7 @@ Imports Galnelia.DBA
 Partial Public Class ControliD
     Implements IEquipamentoOffline, IEquipamentoComunicacaoUsb
 
-#Region "Interface IEquipamentoUsbEstendida"
+#Region "Interface IEquipamentoComunicacaoUsb"
 
     ''' <summary>
     ''' Rewrites the device sync file read from caminhoArquivo and stores the result in config_ext
