@@ -16,7 +16,7 @@ Public Class frmAMBIENTE
 
     Sub Ajusta_Tela()
 
-        Dim Cp12 As RestricoesCadastros
+        Dim restricoes As RestricoesCadastros
 
         'Calcula margem de erro de 25% no tamanho da tela
         Const MARGEM As Double = 1.25
@@ -43,12 +43,12 @@ Public Class frmAMBIENTE
 
         txtPESQUISA_RAPIDA.TextoPadrao = DLLSessao.TraduzPalavra("Pesquisa Rápida")
 
-        Cp12 = New RestricoesCadastros(DLLSessao)
+        restricoes = New RestricoesCadastros(DLLSessao)
 
         ' VerificaRestricaoCadastro returns True when the action is restricted, so its result is
         ' negated. Alterar is not gated here.
-        btnINCLUIR.Enabled = Not (Cp12.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.Ambiente, RestricoesCadastros.TiposAcao.Incluir))
-        btnEXCLUIR.Enabled = Not (Cp12.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.Ambiente, RestricoesCadastros.TiposAcao.Excluir))
+        btnINCLUIR.Enabled = Not (restricoes.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.Ambiente, RestricoesCadastros.TiposAcao.Incluir))
+        btnEXCLUIR.Enabled = Not (restricoes.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID, RestricoesCadastros.TiposTelasCadastro.Ambiente, RestricoesCadastros.TiposAcao.Excluir))
 
     End Sub
 
