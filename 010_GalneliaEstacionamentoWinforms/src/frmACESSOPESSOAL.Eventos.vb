@@ -560,11 +560,11 @@ Partial Public Class frmACESSOPESSOAL
 #Region " Equipamentos "
 
     Private Sub btnMARCAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMARCAR.Click
-        Dim Idz As Integer
+        Dim i As Integer
 
         With lstEQUIPAMENTOS
-            For Idz = 0 To .Items.Count - 1
-                .SelectedIndex = Idz
+            For i = 0 To .Items.Count - 1
+                .SelectedIndex = i
                 .SetItemChecked(.SelectedIndex, True)
             Next
             ' The selection is cleared after the loop, so no item is left highlighted.
@@ -575,11 +575,11 @@ Partial Public Class frmACESSOPESSOAL
     End Sub
 
     Private Sub btnDESMARCAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDESMARCAR.Click
-        Dim Idz As Integer
+        Dim i As Integer
 
         With lstEQUIPAMENTOS
-            For Idz = 0 To .Items.Count - 1
-                .SelectedIndex = Idz
+            For i = 0 To .Items.Count - 1
+                .SelectedIndex = i
                 .SetItemChecked(.SelectedIndex, False)
             Next
             .SelectedIndex = -1
