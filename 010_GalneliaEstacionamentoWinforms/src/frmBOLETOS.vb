@@ -452,7 +452,7 @@ Public Class frmBOLETOS
 
 #Region "Eventos"
 
-    Private Sub frmENVIAR_RECEBER_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmBOLETOS_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Cursor.Current = Cursors.WaitCursor
 
