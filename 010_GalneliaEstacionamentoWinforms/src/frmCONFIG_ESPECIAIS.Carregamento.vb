@@ -407,7 +407,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
         objH7X = Nothing
     End Sub
 
-    Private Sub frmRECEPCAO_CONFIG_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCONFIG_ESPECIAIS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Every section panel is placed at the same point beside the list, so they overlap in one
         ' area.
         pnlPASTAS_SISTEMA.Location = New Point(202, 32)
