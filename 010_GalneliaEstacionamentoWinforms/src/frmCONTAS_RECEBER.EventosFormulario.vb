@@ -12,7 +12,7 @@ Partial Public Class frmCONTAS_RECEBER
     ''' Activated fires each time the form regains focus, so focus returns to the start date every
     ''' time.
     ''' </summary>
-    Private Sub frmACESSOPESSOAL_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub frmCONTAS_RECEBER_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         mskDATA_INI.Focus()
     End Sub
 
