@@ -784,12 +784,12 @@ Public Class frmACESSODIARIO
 
             ' This assumes the first component on the first page is the column header band. The
             ' texts disabled below are found by their names in the template.
-            Dim CabecCols As Stimulsoft.Report.Components.StiPageHeaderBand = CType(relatorio.Pages(0), Stimulsoft.Report.Components.StiContainer).Components.Item(0)
+            Dim CabecCols As Stimulsoft.Report.Components.StiPageHeaderBand = relatorio.Pages(0).Components.Item(0)
             If (chkTOTAIS.Checked Or chkINCOMPLETOS.Checked) Then
-                CType(CabecCols, Stimulsoft.Report.Components.StiContainer).Components.Item("Texto7").Enabled = False
-                CType(CabecCols, Stimulsoft.Report.Components.StiContainer).Components.Item("Texto6").Enabled = False
-                CType(CabecCols, Stimulsoft.Report.Components.StiContainer).Components.Item("Texto12").Enabled = False
-                CType(CabecCols, Stimulsoft.Report.Components.StiContainer).Components.Item("Texto14").Enabled = False
+                CabecCols.Components.Item("Texto7").Enabled = False
+                CabecCols.Components.Item("Texto6").Enabled = False
+                CabecCols.Components.Item("Texto12").Enabled = False
+                CabecCols.Components.Item("Texto14").Enabled = False
 
             End If
             'ordena relatorio
