@@ -427,7 +427,7 @@ Partial Public Class frmCONTAS_PAGAR
 
     Private Sub btnREMOVER_PESSOA_Click(sender As Object, e As EventArgs) Handles btnREMOVER_PESSOA.Click
         txtNOME.Text = ""
-        txtNOME.Tag = CInt(0)
+        txtNOME.Tag = 0
     End Sub
 
     Private Sub btnPROCURAR_Click(sender As Object, e As EventArgs) Handles btnPROCURAR.Click

@@ -189,7 +189,7 @@ Partial Public Class frmCONTAS_PAGAR
                         stiText.Width = 0
                         stiText = CType(sr.GetComponents()("Text33"), Stimulsoft.Report.Components.StiText)
 
-                        CType(stiText, Stimulsoft.Report.Components.StiSimpleText).Text = "{Datatable1.Nome}"
+                        stiText.Text = "{Datatable1.Nome}"
                     End If
 
                     ' The data is registered before Synchronize so the dictionary picks up the
