@@ -383,7 +383,7 @@ Public Class frmBOLETOS_LAYOUTS
         stuLAYOUT.Secao = CType(cboSECAO.SelectedValue, BoletosLayouts.TSecaoLayout)
         stuLAYOUT.TextosEmMaiusculo = Me.chkTEXTOS_MAIUSCULO.Checked
         stuLAYOUT.Campo = CType(cboCAMPO.SelectedValue, BoletosLayouts.TCampoLayout)
-        stuLAYOUT.Valor = CType(txtCONFIG.Text, String)
+        stuLAYOUT.Valor = txtCONFIG.Text
         ' FimLinha is accepted only in the Rodape section.
         If (stuLAYOUT.Secao = BoletosLayouts.TSecaoLayout.Cabecalho Or stuLAYOUT.Secao = BoletosLayouts.TSecaoLayout.Detalhe) And stuLAYOUT.Campo = BoletosLayouts.TCampoLayout.FimLinha Then
             MsgBox(DLLSessao.TraduzPalavra("Este campo pode ser configurado somente na Seção Rodapé", False, False), MsgBoxStyle.Exclamation)
