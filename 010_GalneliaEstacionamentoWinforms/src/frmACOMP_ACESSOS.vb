@@ -611,7 +611,7 @@ Public Class frmACOMP_ACESSOS
         _dv.Sort = "id desc"
         ' ToTable copies all of the view's rows in id-descending order, since this view has no
         ' RowFilter. The result is a new table whose DefaultView has no filter.
-        _tabelaGrade = CType(_dv.ToTable, DataTable)
+        _tabelaGrade = _dv.ToTable
     End Sub
 
     Private Sub DimensionarTabela()
