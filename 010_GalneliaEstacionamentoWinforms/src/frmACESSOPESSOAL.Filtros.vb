@@ -356,7 +356,7 @@ Partial Public Class frmACESSOPESSOAL
             ' the new list.
             Dim tmpint As Integer = cboNOME.SelectedValue
             SQL.Append("Select id,nome from pessoas where estado <> ")
-            SQL.Append((3).ToString())
+            SQL.Append(EstadoPessoa.Inativo.ToString())
             SQL.Append(" and ")
 
             If cboCLASSIF.SelectedIndex <> 0 Then
