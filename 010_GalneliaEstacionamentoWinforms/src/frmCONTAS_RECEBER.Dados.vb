@@ -22,7 +22,7 @@ Partial Public Class frmCONTAS_RECEBER
 
         ' Unless a filter is chosen, the person list only loads when at most 600 people have an
         ' estado other than 3. Above that, the name combo stays as it was.
-        Dim dt As DataTable = cunsultasComum.RetornaTabela("select count(id) c from pessoas where estado <> " & (3).ToString, 0, False)
+        Dim dt As DataTable = cunsultasComum.RetornaTabela("select count(id) c from pessoas where estado <> " & EstadoPessoa.Inativo.ToString, 0, False)
         ' Rows.Count converts to Boolean here, so any non-zero count counts as True.
         If dt.Rows.Count Then
             If Not CInt(dt.Rows(0).Item(0)) > 600 Then
@@ -42,7 +42,7 @@ Partial Public Class frmCONTAS_RECEBER
             selectedId = CInt(cboNOME.SelectedValue)
 
             sql.Append("select id, nome from pessoas where estado <> ")
-            sql.Append((3).ToString)
+            sql.Append(EstadoPessoa.Inativo.ToString)
 
             ' Index 0 means no specific classification. In that case the user's classification
             ' restriction, if one exists, limits the list instead.
