@@ -140,7 +140,7 @@ Partial Public Class frmCONTAS_PAGAR
                 Else
                     'IMPRESSÃO GRÁFICA (STIMULSOFT)
 
-                    Dim x As New Comum.NumeroExtenso(DLLSessao)
+                    Dim extenso As New Comum.NumeroExtenso(DLLSessao)
                     Dim strFRASE As String = ""
 
                     ' stuE may now hold the creditor company from the branch above. Company 1 is
@@ -152,7 +152,7 @@ Partial Public Class frmCONTAS_PAGAR
                     stuRecibo.Frase = DLLSessao.TraduzPalavra("Recebemos de", False, False) & " " & stuE.Nome & ", " & strFRASE & DLLSessao.TraduzPalavra("a quantia de", False, False) & " "
                     ' The same value is written in digits and in words, for example 150.50 and its
                     ' spelled-out amount.
-                    stuRecibo.Frase += DLLSessao.TraduzPalavra("R$", False, False) & " " & dValorConta.ToString("0.00") & " (" & x.NumeroParaExtenso(CDec(dValorConta)) & "), "
+                    stuRecibo.Frase += DLLSessao.TraduzPalavra("R$", False, False) & " " & dValorConta.ToString("0.00") & " (" & extenso.NumeroParaExtenso(CDec(dValorConta)) & "), "
                     stuRecibo.Frase += DLLSessao.TraduzPalavra("pago à", False, False) & " " & dgvGRADE.SelectedRows(0).Cells("credor").Value.ToString() & " em " & strTipoPagto & "."
 
                     ' The note is added after one blank line, only when the grid has one.
