@@ -109,10 +109,10 @@ Public Class frmBLOQUEIOEXTRA
             ' deletion.
             btnEXCLUIR.Enabled = False
 
-            Dim s As New Comum.BloqueiosExtrasGrupo(DLLSessao)
+            Dim grupos As New Comum.BloqueiosExtrasGrupo(DLLSessao)
 
             For Each linha As DataGridViewRow In dgvGRADE.SelectedRows
-                Select Case s.ExcluirGrupoBloqueioExtra(CInt(linha.Cells(0).Value))
+                Select Case grupos.ExcluirGrupoBloqueioExtra(CInt(linha.Cells(0).Value))
                     Case Comum.BloqueiosExtrasGrupo.ResultadoGravacaoGrupoBloqueioExtra.RegistroNaoEncontrado
                         MessageBox.Show(DLLSessao.TraduzPalavra("Registro não encontrado"), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         ' Stops at the first failure. Rows already processed stay deleted, and the
