@@ -347,48 +347,47 @@ Public Class frmACOMP_ACESSOS
 
     Private Sub AjustarColunasGrade()
         If dgvGRADE.ColumnCount = 0 Then Return
-        Dim dgv = dgvGRADE
 
-        dgv.Columns("data").HeaderText = DLLSessao.TraduzPalavra("Data")
-        dgv.Columns("n_identificador").HeaderText = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
+        dgvGRADE.Columns("data").HeaderText = DLLSessao.TraduzPalavra("Data")
+        dgvGRADE.Columns("n_identificador").HeaderText = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
 
         If ESPECIAL_MODO_BILHETERIA Then
-            dgv.Columns("nome").HeaderText = DLLSessao.TraduzPalavra("Nome") + " / " + DLLSessao.TraduzPalavra("Ingresso ID")
+            dgvGRADE.Columns("nome").HeaderText = DLLSessao.TraduzPalavra("Nome") + " / " + DLLSessao.TraduzPalavra("Ingresso ID")
         Else
-            dgv.Columns("nome").HeaderText = DLLSessao.TraduzPalavra("Nome") + " / " + DLLSessao.TraduzPalavra("Ticket ID")
+            dgvGRADE.Columns("nome").HeaderText = DLLSessao.TraduzPalavra("Nome") + " / " + DLLSessao.TraduzPalavra("Ticket ID")
         End If
 
-        dgv.Columns("descricao").HeaderText = DLLSessao.TraduzPalavra("Tipo")
-        dgv.Columns("equipamento").HeaderText = DLLSessao.TraduzPalavra("Equipamento") + " / " + DLLSessao.TraduzPalavra("Estação")
-        dgv.Columns("hora_formatada").HeaderText = DLLSessao.TraduzPalavra("Hora")
+        dgvGRADE.Columns("descricao").HeaderText = DLLSessao.TraduzPalavra("Tipo")
+        dgvGRADE.Columns("equipamento").HeaderText = DLLSessao.TraduzPalavra("Equipamento") + " / " + DLLSessao.TraduzPalavra("Estação")
+        dgvGRADE.Columns("hora_formatada").HeaderText = DLLSessao.TraduzPalavra("Hora")
 
-        dgv.Columns("data").Visible = True
-        dgv.Columns("data").Width = 75
-        dgv.Columns("hora_formatada").Visible = True
-        dgv.Columns("hora_formatada").Width = 75
-        dgv.Columns("hora_formatada").DisplayIndex = 2
-        dgv.Columns("n_identificador").Visible = True
-        dgv.Columns("n_identificador").MinimumWidth = 120
-        dgv.Columns("n_identificador").DisplayIndex = 3
-        dgv.Columns("descricao").MinimumWidth = 250
-        dgv.Columns("descricao").DisplayIndex = 5
+        dgvGRADE.Columns("data").Visible = True
+        dgvGRADE.Columns("data").Width = 75
+        dgvGRADE.Columns("hora_formatada").Visible = True
+        dgvGRADE.Columns("hora_formatada").Width = 75
+        dgvGRADE.Columns("hora_formatada").DisplayIndex = 2
+        dgvGRADE.Columns("n_identificador").Visible = True
+        dgvGRADE.Columns("n_identificador").MinimumWidth = 120
+        dgvGRADE.Columns("n_identificador").DisplayIndex = 3
+        dgvGRADE.Columns("descricao").MinimumWidth = 250
+        dgvGRADE.Columns("descricao").DisplayIndex = 5
 
-        dgv.Columns("nome").Visible = True
-        dgv.Columns("nome").MinimumWidth = 200
-        dgv.Columns("nome").DisplayIndex = 4
+        dgvGRADE.Columns("nome").Visible = True
+        dgvGRADE.Columns("nome").MinimumWidth = 200
+        dgvGRADE.Columns("nome").DisplayIndex = 4
 
-        dgv.Columns("equipamento").Width = 200
-        dgv.Columns("equipamento").DisplayIndex = 6
+        dgvGRADE.Columns("equipamento").Width = 200
+        dgvGRADE.Columns("equipamento").DisplayIndex = 6
 
-        dgv.Columns("id").Visible = False
-        dgv.Columns("hora").Visible = False
-        dgv.Columns("tipo").Visible = False
-        dgv.Columns("ticket_id").Visible = False
-        dgv.Columns("pessoa_id").Visible = False
-        dgv.Columns("pessoa_nome").Visible = False
-        dgv.Columns("equipamento_id").Visible = False
-        dgv.Columns("classificacao_id").Visible = False
-        dgv.Columns("classificacao").Visible = False
+        dgvGRADE.Columns("id").Visible = False
+        dgvGRADE.Columns("hora").Visible = False
+        dgvGRADE.Columns("tipo").Visible = False
+        dgvGRADE.Columns("ticket_id").Visible = False
+        dgvGRADE.Columns("pessoa_id").Visible = False
+        dgvGRADE.Columns("pessoa_nome").Visible = False
+        dgvGRADE.Columns("equipamento_id").Visible = False
+        dgvGRADE.Columns("classificacao_id").Visible = False
+        dgvGRADE.Columns("classificacao").Visible = False
 
     End Sub
 
