@@ -1,11 +1,11 @@
 Public Class frmEMPRESA
 
 #Region "Eventos do Form"
-    Private Sub frmSESSOES_TIPOS_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmEMPRESA_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         GC.Collect()
     End Sub
 
-    Private Sub frmSESSOES_TIPOS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEMPRESA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cursor.Current = Cursors.WaitCursor
         Ajusta_Tela()
         Cursor.Current = Cursors.Default
