@@ -76,7 +76,7 @@ Public Class frmEMPRESA_DADOS
         GC.Collect()
     End Sub
 
-    Private Sub frmEMPRESA_TIPOS_DADOS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEMPRESA_DADOS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Ajusta_Tela()
     End Sub
 
