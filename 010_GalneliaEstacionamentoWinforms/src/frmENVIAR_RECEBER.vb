@@ -247,7 +247,7 @@ Public Class frmENVIAR_RECEBER
         m_usbConfigurandoBatidas = False
     End Sub
 
-    Private Sub radUSB_RECEBIMENTO_PASTA_CheckedChanged(sender As Object, e As EventArgs) Handles radUSB_RECEBIMENTO_DOWNLOAD.CheckedChanged
+    Private Sub radUSB_RECEBIMENTO_DOWNLOAD_CheckedChanged(sender As Object, e As EventArgs) Handles radUSB_RECEBIMENTO_DOWNLOAD.CheckedChanged
         If m_usbConfigurandoBatidas AndAlso radUSB_RECEBIMENTO_DOWNLOAD.Checked Then
             radUSB_RECEBIMENTO_IMPORTACAO_WS.Checked = False
             cboUSB_RECEBIMENTO_DISPOSITIVOS.Enabled = False
