@@ -323,7 +323,7 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
   End Sub
 
 
-  Private Sub frmEMPRESA_DADOS_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+  Private Sub frmEQUIPAMENTOS_DADOS_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
     txtCODIGO.Focus()
   End Sub
 

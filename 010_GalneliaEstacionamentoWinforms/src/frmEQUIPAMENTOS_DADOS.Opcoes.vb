@@ -45,7 +45,7 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
         lnkDIGITAIS.Enabled = ListaEquipamento.UsaDigital(cod) AndAlso Not chkDESATIVADO.Checked AndAlso Not ListaEquipamento.EhEquipamentoUtilizaBioWeb(cod)
     End Sub
 
-    Private Sub chkDESATIVADO_CheckStateChanged(sender As Object, e As EventArgs) Handles chkDESATIVADO.CheckedChanged
+    Private Sub chkDESATIVADO_CheckedChanged(sender As Object, e As EventArgs) Handles chkDESATIVADO.CheckedChanged
         AplicarConsistenciaEquipamentoDesativado()
     End Sub
 
