@@ -53,25 +53,25 @@ Public Class frmFOTO
     End Sub
 
     Private Sub RecebeConfigs()
-        Dim in_RES As String = ""
-        Dim an_RES As String = ""
-        Dim al_RES As String = ""
+        Dim dispositivoId As String = ""
+        Dim altura As String = ""
+        Dim largura As String = ""
         Try
             Using r As RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\GalneliaAcessoNet")
             ' A missing key or value throws here, so the remaining values are skipped and the
             ' current text box values stay.
-            in_RES = r.GetValue("WebCamDeviceID").ToString
-            an_RES = r.GetValue("WebCamAltura").ToString
-            al_RES = r.GetValue("WebCamLargura").ToString
+            dispositivoId = r.GetValue("WebCamDeviceID").ToString
+            altura = r.GetValue("WebCamAltura").ToString
+            largura = r.GetValue("WebCamLargura").ToString
             End Using
-            If in_RES.Length <> 0 Then
-                txtN_DISPOSITIVO.Text = in_RES
+            If dispositivoId.Length <> 0 Then
+                txtN_DISPOSITIVO.Text = dispositivoId
             End If
-            If an_RES.Length <> 0 Then
-                txtALTURA.Text = an_RES
+            If altura.Length <> 0 Then
+                txtALTURA.Text = altura
             End If
-            If al_RES.Length <> 0 Then
-                txtLARGURA.Text = al_RES
+            If largura.Length <> 0 Then
+                txtLARGURA.Text = largura
             End If
         Catch ex As Exception
 
@@ -161,7 +161,7 @@ Public Class frmFOTO
         webcam.AbrirConfiguracoes()
     End Sub
 
-    Private Sub thr_Tick(sender As Object, e As EventArgs) Handles tmrINICIA_CAMERA.Tick
+    Private Sub tmrINICIA_CAMERA_Tick(sender As Object, e As EventArgs) Handles tmrINICIA_CAMERA.Tick
         tmrINICIA_CAMERA.Enabled = False
         IniciarWebCam()
     End Sub
