@@ -56,7 +56,7 @@ Public Class frmGERAR_CONTAS_RECEBER
 
     End Sub
 
-    Private Sub cmdCANCELAR_Click(sender As System.Object, e As System.EventArgs) Handles btnCANCELAR.Click
+    Private Sub btnCANCELAR_Click(sender As System.Object, e As System.EventArgs) Handles btnCANCELAR.Click
 
         cancelou = True
         objCONTAS_RECEBER.CancelaGeracaoContas()
@@ -109,7 +109,7 @@ Public Class frmGERAR_CONTAS_RECEBER
 
     End Sub
 
-    Private Sub btnCANCELAR_Click(sender As System.Object, e As System.EventArgs) Handles btnFECHAR.Click
+    Private Sub btnFECHAR_Click(sender As System.Object, e As System.EventArgs) Handles btnFECHAR.Click
         Me.Close()
     End Sub
 
@@ -207,13 +207,13 @@ Public Class frmGERAR_CONTAS_RECEBER
         chkNAO_AVISAR.Checked = configAviso.NaoAvisar
 
         'Configuração contas a receber
-        Dim configCondigo As String
-        configCondigo = DLLSessao.LerConfig("GerarContasReceberMeses")
+        Dim configMeses As String
+        configMeses = DLLSessao.LerConfig("GerarContasReceberMeses")
 
         ' A saved month count selects "Próximos meses", which EncherCombos adds at index 1.
-        If Not String.IsNullOrEmpty(configCondigo) Then
+        If Not String.IsNullOrEmpty(configMeses) Then
             cboPERIODOGERACAO.SelectedIndex = 1
-            txtPROXIMOSXMESES.Text = configCondigo
+            txtPROXIMOSXMESES.Text = configMeses
         End If
 
     End Sub
