@@ -5,11 +5,11 @@ Imports Galnelia.ControlsNet
 
 Public Class frmHORARIO
 
-    Private Sub frmFERIADO_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub frmHORARIO_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         GC.Collect()
     End Sub
 
-    Private Sub frmFERIADO_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmHORARIO_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
