@@ -170,14 +170,14 @@ Public Class frmLIBERA_CATRACA
             ' there too.
             dlg.BeginInvoke(equipamentoAgrupado.Key, sentidoLiberacao, equipamentoAgrupado.Value.Perifericos, Sub(asyncResult)
                                                                                                                   Dim lambdaResultado As Boolean = dlg.EndInvoke(asyncResult)
-                                                                                                                  Dim lambdaHtml As IEnumerable(Of String) = CType(asyncResult.AsyncState, IEnumerable(Of String))
+                                                                                                                  Dim lambdaDescricoes As IEnumerable(Of String) = CType(asyncResult.AsyncState, IEnumerable(Of String))
 
                                                                                                                   SyncLock bloqueio
                                                                                                                   If lambdaResultado = False Then
-                                                                                                                      For Each lambdahtmlstring In lambdaHtml
+                                                                                                                      For Each lambdaDescricao In lambdaDescricoes
                                                                                                                           erros += 1
                                                                                                                           If erros <= 10 Then
-                                                                                                                              mensagem &= vbCrLf & lambdahtmlstring & ", "
+                                                                                                                              mensagem &= vbCrLf & lambdaDescricao & ", "
                                                                                                                           End If
                                                                                                                       Next
 
@@ -185,7 +185,7 @@ Public Class frmLIBERA_CATRACA
 
                                                                                                                   ' Counts descriptions, one per checked entry, so the
                                                                                                                   ' sum over all groups equals quantidadeMarcada.
-                                                                                                                  totalDeEquipamentos += lambdaHtml.Count()
+                                                                                                                  totalDeEquipamentos += lambdaDescricoes.Count()
                                                                                                                   End SyncLock
 
                                                                                                               End Sub, equipamentoAgrupado.Value.Descricoes)
@@ -424,7 +424,7 @@ Public Class frmLIBERA_CATRACA
     ''' When PessoaId is set before the form is shown, the screen is locked to single access for
     ''' that person.
     ''' </summary>
-    Private Sub frmRECEPCAO_LIB_ACESSO_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub frmLIBERA_CATRACA_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         If PessoaId > 0 Then
             CarregarPessoa()
             rbtCANCELA_LIBERA_CONTINUO.Enabled = False
@@ -443,7 +443,7 @@ Public Class frmLIBERA_CATRACA
     ''' ItemCheck fires before CheckedItems changes, so the pending change from e.NewValue is
     ''' applied to a copy to see the state after the click.
     ''' </summary>
-    Private Sub lstEQUIPAMENTOS_SelectedIndexChanged(sender As Object, e As ItemCheckEventArgs) Handles lstEQUIPAMENTOS.ItemCheck
+    Private Sub lstEQUIPAMENTOS_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles lstEQUIPAMENTOS.ItemCheck
 
         Dim listaDeEquipamentos = lstEQUIPAMENTOS.CheckedItems.
             Cast(Of ListaEquipamentosDisponiveis.EquipamentoLiberacaoManual).ToList()
