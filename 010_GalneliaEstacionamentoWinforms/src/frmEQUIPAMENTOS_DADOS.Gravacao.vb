@@ -48,8 +48,7 @@ Partial Public Class frmEQUIPAMENTOS_DADOS
 
       ' Short.MinValue marks the port as not applicable. Unparsable text saves 0.
       If txtPORTA.Enabled Then
-        Dim portaComTexto As String = txtPORTA.Text
-        Short.TryParse(portaComTexto, .PortaCOM)
+        Short.TryParse(txtPORTA.Text, .PortaCOM)
       Else
         .PortaCOM = Short.MinValue
       End If
