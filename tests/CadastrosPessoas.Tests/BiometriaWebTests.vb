@@ -5,9 +5,9 @@ Imports Galnelia.Stubs.BioWebServer
 
 Partial Public Class CadastrosPessoasTests
 
-    ' Como frmPESSOA_DIGITAIS.9 SalvarBioWeb: a face vai ao servidor (o stand-in, no endereço das
+    ' Como frmPESSOA_DIGITAIS.DG710FotoBioWeb SalvarBioWeb: a face vai ao servidor (o stand-in, no endereço das
     ' configurações) e a biometria é gravada com o mesmo código; identificar a face acha a pessoa,
-    ' e ExcluirBiometrias (frmPESSOA_DIGITAIS.6) a tira do servidor e do banco.
+    ' e ExcluirBiometrias (frmPESSOA_DIGITAIS.GravacaoExclusao) a tira do servidor e do banco.
     <Fact>
     Public Sub FaceCadastradaNoBioWebIdentificaAPessoa()
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)

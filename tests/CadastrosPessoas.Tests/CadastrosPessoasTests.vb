@@ -14,7 +14,7 @@ Public Class CadastrosPessoasTests
         Return New Consultas(sessao).RetornaTabela(sql)
     End Function
 
-    ' Como frmPESSOA_DADOS.5 e ImportacaoPessoas: classificação nova pela descrição.
+    ' Como frmPESSOA_DADOS.Consistencia e ImportacaoPessoas: classificação nova pela descrição.
     <Fact>
     Public Sub ClassificacaoGravaRecusaRepetidaEmUso()
         Dim sessao = _banco.Sessao()
@@ -88,7 +88,7 @@ Public Class CadastrosPessoasTests
         Assert.Equal(NumerosEspeciais.ResultadoExclusaoNumEspecial.NumeroEmPessoas, numeros.ExcluirNumEspecial("9001"))
     End Sub
 
-    ' Como frmPESSOA_DADOS.7: checa a grade, apaga e inclui os números da pessoa.
+    ' Como frmPESSOA_DADOS.Gravacao: checa a grade, apaga e inclui os números da pessoa.
     <Fact>
     Public Sub VariosNumerosRecusaNumeroDeOutraPessoa()
         Dim sessao = _banco.Sessao()
@@ -221,7 +221,7 @@ Public Class CadastrosPessoasTests
 End Class
 
 Public Class CartoesMifareTests
-    ' Como frmPESSOA_DADOS.8 (lnkLER_MIFARE): a leitora sem cartão devolve o erro dela.
+    ' Como frmPESSOA_DADOS.Eventos (lnkLER_MIFARE): a leitora sem cartão devolve o erro dela.
     <Fact>
     Public Sub LeituraSemCartaoDevolveOErroDaLeitora()
         Dim numero As String = "original"
