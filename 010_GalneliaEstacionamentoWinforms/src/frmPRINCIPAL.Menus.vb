@@ -13,12 +13,12 @@ Partial Public Class frmPRINCIPAL
     ''' Live communication with the access equipment. Nothing means it is off; a value means Iniciar
     ''' has been called on that instance. Only the thread started in Button1_Click assigns it.
     ''' </summary>
-    Private gg As Estacionamento.ComunicacaoOnline
+    Private m_comunicacaoOnline As Estacionamento.ComunicacaoOnline
 
     ''' <summary>
-    ''' Serializes the threads started in Button1_Click so only one reads and assigns gg at a time.
+    ''' Serializes the threads started in Button1_Click so only one reads and assigns m_comunicacaoOnline at a time.
     ''' </summary>
-    Private ReadOnly ggTrava As New Object
+    Private ReadOnly m_comunicacaoOnlineTrava As New Object
 
 #End Region
 
@@ -133,24 +133,24 @@ Partial Public Class frmPRINCIPAL
     ''' </summary>
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         ' Each click starts a new background thread and returns at once, so the form stays
-        ' responsive while Iniciar or Finalizar runs. The thread decides what to do from gg as it
+        ' responsive while Iniciar or Finalizar runs. The thread decides what to do from m_comunicacaoOnline as it
         ' finds it when it runs, not from its state at click time.
         Dim thread1 As Thread = New Thread(Sub()
-                                               SyncLock ggTrava
+                                               SyncLock m_comunicacaoOnlineTrava
                                                    Try
-                                                       If gg Is Nothing Then
+                                                       If m_comunicacaoOnline Is Nothing Then
                                                            ' The session object is handed to the communication
                                                            ' so it works with the same session as the rest of
                                                            ' the application.
                                                            Dim nova As New ComunicacaoOnline(DLLSessao)
                                                            nova.Iniciar()
-                                                           gg = nova
+                                                           m_comunicacaoOnline = nova
                                                        Else
                                                            ' Finalizar is called before the field is cleared,
-                                                           ' so gg reads as Nothing only after the stop has
+                                                           ' so m_comunicacaoOnline reads as Nothing only after the stop has
                                                            ' been requested.
-                                                           gg.Finalizar()
-                                                           gg = Nothing
+                                                           m_comunicacaoOnline.Finalizar()
+                                                           m_comunicacaoOnline = Nothing
                                                        End If
                                                    Catch ex As Exception
                                                        MsgBox(ex.Message, MsgBoxStyle.Critical)
