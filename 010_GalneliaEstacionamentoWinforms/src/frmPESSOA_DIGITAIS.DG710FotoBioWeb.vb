@@ -230,10 +230,10 @@ Partial Public Class frmPESSOA_DIGITAIS
 
     ' The service call runs on its own thread while this loop pumps UI messages every 50 ms, so
     ' the form keeps repainting. resp is read only after the thread has finished.
-    t = New Thread(Sub() resp = bw.CadastrarFace(templateGuid, templateBase64))
-    t.Start()
+    threadProcessamento = New Thread(Sub() resp = bw.CadastrarFace(templateGuid, templateBase64))
+    threadProcessamento.Start()
 
-    While t.IsAlive
+    While threadProcessamento.IsAlive
       System.Windows.Forms.Application.DoEvents()
       System.Threading.Thread.Sleep(50)
     End While

@@ -137,8 +137,8 @@ Partial Public Class frmPESSOA_DIGITAIS
             ' The DG 710 entry goes straight to its own thread with no device list. It skips the
             ' QR code check and the single-device rule below.
             If _equipId = Integer.MaxValue Then
-                t = New Thread(AddressOf ProcessarComunicacaoDG710)
-                t.Start()
+                threadProcessamento = New Thread(AddressOf ProcessarComunicacaoDG710)
+                threadProcessamento.Start()
                 Exit Sub
             End If
 
@@ -185,10 +185,10 @@ Partial Public Class frmPESSOA_DIGITAIS
             End If
         End If
 
-        t = New Thread(AddressOf ProcessaComunicacao)
+        threadProcessamento = New Thread(AddressOf ProcessaComunicacao)
         ' The worker receives the ids as an Integer array boxed as Object, through
         ' ParameterizedThreadStart.
-        t.Start(equipSelecionados.ToArray)
+        threadProcessamento.Start(equipSelecionados.ToArray)
         Exit Sub
     End Sub
 
@@ -210,11 +210,11 @@ Partial Public Class frmPESSOA_DIGITAIS
         btnCANCELAR.Enabled = False
         Application.DoEvents()
 
-        If Not IsNothing(t) Then
+        If Not IsNothing(threadProcessamento) Then
             Try
                 ' Errors from Abort are ignored, so the processing panel is always hidden
                 ' afterwards.
-                t.Abort()
+                threadProcessamento.Abort()
             Catch ex As Exception
             End Try
         End If

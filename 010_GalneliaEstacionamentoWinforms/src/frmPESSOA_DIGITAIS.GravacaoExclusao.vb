@@ -352,12 +352,12 @@ Partial Public Class frmPESSOA_DIGITAIS
         ' The service call runs off the UI thread. This method still does not return until it
         ' ends, because the loop below pumps messages every 50 ms. respostaOffline is read only
         ' after the thread has finished.
-        t = New Threading.Thread(Sub()
+        threadProcessamento = New Threading.Thread(Sub()
                                      respostaOffline = servicoBioWeb.ExcluirBiometrias(listaExcluirBioWeb)
                                  End Sub)
-        t.Start()
+        threadProcessamento.Start()
 
-        Do While t.IsAlive
+        Do While threadProcessamento.IsAlive
             Application.DoEvents()
             Threading.Thread.Sleep(50)
         Loop

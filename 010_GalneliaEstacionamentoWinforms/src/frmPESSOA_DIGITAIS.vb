@@ -67,7 +67,7 @@ Partial Public Class frmPESSOA_DIGITAIS
     ''' <summary>
     ''' Nothing until a thread is assigned, so any use of it must check for Nothing first.
     ''' </summary>
-    Private t As Thread
+    Private threadProcessamento As Thread
 
     Private melhor_template As TemplateScanner
 
