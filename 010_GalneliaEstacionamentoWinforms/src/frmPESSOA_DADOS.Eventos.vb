@@ -36,12 +36,12 @@ Partial Public Class frmPESSOA_DADOS
 
         ' CadastrarFacial runs on a worker thread so the wait below can keep pumping messages.
         ' resultado is only read after the thread has ended.
-        Dim thretDigital As New Threading.Thread(Sub() resultado = bioWeb.CadastrarFacial(DLLSessao.LerConfig("CodigoClienteBioWeb"), _biometria, m_idExternoBioWeb, xID_PESSOA, False))
-        thretDigital.Start()
+        Dim threadFacial As New Threading.Thread(Sub() resultado = bioWeb.CadastrarFacial(DLLSessao.LerConfig("CodigoClienteBioWeb"), _biometria, m_idExternoBioWeb, xID_PESSOA, False))
+        threadFacial.Start()
 
         ' Polls every 50 ms and calls DoEvents so the form keeps repainting. Other event handlers
         ' of this form can also run during this wait.
-        While thretDigital.IsAlive
+        While threadFacial.IsAlive
             Threading.Thread.Sleep(50)
             Application.DoEvents()
         End While
