@@ -466,7 +466,6 @@ Public Class frmPLANTA_BAIXA
             Dim equip_id As Integer
             Dim idx As Integer
             Dim tipo_acesso As TipoRegistro
-            Dim tixt As Text.StringBuilder
             Dim ctl As RichTextBox
 
             With sb
@@ -531,14 +530,13 @@ Public Class frmPLANTA_BAIXA
                         liEQUIPS(idx).ultimo_acesso_negado = (tipo_acesso = TipoRegistro.AcessoNegado)
 
                         If liEQUIPS(idx).config.QuantidadeExibirAcessos <> 0 Then
-                            tixt = sbLINHA
-                            tixt.Length = 0
-                            tixt.Append(HoraSegundos(CInt(dt.Rows(equip).Item("hora"))))
-                            tixt.Append(" ")
+                            sbLINHA.Length = 0
+                            sbLINHA.Append(HoraSegundos(CInt(dt.Rows(equip).Item("hora"))))
+                            sbLINHA.Append(" ")
                             ' PadRight(30) fills short names and Append(value, 0, 30) cuts long
                             ' ones, so every line is exactly 30 name characters; the padding also
                             ' keeps Append from throwing on names under 30.
-                            tixt.Append(dt.Rows(equip).Item("nome").ToString.PadRight(30), 0, 30)
+                            sbLINHA.Append(dt.Rows(equip).Item("nome").ToString.PadRight(30), 0, 30)
 
                             ctl = liEQUIPS(idx).ctl_lista
 
