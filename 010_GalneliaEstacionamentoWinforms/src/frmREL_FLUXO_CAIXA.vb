@@ -154,9 +154,9 @@ Public Class frmREL_FLUXO_CAIXA
         Dim retorno As New Relatorios.stuRELATORIO
         ' Nothing means the opening balance is calculated automatically. A value is set only when
         ' the fixed-value option is chosen.
-        Dim former_fim_cx As Double? = Nothing
+        Dim ultimoSaldo As Double? = Nothing
 
-        If optVALOR_FIXO_SALDO.Checked Then former_fim_cx = CDbl(txtSALDO_INICIAL.Text)
+        If optVALOR_FIXO_SALDO.Checked Then ultimoSaldo = CDbl(txtSALDO_INICIAL.Text)
 
         ' The report style index picks both the data method and the template at 734. Both lists
         ' must follow the order given in EncheCombos: 0 detailed, 1 simple, 2 chart.
@@ -167,7 +167,7 @@ Public Class frmREL_FLUXO_CAIXA
                                         CDate(mskDATA_FIM.Text),
                                         CInt(cboCONTA_CORRENTE.SelectedValue),
                                         cboTIPO_MOVIMENTACOES.SelectedIndex,
-                                        former_fim_cx,
+                                        ultimoSaldo,
                                         chkBOM_PARA.Checked,
                                         chkAGRUPAR_TIPO_PAGAMENTO.Checked
                                         )
@@ -178,7 +178,7 @@ Public Class frmREL_FLUXO_CAIXA
                                       CDate(mskDATA_FIM.Text),
                                       CInt(cboCONTA_CORRENTE.SelectedValue),
                                       cboTIPO_MOVIMENTACOES.SelectedIndex,
-                                      former_fim_cx,
+                                      ultimoSaldo,
                                       chkBOM_PARA.Checked
                                       )
         ElseIf cboTIPO_REL.SelectedIndex = 2 Then
@@ -191,7 +191,7 @@ Public Class frmREL_FLUXO_CAIXA
                                       CInt(cboCONTA_CORRENTE.SelectedValue),
                                       cboTIPO_MOVIMENTACOES.SelectedIndex,
                                       chkBOM_PARA.Checked,
-                                      former_fim_cx
+                                      ultimoSaldo
                                       )
         End If
 
@@ -214,7 +214,7 @@ Public Class frmREL_FLUXO_CAIXA
             ' UltimoSaldo and UsarCores are set only for the two table templates, not for the
             ' chart.
             If cboTIPO_REL.SelectedIndex <> 2 Then ' não estamos no gráfico
-                Report.Dictionary.Variables("UltimoSaldo").ValueObject = former_fim_cx
+                Report.Dictionary.Variables("UltimoSaldo").ValueObject = ultimoSaldo
                 Report.Dictionary.Variables("UsarCores").ValueObject = chkUSAR_CORES.Checked
             End If
 
