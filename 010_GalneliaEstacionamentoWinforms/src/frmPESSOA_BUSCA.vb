@@ -149,7 +149,7 @@ Public Class frmPESSOA_BUSCA
         sCOMANDO.Append("Select pessoas.id ,pessoas.n_identificador,pessoas.nome, classificacoes.descricao, pessoas.ramal ")
         sCOMANDO.Append(" from pessoas, classificacoes")
 
-        ' Tables joined here need the join conditions added at 667 and 691. Both must use the same
+        ' Tables joined here need the join conditions added below. Both must use the same
         ' test or the query gets a cross join.
         If Me.txtPLACA.Text.Length <> 0 Then sCOMANDO.Append(", pessoas_veiculos, veiculos")
         If Me.txtN_CONTA.Text.Length > 0 Then
@@ -158,7 +158,7 @@ Public Class frmPESSOA_BUSCA
 
         sCOMANDO.Append(" where pessoas.classificacao_id = classificacoes.id")
         sCOMANDO.Append(" and pessoas.estado <> ")
-        sCOMANDO.Append((3).ToString())
+        sCOMANDO.Append(EstadoPessoa.Inativo.ToString())
 
         If Me.txtN_IDENTIFICADOR.Text.Length <> 0 Then sCOMANDO.Append(" and ucase(n_identificador) like '" & Coincidir(Me.txtN_IDENTIFICADOR.Text) & "'")
         If Me.txtPROVISORIO.Text.Length <> 0 Then sCOMANDO.Append(" and ucase(n_provisorio) like '" & Coincidir(Me.txtPROVISORIO.Text) & "'")
