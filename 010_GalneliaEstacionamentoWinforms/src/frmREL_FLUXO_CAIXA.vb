@@ -158,7 +158,7 @@ Public Class frmREL_FLUXO_CAIXA
 
         If optVALOR_FIXO_SALDO.Checked Then ultimoSaldo = CDbl(txtSALDO_INICIAL.Text)
 
-        ' The report style index picks both the data method and the template at 734. Both lists
+        ' The report style index picks both the data method and the template loaded below. Both lists
         ' must follow the order given in EncheCombos: 0 detailed, 1 simple, 2 chart.
         If cboTIPO_REL.SelectedIndex = 0 Then
             retorno =
