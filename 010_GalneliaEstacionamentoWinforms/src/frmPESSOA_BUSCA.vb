@@ -202,18 +202,15 @@ Public Class frmPESSOA_BUSCA
             sCOMANDO.Append(Convert.ToInt64(Me.txtN_CONTA.Text))
         End If
 
-        Dim objDATAGRID As DataGridView
-
-        objDATAGRID = Me.dgvGRADE
         Dim dt As DataTable = objCONSULTAS.RetornaTabela(sCOMANDO.ToString)
 
         'quando id 1 está como hidden nada acontece, só fica oculta
         'então oculto a coluna na grade
-        objDATAGRID.DataSource = dt
+        Me.dgvGRADE.DataSource = dt
         If UsarMascaraNIdentificador Then
-            objDATAGRID.Columns(1).Visible = False
+            Me.dgvGRADE.Columns(1).Visible = False
         End If
-        With objDATAGRID
+        With Me.dgvGRADE
             ' Columns are addressed by position in the select list: 0 id, 1 n_identificador, 2
             ' nome, 3 descricao, 4 ramal. Reordering the select breaks these lines and the id read
             ' on return.
