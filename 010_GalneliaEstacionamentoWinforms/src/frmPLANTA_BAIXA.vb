@@ -606,7 +606,7 @@ Public Class frmPLANTA_BAIXA
         If equip.config.AvisoAcesso.Length <> 0 Then
             ' Controls belong to the UI thread, so the notice is shown through Invoke, which
             ' blocks this thread until ExibeAviso returns.
-            CType(Me, Control).Invoke(New dlgEXIBE_AVISO(AddressOf ExibeAviso), New Object() {equip})
+            Me.Invoke(New dlgEXIBE_AVISO(AddressOf ExibeAviso), New Object() {equip})
         End If
 
         Try
@@ -618,7 +618,7 @@ Public Class frmPLANTA_BAIXA
                     Exit Sub
                 End If
 
-                CType(Me, Control).Invoke(New dlgTROCA_IMAGEM(AddressOf TrocaImagem), New Object() {equip.controle, imagem_negado})
+                Me.Invoke(New dlgTROCA_IMAGEM(AddressOf TrocaImagem), New Object() {equip.controle, imagem_negado})
 
                 Threading.Thread.Sleep(500)
 
@@ -635,7 +635,7 @@ Public Class frmPLANTA_BAIXA
                 Exit Sub
             End If
 
-            CType(Me, Control).Invoke(New dlgTROCA_IMAGEM(AddressOf TrocaImagem), New Object() {equip.controle, imagem_normal})
+            Me.Invoke(New dlgTROCA_IMAGEM(AddressOf TrocaImagem), New Object() {equip.controle, imagem_normal})
         Catch ex As ObjectDisposedException When fechar_tela
         Catch ex As InvalidOperationException When fechar_tela
         End Try
