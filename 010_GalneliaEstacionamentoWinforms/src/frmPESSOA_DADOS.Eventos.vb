@@ -58,7 +58,7 @@ Partial Public Class frmPESSOA_DADOS
         Dim digital As New Comum.PessoasDigitais.stuDIGITAL() With {.PessoaID = xID_PESSOA,
                                                                     .Template = Convert.FromBase64String(_biometria),
                                                                     .TemplateCodigo = m_idExternoBioWeb,
-                                                                    .MatriculaDigital = CStr(txtMATRICULA.Text),
+                                                                    .MatriculaDigital = txtMATRICULA.Text,
                                                                     .TipoBiometria = Comum.ScannersDigitais.TiposBiometrias.BiometriaWeb}
 
         oPessoasDigitais.IncluirDigital(digital)

@@ -128,7 +128,7 @@ Public Class frmREL_TICKETS_VENDIDOS
 
         ' With IncludePromptAndLiterals an untouched mask reads exactly "__/__/____", which is
         ' what marks an empty box.
-        If CStr(mskDATA_INI.Text) = "__/__/____" Then
+        If mskDATA_INI.Text = "__/__/____" Then
             MsgBox(DLLSessao.TraduzPalavra("Preencha a") & " " & DLLSessao.TraduzPalavra("data inicial") & " " & DLLSessao.TraduzPalavra("corretamente"), MsgBoxStyle.Exclamation)
             mskDATA_INI.Focus()
             Return False
@@ -139,7 +139,7 @@ Public Class frmREL_TICKETS_VENDIDOS
             Return False
         End If
 
-        If CStr(mskDATA_FIM.Text) = "__/__/____" Then
+        If mskDATA_FIM.Text = "__/__/____" Then
             MsgBox(DLLSessao.TraduzPalavra("Preencha a") & " " & DLLSessao.TraduzPalavra("data final") & " " & DLLSessao.TraduzPalavra("corretamente"), MsgBoxStyle.Exclamation)
             mskDATA_FIM.Focus()
             Return False
