@@ -198,7 +198,7 @@ Partial Public Class frmPESSOA_DIGITAIS
         Dim busca_digital As New Galnelia.Comum.PessoasDigitais(DLLSessao)
 
         Dim cont As Integer
-        Dim tratlocal As ScannersDigitais.TemplateScanner = Nothing
+        Dim templateLocal As ScannersDigitais.TemplateScanner = Nothing
         Dim usuario_comum As New Galnelia.Comum.Usuarios(DLLSessao)
 
         If Me.dgvGRADE.SelectedRows.Count = 0 Then
@@ -220,9 +220,9 @@ Partial Public Class frmPESSOA_DIGITAIS
 
         txtDEDO.Text = linhasgrade(0).Cells("dedo_nome").Value.ToString()
 
-        Dim const_Usa_BioIT As Boolean
-        Boolean.TryParse(DLLSessao.LerConfig("USAR_BIOIT"), const_Usa_BioIT)
-        If const_Usa_BioIT Then
+        Dim Usa_BioIT As Boolean
+        Boolean.TryParse(DLLSessao.LerConfig("USAR_BIOIT"), Usa_BioIT)
+        If Usa_BioIT Then
             ' Codes are stored with "Anviz" and only relabelled for display. The stored value is
             ' unchanged.
             txtCODIGO.Text = linhasgrade(0).Cells("template_codigo").Value.ToString().Replace("Anviz", "BioIT")
@@ -250,13 +250,13 @@ Partial Public Class frmPESSOA_DIGITAIS
         If stuINFO.TipoBiometria = ScannersDigitais.TiposBiometrias.GalneliaBioWeb Then
             Dim conversorDeImagem As New System.Drawing.ImageConverter
 
-            tratlocal.Imagem = CType(conversorDeImagem.ConvertFrom(stuINFO.Template), System.Drawing.Image)
-            Me.lstTEMPLATES.Add(tratlocal)
+            templateLocal.Imagem = CType(conversorDeImagem.ConvertFrom(stuINFO.Template), System.Drawing.Image)
+            Me.lstTEMPLATES.Add(templateLocal)
         Else
             If Not IsNothing(stuINFO.ImagensDigitais) Then
                 For cont = 0 To stuINFO.ImagensDigitais.Length - 1
-                    tratlocal.Imagem = stuINFO.ImagensDigitais(cont)
-                    Me.lstTEMPLATES.Add(tratlocal)
+                    templateLocal.Imagem = stuINFO.ImagensDigitais(cont)
+                    Me.lstTEMPLATES.Add(templateLocal)
                 Next
             End If
         End If
@@ -308,10 +308,10 @@ Partial Public Class frmPESSOA_DIGITAIS
         End If
 
         ' The best template keeps only the template bytes and quality, not an image.
-        tratlocal.Imagem = Nothing
-        tratlocal.Template = stuINFO.Template
-        tratlocal.Qualidade = stuINFO.TemplateQualidade
-        Me.melhor_template = tratlocal
+        templateLocal.Imagem = Nothing
+        templateLocal.Template = stuINFO.Template
+        templateLocal.Qualidade = stuINFO.TemplateQualidade
+        Me.melhor_template = templateLocal
 
         Me.txtINCLUIDO.Text = usuario_comum.RetornaNome(stuINFO.ControleReg.CriacaoIDUsuario) & " - " & stuINFO.ControleReg.CriacaoData.ToString("dd/MM/yyyy HH:mm:ss")
 
