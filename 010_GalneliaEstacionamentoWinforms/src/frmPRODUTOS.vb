@@ -24,7 +24,7 @@ Public Class frmPRODUTOS
         'Posiciona o Form
         Me.Top = 10
         Me.Left = 10
-        Dim C As RestricoesCadastros
+        Dim restricoes As RestricoesCadastros
         DLLSessao.TraduzTela(Me, ToolTipProdutos)
         Me.Text &= " " & DLLSessao.TraduzPalavra("Produtos")
 
@@ -34,14 +34,14 @@ Public Class frmPRODUTOS
         txtPESQUISA_RAPIDA.TextoPadrao = DLLSessao.TraduzPalavra("Pesquisa Rápida")
 
         ' Controla o acesso por restrição de usuário
-        C = New RestricoesCadastros(DLLSessao)
+        restricoes = New RestricoesCadastros(DLLSessao)
         ' VerificaRestricaoCadastro returns True when the action is restricted, so the result is
         ' negated. Only Incluir and Excluir are checked here; Alterar and double-click editing are
         ' not.
-        btnINCLUIR.Enabled = Not C.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID,
+        btnINCLUIR.Enabled = Not restricoes.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID,
                                                              RestricoesCadastros.TiposTelasCadastro.Produtos,
                                                              RestricoesCadastros.TiposAcao.Incluir)
-        btnEXCLUIR.Enabled = Not C.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID,
+        btnEXCLUIR.Enabled = Not restricoes.VerificaRestricaoCadastro(DLLSessao.DadosUsuario.ID,
                                                              RestricoesCadastros.TiposTelasCadastro.Produtos,
                                                              RestricoesCadastros.TiposAcao.Excluir)
     End Sub
