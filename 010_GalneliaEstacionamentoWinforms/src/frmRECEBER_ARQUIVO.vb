@@ -5,7 +5,7 @@ Imports Galnelia.Comum
 Public Class frmRECEBER_ARQUIVO
 
     Private WithEvents objARQ As New ArquivoImportacao(DLLSessao)
-    Private t As Thread
+    Private threadRecebimento As Thread
 
     ''' <summary>
     ''' Sentinel kept in btnIMPORTAR.Tag. Nothing means idle and the button starts an import;
@@ -95,15 +95,15 @@ Public Class frmRECEBER_ARQUIVO
             SalvarDados()
             btnIMPORTAR.Text = DLLSessao.TraduzPalavra("Cancelar", False, False)
             btnIMPORTAR.Tag = tagCancelar
-            t = New Thread(AddressOf ReceberArquivo)
-            t.Start()
+            threadRecebimento = New Thread(AddressOf ReceberArquivo)
+            threadRecebimento.Start()
         Else
             Try
                 _cancelar = True
                 objARQ.CancelarImportacao()
                 ' Waits for the worker to end, pumping messages because it calls Me.Invoke.
                 btnIMPORTAR.Enabled = False
-                While Not t.Join(50)
+                While Not threadRecebimento.Join(50)
                     Application.DoEvents()
                 End While
                 btnIMPORTAR.Enabled = True
@@ -178,10 +178,10 @@ Public Class frmRECEBER_ARQUIVO
         ' Calling only Join here would leave those calls waiting forever.
         If btnIMPORTAR.Tag Is tagCancelar Then
             btnIMPORTAR_Click(Nothing, Nothing)
-            While t.IsAlive
+            While threadRecebimento.IsAlive
                 Application.DoEvents()
             End While
-            t.Join()
+            threadRecebimento.Join()
         End If
 
         Me.Close()
