@@ -289,9 +289,9 @@ Partial Public Class frmPESSOA_DIGITAIS
 
             ' Searches by id instead of by position, because the combo only holds the scanner
             ' types present in tipos_scanner.
-            Dim comeco = Me.cboTIPO_BIOMETRIA.Items.Count - 1
+            Dim ultimoIndice = Me.cboTIPO_BIOMETRIA.Items.Count - 1
 
-            For cont = 0 To comeco
+            For cont = 0 To ultimoIndice
                 If CShort(DirectCast(cboTIPO_BIOMETRIA.Items(cont), DataRowView)("id")) = CShort(tipo_biometria_selecionada) Then
                     Me.cboTIPO_BIOMETRIA.SelectedIndex = cont
                     exibimsg = True
