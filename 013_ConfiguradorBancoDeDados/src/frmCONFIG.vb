@@ -748,26 +748,26 @@ Public Class frmCONFIG
 
         txtRESULTADO.Text = ""
 
-        Dim Vet(1) As String
+        Dim parametros(1) As String
 
         ' A selection runs only the selected part of the script.
         If txtSCRIPT.SelectedText <> "" Then
-            Vet(0) = txtSCRIPT.SelectedText
+            parametros(0) = txtSCRIPT.SelectedText
         Else
-            Vet(0) = txtSCRIPT.Text
+            parametros(0) = txtSCRIPT.Text
         End If
 
-        Vet(1) = txtNOME_BANCO.Text
+        parametros(1) = txtNOME_BANCO.Text
 
-        ' The script runs on a worker thread so Cancel stays clickable. Vet(0) is the script text
-        ' and Vet(1) the database name, unpacked in the same order by ExecutaScriptPersonalizado.
-        Dim tECUT As New Threading.Thread(AddressOf ExecutaScriptPersonalizado)
-        tECUT.Start(Vet)
+        ' The script runs on a worker thread so Cancel stays clickable. parametros(0) is the script text
+        ' and parametros(1) the database name, unpacked in the same order by ExecutaScriptPersonalizado.
+        Dim threadScript As New Threading.Thread(AddressOf ExecutaScriptPersonalizado)
+        threadScript.Start(parametros)
 
         ' Invoke from the worker's event handlers is synchronous. It only completes because this
         ' loop keeps pumping messages with DoEvents, so a plain Join here would block both
         ' threads.
-        Do While tECUT.IsAlive
+        Do While threadScript.IsAlive
             Application.DoEvents()
             Threading.Thread.Sleep(50)
         Loop
@@ -806,7 +806,7 @@ Public Class frmCONFIG
 
         dgvRESULTADO.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
 
-        Dim feitoPorTratar As List(Of String) = New List(Of String)
+        Dim colunasBinarias As List(Of String) = New List(Of String)
         Dim nomeColunaSemSufixo As List(Of String) = New List(Of String)
 
         Dim retorno As String = ""
@@ -816,51 +816,51 @@ Public Class frmCONFIG
         ' removed afterwards, so hex columns end up after the others.
         For Each coluna As DataColumn In xDT.Columns
             If coluna.DataType.Name = "Byte[]" Then
-                feitoPorTratar.Add(coluna.ColumnName)
+                colunasBinarias.Add(coluna.ColumnName)
             End If
         Next
 
         'converte para string os campos byte[] do tipo bytea
-        If feitoPorTratar.Count > 0 Then
+        If colunasBinarias.Count > 0 Then
 
-            For i As Integer = 0 To feitoPorTratar.Count - 1
+            For i As Integer = 0 To colunasBinarias.Count - 1
 
-                xDT.Columns(feitoPorTratar(i)).ColumnName = feitoPorTratar(i) & "_"
+                xDT.Columns(colunasBinarias(i)).ColumnName = colunasBinarias(i) & "_"
 
-                xDT.Columns.Add(feitoPorTratar(i), GetType(String))
+                xDT.Columns.Add(colunasBinarias(i), GetType(String))
 
             Next
 
-            For Each trab As DataRow In xDT.Rows
+            For Each linha As DataRow In xDT.Rows
 
-                For j As Integer = 0 To feitoPorTratar.Count - 1
+                For j As Integer = 0 To colunasBinarias.Count - 1
 
-                    Dim vet As Byte() = CType(trab(feitoPorTratar(j) & "_"), Byte())
+                    Dim bytesColuna As Byte() = CType(linha(colunasBinarias(j) & "_"), Byte())
 
                     retorno = "0x"
 
                     ' At most 100 bytes are shown: a 300-byte value gives "0x" followed by the
                     ' first 100 bytes.
-                    For e As Integer = 0 To vet.Length - 1
+                    For e As Integer = 0 To bytesColuna.Length - 1
 
                         If e < 100 Then
-                            retorno = retorno & vet(e).ToString("X2")
+                            retorno = retorno & bytesColuna(e).ToString("X2")
                         Else
                             Exit For
                         End If
 
                     Next
 
-                    trab(feitoPorTratar(j)) = retorno
+                    linha(colunasBinarias(j)) = retorno
 
                 Next
 
             Next
 
 
-            For i As Integer = 0 To feitoPorTratar.Count - 1
+            For i As Integer = 0 To colunasBinarias.Count - 1
 
-                xDT.Columns.Remove(feitoPorTratar(i) & "_")
+                xDT.Columns.Remove(colunasBinarias(i) & "_")
 
             Next
 
