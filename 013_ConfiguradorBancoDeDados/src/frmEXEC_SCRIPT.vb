@@ -13,7 +13,7 @@ Public Class frmEXEC_SCRIPT
 
     Private WithEvents objConsultas As Galnelia.Comum.Consultas
 
-    Private j As New frmRESULTADOS
+    Private telaResultados As New frmRESULTADOS
     Private oper As TAcao
     Private conexao As Galnelia.Comum.ConexaoBancoDeDados.stuCONFIG_BANCO
     Private CaminhoAPP As String
@@ -119,7 +119,7 @@ Public Class frmEXEC_SCRIPT
     ''' <param name="Descricao">Descrição da mensagem.</param>
     ''' <param name="Erro">Informa se a mensagem é um erro.</param>
     Private Sub objConsultas_Mensagem(Comando As String, Descricao As String, Erro As Boolean) Handles objConsultas.Mensagem
-        j.AdicionaLinha(Comando, Descricao)
+        telaResultados.AdicionaLinha(Comando, Descricao)
         If Erro Then
             ocorreu_erro = True
             'Caso seja atualização de banco e possa acusar erro de conexão o bloco de script será reinicializado
@@ -139,7 +139,7 @@ Public Class frmEXEC_SCRIPT
 
         ocorreu_erro_criacao = False  '18/02/2014 
         ocorreu_erro = False
-        Dim par(1) As String
+        Dim parametros(1) As String
         Dim script_funcao As String = ""
 
         btnVER_RESULTADOS.Image = My.Resources.iJUST
@@ -151,7 +151,7 @@ Public Class frmEXEC_SCRIPT
         If Not primeira_acao_silenciosa Then
             ' The results list is reused across runs and is cleared only at the start of a run
             ' that is not chained.
-            j.LimparResultados()
+            telaResultados.LimparResultados()
         End If
 
         'Definição das constantes para criação ou atualização do Banco de Dados
@@ -201,13 +201,13 @@ Public Class frmEXEC_SCRIPT
         Dim leitor As StreamReader = New StreamReader(script_funcao, System.Text.Encoding.Default)
         ' Encoding.Default is the system ANSI code page, so the scripts must be saved in that
         ' encoding.
-        par(0) = leitor.ReadToEnd
+        parametros(0) = leitor.ReadToEnd
         If conexao.TipoBancoDados = Galnelia.Comum.TiposBancoDeDados.Oracle Or conexao.TipoBancoDados = Galnelia.Comum.TiposBancoDeDados.OracleOleDb Then
             ' For Oracle the user name is passed as the target instead of the database name.
-            par(1) = lblUsuario.Text
+            parametros(1) = lblUsuario.Text
         Else
             ' Removes the line breaks inserted for display, so the real database name is passed.
-            par(1) = lblNomeBanco.Text.Replace(vbLf, "").Replace(vbCr, "")
+            parametros(1) = lblNomeBanco.Text.Replace(vbLf, "").Replace(vbCr, "")
         End If
 
         leitor.Close()
@@ -216,7 +216,7 @@ Public Class frmEXEC_SCRIPT
         'Evitar que a tela execute num loop infinito
         Dim thread As System.Threading.Thread '18/02/2014 
         thread = New System.Threading.Thread(AddressOf executar_script) '18/02/2014 
-        thread.Start(par)
+        thread.Start(parametros)
 
         ' Keeps the form responsive while the script runs, so Cancel can be clicked. FazExecucao
         ' does not return until the worker thread ends.
@@ -322,7 +322,7 @@ Public Class frmEXEC_SCRIPT
     ''' <param name="sender">Componente que executou o evento.</param>
     ''' <param name="e">Argumentos do evento.</param>
     Private Sub btnVER_RESULTADOS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVER_RESULTADOS.Click
-        j.ShowDialog()
+        telaResultados.ShowDialog()
     End Sub
 
     ''' <summary>
