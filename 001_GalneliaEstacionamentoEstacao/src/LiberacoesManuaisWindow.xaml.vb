@@ -54,7 +54,7 @@ Public Class LiberacoesManuaisWindow
             Return
         End If
 
-        Dim listaEquipamentosDisponives     As ListaEquipamentosDisponiveis = New ListaEquipamentosDisponiveis(_sessao)
+        Dim equipamentosDisponiveis         As ListaEquipamentosDisponiveis = New ListaEquipamentosDisponiveis(_sessao)
 
         Dim Falhas                          As Integer
         Dim Mensagem                        As String = ""
@@ -70,7 +70,7 @@ Public Class LiberacoesManuaisWindow
             'VERIFICO SE ALGUM EQUIPAMENTO NAO SUPORTA LIBERACAO CONTINUA
             For Each item In _listaEquipamentos.Marcados
 
-                marcaEquipamento = listaEquipamentosDisponives.RetornaMarca(item.Item.Tipo).ToUpper
+                marcaEquipamento = equipamentosDisponiveis.RetornaMarca(item.Item.Tipo).ToUpper
 
                 If marcaEquipamento = "TOPDATA" Or marcaEquipamento = "PROVEU" Or marcaEquipamento = "TECNIBRA" Then
                     qtdEquipsContinuosNaoLiberados += 1
@@ -196,20 +196,20 @@ Public Class LiberacoesManuaisWindow
 
         Try
 
-            Dim arqServidor As String = ""
+            Dim ipServidor As String = ""
             Dim portaServidor As String = ""
 
-            modPUBLICO.RetornaIPePortaServidorOnline(arqServidor, portaServidor, _sessao)
+            modPUBLICO.RetornaIPePortaServidorOnline(ipServidor, portaServidor, _sessao)
             Dim nb As NetTcpBinding = Me.MontarNetTcpBinding()
 
-            cf = New ChannelFactory(Of Galnelia.Comum.IWCFServicoOnline)(nb, "net.tcp://" & arqServidor & ":" & portaServidor)
-            Dim iwcf As Galnelia.Comum.IWCFServicoOnline = cf.CreateChannel()
+            cf = New ChannelFactory(Of Galnelia.Comum.IWCFServicoOnline)(nb, "net.tcp://" & ipServidor & ":" & portaServidor)
+            Dim servicoOnline As Galnelia.Comum.IWCFServicoOnline = cf.CreateChannel()
 
             If LiberaUmAcesso Then
 
-                Dim requiscao As stuRESPOSTA_ONLINE
-                requiscao.Liberacao = TiposRespostaOnline.LiberarContinuo
-                liberado = iwcf.LiberarAcesso(equipamentoId, requiscao)
+                Dim requisicao As stuRESPOSTA_ONLINE
+                requisicao.Liberacao = TiposRespostaOnline.LiberarContinuo
+                liberado = servicoOnline.LiberarAcesso(equipamentoId, requisicao)
 
                 If liberado Then
                     dadosLiberacao.TipoLiberacao = TipoLiberacao.LiberadoUm
@@ -219,7 +219,7 @@ Public Class LiberacoesManuaisWindow
 
             ElseIf LiberacaoContinua Then
 
-                liberado = iwcf.LiberarAcessoContinuo(equipamentoId)
+                liberado = servicoOnline.LiberarAcessoContinuo(equipamentoId)
 
                 If liberado Then
                     dadosLiberacao.TipoLiberacao = TipoLiberacao.Continuo
@@ -229,7 +229,7 @@ Public Class LiberacoesManuaisWindow
 
             Else
 
-                liberado = iwcf.CancelarAcessoContinuo(equipamentoId)
+                liberado = servicoOnline.CancelarAcessoContinuo(equipamentoId)
 
                 If liberado Then
                     dadosLiberacao.TipoLiberacao = TipoLiberacao.CanceladoContinuo
