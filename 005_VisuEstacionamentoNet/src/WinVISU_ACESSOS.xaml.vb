@@ -455,13 +455,13 @@ Public Class AccessViewerWindow
     End Sub
 
 #Region "Codigo duplicado"
-    Private Sub LiberarAcesso(s As IWCFServicoOnline, equipamentoId As Integer, respostaOnline As stuRESPOSTA_ONLINE)
+    Private Sub LiberarAcesso(servicoOnline As IWCFServicoOnline, equipamentoId As Integer, respostaOnline As stuRESPOSTA_ONLINE)
         Dim cadastroEquipamentos = New Galnelia.Comum.Equipamentos(SessaoSistema)
         Dim equipamento As New Galnelia.Comum.Equipamentos.stuEQUIPAMENTO
         ' The release is sent only when the configured equipment exists and is of type
         ' VisuDeAcesso. Otherwise nothing is sent and nothing is shown.
         If cadastroEquipamentos.LocalizarEquipamento(equipamentoId, equipamento) AndAlso equipamento.Tipo = modPUBLICO.TIPO_EQUIPAMENTOS.VisuDeAcesso Then
-            s.LiberarAcesso(equipamentoId, respostaOnline)
+            servicoOnline.LiberarAcesso(equipamentoId, respostaOnline)
         End If
     End Sub
 #End Region
@@ -575,10 +575,10 @@ Public Class AccessViewerWindow
     ''' </summary>
     Private Sub VerificaFoto(pessoaId As Integer)
         Dim pessoas = New Pessoas(SessaoSistema)
-        Dim cosulta = New Consultas(SessaoSistema)
+        Dim consulta = New Consultas(SessaoSistema)
         Dim foto As System.Drawing.Image = Nothing
 
-        Using tabela_fotos As DataTable = cosulta.RetornaTabela("select id from fotos_cadastro where mostrar_visu = " & cosulta.BooleanSQL(True) & " order by ordem", 0, False)
+        Using tabela_fotos As DataTable = consulta.RetornaTabela("select id from fotos_cadastro where mostrar_visu = " & consulta.BooleanSQL(True) & " order by ordem", 0, False)
             If tabela_fotos.Rows.Count > 0 Then
                 For Each mdr As DataRow In tabela_fotos.Rows
                     foto = pessoas.AbreFoto(pessoaId, CInt(mdr("id")))
@@ -615,9 +615,9 @@ Public Class AccessViewerWindow
         Dispatcher.Invoke(Sub() ' Deixa o código dentro do bloco executar na UI Thread, coisas como DoEvents também seriam executadas assincronamente
                                 ' Sem a UI Thread, quaisquer métodos de update (Refresh, Update, Invalidate, Me.Text = ...) no monitor de processo falhariam
                                 ' por tentarem realizar ações em algo que não é da thread atual.
-                              Dim m As New winAVISO_ACESSO()
-                              m.ExibirMensagemPoup(mensagem)
-                              m.Show()
+                              Dim aviso As New winAVISO_ACESSO()
+                              aviso.ExibirMensagemPopup(mensagem)
+                              aviso.Show()
                           End Sub)
     End Sub
 #End Region
@@ -630,9 +630,9 @@ Public Class AccessViewerWindow
         ' Only a positive id from AcompanhamentosTestaMostraAviso opens a notice.
         Dim acompId As Integer = m_acompanhamentos.AcompanhamentosTestaMostraAviso(acessoId)
         If acompId > 0 Then
-            Dim m As New winAVISO_ACESSO()
-            m.ExibirMensagemEspecifica(acompId)
-            m.Show()
+            Dim aviso As New winAVISO_ACESSO()
+            aviso.ExibirMensagemEspecifica(acompId)
+            aviso.Show()
         End If
     End Sub
 #End Region

@@ -12,7 +12,7 @@ Public Class winAVISO_ACESSO
         SessaoSistema.TraduzTela(Me)
     End Sub
 
-    Public Sub ExibirMensagemPoup(ByVal mensagem As String)
+    Public Sub ExibirMensagemPopup(ByVal mensagem As String)
         Dim Titulo As String = SessaoSistema.TraduzPalavra("Aviso", False, False)
         ' The title is appended to, not replaced, so each window should get one call. A second
         ' call adds another suffix.
