@@ -413,9 +413,9 @@ Partial Public Class frmPRINCIPAL
             End If
 
             If _dadosTicket.TicketPerdido Then
-                _valoresCamposPagamento.Total = modPUBLICO.AcertaSeparador(CType(dadosTarifa.ValorPagarComDesconto + _dadosEstacao.ValorReimpressao + CType(_valoresCamposPagamento.Imposto, Double), Double))
+                _valoresCamposPagamento.Total = modPUBLICO.AcertaSeparador(dadosTarifa.ValorPagarComDesconto + _dadosEstacao.ValorReimpressao + CType(_valoresCamposPagamento.Imposto, Double))
             Else
-                _valoresCamposPagamento.Total = modPUBLICO.AcertaSeparador(CType(dadosTarifa.ValorPagarComDesconto + CType(_valoresCamposPagamento.Imposto, Double), Double))
+                _valoresCamposPagamento.Total = modPUBLICO.AcertaSeparador(dadosTarifa.ValorPagarComDesconto + CType(_valoresCamposPagamento.Imposto, Double))
             End If
 
             If String.IsNullOrEmpty(dadosTarifa.DescontoValor) Then
