@@ -170,39 +170,39 @@ namespace Person
         [MethodImpl(MethodImplOptions.NoInlining | MethodImplOptions.NoOptimization)]
         public static void muda_icone(string meuDiretorio, string arquivo)
         {
-            string arquivo2 = null;
-            object obj1, obj2, obj3;
+            string pastaPrograma = null;
+            object pasta, itemAtalho, atalho;
             var shellApp = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("Shell.Application"));
-            arquivo2 = My.MyProject.Application.Info.DirectoryPath ;
-            if (Operators.CompareString(Strings.Right(arquivo2, 1), "\\", false) != 0)
-                arquivo2 = arquivo2 + "\\";
+            pastaPrograma = My.MyProject.Application.Info.DirectoryPath ;
+            if (Operators.CompareString(Strings.Right(pastaPrograma, 1), "\\", false) != 0)
+                pastaPrograma = pastaPrograma + "\\";
             object[] args = new object[] { meuDiretorio };
             bool[] copyBack = new bool[] { true };
             // Shell.Application.NameSpace returns null for a folder that does not exist, which is
-            // why obj1 is checked before use.
+            // why pasta is checked before use.
             object folder1 = NewLateBinding.LateGet(RuntimeHelpers.GetObjectValue(shellApp), null, "NameSpace", args, null, null, copyBack);
             if (copyBack[0])
                 meuDiretorio = (string)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(args[0]), typeof(string));
-            obj1 = RuntimeHelpers.GetObjectValue(folder1);
+            pasta = RuntimeHelpers.GetObjectValue(folder1);
 
-            if(obj1 != null)
+            if(pasta != null)
             {
-                var folderitem = NewLateBinding.LateGet(RuntimeHelpers.GetObjectValue(obj1), null, "ParseName", new object[] { arquivo + ".lnk" }, null, null, null);
-                obj2 = RuntimeHelpers.GetObjectValue(folderitem);
-                if (obj2 != null)
+                var folderitem = NewLateBinding.LateGet(RuntimeHelpers.GetObjectValue(pasta), null, "ParseName", new object[] { arquivo + ".lnk" }, null, null, null);
+                itemAtalho = RuntimeHelpers.GetObjectValue(folderitem);
+                if (itemAtalho != null)
                 {
-                    obj3 = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(RuntimeHelpers.GetObjectValue(obj2), null, "GetLink", new object[0], null, null, null));
-                    if (obj3 != null)
+                    atalho = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(RuntimeHelpers.GetObjectValue(itemAtalho), null, "GetLink", new object[0], null, null, null));
+                    if (atalho != null)
                     {
-                        NewLateBinding.LateSet(RuntimeHelpers.GetObjectValue(obj3), null, "ShowCommand", new object[] { 2 }, null, null);
-                        NewLateBinding.LateSet(RuntimeHelpers.GetObjectValue(obj3), null, "Description", new object[] { xDADOS.TituloSistema }, null, null);
+                        NewLateBinding.LateSet(RuntimeHelpers.GetObjectValue(atalho), null, "ShowCommand", new object[] { 2 }, null, null);
+                        NewLateBinding.LateSet(RuntimeHelpers.GetObjectValue(atalho), null, "Description", new object[] { xDADOS.TituloSistema }, null, null);
                         if (!xNaoTrocaIcone)
-                            NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(obj3), null, "SetIconLocation", new object[] { "" + arquivo2 + "\\valdavio.icn", 0 }, null, null, null, true);
+                            NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(atalho), null, "SetIconLocation", new object[] { "" + pastaPrograma + "\\valdavio.icn", 0 }, null, null, null, true);
 
-                        NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(obj3), null, "Save", new object[0], null, null, null, true);
+                        NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(atalho), null, "Save", new object[0], null, null, null, true);
                     }
 
-                    obj3 = null;
+                    atalho = null;
                 }
 
                 // A rename failure (shortcut absent, or target already present from an earlier
@@ -227,10 +227,10 @@ namespace Person
                     
                 }
                 
-                obj2 = null;
+                itemAtalho = null;
             }
 
-            obj1 = null;
+            pasta = null;
             shellApp = null;
         }
 
@@ -272,9 +272,9 @@ namespace Person
             string sPastaDestino;
             // The special-folder id is used as is. When it yields a path, the last path segment is
             // removed and the parent folder is used.
-            int xREGISTRO = 24;
+            int idPastaEspecial = 24;
 
-            sPastaDestino = getSpecialFolder(ref xREGISTRO);
+            sPastaDestino = getSpecialFolder(ref idPastaEspecial);
 
             //Busca no Registro o Caminho da Pasta de Programas
             if (Operators.CompareString(sPastaDestino, "", false) != 0)
@@ -285,8 +285,8 @@ namespace Person
             {
                 // When the first lookup returns nothing, this second id is tried and "Sistema de
                 // Acesso" is appended to the result.
-                xREGISTRO = 2;
-                sPastaDestino = getSpecialFolder(ref xREGISTRO);
+                idPastaEspecial = 2;
+                sPastaDestino = getSpecialFolder(ref idPastaEspecial);
                 sPastaDestino = sPastaDestino + "\\" + "Sistema de Acesso";
             }
             retornaPastaProgramasRet = sPastaDestino;
