@@ -267,8 +267,6 @@ namespace Person
 
         public static object RetornaPastaProgramas()
         {
-            object retornaPastaProgramasRet = default;
-
             string sPastaDestino;
             // The special-folder id is used as is. When it yields a path, the last path segment is
             // removed and the parent folder is used.
@@ -289,8 +287,7 @@ namespace Person
                 sPastaDestino = getSpecialFolder(ref idPastaEspecial);
                 sPastaDestino = sPastaDestino + "\\" + "Sistema de Acesso";
             }
-            retornaPastaProgramasRet = sPastaDestino;
-            return retornaPastaProgramasRet;
+            return sPastaDestino;
         }
 
 
