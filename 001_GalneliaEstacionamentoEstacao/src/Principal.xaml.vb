@@ -144,19 +144,19 @@ Partial Public Class StationWindow
             Dim icon As New BitmapImage(New Uri(_sessao.CaminhoApp & "jcm.lgt"))
             imgICONE.Source = icon
         ElseIf _sessao.Idioma <> Comum.Idiomas.Pt Then
-            Dim bmpImageII = New System.Windows.Media.Imaging.BitmapImage()
-            bmpImageII.BeginInit()
+            Dim iconeIdioma = New System.Windows.Media.Imaging.BitmapImage()
+            iconeIdioma.BeginInit()
             ' OnLoad reads the whole image at EndInit, so the resource is not kept open
             ' afterwards.
-            bmpImageII.CacheOption = BitmapCacheOption.OnLoad
+            iconeIdioma.CacheOption = BitmapCacheOption.OnLoad
 
             Select Case _sessao.Idioma
-                Case Comum.Idiomas.Es : bmpImageII.UriSource = New Uri("pack://application:,,,/Estacao;component/Imagens/imgICONE_ES.png", UriKind.Absolute)
-                Case Comum.Idiomas.En : bmpImageII.UriSource = New Uri("pack://application:,,,/Estacao;component/Imagens/imgICONE_EN.png", UriKind.Absolute)
+                Case Comum.Idiomas.Es : iconeIdioma.UriSource = New Uri("pack://application:,,,/Estacao;component/Imagens/imgICONE_ES.png", UriKind.Absolute)
+                Case Comum.Idiomas.En : iconeIdioma.UriSource = New Uri("pack://application:,,,/Estacao;component/Imagens/imgICONE_EN.png", UriKind.Absolute)
             End Select
 
-            imgICONE.Source = bmpImageII
-            bmpImageII.EndInit()
+            imgICONE.Source = iconeIdioma
+            iconeIdioma.EndInit()
         End If
 
         ' The window icon is replaced only when this file exists. Otherwise the markup icon
