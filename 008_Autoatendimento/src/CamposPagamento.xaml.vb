@@ -237,8 +237,8 @@ Public Class NaoEhDinheiroConverter
     Public Function Convert(ByVal value As Object, ByVal targetType As Type, ByVal parameter As Object, ByVal culture As CultureInfo) As Object Implements System.Windows.Data.IValueConverter.Convert
         If value IsNot Nothing Then
             ' The value must be a TipoPagamento (or Nothing); CType on another type throws.
-            Dim dinheiro = CType(value, TipoPagamento)
-            If dinheiro = TipoPagamento.Dinheiro Then Return False
+            Dim tipo = CType(value, TipoPagamento)
+            If tipo = TipoPagamento.Dinheiro Then Return False
         End If
 
         Return True
