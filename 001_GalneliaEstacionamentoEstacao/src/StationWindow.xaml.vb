@@ -232,10 +232,10 @@ Partial Public Class StationWindow
     'Gera o ticket de entrada.
     Private Sub ImprimirTicket(ByVal dadosTicket As Tickets.stuTICKET)
 
-        Dim t As New ImpressaoTicket(_sessao)
+        Dim impressao As New ImpressaoTicket(_sessao)
         Dim msgErro As String
 
-        msgErro = t.ImprimirTicket(dadosTicket)
+        msgErro = impressao.ImprimirTicket(dadosTicket)
         If Not String.IsNullOrEmpty(msgErro) Then MsgBox(msgErro, MsgBoxStyle.Critical)
 
     End Sub
