@@ -415,7 +415,7 @@ Partial Public Class StationWindow
     Private Sub RevalidarTicket(ByVal dadosTicket As Tickets.stuTICKET)
 
         'Calcula o valor da multa.
-        Dim t As New TabelaPrecos(_sessao)
+        Dim tabelaPreco As New TabelaPrecos(_sessao)
         Dim dadosTarifa As TabelaPrecos.stuCALCULO_TARIFA
         Dim dados As New TabelaPrecos.stuDadosCalculoTarifa
         Dim tipoMulta As String
@@ -454,7 +454,7 @@ Partial Public Class StationWindow
 
             ' The tariff is calculated with no agreement and no entry payment only to fill the
             ' receipt. Its table description and amount are replaced by the fine below.
-            dadosTarifa = t.CalcularTarifaTicket(dados)
+            dadosTarifa = tabelaPreco.CalcularTarifaTicket(dados)
 
             _valoresCamposPagamento = New PaymentFieldsControl.ValoresPagamento
             _valoresCamposPagamento.TabelaUtilizada = _sessao.TraduzPalavra("Multa Revalidação de Ticket", False, False)
