@@ -210,9 +210,9 @@ Partial Public Class StationWindow
     ''' </summary>
     Private Sub CarregarVeiculoId(ByRef dadosTicket As Tickets.stuTICKET)
 
-        Dim c As New Veiculos(_sessao)
+        Dim cadastroVeiculos As New Veiculos(_sessao)
 
-        dadosTicket.VeiculoID = c.RetornaID(txtENT_Placa.Text.Trim)
+        dadosTicket.VeiculoID = cadastroVeiculos.RetornaID(txtENT_Placa.Text.Trim)
 
         ' RetornaID gives 0 for an unknown plate. The vehicle is then pre-registered with the
         ' ticket's vehicle type and its ID is read again.
@@ -222,9 +222,9 @@ Partial Public Class StationWindow
             Dim dadosVeiculo As New Veiculos.stuVEICULO
             dadosVeiculo.Placa = txtENT_Placa.Text.Trim
             dadosVeiculo.TipoVeiculoID = dadosTicket.TipoVeiculoID
-            c.IncluirVeiculo(dadosVeiculo)
+            cadastroVeiculos.IncluirVeiculo(dadosVeiculo)
 
-            dadosTicket.VeiculoID = c.RetornaID(dadosVeiculo.Placa)
+            dadosTicket.VeiculoID = cadastroVeiculos.RetornaID(dadosVeiculo.Placa)
 
         End If
 
