@@ -2,7 +2,7 @@ Imports ConfiguradorBancoDeDados
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
-''' <summary>The registration screens of group A (issue 11), each job through the form's own buttons.</summary>
+''' <summary>The registration screens, each job through the form's own buttons.</summary>
 <Collection("BancoEstacionamento")>
 Public Class CadastrosFormsTests
 

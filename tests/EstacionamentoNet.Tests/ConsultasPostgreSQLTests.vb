@@ -2,7 +2,7 @@ Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
 ''' <summary>
-''' Issue 20: screens whose given SQL stopped on the created PostgreSQL database (a text parameter
+''' Screens whose SQL stopped on the created PostgreSQL database (a text parameter
 ''' against an integer column, a column two joined tables had, columns the table lacked).
 ''' </summary>
 <Collection("BancoEstacionamento")>

@@ -3,7 +3,7 @@ Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
 ''' <summary>
-''' Device and camera configuration dialogs (group D of issue 11) and the fingerprint maintenance
+''' Device and camera configuration dialogs and the fingerprint maintenance
 ''' of the system: each edits its row and is read back through the same code.
 ''' </summary>
 <Collection("BancoEstacionamento")>

@@ -3,7 +3,7 @@ Imports Galnelia.EstacionamentoWinforms
 Imports Newtonsoft.Json.Linq
 
 ''' <summary>
-''' Equipment screens (issue 22): saving an equipment, Enviar e Receber with a ControliD terminal
+''' Equipment screens: saving an equipment, Enviar e Receber with a ControliD terminal
 ''' (the device stand-in at 127.0.0.1) and the equipment offered for specific messages.
 ''' </summary>
 <Collection("BancoEstacionamento")>

@@ -5,7 +5,7 @@ Imports Galnelia.Estacionamento
 Imports Galnelia.EstacionamentoWinforms
 
 ''' <summary>
-''' Screens of issue 23 (items 7 to 11): people import layout, the password gate, receiving a file
+''' Screens of the people import layout, the password gate, receiving a file
 ''' of accesses, a group of extra authorizations and the floor plans, each through its own buttons.
 ''' </summary>
 <Collection("BancoEstacionamento")>

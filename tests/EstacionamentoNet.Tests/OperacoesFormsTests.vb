@@ -2,7 +2,7 @@ Imports System.IO
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
-''' <summary>Group B forms (operations, tools and notices): one job each, through the form.</summary>
+''' <summary>Forms of operations, tools and notices: one job each, through the form.</summary>
 <Collection("BancoEstacionamento")>
 Public Class OperacoesFormsTests
 

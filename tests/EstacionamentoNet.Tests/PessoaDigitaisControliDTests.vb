@@ -2,7 +2,7 @@ Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 Imports Newtonsoft.Json.Linq
 
-''' <summary>Biometria screen with a ControliD iDAccess registered (issue 30): the device stand-in at 127.0.0.1.</summary>
+''' <summary>Biometria screen with a ControliD iDAccess registered: the device stand-in at 127.0.0.1.</summary>
 <Collection("BancoEstacionamento")>
 Public Class PessoaDigitaisControliDTests
     Implements IDisposable

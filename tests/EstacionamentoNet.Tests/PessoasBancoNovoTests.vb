@@ -3,7 +3,7 @@ Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 Imports Galnelia.Stubs.BioWebServer
 
-''' <summary>People on the database the configurator makes (issue 21): the first person with a photo, two people without numbers, a face on the BioWeb server.</summary>
+''' <summary>People on the database the configurator makes: the first person with a photo, two people without numbers, a face on the BioWeb server.</summary>
 <Collection("BancoEstacionamento")>
 Public Class PessoasBancoNovoTests
 

@@ -1,7 +1,7 @@
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
 
-''' <summary>Group C forms (report filters): one job each, through the form, down to the rows the report shows.</summary>
+''' <summary>Report filter forms: one job each, through the form, down to the rows the report shows.</summary>
 <Collection("BancoEstacionamento")>
 Public Class RelatoriosFormsTests
 

@@ -2,7 +2,7 @@ Imports Galnelia.Comum
 Imports Galnelia.Estacionamento
 Imports Galnelia.EstacionamentoWinforms
 
-''' <summary>Extra grants by end date, schedule distribution and labels (issue 26): each report through its filter form, down to the rows it shows.</summary>
+''' <summary>Extra grants by end date, schedule distribution and labels: each report through its filter form, down to the rows it shows.</summary>
 <Collection("BancoEstacionamento")>
 Public Class RelatoriosLiberacoesHorariosEtiquetasTests
 

@@ -2,7 +2,7 @@ Imports Galnelia.Comum
 Imports Galnelia.Estacionamento
 Imports Galnelia.EstacionamentoWinforms
 
-''' <summary>Screens that ended the program under Mono (issue 23, items 1 to 6), each through its own buttons.</summary>
+''' <summary>Screens that ended the program under Mono, each through its own buttons.</summary>
 <Collection("BancoEstacionamento")>
 Public Class TelasQueEncerravamTests
 
