@@ -5,8 +5,7 @@ Imports Galnelia.Estacionamento
 
 ''' <summary>
 ''' Os cadastros gerais que moram em Galnelia.Estacionamento (002: Empresas, Horarios, Niveis,
-''' ArquivoImportacao, hoje em staging/cadastros_gerais/estacionamento): ficam fora de
-''' tests/CadastrosGerais.Tests até essas classes entrarem no 002.
+''' ArquivoImportacao).
 ''' </summary>
 <Collection("banco cadastros gerais")>
 Public Class CadastrosGeraisEstacionamentoTests
