@@ -64,7 +64,7 @@ Public Class BancoCadastrosGeraisFixture
         Sessao = New Sessao With {.TipoSistema = TiposSistema.Estacionamento, .CaminhoApp = CaminhoApp}
         Sessao.LerArquivoIdioma()
         Dim dadosBanco = conexao.CarregaArquivo(CaminhoApp & "conexao_db.ini")
-        Sessao.TipoBancoDeDados = DirectCast(dadosBanco.TipoBancoDados, TiposBancoDeDados)
+        Sessao.TipoBancoDeDados = dadosBanco.TipoBancoDados
         Sessao.ConexaoBancoDeDados = conexao.RetornaStringConexao(dadosBanco, False)
         Sessao.TestaRegistroSistema()
         Sessao.InserirValoresIniciais()

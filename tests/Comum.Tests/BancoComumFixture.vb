@@ -69,7 +69,7 @@ Public Class BancoComumFixture
 
         Dim dadosBanco As New ConexaoBancoDeDados(sessao)
         Dim dadosBancoStruct As ConexaoBancoDeDados.stuCONFIG_BANCO = dadosBanco.CarregaArquivo(sessao.CaminhoApp & "conexao_db.ini")
-        sessao.TipoBancoDeDados = DirectCast(dadosBancoStruct.TipoBancoDados, TiposBancoDeDados)
+        sessao.TipoBancoDeDados = dadosBancoStruct.TipoBancoDados
         sessao.ConexaoBancoDeDados = dadosBanco.RetornaStringConexao(dadosBancoStruct, False)
 
         sessao.TituloAplicacao = sessao.LerConfig("tipo")

@@ -47,7 +47,7 @@ Public Class BancoEquipamentosFixture
         Sessao = New Sessao With {.TipoSistema = TiposSistema.Estacionamento, .CaminhoApp = CaminhoApp}
         Sessao.LerArquivoIdioma()
         Dim dados = conexao.CarregaArquivo(CaminhoApp & "conexao_db.ini")
-        Sessao.TipoBancoDeDados = DirectCast(dados.TipoBancoDados, TiposBancoDeDados)
+        Sessao.TipoBancoDeDados = dados.TipoBancoDados
         Sessao.ConexaoBancoDeDados = conexao.RetornaStringConexao(dados, False)
         Sessao.IniciaEspeciais()
         Sessao.InserirValoresIniciais()
