@@ -48,7 +48,7 @@ Module modPRINCIPAL
         Dim dadosBanco As New ConexaoBancoDeDados(DLLSessao)
         Dim dadosBancoStruct As ConexaoBancoDeDados.stuCONFIG_BANCO = dadosBanco.CarregaArquivo(DLLSessao.CaminhoApp & "conexao_db.ini")
 
-        DLLSessao.TipoBancoDeDados = DirectCast(dadosBancoStruct.TipoBancoDados, TiposBancoDeDados)
+        DLLSessao.TipoBancoDeDados = dadosBancoStruct.TipoBancoDados
         DLLSessao.ConexaoBancoDeDados = dadosBanco.RetornaStringConexao(dadosBancoStruct, False)
 
         ' A path starting with \\ is a UNC share.
@@ -291,8 +291,7 @@ Module modPRINCIPAL
 
     Function CharsPermitidos(ByVal key As Char) As Boolean
         ' Digits and control characters, such as backspace, are allowed.
-        Dim res As Boolean = Char.IsDigit(key) OrElse Char.IsControl(key)
-        Return res
+        Return Char.IsDigit(key) OrElse Char.IsControl(key)
     End Function
 
     Public Sub AddColunaCheckBox(ByRef grid As DataGridView, ByVal nome_coluna As String)
