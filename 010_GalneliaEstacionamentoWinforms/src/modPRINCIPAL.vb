@@ -31,7 +31,7 @@ Module modPRINCIPAL
         DLLSessao.LerArquivoIdioma()
         frmSPLASH.Show()
         ' Three passes of 500 ms keep the splash painted for about 1.5 s before startup continues.
-        For zzz_cont As Integer = 1 To 3
+        For passo As Integer = 1 To 3
             Application.DoEvents()
             Thread.Sleep(500)
         Next
