@@ -68,10 +68,10 @@ Public Class frmTIPOSVEICULOS
 
             ' Only string columns take part, so the hidden id is never matched. For example,
             ' "moto" gives "descricao like '%moto%'".
-            For Each colunm As DataColumn In dt.Columns
-                If colunm.DataType Is GetType(String) Then
+            For Each coluna As DataColumn In dt.Columns
+                If coluna.DataType Is GetType(String) Then
                     If filtro.Length > 0 Then filtro.Append(" or ")
-                    filtro.Append(colunm.ColumnName & " like '%" & textoFiltro & "%'")
+                    filtro.Append(coluna.ColumnName & " like '%" & textoFiltro & "%'")
                 End If
             Next
 
