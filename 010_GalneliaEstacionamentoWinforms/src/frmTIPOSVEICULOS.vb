@@ -44,8 +44,7 @@ Public Class frmTIPOSVEICULOS
         If Comum.modPUBLICO.ESPECIAL_MODO_BILHETERIA = True Then
             lblTITULO.Text = DLLSessao.TraduzPalavra("Tipos de Ingressos") & " |"
 
-            Dim lbl = lblSUBTITULO
-            lbl.Left = (lbl.Left + 10)
+            lblSUBTITULO.Left = (lblSUBTITULO.Left + 10)
             ' Appends to the designer caption "Cadastro de".
             Me.Text &= " " & DLLSessao.TraduzPalavra("Tipos de Ingressos")
             ' In ticket-office mode there is no default set, so Padrões stays disabled whatever
