@@ -43,7 +43,7 @@ Public Class frmVEICULOS_DADOS
                         dtPessoas.Rows.Add(drPESSOA("id"), drPESSOA("nome"), drPESSOA("classif"))
                     Next
                 End Using
-                DirectCast(dgvGRADE.Columns(0), DataGridViewColumn).Visible = False
+                dgvGRADE.Columns(0).Visible = False
             End If
 
             lblSTATUS.Text = DLLSessao.TraduzPalavra("Editar")
