@@ -298,11 +298,11 @@ Public Class frmVEICULOS_DADOS
 
             Dim obj As New Pessoas(DLLSessao)
             Dim objPESSOA As New Pessoas.stuPESSOA
-            Dim obj2 As New Classificacoes(DLLSessao)
+            Dim objClassificacoes As New Classificacoes(DLLSessao)
 
             ' If the person is not found, nothing is added and no message is shown.
             If obj.LocalizarPessoa(PessoaID, objPESSOA) Then
-                dtPessoas.Rows.Add(PessoaID, objPESSOA.Nome, obj2.RetornaDescricao(objPESSOA.ClassificacaoID))
+                dtPessoas.Rows.Add(PessoaID, objPESSOA.Nome, objClassificacoes.RetornaDescricao(objPESSOA.ClassificacaoID))
             End If
         End If
     End Sub
