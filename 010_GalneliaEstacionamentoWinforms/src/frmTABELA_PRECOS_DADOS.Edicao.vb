@@ -83,10 +83,10 @@ Partial Public Class frmTABELA_PRECOS_DADOS
             End If
         Next
 
-        Dim stuA As TabelaPrecosItens.stuTABELAITENS = CType(Me.dtITENS.Rows(ordem)("estrutura"), TabelaPrecosItens.stuTABELAITENS)
+        Dim stuFaixaExcluida As TabelaPrecosItens.stuTABELAITENS = CType(Me.dtITENS.Rows(ordem)("estrutura"), TabelaPrecosItens.stuTABELAITENS)
 
         'Adiciona a lista de faixas que foram removidas para poder deletar no Back-end
-        If (stuA.ID <> 0) Then m_listaIdFaixasExcluidos.Add(stuA.ID)
+        If (stuFaixaExcluida.ID <> 0) Then m_listaIdFaixasExcluidos.Add(stuFaixaExcluida.ID)
 
         Me.dtITENS.Rows.RemoveAt(ordem)
 
