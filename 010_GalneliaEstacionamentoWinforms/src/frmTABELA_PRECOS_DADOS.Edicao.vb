@@ -274,22 +274,22 @@ Partial Public Class frmTABELA_PRECOS_DADOS
         Dim vHORA_ATE_MINUTOS As Integer
         Dim vHORA_DE As String
         Dim sb As New StringBuilder
-        Dim vTexto As String
-        Dim vTexto1 As String
-        Dim vTexto2 As String
-        Dim vTexto3 As String
-        Dim vTexto4 As String
-        Dim vTexto5 As String
-        Dim vTexto6 As String
+        Dim vDe As String
+        Dim vAte As String
+        Dim vAcimaDe As String
+        Dim vPermiteFracao As String
+        Dim vPartes As String
+        Dim vRepetirCobranca As String
+        Dim vRetornaFaixa As String
         Dim itemStruct As TabelaPrecosItens.stuTABELAITENS
 
-        vTexto = DLLSessao.TraduzPalavra("De", False, False)
-        vTexto1 = DLLSessao.TraduzPalavra("até", False, False)
-        vTexto2 = DLLSessao.TraduzPalavra("Acima de", False, False)
-        vTexto3 = DLLSessao.TraduzPalavra("Permite fração em", False, False)
-        vTexto4 = DLLSessao.TraduzPalavra("partes", False, False)
-        vTexto5 = DLLSessao.TraduzPalavra("Repetir cobrança a cada", False, False)
-        vTexto6 = DLLSessao.TraduzPalavra("Retorna para faixa ""{0}""", False, False)
+        vDe = DLLSessao.TraduzPalavra("De", False, False)
+        vAte = DLLSessao.TraduzPalavra("até", False, False)
+        vAcimaDe = DLLSessao.TraduzPalavra("Acima de", False, False)
+        vPermiteFracao = DLLSessao.TraduzPalavra("Permite fração em", False, False)
+        vPartes = DLLSessao.TraduzPalavra("partes", False, False)
+        vRepetirCobranca = DLLSessao.TraduzPalavra("Repetir cobrança a cada", False, False)
+        vRetornaFaixa = DLLSessao.TraduzPalavra("Retorna para faixa ""{0}""", False, False)
 
         Dim vMinutos As String = DLLSessao.TraduzPalavra("minutos", False, False)
 
@@ -321,16 +321,16 @@ Partial Public Class frmTABELA_PRECOS_DADOS
 
             sb.Clear()
             If i = (Me.dtITENS.Rows.Count - 1) Then
-                sb.Append(vTexto2)
+                sb.Append(vAcimaDe)
                 sb.Append(" ")
                 sb.Append(itemStruct.De)
             Else
-                sb.Append(vTexto)
+                sb.Append(vDe)
                 sb.Append(" ")
                 sb.Append(itemStruct.De)
 
                 sb.Append(" ")
-                sb.Append(vTexto1)
+                sb.Append(vAte)
                 sb.Append(" ")
                 sb.Append(itemStruct.Ate)
 
@@ -352,11 +352,11 @@ Partial Public Class frmTABELA_PRECOS_DADOS
 
             If itemStruct.Fracao <> 0 Then
 
-                sb.Append(vTexto3)
+                sb.Append(vPermiteFracao)
                 sb.Append(" ")
                 sb.Append(itemStruct.Fracao)
                 sb.Append(" ")
-                sb.Append(vTexto4)
+                sb.Append(vPartes)
 
             End If
 
@@ -368,7 +368,7 @@ Partial Public Class frmTABELA_PRECOS_DADOS
 
                 End If
 
-                sb.Append(vTexto5)
+                sb.Append(vRepetirCobranca)
                 sb.Append(" ")
                 sb.Append(itemStruct.RepetirACada)
                 sb.Append(" ")
@@ -392,7 +392,7 @@ Partial Public Class frmTABELA_PRECOS_DADOS
 
                 Me.cboFAIXA.SelectedValue = CInt(Me.dtITENS.Rows(i)("repetir"))
 
-                sb.Append(String.Format(vTexto6, Me.cboFAIXA.Text))
+                sb.Append(String.Format(vRetornaFaixa, Me.cboFAIXA.Text))
 
             End If
 
