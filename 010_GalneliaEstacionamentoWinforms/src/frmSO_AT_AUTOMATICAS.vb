@@ -269,7 +269,7 @@ Public Class frmSO_AT_AUTOMATICAS
         End If
     End Sub
 
-    Private Sub frmREL_LIBERACOES_EXTRAS_Load(sender As Object, e As System.EventArgs) Handles Me.Load
+    Private Sub frmSO_AT_AUTOMATICAS_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         AjustarTela()
         CarregarDados()
     End Sub
