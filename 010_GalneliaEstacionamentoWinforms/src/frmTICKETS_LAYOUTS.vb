@@ -815,9 +815,7 @@ Public Class frmTICKETS_LAYOUTS
 
         tipoTicketSelecionado = BuscarTipoTicketSelecionado()
 
-        Dim layoutLista = m_listaTicketsLayouts.Find(Function(x) x.Tipo = tipoTicketSelecionado)
-
-        Return layoutLista
+        Return m_listaTicketsLayouts.Find(Function(x) x.Tipo = tipoTicketSelecionado)
 
     End Function
 
