@@ -329,18 +329,18 @@ Public Class frmTICKETS_LAYOUTS
     Private Sub CarregarUltimoTicketLayout()
 
         Dim tipoTicket = BuscarTipoTicketSelecionado()
-        Dim realTicket As Tickets
+        Dim objTickets As Tickets
 
-        realTicket = New Tickets(DLLSessao, False)
+        objTickets = New Tickets(DLLSessao, False)
 
         ' Gerencia tickets preview with the last internal ticket. Every other type uses the last
         ' concluded ticket.
         If (tipoTicket = TicketsLayouts.TipoTicket.Gerencia) Then
-            m_dadosUltimoTicket = realTicket.RetornarDadosUltimoTicket(Tickets.TipoEstadoTicket.Interna)
+            m_dadosUltimoTicket = objTickets.RetornarDadosUltimoTicket(Tickets.TipoEstadoTicket.Interna)
             Exit Sub
         End If
 
-        m_dadosUltimoTicket = realTicket.RetornarDadosUltimoTicket(Tickets.TipoEstadoTicket.Concluido)
+        m_dadosUltimoTicket = objTickets.RetornarDadosUltimoTicket(Tickets.TipoEstadoTicket.Concluido)
 
     End Sub
 
@@ -536,16 +536,16 @@ Public Class frmTICKETS_LAYOUTS
     Private Function UltimaLinhaEstaVazia() As Boolean
 
         Dim quantidadeLinhas As Int16 = Convert.ToInt16(lstLINHAS.Items.Count)
-        Dim realTicket As TicketsLayouts.TicketLayout
+        Dim ticketLayout As TicketsLayouts.TicketLayout
 
         If (quantidadeLinhas = 0) Then
             Return False
         End If
 
-        realTicket = BuscarLayoutSelecionado()
+        ticketLayout = BuscarLayoutSelecionado()
 
         ' Reports whether the last entry in Itens holds no items.
-        Return realTicket.Itens.Last.Value.Count = 0
+        Return ticketLayout.Itens.Last.Value.Count = 0
 
     End Function
 
