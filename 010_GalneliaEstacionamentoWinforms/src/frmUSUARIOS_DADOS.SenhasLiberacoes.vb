@@ -143,12 +143,12 @@ Partial Public Class frmUSUARIOS_DADOS
             If String.IsNullOrEmpty(senha) Then
                 LoginOK = True
             Else
-                Using frm_so_login As New frmSENHA_USUARIO
-                    frm_so_login.InformaSenhaAntiga(senha)
-                    frm_so_login.ShowDialog()
+                Using frm_senha_usuario As New frmSENHA_USUARIO
+                    frm_senha_usuario.InformaSenhaAntiga(senha)
+                    frm_senha_usuario.ShowDialog()
 
                     ' Closing the dialog without a successful login leaves LoginOK False.
-                    If frm_so_login.LoginSucceeded Then
+                    If frm_senha_usuario.LoginSucceeded Then
                         LoginOK = True
                     End If
                 End Using
