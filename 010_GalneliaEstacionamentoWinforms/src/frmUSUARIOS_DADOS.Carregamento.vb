@@ -13,9 +13,9 @@ Partial Public Class frmUSUARIOS_DADOS
     Public Sub Carrega_dados(ByVal xID As Integer)
 
         Cursor.Current = Cursors.WaitCursor
-        Dim xClass As New Usuarios(DLLSessao)
+        Dim dllUSUARIO As New Usuarios(DLLSessao)
 
-        If xClass.LocalizarUsuario(xID, xDADOS) Then
+        If dllUSUARIO.LocalizarUsuario(xID, xDADOS) Then
 
             xID_USUARIO = xID
 
@@ -50,14 +50,14 @@ Partial Public Class frmUSUARIOS_DADOS
                 mskVALIDADE.Text = xDADOS.ValidadeSenhaEntrada.ToString("dd/MM/yyyy")
             End If
 
-            txtINCLUIDO.Text = xClass.RetornaNome(xDADOS.ControleReg.CriacaoIDUsuario) & " - " & xDADOS.ControleReg.CriacaoData.ToString("dd/MM/yyyy HH:mm:ss")
+            txtINCLUIDO.Text = dllUSUARIO.RetornaNome(xDADOS.ControleReg.CriacaoIDUsuario) & " - " & xDADOS.ControleReg.CriacaoData.ToString("dd/MM/yyyy HH:mm:ss")
 
             ' A default value means the record was never altered, so txtALTERADO stays blank.
             If xDADOS.ControleReg.AlteracaoIDUsuario <> Nothing Then
-                txtALTERADO.Text = xClass.RetornaNome(xDADOS.ControleReg.AlteracaoIDUsuario) & " - " & xDADOS.ControleReg.AlteracaoData.ToString("dd/MM/yyyy HH:mm:ss")
+                txtALTERADO.Text = dllUSUARIO.RetornaNome(xDADOS.ControleReg.AlteracaoIDUsuario) & " - " & xDADOS.ControleReg.AlteracaoData.ToString("dd/MM/yyyy HH:mm:ss")
             End If
 
-            Dim xTexto As String = xClass.RetornaRestricoesEmpresas(xID_USUARIO)
+            Dim xTexto As String = dllUSUARIO.RetornaRestricoesEmpresas(xID_USUARIO)
             If xTexto <> "" Then
                 ' This expects one wrapping character at each end of the comma-separated id list.
                 ' For example, a text of length 5 gives Substring(1, 3), which is then split on
@@ -77,7 +77,7 @@ Partial Public Class frmUSUARIOS_DADOS
                 Next
             End If
 
-            xTexto = xClass.RetornaRestricoesClassif(xID_USUARIO)
+            xTexto = dllUSUARIO.RetornaRestricoesClassif(xID_USUARIO)
             If xTexto <> "" Then
                 Dim xLista() As String = xTexto.Substring(1, xTexto.Length - 2).Split(",")
                 chkCLASSIFICACOES.Checked = True
@@ -91,7 +91,7 @@ Partial Public Class frmUSUARIOS_DADOS
                 Next
             End If
 
-            xTexto = xClass.RetornaRestricoesEquipamentos(xID_USUARIO)
+            xTexto = dllUSUARIO.RetornaRestricoesEquipamentos(xID_USUARIO)
             If xTexto <> "" Then
                 Dim xLista() As String = xTexto.Substring(1, xTexto.Length - 2).Split(",")
                 chkEQUIPAMENTOS.Checked = True
