@@ -699,7 +699,7 @@ Partial Public Class frmTABELA_PRECOS_DADOS
                     vSb.Append(", ")
                 End If
 
-                vSb.Append(dia.ToString)
+                vSb.Append(dia)
             Next
             vSb.Append(". ")
         End If
