@@ -441,15 +441,15 @@ Public Class frmTICKETS_LAYOUTS
         ' gets no placeholder row.
         If (BuscarTipoTicketUnico(tipoCampoLinhaSelecionada) = False) Then
 
-            Dim dtNovoCampo As DataRow
+            Dim drNovoCampo As DataRow
 
-            dtNovoCampo = dtItens.NewRow
+            drNovoCampo = dtItens.NewRow
             ' Ordem 0 marks the placeholder row. Real items get ordem 1 or higher in
             ' SalvarItemSelecionado, so AdicionarNovoItemEstaSelecionado and SalvarItemSelecionado
             ' both treat ordem 0 as "create a new item".
-            dtNovoCampo("ordem") = 0
-            dtNovoCampo("tipo_campo_descricao") = "< " & DLLSessao.TraduzPalavra("Adicionar novo campo", False, False) & " >"
-            dtItens.Rows.Add(dtNovoCampo)
+            drNovoCampo("ordem") = 0
+            drNovoCampo("tipo_campo_descricao") = "< " & DLLSessao.TraduzPalavra("Adicionar novo campo", False, False) & " >"
+            dtItens.Rows.Add(drNovoCampo)
 
         End If
 
