@@ -656,19 +656,19 @@ Public Class frmTICKETS_LAYOUTS
 
     Private Sub SalvarItemSelecionado()
 
-        Dim linha As TicketsLayouts.TicketLayout
+        Dim ticketLayout As TicketsLayouts.TicketLayout
         Dim linhaSelecionada As Int16
         Dim itensLayout As List(Of TicketsLayouts.TicketLayoutItem)
 
-        linha = BuscarLayoutSelecionado()
+        ticketLayout = BuscarLayoutSelecionado()
         linhaSelecionada = BuscarLinhaSelecionada()
-        itensLayout = linha.Itens.Item(linhaSelecionada)
+        itensLayout = ticketLayout.Itens.Item(linhaSelecionada)
 
         Dim itemLayout As New TicketsLayouts.TicketLayoutItem
 
         ' Ordem 0 comes from the placeholder row and triggers the "new item" branch below.
         itemLayout.Ordem = Convert.ToInt32(dgvITENS.CurrentRow.Cells("ordem").Value)
-        itemLayout.TipoTicket = linha.Tipo
+        itemLayout.TipoTicket = ticketLayout.Tipo
         itemLayout.Linha = linhaSelecionada
         itemLayout.TipoCampo = BuscarTipoCampoItemSelecionado()
 
@@ -729,14 +729,14 @@ Public Class frmTICKETS_LAYOUTS
 
     Private Sub ExcluirItemSelecionado()
 
-        Dim linha As TicketsLayouts.TicketLayout
+        Dim ticketLayout As TicketsLayouts.TicketLayout
         Dim linhaSelecionada As Int16
 
-        linha = BuscarLayoutSelecionado()
+        ticketLayout = BuscarLayoutSelecionado()
         linhaSelecionada = BuscarLinhaSelecionada()
 
         Dim ordemRegistroExclusao = Convert.ToInt32(dgvITENS.CurrentRow.Cells("ordem").Value)
-        linha.Itens.Item(linhaSelecionada).RemoveAll(Function(x) x.Ordem = ordemRegistroExclusao)
+        ticketLayout.Itens.Item(linhaSelecionada).RemoveAll(Function(x) x.Ordem = ordemRegistroExclusao)
 
     End Sub
 
