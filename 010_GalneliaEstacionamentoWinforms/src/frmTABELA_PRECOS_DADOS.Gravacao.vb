@@ -167,21 +167,21 @@ Partial Public Class frmTABELA_PRECOS_DADOS
                 ' The last row's "repetir" holds the order of the band it repeats from, with 0
                 ' meaning no repetition. This needs at least one band: with none, the index is -1
                 ' and throws.
-                Dim ultimaLinha = CInt(dtITENS.Rows(dtITENS.Rows.Count - 1)("repetir"))
+                Dim ordemRepetir = CInt(dtITENS.Rows(dtITENS.Rows.Count - 1)("repetir"))
 
-                If (ultimaLinha = 0) Then
+                If (ordemRepetir = 0) Then
                     ' stuTABELAITENS still holds the last row from the save loop, so this clears
                     ' the repetition on the last band.
                     dllTABELAITENS.AlterarRepeticaoFaixa(stuTABELAITENS.ID, 0)
                 ElseIf dtITENS.Rows.Count >= 2 Then
                     ' Finds the earlier band whose order matches. If none matches, no link is
                     ' written.
-                    Dim primeiraLinha = dtITENS.Rows.Cast(Of DataRow)().
-                        FirstOrDefault(Function(dr) CInt(dr("ordem")) = ultimaLinha)
-                    If primeiraLinha IsNot Nothing Then
+                    Dim linhaRepetida = dtITENS.Rows.Cast(Of DataRow)().
+                        FirstOrDefault(Function(dr) CInt(dr("ordem")) = ordemRepetir)
+                    If linhaRepetida IsNot Nothing Then
                         stuTABELAITENS = CType(dtITENS.Rows(dtITENS.Rows.Count - 1)("estrutura"), stuTABELAITENS)
-                        Dim primeiraEstrutura As stuTABELAITENS = CType(primeiraLinha("estrutura"), stuTABELAITENS)
-                        dllTABELAITENS.AlterarRepeticaoFaixa(stuTABELAITENS.ID, primeiraEstrutura.ID)
+                        Dim estruturaRepetida As stuTABELAITENS = CType(linhaRepetida("estrutura"), stuTABELAITENS)
+                        dllTABELAITENS.AlterarRepeticaoFaixa(stuTABELAITENS.ID, estruturaRepetida.ID)
                     End If
                 End If
 
