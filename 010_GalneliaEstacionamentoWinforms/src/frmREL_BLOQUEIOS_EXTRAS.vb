@@ -210,7 +210,7 @@ Public Class frmREL_BLOQUEIOS_EXTRAS
         Me.Close()
     End Sub
 
-    Private Sub frmREL_LIBERACOES_EXTRAS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub frmREL_BLOQUEIOS_EXTRAS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         AjustarTela()
         EncherCombos()
     End Sub
