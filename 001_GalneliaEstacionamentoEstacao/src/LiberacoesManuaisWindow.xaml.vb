@@ -208,7 +208,7 @@ Public Class LiberacoesManuaisWindow
             If LiberaUmAcesso Then
 
                 Dim requisicao As stuRESPOSTA_ONLINE
-                requisicao.Liberacao = TiposRespostaOnline.LiberarContinuo
+                requisicao.Liberacao = TiposRespostaOnline.LiberarAcesso
                 liberado = servicoOnline.LiberarAcesso(equipamentoId, requisicao)
 
                 If liberado Then
