@@ -61,9 +61,9 @@ Partial Public Class ComunicacaoOnline
 
     Private Sub TopDataGirouBracoHandler(dadosEquipamento As Comum.Equipamentos.stuEQUIPAMENTO, tipoRegistro As InnerNativo.TRegistroOnline) Handles m_gerenciadorInners.GirouBraco
 
-        ' An entry-access register is recorded as giro "S", and any other register type as
-        ' "E".
-        Dim giro As Char = If(tipoRegistro = InnerNativo.TRegistroOnline.roAcessoEntrada, "S"c, "E"c)
+        ' An entry-access register is recorded as giro "E", and any other register type as
+        ' "S".
+        Dim giro As Char = If(tipoRegistro = InnerNativo.TRegistroOnline.roAcessoEntrada, "E"c, "S"c)
         log_comu.SalvarLinha(TipoPacoteRegistro.IN_Geral, minhaSESSAO.TraduzPalavra("Equipamento") & " ID: " & dadosEquipamento.ID.ToString("00000") & " " &
             minhaSESSAO.TraduzPalavra("GIRO").ToUpper & " " & giro)
 
