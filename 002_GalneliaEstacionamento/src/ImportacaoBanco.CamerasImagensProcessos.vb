@@ -465,8 +465,9 @@ Partial Public Class ImportacaoBanco
             itemCamera.IP = rowItem("ip").ToString
           End If
 
+          Dim configs As String = Nothing
           If rowItem("configs") IsNot DBNull.Value Then
-            itemCamera.IP = rowItem("configs").ToString
+            configs = rowItem("configs").ToString
           End If
 
           If rowItem("numero") IsNot DBNull.Value Then
@@ -477,14 +478,15 @@ Partial Public Class ImportacaoBanco
             itemCamera.Porta = rowItem("porta")
           End If
 
-          ' Cameras are matched by descricao. The ID is not read back after an insert because
-          ' cameras have no child items.
+          ' Cameras are matched by descricao. The configs are written after the camera, by the
+          ' ID read back through the same descricao.
           itemCamera.ID = cameras.RetornaID(itemCamera.Descricao)
           If itemCamera.Id > 0 Then
             cameras.AlterarCamera(itemCamera.Id, itemCamera)
           Else
             cameras.IncluirCamera(itemCamera)
           End If
+          If configs IsNot Nothing Then cameras.SalvaConfigs(cameras.RetornaID(itemCamera.Descricao), configs)
 
         Next
       End Using
