@@ -191,7 +191,7 @@ Partial Public Class ImportacaoBanco
                     pergunta.NaoImprimir = CBool(dr.Item("nao_imprimir"))
 
                     'Validar a ordem, pois não pode existir duas perguntas com a mesma ordem
-                    Do While _conexaoExterna.TemRegistros("select id from perguntas_adicionais where ordem = " & pergunta.Ordem.ToString())
+                    Do While _conexao.TemRegistros("select id from perguntas_adicionais where ordem = " & pergunta.Ordem.ToString())
                         pergunta.Ordem += 1I
                     Loop
 
