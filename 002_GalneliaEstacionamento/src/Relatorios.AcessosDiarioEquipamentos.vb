@@ -128,9 +128,11 @@ Partial Public Class Relatorios
             select1.Append(select2.ToString)
             select1.Append(" group by ea.pessoa_id) t ")
             ' Several events of one person can share the minimum hora. Joining back on hora and
-            ' taking min(ea.id) keeps exactly one of them per person.
-            select1.Append("inner join eventos_registros ea on ea.hora = t.hora and ea.pessoa_id = t.pessoa_id ")
-            select1.Append("group by t.pessoa_id ")
+            ' the same conditions (date included) and taking min(ea.id) keeps exactly one of that
+            ' day's events per person.
+            select1.Append("inner join eventos_registros ea on ea.hora = t.hora and ea.pessoa_id = t.pessoa_id and ")
+            select1.Append(select2.ToString)
+            select1.Append(" group by t.pessoa_id ")
             select1.Append(") ")
         Else
             select1.Append(" and ")
