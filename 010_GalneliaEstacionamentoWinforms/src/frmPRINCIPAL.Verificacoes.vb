@@ -386,7 +386,7 @@ Partial Public Class frmPRINCIPAL
         Dim Exibe_Menu_Filtro As Boolean = False
         Dim SEG As New Comum.Usuarios(DLLSessao)
 
-        mnu2FILTROS.Visible = True
+        mnu2FILTROS.Visible = Not SEG.VerificaMenuRestrito(DLLSessao.DadosUsuario.ID, mnu2FILTROS.Name)
 
         If Not SEG.VerificaMenuRestrito(DLLSessao.DadosUsuario.ID, mnu3FILTRO1.Name) Then
             Nome_Filtro_Plural = DLLSessao.LerConfig("Nome_Filtro1_Plural")
