@@ -96,7 +96,8 @@ Public Class frmACOMP_ACESSOS_DADOS
             btnBLOQUEAR.Enabled = False
         End If
 
-        btnLIBERAR.Visible = (btnBLOQUEAR.Visible = DLLSessao.DadosUsuario.Administrador)
+        btnBLOQUEAR.Visible = DLLSessao.DadosUsuario.Administrador
+        btnLIBERAR.Visible = DLLSessao.DadosUsuario.Administrador
 
         ' This runs after the state checks, so an empty identifier disables blocking even for a
         ' known, unblocked person.
@@ -104,9 +105,9 @@ Public Class frmACOMP_ACESSOS_DADOS
             btnBLOQUEAR.Enabled = False
         End If
 
-        ' Release is offered only for entry events with no observations. This runs after the
-        ' person checks, so it alone decides btnLIBERAR.Enabled.
-        If regMotivo.Tipo = EventosRegistrosEstacionamento.TipoRegistro.AcessoEntrada AndAlso String.IsNullOrEmpty(regMotivo.Observacoes) Then
+        ' Release is offered only for entry events of a person with no observations. This runs
+        ' after the person checks, so it alone decides btnLIBERAR.Enabled.
+        If regMotivo.Tipo = EventosRegistrosEstacionamento.TipoRegistro.AcessoEntrada AndAlso regMotivo.PessoaID > 0 AndAlso String.IsNullOrEmpty(regMotivo.Observacoes) Then
             btnLIBERAR.Enabled = True
         Else
             btnLIBERAR.Enabled = False
