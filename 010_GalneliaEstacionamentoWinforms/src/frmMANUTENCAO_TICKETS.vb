@@ -355,14 +355,17 @@ Public Class frmMANUTENCAO_TICKETS
     End Sub
 
     Private Sub PesquisarTickets()
-        m_filtro = BuscarFiltroPesquisa()
-        m_dadosPesquisa = m_manutencaoTickets.PesquisarTickets(m_filtro)
+        Dim filtro = BuscarFiltroPesquisa()
+        Dim dadosPesquisa = m_manutencaoTickets.PesquisarTickets(filtro)
 
-        ' On a rejected search the grid and totals keep the previous result.
-        If m_dadosPesquisa.ResultadoPesquisa <> ManutencaoTickets.ResultadoPesquisa.Ok Then
-            TratarResultadoPesquisa(m_dadosPesquisa.ResultadoPesquisa)
+        ' On a rejected search the grid, totals and filter keep the previous result.
+        If dadosPesquisa.ResultadoPesquisa <> ManutencaoTickets.ResultadoPesquisa.Ok Then
+            TratarResultadoPesquisa(dadosPesquisa.ResultadoPesquisa)
             Exit Sub
         End If
+
+        m_filtro = filtro
+        m_dadosPesquisa = dadosPesquisa
 
         CarregarGrade(m_dadosPesquisa.Tickets)
         CarregarSomatorias(m_dadosPesquisa.Somatorias)
