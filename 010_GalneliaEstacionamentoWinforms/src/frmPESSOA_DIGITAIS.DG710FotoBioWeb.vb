@@ -221,11 +221,10 @@ Partial Public Class frmPESSOA_DIGITAIS
     Dim templateGuid As String = Guid.NewGuid().ToString("N")
     Dim resp As stuRESPOSTA_OFFLINE
 
-    ' A non-zero Tag is the id of the record being edited. Reusing the last grid row's template
-    ' code makes the service update that face instead of creating a new one. This needs at least
-    ' one row in the grid.
+    ' A non-zero Tag is the id of the record being edited. Reusing that row's template code
+    ' makes the service update that face instead of creating a new one.
     If CInt(Me.pnlDIGITAL.Tag) <> 0 Then
-      templateGuid = Me.dgvGRADE.Rows(Me.dgvGRADE.Rows.Count - 1).Cells("template_codigo").Value.ToString
+      templateGuid = Me.dgvGRADE.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("id").Value) = CInt(Me.pnlDIGITAL.Tag)).Cells("template_codigo").Value.ToString
     End If
 
     ' The service call runs on its own thread while this loop pumps UI messages every 50 ms, so
