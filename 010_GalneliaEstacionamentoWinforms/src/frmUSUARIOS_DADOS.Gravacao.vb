@@ -106,7 +106,7 @@ Partial Public Class frmUSUARIOS_DADOS
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Senha de Cadastramento", False, False) & "' " & _
                                 DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & ". " & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 pnlSENHAS.Visible = True
-                cboTIPO_SENHA.SelectedIndex = 2
+                cboTIPO_SENHA.SelectedIndex = 3
                 txtNOVA_SENHA.Focus()
                 Exit Sub
 
@@ -114,7 +114,7 @@ Partial Public Class frmUSUARIOS_DADOS
                 MessageBox.Show(DLLSessao.TraduzPalavra("O campo", False, False) & " '" & DLLSessao.TraduzPalavra("Senha de comunicação", False, False) & "' " & _
                                 DLLSessao.TraduzPalavra("contém caracteres inválidos", False, False) & ". " & MsgCaracteresInvalidos(), DLLSessao.TituloAplicacao, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 pnlSENHAS.Visible = True
-                cboTIPO_SENHA.SelectedIndex = 3
+                cboTIPO_SENHA.SelectedIndex = 2
                 txtNOVA_SENHA.Focus()
                 Exit Sub
 
