@@ -156,9 +156,12 @@ Partial Public Class frmCONTAS_RECEBER
 
                         ' Quando a conta é gravada e não tem ID (novo registro).
                         If pnlCONTA.Tag Is Nothing Then
-                            ' The new receivable's ID is taken as the highest id in
-                            ' contas_receber, so this query must run straight after the insert.
-                            Using dtsID = objCONSULTAS.RetornaTabela("select id from contas_receber order by id desc", 1)
+                            ' The new receivable's ID is taken as the highest id among this
+                            ' user's rows in contas_receber, so this query must run straight
+                            ' after the insert.
+                            objCONSULTAS.PreparaSelectComando("select id from contas_receber where alteracao_usu_id = @usuario order by id desc", 1)
+                            objCONSULTAS.Insere_Parametro("@usuario", DLLSessao.DadosUsuario.ID, DBA.TiposCampos.Inteiro)
+                            Using dtsID = objCONSULTAS.RetornaSelectComando()
                                 pnlCONTA.Tag = CInt(dtsID.Rows(0).Item("id"))
                             End Using
                         End If

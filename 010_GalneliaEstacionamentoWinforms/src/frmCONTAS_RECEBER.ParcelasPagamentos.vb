@@ -63,10 +63,12 @@ Partial Public Class frmCONTAS_RECEBER
                 contasReceberDLL.IncluirContaReceber(Conta, False)
 
 
-                ' The cash payment is attached to the contas_receber row with the highest id,
-                ' which is taken to be the instalment inserted just above. The due date is used as
-                ' the payment date.
-                Using TabelaContaReceber = New Consultas(DLLSessao).RetornaTabela("select id from contas_receber order by id desc", 1, False)
+                ' The cash payment is attached to this user's contas_receber row with the highest
+                ' id, the instalment inserted just above. The due date is used as the payment date.
+                Dim consultaConta As New Consultas(DLLSessao)
+                consultaConta.PreparaSelectComando("select id from contas_receber where alteracao_usu_id = @usuario order by id desc", 1)
+                consultaConta.Insere_Parametro("@usuario", DLLSessao.DadosUsuario.ID, DBA.TiposCampos.Inteiro)
+                Using TabelaContaReceber = consultaConta.RetornaSelectComando()
                     Dim res = Me.EfetuarPagamentoEmDinheiro(CInt(TabelaContaReceber.Rows(0)("id")), Conta.Vencimento, Conta.Valor)
 
                     If res <> ContasReceberPagamento.ResultadoGravacaoContaReceberPagamento.Sucesso Then
