@@ -86,4 +86,34 @@ Public Class OperacoesFormsTests
         frm.Close()
     End Sub
 
+    ''' <summary>Access detail: release needs an entry event of a person; a non-administrator is offered neither block nor release.</summary>
+    <Fact>
+    Public Sub AcompAcessosDados_LiberarSoComPessoa_BloquearSoAdmin()
+        Dim db = Cria_Database(modPRINCIPAL.DLLSessao)
+        db.RetornaTabela("insert into classificacoes (descricao) values ('Acesso Dados')")
+        db.RetornaTabela("insert into pessoas (nome, estado, empresa_id, classificacao_id) select 'Rui Acesso', 0, 1, max(id) from classificacoes")
+        Dim rui = CInt(Valor("select id from pessoas where nome = 'Rui Acesso'"))
+        Dim entrada = CInt(Galnelia.Estacionamento.EventosRegistrosEstacionamento.TipoRegistro.AcessoEntrada)
+        db.RetornaTabela("insert into eventos_registros (data, hora, descricao, tipo, pessoa_id, n_identificador) values ('2024-05-02', 36000, 'Entrada Rui', " & entrada & ", " & rui & ", '7301'), ('2024-05-02', 36060, 'Entrada sem pessoa', " & entrada & ", null, '7302')")
+        Dim comPessoa = CInt(Valor("select id from eventos_registros where descricao = 'Entrada Rui'"))
+        Dim semPessoa = CInt(Valor("select id from eventos_registros where descricao = 'Entrada sem pessoa'"))
+
+        ' As the access follow-up does: show the detail window, then load the event into it.
+        Dim frm As New frmACOMP_ACESSOS_DADOS
+        frm.Show()
+        frm.CarregarDados(comPessoa)
+        Assert.True(frm.btnLIBERAR.Enabled)
+        frm.CarregarDados(semPessoa)
+        Assert.False(frm.btnLIBERAR.Enabled)
+        frm.Close()
+
+        modPRINCIPAL.DLLSessao.DadosUsuario = New Usuarios.stuUSUARIOS With {.ID = 9046}
+        Dim usuario As New frmACOMP_ACESSOS_DADOS
+        usuario.Show()
+        usuario.CarregarDados(comPessoa)
+        Assert.False(usuario.btnBLOQUEAR.Visible)
+        Assert.False(usuario.btnLIBERAR.Visible)
+        usuario.Close()
+    End Sub
+
 End Class
