@@ -116,4 +116,23 @@ Public Class OperacoesFormsTests
         usuario.Close()
     End Sub
 
+    ''' <summary>A search refused for its start date leaves the last search in place: printing reports the tickets shown.</summary>
+    <Fact>
+    Public Sub ManutencaoTickets_BuscaRecusadaImprimeUltimaBusca()
+        Call New Consultas(modPRINCIPAL.DLLSessao).RetornaTabela("insert into tickets (n_identificador, estado, entrada_data_hora, cancelado) values ('TK4701', 0, '2024-06-03 09:00', false)")
+        Dim id = CInt(Valor("select id from tickets where n_identificador = 'TK4701'"))
+        Dim frm As New frmMANUTENCAO_TICKETS
+        frm.Show()
+        frm.mskDATA_INI.Text = "01/06/2024"
+        frm.mskDATA_FIM.Text = "30/06/2024"
+        frm.btnATUALIZAR.PerformClick()
+        Assert.Equal(1, frm.dgvGRADE.Rows.Count)
+
+        frm.mskDATA_INI.Text = "32/06/2024"
+        Assert.Contains("data de início", Responde(Sub() frm.btnATUALIZAR.PerformClick()).Mensagem)
+        Dim relatorio = Responde(Sub() frm.btnIMPRIMIR.PerformClick()).Relatorio
+        Assert.Equal({id}, relatorio.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("ticket_id"))).Distinct())
+        frm.Close()
+    End Sub
+
 End Class
