@@ -409,4 +409,27 @@ Public Class CadastrosFormsTests
         Assert.Equal(3, CInt(Valor("select intervalo from servicos where descricao = 'Aula de natação'")))
     End Sub
 
+    ''' <summary>A registration (3) or communication (2) password with a character Usuarios refuses reopens the password panel on that type.</summary>
+    <Fact>
+    Public Sub UsuarioDados_SenhaRecusadaAbreOProprioTipo()
+        For Each tipo In {3, 2}
+            Using frm As New frmUSUARIOS_DADOS
+                frm.Show()
+                frm.txtNOME.Text = "Lia Senhas"
+                GetType(frmUSUARIOS_DADOS).GetMethod("lnkSENHAS_LinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                    Invoke(frm, {frm.lnkSENHAS, New LinkLabelLinkClickedEventArgs(frm.lnkSENHAS.Links(0))})
+                Dim defineSenha = Sub(indice As Integer, senha As String)
+                                      frm.cboTIPO_SENHA.SelectedIndex = indice
+                                      frm.txtNOVA_SENHA.Text = senha
+                                      frm.txtR_SENHA.Text = senha
+                                      Responde(Sub() frm.btnSalvar.PerformClick())
+                                  End Sub
+                defineSenha(0, "lia1")
+                defineSenha(tipo, "ab;12")
+                Assert.Contains("contém caracteres inválidos", Responde(Sub() frm.btnCONCLUIR.PerformClick()).Mensagem)
+                Assert.Equal(tipo, frm.cboTIPO_SENHA.SelectedIndex)
+            End Using
+        Next
+    End Sub
+
 End Class
