@@ -1,5 +1,7 @@
+Imports Galnelia.BioWeb
 Imports Galnelia.Comum
 Imports Galnelia.EstacionamentoWinforms
+Imports Galnelia.Stubs.BioWebServer
 Imports Newtonsoft.Json.Linq
 
 ''' <summary>Biometria screen with a ControliD iDAccess registered: the device stand-in at 127.0.0.1.</summary>
@@ -177,6 +179,57 @@ Public Class PessoaDigitaisControliDTests
             Dim respostas = Responde(Sub() frm.btnCOM_OK.PerformClick())
             Assert.Contains("Selecione um equipamento em específico", respostas.Mensagem)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' With two BioWeb faces, the first opened by double-click and saved from the person's photo
+    ''' is sent to the face server under its own code and stored on its own row.
+    ''' </summary>
+    <Fact>
+    Public Sub FaceBioWebAlterada_FicaComOProprioCodigo()
+        Dim sessao = modPRINCIPAL.DLLSessao
+        Dim servidor As New ServidorFace(21047, "galnelia", "segredo")
+        servidor.Iniciar()
+        Try
+            sessao.SalvarConfig("CodigoClienteBioWeb", "T47")
+            sessao.SalvarConfig("BioWebUrlServidor", "http://127.0.0.1:21047/")
+            sessao.SalvarConfig("BioWebUsuario", "galnelia")
+            sessao.SalvarConfig("BioWebSenha", "segredo")
+            Dim face As Byte()
+            Using bmp As New IO.MemoryStream
+                Call New Drawing.Bitmap(4, 4).Save(bmp, Drawing.Imaging.ImageFormat.Bmp)
+                face = bmp.ToArray
+            End Using
+            For Each dedo In {0, 1}
+                Call New PessoasDigitais(sessao).IncluirDigital(New PessoasDigitais.stuDIGITAL With {
+                    .PessoaID = m_pessoaID, .Dedo = dedo, .TipoBiometria = ScannersDigitais.TiposBiometrias.Face,
+                    .Template = face, .TemplateCodigo = "face7301-" & dedo, .MatriculaDigital = "7301"})
+            Next
+            Call New Galnelia.Estacionamento.Pessoas(sessao).SalvaFoto(m_pessoaID, 1, New Drawing.Bitmap(16, 12))
+
+            Using frm As New frmPESSOA_DIGITAIS
+                frm.InformaPessoa(m_pessoaID)
+                frm.Show()
+                frm.dgvGRADE.Rows(0).Selected = True
+                DuploClique(frm, 0)
+                ' Capturar on the opened face offers the photo choices; the person's photo is sent.
+                GetType(frmPESSOA_DIGITAIS).GetMethod("lnkCAPTURAR_LinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                    Invoke(frm, {frm.lnkCAPTURAR, New LinkLabelLinkClickedEventArgs(frm.lnkCAPTURAR.Links(0))})
+                frm.optFOTO_ATUAL.Checked = True
+                Dim respostas = Responde(Sub() frm.btnFOTO_OK.PerformClick())
+                Assert.True(frm.pnlRESULTADO_BIOWEB.Visible, respostas.Mensagem)
+            End Using
+
+            Dim gravada = CType(Valor("select template from pessoas_digitais where template_codigo = 'face7301-0'"), Byte())
+            Assert.NotEqual(face, gravada)
+            Dim cliente As New FaceGalneliaComunicacao(New FaceGalneliaComunicacao.FaceGalneliaOptions With {
+                .UrlServidor = "http://127.0.0.1:21047/", .Usuario = "galnelia", .Senha = "segredo"})
+            Assert.Equal(Convert.ToBase64String(gravada), cliente.CarregarFace("face7301-0"))
+        Finally
+            servidor.Parar()
+            sessao.SalvarConfig("CodigoClienteBioWeb", "")
+            IO.File.Delete(ConexaoBancoDeDados.CaminhoLocal(BancoEstacionamentoFixture.PastaPrograma & "fotos\" & m_pessoaID & "-1.jpg"))
+        End Try
     End Sub
 
     ''' <summary>A double-click on a cell of the grid, row -1 the header (Mono's DataGridView cannot raise it there).</summary>
