@@ -134,4 +134,21 @@ Public Class EstacionamentoTests
         Assert.Equal("04:00:00", linhas(0)("Total").ToString)
     End Sub
 
+    ''' <summary>Acesso diário, só o primeiro acesso do dia: um acesso à mesma hora num dia anterior não toma o lugar do dia.</summary>
+    <Fact>
+    Public Sub PrimeiroAcessoDoDiaIgnoraMesmaHoraEmOutroDia()
+        Dim equipamentoId = IncluirEquipamento("904", TipoEquipamento.Tecnibra)
+        Dim db = _banco.Banco()
+        db.RetornaTabela("insert into pessoas (nome, estado, empresa_id, classificacao_id) values ('Davi Diário', 0, 1, 1)")
+        Dim pessoaId = CInt(db.RetornaTabela("select id from pessoas where nome = 'Davi Diário'").Rows(0)(0))
+        ' Yesterday's 08:00 access is written first, so it has the lower id.
+        db.RetornaTabela("insert into eventos_registros (data, hora, tipo, equipamento_id, pessoa_id) values ('2024-04-01', 28800, 2, " & equipamentoId & ", " & pessoaId & ")")
+        db.RetornaTabela("insert into eventos_registros (data, hora, tipo, equipamento_id, pessoa_id) values ('2024-04-02', 28800, 2, " & equipamentoId & ", " & pessoaId & "), ('2024-04-02', 43200, 3, " & equipamentoId & ", " & pessoaId & ")")
+        Dim primeiroDoDia = CInt(db.RetornaTabela("select id from eventos_registros where data = '2024-04-02' and hora = 28800 and pessoa_id = " & pessoaId).Rows(0)(0))
+
+        Dim filtros As New Relatorios.FiltrosRelatorioAcessoDiario With {.Data = New Date(2024, 4, 2), .HoraInicio = "", .HoraFim = "", .Equipamentos = "", .SomentePrimeiroAcessoDoDia = True}
+        Dim linhas = New Relatorios(_banco.Sessao).DtAcessosDiario(filtros).DataTable.Rows
+        Assert.Equal({primeiroDoDia}, linhas.Cast(Of DataRow).Select(Function(l) CInt(l("id"))))
+    End Sub
+
 End Class
