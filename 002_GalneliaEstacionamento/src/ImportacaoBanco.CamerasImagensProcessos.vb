@@ -478,15 +478,16 @@ Partial Public Class ImportacaoBanco
             itemCamera.Porta = rowItem("porta")
           End If
 
-          ' Cameras are matched by descricao. The configs are written after the camera, by the
-          ' ID read back through the same descricao.
+          ' Cameras are matched by descricao. A new camera's ID is read back by the same
+          ' descricao, and the configs are written after the camera under that ID.
           itemCamera.ID = cameras.RetornaID(itemCamera.Descricao)
           If itemCamera.Id > 0 Then
             cameras.AlterarCamera(itemCamera.Id, itemCamera)
           Else
             cameras.IncluirCamera(itemCamera)
+            itemCamera.ID = cameras.RetornaID(itemCamera.Descricao)
           End If
-          If configs IsNot Nothing Then cameras.SalvaConfigs(cameras.RetornaID(itemCamera.Descricao), configs)
+          If configs IsNot Nothing Then cameras.SalvaConfigs(itemCamera.ID, configs)
 
         Next
       End Using
